@@ -1,0 +1,187 @@
+Partial Public Class MASTER_AGENCYCASHCLEAR
+    Inherits System.Windows.Forms.Form
+
+    Private Sub BTNSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal PRINT As String = "") Handles BTNSave.Click
+        Dim SAVERECORD As Boolean = False, Vdate As String, Acc As String = "Null", CrId As String = "Null"
+        Vdate = Format(DateValue, "MM/dd/yyyy")
+        If Val(LNetAmount.Text) = 0 Then Exit Sub
+        For RowIndex = 0 To PGrid.Rows.Count - 1
+            If PGrid.Rows(RowIndex).ErrorText <> "" Then MsgBox("Check " & PGrid.Rows(RowIndex).ErrorText & " In Row Number " & RowIndex + 1) : Exit Sub
+        Next
+
+        SAVERECORD = Cmd_Execute("Delete  From Cash_Body Where VNO='" & TVNo.Text & "'")
+        SAVERECORD = Cmd_Execute("Delete  From Cash_Header Where VNO='" & TVNo.Text & "'")
+
+        SAVERECORD = Cmd_Execute("INSERT INTO Cash_Header(Date,Type,VNo,Account,Contra,AccountType,NetAmount,Remarks,Username,Company)" & _
+                                        "VALUES ('" & Vdate & "','" & SalesType.Text & "','" & TVNo.Text & "','" & TAccount.Tag & "','" & Accountxt.Tag & "',1,'" & Val(LNetAmount.Text) & "','','" & Val(MAINFORM.Username.Tag) & "','" & Val(MAINFORM.CompanyName.Tag) & "')")
+
+        If SAVERECORD = True Then
+            For i = 0 To PGrid.Rows.Count - 1
+                If PGrid.Rows(i).Cells(VNO.Name).Tag = "h" Then Continue For
+                If Val(PGrid.Rows(i).Cells("Netamount").Value) = 0 Then Continue For
+                Acc = Val(PGrid.Rows(i).Cells("Account").Tag)
+                CrId = Val(PGrid.Rows(i).Cells("Contra").Tag)
+                SAVERECORD = Cmd_Execute("INSERT INTO Cash_Body(VNo,Date,Type,TowardsVNo,Account,Contra,Amount,NetAmount,Comment1 ,Comment2,Comment3,Billingtime,Username )" & _
+                                      "VALUES ('" & TVNo.Text & "','" & Vdate & "','" & SalesType.Text & "','" & QuoteText(PGrid.Rows(i).Cells("VNO").Value) & "'," & Acc & "," & CrId & ",'" & Val(PGrid.Rows(i).Cells("Netamount").Value) & "','" & Val(PGrid.Rows(i).Cells("Netamount").Value) & "','" & QuoteText(PGrid.Rows(i).Cells("Comment1").Value) & "','" & QuoteText(PGrid.Rows(i).Cells("Comment2").Value) & "','" & QuoteText(PGrid.Rows(i).Cells("Mode").Value) & "','" & Vdate & Format(Now, " hh:mm:ss ttt") & "','" & Val(MAINFORM.Username.Tag) & "')")
+            Next
+        End If
+
+        If SAVERECORD = False Then
+            SAVERECORD = Cmd_Execute("Delete  From Cash_Body Where VNO='" & TVNo.Text & "'")
+            SAVERECORD = Cmd_Execute("Delete  From Cash_Header Where VNO='" & TVNo.Text & "'")
+            MsgBox(TVNo.Text & " storing failed, please check the error")
+            Exit Sub
+        End If
+
+        If SAVERECORD = True Then
+            If PRINT = "PRINT" Then Set_PrintInfo(SalesType.Text, TVNo.Text, False)
+            Clear("CC")
+        End If
+    End Sub
+    Private Function QuoteText(ByVal value As Object) As String
+        Return Convert.ToString(value).Replace("'", "''")
+    End Function
+    Private Sub BTNSaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
+        Dim SAVERECORD As Boolean = False
+        For Each I As DataGridViewColumn In PGrid.Columns
+            If SingleInteger("Select Count(*) From GridAdjustment Where Field='" & PGrid.Columns(I.Index).Name & "' And GridName='" & SalesType.Text & "'", False) = 0 Then
+                SAVERECORD = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SalesType.Text & "','" & PGrid.Columns(I.Index).Name & "','" & PGrid.Columns(I.Index).Width & "','" & PGrid.Columns(I.Index).HeaderText & "','" & PGrid.Columns(I.Index).Visible & "','" & PGrid.Columns(I.Index).DisplayIndex & "')")
+            Else
+                SAVERECORD = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(I.Index).Width & "' Where Field='" & PGrid.Columns(I.Index).Name & "' And GridName='" & SalesType.Text & "'")
+            End If
+        Next
+        If SAVERECORD Then
+            MsgBox("Template Saved")
+        Else
+            MsgBox("Try Again! Failed")
+        End If
+    End Sub
+    Sub Template()
+        For I = 0 To PGrid.ColumnCount - 1
+            PGrid.Columns(I).Visible = False
+        Next
+        Dim DR As New DataTable, DR_Grid As New DataTable
+        PGrid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+        DR = Get_Datatable("Select Field,Width,ISNull(Visiblity,'True') As Visiblity,LabelName,Display_At From GridAdjustment Where GridName='" & SalesType.Text & "' Order By Display_At")
+        For J = 0 To DR.Rows.Count - 1
+            Try
+                PGrid.Columns.Item(DR.Rows(J).Item(0)).FillWeight = Val(DR.Rows(J).Item(1))
+                PGrid.Columns.Item(DR.Rows(J).Item(0)).Visible = DR.Rows(J).Item(2)
+                PGrid.Columns.Item(DR.Rows(J).Item(0)).HeaderText = DR.Rows(J).Item(3)
+                PGrid.Columns.Item(DR.Rows(J).Item(0)).DisplayIndex = Val(DR.Rows(J).Item(4))
+                PGrid.Columns.Item(DR.Rows(J).Item(0)).SortMode = DataGridViewColumnSortMode.NotSortable
+            Catch ex As Exception
+
+            End Try
+        Next
+        Try
+            Cash_Split_VNO_Based = Val(MAINFORM.GENERAL_OPTIONS_1.Item("Cash_Split_VNO_Based"))
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub PGrid_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEnter
+        Try
+            PGrid.CurrentCell = PGrid.CurrentRow.Cells("netamount")
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub PGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles PGrid.KeyDown
+        Try
+            PGrid.CurrentCell = PGrid.CurrentRow.Cells("netamount")
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub TAccount_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TAccount.Click
+        Accountinfo()
+    End Sub
+    Private Sub BTNSaveTemplate_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles TAccount.MouseHover, BTNSearch.MouseHover, BTNSaveTemplate.MouseHover, BTNReprint.MouseHover, BTNPrint.MouseHover, BTNDELETE.MouseHover, BTNSave.MouseHover, BTNNew.MouseHover
+        Try
+            sender.Backcolor = Color.Goldenrod
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub BTNSaveTemplate_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TAccount.MouseLeave, BTNSearch.MouseLeave, BTNSaveTemplate.MouseLeave, BTNReprint.MouseLeave, BTNPrint.MouseLeave, BTNDELETE.MouseLeave, BTNSave.MouseLeave, BTNNew.MouseLeave
+        Try
+            sender.Backcolor = Color.Transparent
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub TDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TDate.Click, Label12.Click
+        Dim DB As New DATESEARCH
+        If DB.ShowDialog = Windows.Forms.DialogResult.OK Then TDate.Text = Format(DB.MCalender.SelectionStart.Date, "dd/MM/yyyy") : DateValue = DB.MCalender.SelectionStart.Date
+    End Sub
+    Private Sub MASTER_BILLCLEAR_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
+        PGrid.Focus()
+    End Sub
+    Private Sub BTN_Bulkamount_Click(sender As System.Object, e As System.EventArgs)
+        Dim COMMENT1 As String, N_AMNT As Decimal, N_Value As String, BULKAMOUNT As String
+        If PGrid.RowCount = 0 Then Exit Sub
+        N_Value = InputBox("Enter Value", "Bulk Value")
+        BULKAMOUNT = InputBox("Enter Narrations", "Bulk Narrations")
+        N_AMNT = Val(N_Value)
+        COMMENT1 = ""
+        For J As Integer = 0 To PGrid.RowCount - 1
+            Dim BALAMOUNT As Decimal = Val(PGrid.Rows(J).Cells("BALANCE").Tag)
+            If BALAMOUNT <> 0 Then
+                If Val(BALAMOUNT) >= N_AMNT Then
+                    PGrid.Rows(J).Cells("NETAMOUNT").Value = N_AMNT
+                    PGrid.Rows(J).Cells("COMMENT1").Value = BULKAMOUNT
+                    N_AMNT = 0
+                ElseIf Val(BALAMOUNT) < N_AMNT Then
+                    PGrid.Rows(J).Cells("NETAMOUNT").Value = BALAMOUNT
+                    PGrid.Rows(J).Cells("COMMENT1").Value = BULKAMOUNT
+                    N_AMNT = N_AMNT - BALAMOUNT
+                End If
+                Rowsummary(J, "")
+            End If
+        Next
+        Summary()
+    End Sub
+    Private Sub BTNPrint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNPrint.Click
+        BTNSave_Click(sender, e, "PRINT")
+    End Sub
+    Private Sub BTNReprint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNReprint.Click
+        Set_PrintInfo(SalesType.Text, TVNo.Text, False)
+    End Sub
+    Private Sub BTNData_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNData.Click
+        Dim Searchcmd As String
+        If SingleInteger("Select Count(*) from Cash_Body bv where vno='" & TVNo.Text & "'", False) <> 0 Then
+            Try
+                Dim ITEMSEARCH As New SEARCHDIALOG
+                Try
+                    ITEMSEARCH.Tag = "ACCOUNT"
+                    Dim cashsearch$ = CStr(MAINFORM.GENERAL_OPTIONS_1("Usercashsearch" + MAINFORM.Username.Tag.ToString))
+                    Searchcmd = "  (accounttype in(3,4,6) OR LOWER(ROOT) IN ('customer','supplier'))"
+                    If cashsearch = "Customer" Then Searchcmd = " accounttype in(3)" Else If cashsearch = "Supplier" Then Searchcmd = " accounttype in(4)"
+                    ITEMSEARCH.AccessibleDescription = " And " + Searchcmd
+                    If ITEMSEARCH.ShowDialog = DialogResult.OK Then
+                        Set_addBalance_Info(ITEMSEARCH.SEARCHTXT.Text)
+                    End If
+                Finally
+                    If ITEMSEARCH IsNot Nothing Then ITEMSEARCH.Dispose()
+                End Try
+            Catch ex As Exception
+
+            End Try
+        End If
+    End Sub
+
+    Private Sub Accountxt_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Accountxt.Click
+        Try
+            If Me.Text = "BANK" Then
+                If PGrid.RowCount = 0 Then
+                    Dim Search As New frmSEARCH
+                    Search.Query = "Select ID,Name From Master_Account Where AccountType In(5)"
+                    If Search.ShowDialog = Windows.Forms.DialogResult.OK Then Accountxt.Tag = Search.QuotaID : set_accounttxt(Val(Accountxt.Tag))
+                End If
+            End If
+        Catch ex As Exception
+
+        End Try
+    End Sub
+End Class

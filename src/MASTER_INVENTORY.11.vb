@@ -1,0 +1,267 @@
+Imports System.Data.SqlClient
+Partial Public Class MASTER_INVENTORY
+    Inherits System.Windows.Forms.Form
+
+    Sub Load_Tempsettings()
+        Dim SR As System.IO.StreamReader
+        Dim DataIn As String
+        ' A missing file or bad entry is swallowed, and BENEFIT keeps its designer visibility.
+        Try
+            SR = New System.IO.StreamReader(Application.StartupPath & "\TEMP_SETTINGS.TXT")
+            DataIn = SR.ReadToEnd
+            If DataIn Is Nothing Then
+                Exit Sub
+            End If
+            Dim SPLITE() As String
+            Dim SPLITE1() As String
+            SPLITE = DataIn.Split(";")
+            Dim I As Integer
+            ' Entries look like "KEY,value;". Stopping at Length - 2 skips the empty piece after
+            ' the final ";".
+            For I = 0 To SPLITE.Length - 2
+                SPLITE1 = SPLITE(I).Split(",")
+                Select Case SPLITE1(0)
+
+                    Case "BENEFIT_SEARCH"
+                        BENEFIT_SEARCH = Val(SPLITE1(1))
+                        ' The column is shown only when the local file sets 1 and exactly one
+                        ' matching General_Settings row exists. A duplicate row would give a count
+                        ' of 2 and hide it.
+                        If BENEFIT_SEARCH = 1 And SingleInteger("SELECT COUNT(*)  FROM General_Settings  WHERE Description ='BENEFIT_SEARCH' AND VALUE1=1", False) = 1 Then
+                            BENEFIT.Visible = True
+                        Else
+                            BENEFIT.Visible = False
+                        End If
+
+                End Select
+
+            Next
+
+            SR.Close()
+        Catch ex As Exception
+        End Try
+    End Sub
+    Private Sub BTN_Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Refresh.Click
+        Master_Sales_Load(sender, e)
+    End Sub
+    Private Sub BTNSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSearch.Click
+        Using p = New SEARCHDIALOG
+            p.Table_Name = TABLE & "_HEADER"
+            p.Tag = "INVOICE"
+            ' This limits the search to invoices on the date shown in TDate.
+            p.AccessibleDescription = " AND DATE='" & Format(TDate.Value, "MM/dd/yyyy") & "'"
+            If p.ShowDialog = Windows.Forms.DialogResult.OK Then
+                ' The "VIEW" name is set only for the duration of Goto_Edit and then cleared.
+                Me.AccessibleName = "VIEW"
+                Mode = "VIEW"
+                Me.AccessibleDescription = p.SEARCHTXT.Text
+                Goto_Edit(sender, e)
+                Me.AccessibleName = ""
+            End If
+        End Using
+
+
+    End Sub
+    Private Sub EditProduct_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditProduct.Click
+        Goto_Info("EditProduct", PGrid.CurrentCell.Value, 0)
+    End Sub
+
+    Private Sub PGrid_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        HeaderIn = False
+        ' This records which grid the main form should send its commands to.
+        MAINFORM.Current_Grid_Form = "INVENTORY"
+        MAINFORM.InventoryFNO = Me.Tag
+    End Sub
+    Private Sub BTNOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal Str As String = "")
+        Dim p As New SEARCHDIALOG
+
+        ' Callers without an explicit string use the button name, which must contain "order" or
+        ' "delivery".
+        If Str = "" Then Str = sender.Name
+        ' A DBNull tag is treated as 0, and with no account chosen no dialog opens.
+        If IsDBNull(TAccount.Tag) = True Then TAccount.Tag = 0
+        If 0 = Val(TAccount.Tag) Then Exit Sub
+        If Str.ToLower.Contains("order") Then
+            p.Tag = "salesorder"
+            p.Table_Name = "salesorder"
+            p.AccessibleName = TAccount.Tag
+        ElseIf Str.ToLower.Contains("delivery") Then
+            p.Tag = "deliverynote"
+            p.Table_Name = "deliverynote"
+            p.AccessibleName = TAccount.Tag
+        End If
+
+        If p.ShowDialog = Windows.Forms.DialogResult.OK Then
+            VIEWRowAdd(p.Table_Name, p.SEARCHTXT.Text, p.Tag)
+            PGrid.Focus()
+        End If
+    End Sub
+    Private Sub BTNNetcharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim p As New MASTER_NETCHARGES
+        p.TVNo.Text = TInvoice.Text
+
+        p.Tag = Me.Text
+
+        p.NetchargeLBL.AccessibleDescription = Load_Netcharges()
+        If p.ShowDialog = Windows.Forms.DialogResult.OK Then
+
+            NetchargeLBL.AccessibleDescription = ""
+            Dim ROWE As Integer
+            ' RowCount - 2 skips the grid's empty new-row line.
+            For ROWE = 0 To p.DGV.RowCount - 2
+                ' Rows are joined with "~" and fields with "`", which is the format
+                ' Save_Netcharges splits. The account is taken from the cell's Tag, not its
+                ' displayed value.
+                NetchargeLBL.AccessibleDescription = NetchargeLBL.AccessibleDescription & p.DGV.Rows(ROWE).Cells("Account").Tag & "`" & p.DGV.Rows(ROWE).Cells("Amount").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks1").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks2").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks3").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks4").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks5").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks5").Value & "~"
+            Next
+            NetchargeLBL.Text = Val(p.NetchargeLBL.Text)
+            Summations("")
+        End If
+        p.Close()
+    End Sub
+    Private Function SqlText(ByVal Value As String) As String
+        ' This doubles single quotes so values can sit inside quoted SQL string literals.
+        Return Replace(Value, "'", "''")
+    End Function
+    Sub Save_Netcharges(ByVal acttype As Integer)
+        Try
+            ' The row is deleted and then inserted, so saving again still leaves one PointsIssue
+            ' row per invoice number.
+            If Val(PointsIDLbl.Tag) <> 0 Then
+                Cmd_Execute("Delete From PointsIssue Where VNo='" & SqlText(TInvoice.Text) & "'")
+                Cmd_Execute("Insert into PointsIssue(VNo,Date,PointsCustomer,Type,Credit,Debit,Amount,Comments )" & _
+                        "Values('" & SqlText(TInvoice.Text) & "','" & Format(TDate.Value, "MM/dd/yyyy") & "','" & SqlText(Convert.ToString(PointsIDLbl.Tag)) & "','Sales','" & Val(CPointLbl.Text) & "','" & Val(IPointLbl.Text) & "' ,'" & Val(PointDiscountLBL.Text) & "' ,'' )")
+            End If
+
+            ' Stored charge lines are replaced only when this string holds something. An empty
+            ' string leaves the Netcharges_Body rows for this invoice untouched.
+            If NetchargeLBL.AccessibleDescription <> "" Then
+
+                Cmd_Execute("Delete from Netcharges_Body Where VNo='" & SqlText(TInvoice.Text) & "'")
+                Dim SQL As String = " Insert Into Netcharges_Body(VNo,Contra,Account,Type,Debit,Credit,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6)"
+                Dim spliter() As String
+                Dim spliter1() As String
+                Dim I As Integer
+                Dim txtvalue As String
+                ' Each charge line is split into fields on "`". Field 0 is the account, field 1 is
+                ' "add" or "less" (case-insensitive), and field 2 is the amount. Fields from index
+                ' 3 onward are appended in order.
+                spliter = NetchargeLBL.AccessibleDescription.Split("~")
+                For I = 0 To spliter.Length - 2
+                    txtvalue = " Values ('" & SqlText(TInvoice.Text) & "','" & SqlText(Convert.ToString(SalesType.Tag)) & "'"
+                    spliter1 = spliter(I).Split("`")
+                    txtvalue = txtvalue & ",'" & SqlText(spliter1(0)) & "'"
+                    ' Field 2 goes in the first of the two amount values and '0' in the second, or
+                    ' the other way round. Which way depends on the table and on acttype. For
+                    ' sales with acttype 1, "add" fills the first value. For any other table with
+                    ' acttype 1, "less" fills the first value. A different acttype reverses each
+                    ' case.
+                    If TABLE.ToLower = "sales" Then
+                        If acttype = 1 Then
+                            If spliter1(1).ToLower = "add" Then
+                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                                txtvalue = txtvalue & ",'0'"
+                            Else
+                                txtvalue = txtvalue & ",'0'"
+                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                            End If
+                        Else
+                            If spliter1(1).ToLower = "less" Then
+                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                                txtvalue = txtvalue & ",'0'"
+                            Else
+                                txtvalue = txtvalue & ",'0'"
+                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                            End If
+                        End If
+
+                    Else
+                        If acttype = 1 Then
+                            If spliter1(1).ToLower = "less" Then
+                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                                txtvalue = txtvalue & ",'0'"
+                            Else
+                                txtvalue = txtvalue & ",'0'"
+                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                            End If
+                        Else
+                            If spliter1(1).ToLower = "add" Then
+                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                                txtvalue = txtvalue & ",'0'"
+                            Else
+                                txtvalue = txtvalue & ",'0'"
+                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                            End If
+                        End If
+
+                    End If
+                    Dim Counter As Integer
+                    For Counter = 3 To spliter1.Length - 1
+                        txtvalue = txtvalue & ",'" & SqlText(spliter1(Counter)) & "'"
+                    Next
+                    Dim Success As Boolean = Cmd_Execute(SQL & txtvalue & ")")
+                Next
+
+            End If
+            ' Clearing the string here means a later save without new edits will not rewrite the
+            ' charge lines. An exception skips this line, so the string is kept.
+            NetchargeLBL.AccessibleDescription = ""
+        Catch ex As Exception
+
+        Finally
+
+        End Try
+    End Sub
+
+    Function Load_Netcharges() As String
+        Dim STR As String = ""
+        Try
+            Dim DT As New DataTable
+            DT = Get_Datatable("Select Account,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6 From Netcharges_Body Where Vno='" & SqlText(TInvoice.Text) & "'")
+            Dim ROWE As Integer
+            Dim x As Integer
+            For ROWE = 0 To DT.Rows.Count - 1
+                For x = 0 To DT.Columns.Count - 1
+                    ' Every field ends with "`", so splitting a row gives an extra empty last
+                    ' piece.
+                    STR = STR & DT.Rows(ROWE).Item(x) & "`"
+                Next
+                STR = STR & "~"
+            Next
+            ' When nothing is stored yet, the unsaved string is returned, so charges entered
+            ' earlier still show in the dialog. An exception returns whatever was built up to that
+            ' point.
+            If DT.Rows.Count = 0 Then
+                Return NetchargeLBL.AccessibleDescription
+            End If
+
+        Catch ex As Exception
+
+        Finally
+
+        End Try
+        Return STR
+    End Function
+    Private Sub BTN_PointsIssue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    End Sub
+    Private Sub Master_Sales_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        dontchangeDATE = False
+        Set_accFOCUS("TDate", False)
+    End Sub
+    Private Sub PGrid_UserDeletingRow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs)
+        If MsgBox("Confirm To Delete This Row?", vbYesNo) = MsgBoxResult.No Then e.Cancel = True
+    End Sub
+
+    Private Sub BTNSetreprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' Reprint goes ahead only when a header row exists for this invoice number.
+        If SingleInteger("Select count(*) from " & TABLE & "_Header where vno='" & SqlText(TInvoice.Text) & "'", False) = 0 Then MsgBox("Bill No Not Available For Reprint?") : Exit Sub
+        Set_Print_Dialog_Info(SalesType.Text, TInvoice.Text)
+    End Sub
+
+
+    Private Sub BTN_Multiprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Set_Print_Dialog_Multiprint_Info(SalesType.Text, "SALES")
+    End Sub
+
+End Class

@@ -1,0 +1,76 @@
+Partial Class MASTER_INVENTORY
+    Inherits System.Windows.Forms.Form
+
+
+    Friend WithEvents ToolStripPanel As System.Windows.Forms.Panel
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn8 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn11 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn12 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn13 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NoEnterColumn1 As cynetra.NoEnterColumn
+    Friend WithEvents DataGridViewTextBoxColumn14 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn15 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CMS As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents CMSDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel8 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel9 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel17 As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents DataGridViewTextBoxColumn16 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents BTNNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BTNEdit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BTNSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BTNCancel As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BTNDELETE As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BTNPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BTNReprint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BTNSaveTemplate As System.Windows.Forms.ToolStripButton
+    Public WithEvents SalesType As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BottomPanel As System.Windows.Forms.Panel
+    Friend WithEvents AmountPanel As System.Windows.Forms.Panel
+    Friend WithEvents InVisible_Button As System.Windows.Forms.Button
+    Friend WithEvents TopPanel As System.Windows.Forms.Panel
+    Friend WithEvents BTN_Refresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents BTNSearch As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Goto_CMS As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents EditProduct As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CenterPanel As System.Windows.Forms.Panel
+    Public WithEvents BTN_Type As System.Windows.Forms.ToolStripButton
+    Friend WithEvents GroupQuantity As System.Windows.Forms.GroupBox
+    Friend WithEvents LastbilltimeLBL As System.Windows.Forms.Label
+    Friend WithEvents LastbillLBL As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents WeightLBL As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents UnitqtyLBL As System.Windows.Forms.Label
+    Friend WithEvents FreeQuantityLBL As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents TotalItemLBL As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents QuantityLBL As System.Windows.Forms.Label
+    Friend WithEvents GroupInvoice As System.Windows.Forms.GroupBox
+    Friend WithEvents MRPRateLBL As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents DiscountLBL1 As System.Windows.Forms.Label
+    Friend WithEvents NetAmountLBL As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,3470 @@
+Partial Class MASTER_SALES_RETAIL_SMARTAGENT
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim DataGridViewCellStyle1 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle2 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle5 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle6 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle7 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle8 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle9 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle10 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle11 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle12 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle13 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle14 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle15 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle16 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle17 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle18 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle19 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle20 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle21 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle22 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle23 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle24 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle25 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle26 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle23 = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle27 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle28 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle29 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle30 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle31 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle32 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle33 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle34 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle35 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle36 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle37 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle38 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle39 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle40 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle41 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle42 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle43 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle44 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle45 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle46 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle47 As System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle48 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle49 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle50 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        Dim DataGridViewCellStyle51 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle2 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle3 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle4 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle5 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle6 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle7 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle8 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle9 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle10 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle11 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle13 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle14 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle15 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle16 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle17 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle18 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle19 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle20 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle21 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle22 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle24 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle27 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle28 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle29 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle30 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle31 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle32 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle33 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle35 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle36 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle37 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle38 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle39 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle40 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle41 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle42 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle43 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle44 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle46 = New System.Windows.Forms.DataGridViewCellStyle
+        DataGridViewCellStyle47 = New System.Windows.Forms.DataGridViewCellStyle
+        Me.TableLayoutPanel2 = New System.Windows.Forms.TableLayoutPanel
+        Me.TableLayoutPanel5 = New System.Windows.Forms.TableLayoutPanel
+        Me.TextBox1 = New System.Windows.Forms.TextBox
+        Me.TextBox2 = New System.Windows.Forms.TextBox
+        Me.TableLayoutPanel8 = New System.Windows.Forms.TableLayoutPanel
+        Me.TableLayoutPanel9 = New System.Windows.Forms.TableLayoutPanel
+        Me.Panel17 = New System.Windows.Forms.Panel
+        Me.TableLayoutPanel3 = New System.Windows.Forms.TableLayoutPanel
+        Me.Label16 = New System.Windows.Forms.Label
+        Me.TextBox3 = New System.Windows.Forms.TextBox
+        Me.CMsOPtion = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.BTNBarcodePrint = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
+        Me.BTNSaveTemplate = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator
+        Me.EditProduct = New System.Windows.Forms.ToolStripMenuItem
+        Me.EditBatch = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator2 = New System.Windows.Forms.ToolStripSeparator
+        Me.CMSDelete = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator
+        Me.ChangeunitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.BTNChangeuser = New System.Windows.Forms.ToolStripMenuItem
+        Me.CenterPanel = New System.Windows.Forms.Panel
+        Me.Panel29 = New System.Windows.Forms.Panel
+        Me.PGrid = New cynetra.MyDataGridView
+        Me.CID = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.PID = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Company = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Barcode = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.BENEFIT = New cynetra.NoEnterColumn
+        Me.Groupname = New cynetra.NoEnterColumn
+        Me.Product = New cynetra.NoEnterColumn
+        Me.BatchNO = New cynetra.NoEnterColumn
+        Me.Unit = New cynetra.NoEnterColumn
+        Me.Quantity = New cynetra.NoEnterColumn
+        Me.PRICELIST = New cynetra.NoEnterColumn
+        Me.UnitQty = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.PurchaseRate = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.LOCATION = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.BALANCEQTY = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.CODE = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.SalesRate = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Inclrate = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.MRPRate = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Package = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.FreeProduct = New cynetra.NoEnterColumn
+        Me.FreeProductQty = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DiscountRate = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DiscountAmount = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Deductionrate1 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Deductionamount1 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Weight = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Deductionrate2 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Deductionamount2 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Weightscale = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Description = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.ExDuty = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.ExDutyAmount = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Variance = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.OrderDeliveryVNo = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Gross = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Othercostrate1 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.othercostrate2 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Othercostamount1 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.othercostamount2 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.TAX = New cynetra.NoEnterColumn
+        Me.TAXAmount = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.NetAmount = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Salesman = New cynetra.NoEnterColumn
+        Me.BSize = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.BColor = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.BStyle = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.BPattern = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Remarks1 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Remarks2 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.BDescription = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.BWeight = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Salesinclrate = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.WeightPlusQty = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Inc_GrossVat = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Inc_GrossDiscount = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Inc_Rate = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.Panel7 = New System.Windows.Forms.Panel
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.TopPanel = New System.Windows.Forms.Panel
+        Me.Panel6 = New System.Windows.Forms.Panel
+        Me.Panel5 = New System.Windows.Forms.Panel
+        Me.Panel16 = New System.Windows.Forms.Panel
+        Me.LStatus = New System.Windows.Forms.Label
+        Me.Panel27 = New System.Windows.Forms.Panel
+        Me.Label20 = New System.Windows.Forms.Label
+        Me.BTNSearch = New System.Windows.Forms.Label
+        Me.BTN_Refresh = New System.Windows.Forms.Label
+        Me.BTNCancel = New System.Windows.Forms.Label
+        Me.BTNPrint = New System.Windows.Forms.Label
+        Me.Panel28 = New System.Windows.Forms.Panel
+        Me.Label53 = New System.Windows.Forms.Label
+        Me.Panel30 = New System.Windows.Forms.Panel
+        Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
+        Me.ToolsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.BTN_Purchaseorder = New System.Windows.Forms.ToolStripMenuItem
+        Me.BTN_Materialreceipt = New System.Windows.Forms.ToolStripMenuItem
+        Me.BTN_Estimateamount = New System.Windows.Forms.ToolStripMenuItem
+        Me.BTN_Templateupdate = New System.Windows.Forms.ToolStripMenuItem
+        Me.btnincentives = New System.Windows.Forms.ToolStripMenuItem
+        Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator
+        Me.Salestype = New System.Windows.Forms.ToolStripMenuItem
+        Me.BTN_Username = New System.Windows.Forms.ToolStripMenuItem
+        Me.BTN_ChangeVNo = New System.Windows.Forms.ToolStripMenuItem
+        Me.BTNReprint = New System.Windows.Forms.Label
+        Me.BTNDELETE = New System.Windows.Forms.Label
+        Me.BTNSave = New System.Windows.Forms.Label
+        Me.BTNNew = New System.Windows.Forms.Label
+        Me.Panel37 = New System.Windows.Forms.Panel
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.ErrorLable = New System.Windows.Forms.Label
+        Me.Panel42 = New System.Windows.Forms.Panel
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.Panel4 = New System.Windows.Forms.Panel
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.PNL_SUMMARY = New System.Windows.Forms.Panel
+        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.Panel11 = New System.Windows.Forms.Panel
+        Me.CGrid = New cynetra.MyDataGridView
+        Me.Panel32 = New System.Windows.Forms.Panel
+        Me.hold11 = New System.Windows.Forms.Label
+        Me.hold10 = New System.Windows.Forms.Label
+        Me.hold9 = New System.Windows.Forms.Label
+        Me.hold8 = New System.Windows.Forms.Label
+        Me.hold7 = New System.Windows.Forms.Label
+        Me.hold6 = New System.Windows.Forms.Label
+        Me.hold5 = New System.Windows.Forms.Label
+        Me.hold4 = New System.Windows.Forms.Label
+        Me.hold3 = New System.Windows.Forms.Label
+        Me.hold2 = New System.Windows.Forms.Label
+        Me.hold1 = New System.Windows.Forms.Label
+        Me.Label63 = New System.Windows.Forms.Label
+        Me.Panel10 = New System.Windows.Forms.Panel
+        Me.TInvoice = New System.Windows.Forms.Label
+        Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.InsertManualBillToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.ChangeBillPrefixToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.Panel8 = New System.Windows.Forms.Panel
+        Me.LAcccountinformation = New System.Windows.Forms.Label
+        Me.Panel12 = New System.Windows.Forms.Panel
+        Me.TAccount = New System.Windows.Forms.Label
+        Me.LAccount = New System.Windows.Forms.Label
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.Panel35 = New System.Windows.Forms.Panel
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.LTaxType = New System.Windows.Forms.Label
+        Me.Label30 = New System.Windows.Forms.Label
+        Me.LAdditional = New System.Windows.Forms.Label
+        Me.Label19 = New System.Windows.Forms.Label
+        Me.Label21 = New System.Windows.Forms.Label
+        Me.Panel13 = New System.Windows.Forms.Panel
+        Me.UnitqtyLBL = New System.Windows.Forms.Label
+        Me.Label13 = New System.Windows.Forms.Label
+        Me.LQty = New System.Windows.Forms.Label
+        Me.Label28 = New System.Windows.Forms.Label
+        Me.Label17 = New System.Windows.Forms.Label
+        Me.Panel26 = New System.Windows.Forms.Panel
+        Me.FreeQuantityLBL = New System.Windows.Forms.Label
+        Me.Label48 = New System.Windows.Forms.Label
+        Me.LDiscount = New System.Windows.Forms.Label
+        Me.Label51 = New System.Windows.Forms.Label
+        Me.Label52 = New System.Windows.Forms.Label
+        Me.Panel33 = New System.Windows.Forms.Panel
+        Me.LTax = New System.Windows.Forms.Label
+        Me.Label25 = New System.Windows.Forms.Label
+        Me.LFreeQty = New System.Windows.Forms.Label
+        Me.Label33 = New System.Windows.Forms.Label
+        Me.Label34 = New System.Windows.Forms.Label
+        Me.Panel14 = New System.Windows.Forms.Panel
+        Me.Panel22 = New System.Windows.Forms.Panel
+        Me.Panel31 = New System.Windows.Forms.Panel
+        Me.Pointscustomer = New System.Windows.Forms.Label
+        Me.Label15 = New System.Windows.Forms.Label
+        Me.Label18 = New System.Windows.Forms.Label
+        Me.Panel15 = New System.Windows.Forms.Panel
+        Me.LNetAmount = New System.Windows.Forms.Label
+        Me.Label46 = New System.Windows.Forms.Label
+        Me.LGross = New System.Windows.Forms.Label
+        Me.LMrpValue = New System.Windows.Forms.Label
+        Me.Label23 = New System.Windows.Forms.Label
+        Me.Panel18 = New System.Windows.Forms.Panel
+        Me.NetchargeLBL = New System.Windows.Forms.Label
+        Me.BTNNetcharges = New System.Windows.Forms.Label
+        Me.LDiscount_II = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.Label26 = New System.Windows.Forms.Label
+        Me.Panel19 = New System.Windows.Forms.Panel
+        Me.LInvoiceamount = New System.Windows.Forms.Label
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Panel20 = New System.Windows.Forms.Panel
+        Me.LInvoicevalue = New System.Windows.Forms.Label
+        Me.Label32 = New System.Windows.Forms.Label
+        Me.Panel23 = New System.Windows.Forms.Panel
+        Me.Panel34 = New System.Windows.Forms.Panel
+        Me.TCashreceipt = New System.Windows.Forms.TextBox
+        Me.Label37 = New System.Windows.Forms.Label
+        Me.Label38 = New System.Windows.Forms.Label
+        Me.Label47 = New System.Windows.Forms.Label
+        Me.Panel21 = New System.Windows.Forms.Panel
+        Me.Panel39 = New System.Windows.Forms.Panel
+        Me.LBalances = New System.Windows.Forms.Label
+        Me.Label41 = New System.Windows.Forms.Label
+        Me.LRefund = New System.Windows.Forms.Label
+        Me.Label36 = New System.Windows.Forms.Label
+        Me.Label39 = New System.Windows.Forms.Label
+        Me.Label35 = New System.Windows.Forms.Label
+        Me.PVoucherPanel = New System.Windows.Forms.Panel
+        Me.Panel24 = New System.Windows.Forms.Panel
+        Me.Panel40 = New System.Windows.Forms.Panel
+        Me.LBalance = New System.Windows.Forms.Label
+        Me.LTERM = New System.Windows.Forms.Label
+        Me.Label31 = New System.Windows.Forms.Label
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.Label14 = New System.Windows.Forms.Label
+        Me.Label24 = New System.Windows.Forms.Label
+        Me.Panel25 = New System.Windows.Forms.Panel
+        Me.TDate = New System.Windows.Forms.Label
+        Me.Label81 = New System.Windows.Forms.Label
+        Me.Label45 = New System.Windows.Forms.Label
+        Me.Panel38 = New System.Windows.Forms.Panel
+        Me.TPricelist = New System.Windows.Forms.Label
+        Me.Label27 = New System.Windows.Forms.Label
+        Me.Label61 = New System.Windows.Forms.Label
+        Me.Panel36 = New System.Windows.Forms.Panel
+        Me.PPoints = New System.Windows.Forms.Panel
+        Me.LSalesman = New System.Windows.Forms.Label
+        Me.Label22 = New System.Windows.Forms.Label
+        Me.Label29 = New System.Windows.Forms.Label
+        Me.LPoint1 = New System.Windows.Forms.Label
+        Me.Label77 = New System.Windows.Forms.Label
+        Me.TMessage = New System.Windows.Forms.Label
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.Panel9 = New System.Windows.Forms.Panel
+        Me.Panel3 = New System.Windows.Forms.Panel
+        Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn2 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn3 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn4 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn5 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn6 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn7 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn8 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn9 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn10 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn11 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn12 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn13 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn14 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn15 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn16 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.NoEnterColumn1 = New cynetra.NoEnterColumn
+        Me.DataGridViewTextBoxColumn17 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn18 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn19 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn20 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn21 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn22 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn23 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn24 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn25 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn26 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn27 = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.TableLayoutPanel5.SuspendLayout()
+        Me.TableLayoutPanel3.SuspendLayout()
+        Me.CMsOPtion.SuspendLayout()
+        Me.CenterPanel.SuspendLayout()
+        Me.Panel29.SuspendLayout()
+        CType(Me.PGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel7.SuspendLayout()
+        Me.TopPanel.SuspendLayout()
+        Me.Panel6.SuspendLayout()
+        Me.Panel5.SuspendLayout()
+        Me.Panel16.SuspendLayout()
+        Me.Panel27.SuspendLayout()
+        Me.Panel28.SuspendLayout()
+        Me.Panel30.SuspendLayout()
+        Me.MenuStrip1.SuspendLayout()
+        Me.Panel37.SuspendLayout()
+        Me.Panel42.SuspendLayout()
+        Me.Panel4.SuspendLayout()
+        Me.PNL_SUMMARY.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.Panel11.SuspendLayout()
+        CType(Me.CGrid, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel32.SuspendLayout()
+        Me.Panel10.SuspendLayout()
+        Me.ContextMenuStrip1.SuspendLayout()
+        Me.Panel8.SuspendLayout()
+        Me.Panel12.SuspendLayout()
+        Me.Panel35.SuspendLayout()
+        Me.Panel1.SuspendLayout()
+        Me.Panel13.SuspendLayout()
+        Me.Panel26.SuspendLayout()
+        Me.Panel33.SuspendLayout()
+        Me.Panel14.SuspendLayout()
+        Me.Panel22.SuspendLayout()
+        Me.Panel31.SuspendLayout()
+        Me.Panel15.SuspendLayout()
+        Me.Panel18.SuspendLayout()
+        Me.Panel19.SuspendLayout()
+        Me.Panel20.SuspendLayout()
+        Me.Panel23.SuspendLayout()
+        Me.Panel34.SuspendLayout()
+        Me.Panel21.SuspendLayout()
+        Me.Panel39.SuspendLayout()
+        Me.PVoucherPanel.SuspendLayout()
+        Me.Panel24.SuspendLayout()
+        Me.Panel40.SuspendLayout()
+        Me.Panel25.SuspendLayout()
+        Me.Panel38.SuspendLayout()
+        Me.Panel36.SuspendLayout()
+        Me.PPoints.SuspendLayout()
+        Me.Panel3.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'TableLayoutPanel2
+        '
+        Me.TableLayoutPanel2.ColumnCount = 2
+        Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
+        Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel2.Location = New System.Drawing.Point(0, 0)
+        Me.TableLayoutPanel2.Name = "TableLayoutPanel2"
+        Me.TableLayoutPanel2.RowCount = 2
+        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel2.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel2.Size = New System.Drawing.Size(200, 100)
+        Me.TableLayoutPanel2.TabIndex = 0
+        '
+        'TableLayoutPanel5
+        '
+        Me.TableLayoutPanel5.ColumnCount = 2
+        Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 44.4!))
+        Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 55.6!))
+        Me.TableLayoutPanel5.Controls.Add(Me.TextBox1, 1, 0)
+        Me.TableLayoutPanel5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel5.Location = New System.Drawing.Point(0, 0)
+        Me.TableLayoutPanel5.Name = "TableLayoutPanel5"
+        Me.TableLayoutPanel5.RowCount = 1
+        Me.TableLayoutPanel5.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel5.Size = New System.Drawing.Size(200, 100)
+        Me.TableLayoutPanel5.TabIndex = 0
+        '
+        'TextBox1
+        '
+        Me.TextBox1.BackColor = System.Drawing.SystemColors.Window
+        Me.TextBox1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TextBox1.Location = New System.Drawing.Point(91, 3)
+        Me.TextBox1.Name = "TextBox1"
+        Me.TextBox1.Size = New System.Drawing.Size(106, 22)
+        Me.TextBox1.TabIndex = 22
+        '
+        'TextBox2
+        '
+        Me.TextBox2.BackColor = System.Drawing.SystemColors.Window
+        Me.TextBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TextBox2.Location = New System.Drawing.Point(3, 3)
+        Me.TextBox2.Name = "TextBox2"
+        Me.TextBox2.Size = New System.Drawing.Size(107, 22)
+        Me.TextBox2.TabIndex = 21
+        '
+        'TableLayoutPanel8
+        '
+        Me.TableLayoutPanel8.ColumnCount = 2
+        Me.TableLayoutPanel8.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 44.4!))
+        Me.TableLayoutPanel8.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel8.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel8.Location = New System.Drawing.Point(0, 0)
+        Me.TableLayoutPanel8.Name = "TableLayoutPanel8"
+        Me.TableLayoutPanel8.RowCount = 1
+        Me.TableLayoutPanel8.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel8.Size = New System.Drawing.Size(200, 100)
+        Me.TableLayoutPanel8.TabIndex = 0
+        '
+        'TableLayoutPanel9
+        '
+        Me.TableLayoutPanel9.ColumnCount = 2
+        Me.TableLayoutPanel9.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 44.4!))
+        Me.TableLayoutPanel9.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel9.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel9.Location = New System.Drawing.Point(0, 0)
+        Me.TableLayoutPanel9.Name = "TableLayoutPanel9"
+        Me.TableLayoutPanel9.RowCount = 1
+        Me.TableLayoutPanel9.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel9.Size = New System.Drawing.Size(200, 100)
+        Me.TableLayoutPanel9.TabIndex = 0
+        '
+        'Panel17
+        '
+        Me.Panel17.Location = New System.Drawing.Point(0, 0)
+        Me.Panel17.Name = "Panel17"
+        Me.Panel17.Size = New System.Drawing.Size(200, 100)
+        Me.Panel17.TabIndex = 0
+        '
+        'TableLayoutPanel3
+        '
+        Me.TableLayoutPanel3.ColumnCount = 2
+        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 35.0!))
+        Me.TableLayoutPanel3.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 65.0!))
+        Me.TableLayoutPanel3.Controls.Add(Me.Label16, 0, 0)
+        Me.TableLayoutPanel3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TableLayoutPanel3.Location = New System.Drawing.Point(0, 0)
+        Me.TableLayoutPanel3.Name = "TableLayoutPanel3"
+        Me.TableLayoutPanel3.RowCount = 1
+        Me.TableLayoutPanel3.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
+        Me.TableLayoutPanel3.Size = New System.Drawing.Size(200, 100)
+        Me.TableLayoutPanel3.TabIndex = 0
+        '
+        'Label16
+        '
+        Me.Label16.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label16.Font = New System.Drawing.Font("Times New Roman", 11.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label16.ForeColor = System.Drawing.Color.White
+        Me.Label16.Location = New System.Drawing.Point(3, 0)
+        Me.Label16.Name = "Label16"
+        Me.Label16.Size = New System.Drawing.Size(64, 100)
+        Me.Label16.TabIndex = 38
+        Me.Label16.Text = "F_Qty"
+        Me.Label16.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TextBox3
+        '
+        Me.TextBox3.BackColor = System.Drawing.SystemColors.Window
+        Me.TextBox3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TextBox3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TextBox3.Location = New System.Drawing.Point(71, 3)
+        Me.TextBox3.Name = "TextBox3"
+        Me.TextBox3.Size = New System.Drawing.Size(121, 22)
+        Me.TextBox3.TabIndex = 10
+        Me.TextBox3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
+        '
+        'CMsOPtion
+        '
+        Me.CMsOPtion.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BTNBarcodePrint, Me.ToolStripSeparator1, Me.BTNSaveTemplate, Me.ToolStripSeparator4, Me.EditProduct, Me.EditBatch, Me.ToolStripSeparator2, Me.CMSDelete, Me.ToolStripSeparator3, Me.ChangeunitToolStripMenuItem, Me.BTNChangeuser})
+        Me.CMsOPtion.Name = "Goto_CMS"
+        Me.CMsOPtion.Size = New System.Drawing.Size(146, 182)
+        '
+        'BTNBarcodePrint
+        '
+        Me.BTNBarcodePrint.Name = "BTNBarcodePrint"
+        Me.BTNBarcodePrint.Size = New System.Drawing.Size(145, 22)
+        Me.BTNBarcodePrint.Text = "Barcode Print"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(142, 6)
+        '
+        'BTNSaveTemplate
+        '
+        Me.BTNSaveTemplate.Name = "BTNSaveTemplate"
+        Me.BTNSaveTemplate.Size = New System.Drawing.Size(145, 22)
+        Me.BTNSaveTemplate.Text = "Template"
+        '
+        'ToolStripSeparator4
+        '
+        Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
+        Me.ToolStripSeparator4.Size = New System.Drawing.Size(142, 6)
+        '
+        'EditProduct
+        '
+        Me.EditProduct.Name = "EditProduct"
+        Me.EditProduct.Size = New System.Drawing.Size(145, 22)
+        Me.EditProduct.Text = "Edit Product"
+        '
+        'EditBatch
+        '
+        Me.EditBatch.Name = "EditBatch"
+        Me.EditBatch.Size = New System.Drawing.Size(145, 22)
+        Me.EditBatch.Text = "Edit Batch"
+        '
+        'ToolStripSeparator2
+        '
+        Me.ToolStripSeparator2.Name = "ToolStripSeparator2"
+        Me.ToolStripSeparator2.Size = New System.Drawing.Size(142, 6)
+        '
+        'CMSDelete
+        '
+        Me.CMSDelete.Name = "CMSDelete"
+        Me.CMSDelete.Size = New System.Drawing.Size(145, 22)
+        Me.CMSDelete.Text = "DELETE"
+        '
+        'ToolStripSeparator3
+        '
+        Me.ToolStripSeparator3.Name = "ToolStripSeparator3"
+        Me.ToolStripSeparator3.Size = New System.Drawing.Size(142, 6)
+        '
+        'ChangeunitToolStripMenuItem
+        '
+        Me.ChangeunitToolStripMenuItem.Name = "ChangeunitToolStripMenuItem"
+        Me.ChangeunitToolStripMenuItem.Size = New System.Drawing.Size(145, 22)
+        Me.ChangeunitToolStripMenuItem.Text = "Changeunit"
+        '
+        'BTNChangeuser
+        '
+        Me.BTNChangeuser.Name = "BTNChangeuser"
+        Me.BTNChangeuser.Size = New System.Drawing.Size(145, 22)
+        Me.BTNChangeuser.Text = "Changeuser"
+        '
+        'CenterPanel
+        '
+        Me.CenterPanel.AutoSize = True
+        Me.CenterPanel.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.CenterPanel.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
+        Me.CenterPanel.Controls.Add(Me.Panel29)
+        Me.CenterPanel.Controls.Add(Me.Panel7)
+        Me.CenterPanel.Controls.Add(Me.TopPanel)
+        Me.CenterPanel.Controls.Add(Me.Panel42)
+        Me.CenterPanel.Controls.Add(Me.Panel4)
+        Me.CenterPanel.Controls.Add(Me.PNL_SUMMARY)
+        Me.CenterPanel.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.CenterPanel.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.CenterPanel.Location = New System.Drawing.Point(0, 0)
+        Me.CenterPanel.Margin = New System.Windows.Forms.Padding(4)
+        Me.CenterPanel.Name = "CenterPanel"
+        Me.CenterPanel.Size = New System.Drawing.Size(1146, 743)
+        Me.CenterPanel.TabIndex = 45
+        '
+        'Panel29
+        '
+        Me.Panel29.Controls.Add(Me.PGrid)
+        Me.Panel29.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel29.Location = New System.Drawing.Point(5, 77)
+        Me.Panel29.Name = "Panel29"
+        Me.Panel29.Size = New System.Drawing.Size(766, 666)
+        Me.Panel29.TabIndex = 142
+        '
+        'PGrid
+        '
+        Me.PGrid.AccessibleRole = System.Windows.Forms.AccessibleRole.None
+        Me.PGrid.AllowUserToAddRows = False
+        DataGridViewCellStyle1.BackColor = System.Drawing.Color.LightYellow
+        Me.PGrid.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
+        Me.PGrid.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.PGrid.BackgroundColor = System.Drawing.Color.Bisque
+        Me.PGrid.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.PGrid.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        DataGridViewCellStyle12.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle12.BackColor = System.Drawing.Color.White
+        DataGridViewCellStyle12.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle12.ForeColor = System.Drawing.Color.Brown
+        DataGridViewCellStyle12.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle12.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle12.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.PGrid.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle12
+        Me.PGrid.ColumnHeadersHeight = 33
+        Me.PGrid.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        Me.PGrid.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.CID, Me.PID, Me.Company, Me.Barcode, Me.BENEFIT, Me.Groupname, Me.Product, Me.BatchNO, Me.Unit, Me.Quantity, Me.PRICELIST, Me.UnitQty, Me.PurchaseRate, Me.LOCATION, Me.BALANCEQTY, Me.CODE, Me.SalesRate, Me.Inclrate, Me.MRPRate, Me.Package, Me.FreeProduct, Me.FreeProductQty, Me.DiscountRate, Me.DiscountAmount, Me.Deductionrate1, Me.Deductionamount1, Me.Weight, Me.Deductionrate2, Me.Deductionamount2, Me.Weightscale, Me.Description, Me.ExDuty, Me.ExDutyAmount, Me.Variance, Me.OrderDeliveryVNo, Me.Gross, Me.Othercostrate1, Me.othercostrate2, Me.Othercostamount1, Me.othercostamount2, Me.TAX, Me.TAXAmount, Me.NetAmount, Me.Salesman, Me.BSize, Me.BColor, Me.BStyle, Me.BPattern, Me.Remarks1, Me.Remarks2, Me.BDescription, Me.BWeight, Me.Salesinclrate, Me.WeightPlusQty, Me.Inc_GrossVat, Me.Inc_GrossDiscount, Me.Inc_Rate})
+        Me.PGrid.ContextMenuStrip = Me.CMsOPtion
+        Me.PGrid.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.PGrid.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PGrid.GridColor = System.Drawing.Color.SteelBlue
+        Me.PGrid.Location = New System.Drawing.Point(0, 0)
+        Me.PGrid.Name = "PGrid"
+        Me.PGrid.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.PGrid.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        DataGridViewCellStyle25.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle25.BackColor = System.Drawing.Color.Azure
+        DataGridViewCellStyle25.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle25.ForeColor = System.Drawing.Color.SteelBlue
+        DataGridViewCellStyle25.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle25.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle25.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.PGrid.RowHeadersDefaultCellStyle = DataGridViewCellStyle25
+        Me.PGrid.RowHeadersWidth = 50
+        DataGridViewCellStyle26.BackColor = System.Drawing.Color.LightCyan
+        Me.PGrid.RowsDefaultCellStyle = DataGridViewCellStyle26
+        Me.PGrid.RowTemplate.Height = 28
+        Me.PGrid.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.PGrid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.PGrid.Size = New System.Drawing.Size(766, 666)
+        Me.PGrid.TabIndex = 130
+        '
+        'CID
+        '
+        DataGridViewCellStyle23.ForeColor = System.Drawing.Color.Black
+        Me.CID.DefaultCellStyle = DataGridViewCellStyle23
+        Me.CID.HeaderText = "CID"
+        Me.CID.Name = "CID"
+        Me.CID.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        Me.CID.Visible = False
+        '
+        'PID
+        '
+        DataGridViewCellStyle34.ForeColor = System.Drawing.Color.Black
+        Me.PID.DefaultCellStyle = DataGridViewCellStyle34
+        Me.PID.HeaderText = "PID"
+        Me.PID.Name = "PID"
+        Me.PID.Visible = False
+        '
+        'Company
+        '
+        DataGridViewCellStyle45.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle45.ForeColor = System.Drawing.Color.Black
+        Me.Company.DefaultCellStyle = DataGridViewCellStyle45
+        Me.Company.HeaderText = "COMPANY"
+        Me.Company.Name = "Company"
+        Me.Company.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        '
+        'Barcode
+        '
+        DataGridViewCellStyle48.ForeColor = System.Drawing.Color.Black
+        Me.Barcode.DefaultCellStyle = DataGridViewCellStyle48
+        Me.Barcode.HeaderText = "BARCODE"
+        Me.Barcode.Name = "Barcode"
+        '
+        'BENEFIT
+        '
+        DataGridViewCellStyle49.ForeColor = System.Drawing.Color.Black
+        Me.BENEFIT.DefaultCellStyle = DataGridViewCellStyle49
+        Me.BENEFIT.HeaderText = "BENEFIT"
+        Me.BENEFIT.Name = "BENEFIT"
+        Me.BENEFIT.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.BENEFIT.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        '
+        'Groupname
+        '
+        Me.Groupname.HeaderText = "Groupname"
+        Me.Groupname.Name = "Groupname"
+        '
+        'Product
+        '
+        DataGridViewCellStyle50.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle50.ForeColor = System.Drawing.Color.Black
+        Me.Product.DefaultCellStyle = DataGridViewCellStyle50
+        Me.Product.HeaderText = "PRODUCT"
+        Me.Product.Name = "Product"
+        '
+        'BatchNO
+        '
+        DataGridViewCellStyle51.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle51.ForeColor = System.Drawing.Color.Black
+        Me.BatchNO.DefaultCellStyle = DataGridViewCellStyle51
+        Me.BatchNO.HeaderText = "BATCH"
+        Me.BatchNO.Name = "BatchNO"
+        Me.BatchNO.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        '
+        'Unit
+        '
+        DataGridViewCellStyle2.ForeColor = System.Drawing.Color.Black
+        Me.Unit.DefaultCellStyle = DataGridViewCellStyle2
+        Me.Unit.HeaderText = "UNIT"
+        Me.Unit.Name = "Unit"
+        Me.Unit.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.Unit.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        '
+        'Quantity
+        '
+        Me.Quantity.DataPropertyName = "1"
+        DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle3.ForeColor = System.Drawing.Color.Black
+        Me.Quantity.DefaultCellStyle = DataGridViewCellStyle3
+        Me.Quantity.HeaderText = "QTY"
+        Me.Quantity.Name = "Quantity"
+        Me.Quantity.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        '
+        'PRICELIST
+        '
+        DataGridViewCellStyle4.ForeColor = System.Drawing.Color.Black
+        Me.PRICELIST.DefaultCellStyle = DataGridViewCellStyle4
+        Me.PRICELIST.HeaderText = "PRICELIST"
+        Me.PRICELIST.Name = "PRICELIST"
+        Me.PRICELIST.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.PRICELIST.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        '
+        'UnitQty
+        '
+        Me.UnitQty.DataPropertyName = "1"
+        DataGridViewCellStyle5.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle5.ForeColor = System.Drawing.Color.Black
+        Me.UnitQty.DefaultCellStyle = DataGridViewCellStyle5
+        Me.UnitQty.HeaderText = "UNITQTY"
+        Me.UnitQty.Name = "UnitQty"
+        '
+        'PurchaseRate
+        '
+        Me.PurchaseRate.DataPropertyName = "1"
+        DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle6.ForeColor = System.Drawing.Color.Black
+        Me.PurchaseRate.DefaultCellStyle = DataGridViewCellStyle6
+        Me.PurchaseRate.HeaderText = "PurchaseRate"
+        Me.PurchaseRate.Name = "PurchaseRate"
+        Me.PurchaseRate.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        Me.PurchaseRate.Visible = False
+        '
+        'LOCATION
+        '
+        DataGridViewCellStyle7.ForeColor = System.Drawing.Color.Black
+        Me.LOCATION.DefaultCellStyle = DataGridViewCellStyle7
+        Me.LOCATION.HeaderText = "LOCATION"
+        Me.LOCATION.Name = "LOCATION"
+        '
+        'BALANCEQTY
+        '
+        DataGridViewCellStyle8.ForeColor = System.Drawing.Color.Black
+        Me.BALANCEQTY.DefaultCellStyle = DataGridViewCellStyle8
+        Me.BALANCEQTY.HeaderText = "BALANCE"
+        Me.BALANCEQTY.Name = "BALANCEQTY"
+        '
+        'CODE
+        '
+        DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle9.ForeColor = System.Drawing.Color.Black
+        Me.CODE.DefaultCellStyle = DataGridViewCellStyle9
+        Me.CODE.HeaderText = "CODE"
+        Me.CODE.Name = "CODE"
+        Me.CODE.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        '
+        'SalesRate
+        '
+        Me.SalesRate.DataPropertyName = "1"
+        DataGridViewCellStyle10.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle10.ForeColor = System.Drawing.Color.Black
+        Me.SalesRate.DefaultCellStyle = DataGridViewCellStyle10
+        Me.SalesRate.HeaderText = "RATE"
+        Me.SalesRate.Name = "SalesRate"
+        Me.SalesRate.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        '
+        'Inclrate
+        '
+        Me.Inclrate.HeaderText = "Inclrate"
+        Me.Inclrate.Name = "Inclrate"
+        '
+        'MRPRate
+        '
+        Me.MRPRate.DataPropertyName = "1"
+        DataGridViewCellStyle11.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle11.ForeColor = System.Drawing.Color.Black
+        Me.MRPRate.DefaultCellStyle = DataGridViewCellStyle11
+        Me.MRPRate.HeaderText = "MRP"
+        Me.MRPRate.Name = "MRPRate"
+        Me.MRPRate.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        '
+        'Package
+        '
+        DataGridViewCellStyle13.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle13.ForeColor = System.Drawing.Color.Black
+        Me.Package.DefaultCellStyle = DataGridViewCellStyle13
+        Me.Package.HeaderText = "PACKAGE"
+        Me.Package.Name = "Package"
+        Me.Package.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        '
+        'FreeProduct
+        '
+        DataGridViewCellStyle14.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle14.ForeColor = System.Drawing.Color.Black
+        Me.FreeProduct.DefaultCellStyle = DataGridViewCellStyle14
+        Me.FreeProduct.HeaderText = "FREEPRODUCT"
+        Me.FreeProduct.Name = "FreeProduct"
+        Me.FreeProduct.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        '
+        'FreeProductQty
+        '
+        Me.FreeProductQty.DataPropertyName = "0"
+        DataGridViewCellStyle15.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle15.ForeColor = System.Drawing.Color.Black
+        Me.FreeProductQty.DefaultCellStyle = DataGridViewCellStyle15
+        Me.FreeProductQty.HeaderText = "FREE"
+        Me.FreeProductQty.Name = "FreeProductQty"
+        Me.FreeProductQty.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        '
+        'DiscountRate
+        '
+        Me.DiscountRate.DataPropertyName = "0"
+        DataGridViewCellStyle16.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle16.ForeColor = System.Drawing.Color.Black
+        Me.DiscountRate.DefaultCellStyle = DataGridViewCellStyle16
+        Me.DiscountRate.HeaderText = "DISC%"
+        Me.DiscountRate.Name = "DiscountRate"
+        Me.DiscountRate.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        '
+        'DiscountAmount
+        '
+        Me.DiscountAmount.DataPropertyName = "0"
+        DataGridViewCellStyle17.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle17.ForeColor = System.Drawing.Color.Black
+        Me.DiscountAmount.DefaultCellStyle = DataGridViewCellStyle17
+        Me.DiscountAmount.HeaderText = "DISC"
+        Me.DiscountAmount.Name = "DiscountAmount"
+        Me.DiscountAmount.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        '
+        'Deductionrate1
+        '
+        Me.Deductionrate1.HeaderText = "Deductionrate1"
+        Me.Deductionrate1.Name = "Deductionrate1"
+        '
+        'Deductionamount1
+        '
+        Me.Deductionamount1.HeaderText = "Deductionamount1"
+        Me.Deductionamount1.Name = "Deductionamount1"
+        '
+        'Weight
+        '
+        Me.Weight.HeaderText = "Weight"
+        Me.Weight.Name = "Weight"
+        '
+        'Deductionrate2
+        '
+        Me.Deductionrate2.HeaderText = "Deductionrate2"
+        Me.Deductionrate2.Name = "Deductionrate2"
+        '
+        'Deductionamount2
+        '
+        Me.Deductionamount2.HeaderText = "Deductionamount2"
+        Me.Deductionamount2.Name = "Deductionamount2"
+        '
+        'Weightscale
+        '
+        Me.Weightscale.HeaderText = "Weightscale"
+        Me.Weightscale.Name = "Weightscale"
+        '
+        'Description
+        '
+        Me.Description.HeaderText = "Description"
+        Me.Description.Name = "Description"
+        '
+        'ExDuty
+        '
+        Me.ExDuty.HeaderText = "ExDuty"
+        Me.ExDuty.Name = "ExDuty"
+        '
+        'ExDutyAmount
+        '
+        Me.ExDutyAmount.HeaderText = "ExDutyAmount"
+        Me.ExDutyAmount.Name = "ExDutyAmount"
+        '
+        'Variance
+        '
+        Me.Variance.DataPropertyName = "0"
+        DataGridViewCellStyle18.ForeColor = System.Drawing.Color.Black
+        Me.Variance.DefaultCellStyle = DataGridViewCellStyle18
+        Me.Variance.HeaderText = "Variance"
+        Me.Variance.Name = "Variance"
+        '
+        'OrderDeliveryVNo
+        '
+        DataGridViewCellStyle19.ForeColor = System.Drawing.Color.Black
+        Me.OrderDeliveryVNo.DefaultCellStyle = DataGridViewCellStyle19
+        Me.OrderDeliveryVNo.HeaderText = "OrderVNo"
+        Me.OrderDeliveryVNo.Name = "OrderDeliveryVNo"
+        '
+        'Gross
+        '
+        DataGridViewCellStyle20.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle20.ForeColor = System.Drawing.Color.Black
+        Me.Gross.DefaultCellStyle = DataGridViewCellStyle20
+        Me.Gross.HeaderText = "GROSS"
+        Me.Gross.Name = "Gross"
+        Me.Gross.ToolTipText = "0"
+        '
+        'Othercostrate1
+        '
+        Me.Othercostrate1.HeaderText = "Othercostrate1"
+        Me.Othercostrate1.Name = "Othercostrate1"
+        '
+        'othercostrate2
+        '
+        Me.othercostrate2.HeaderText = "othercostrate2"
+        Me.othercostrate2.Name = "othercostrate2"
+        '
+        'Othercostamount1
+        '
+        Me.Othercostamount1.HeaderText = "Othercostamount1"
+        Me.Othercostamount1.Name = "Othercostamount1"
+        '
+        'othercostamount2
+        '
+        Me.othercostamount2.HeaderText = "othercostamount2"
+        Me.othercostamount2.Name = "othercostamount2"
+        '
+        'TAX
+        '
+        DataGridViewCellStyle21.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle21.ForeColor = System.Drawing.Color.Black
+        Me.TAX.DefaultCellStyle = DataGridViewCellStyle21
+        Me.TAX.HeaderText = "TAX"
+        Me.TAX.Name = "TAX"
+        Me.TAX.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        '
+        'TAXAmount
+        '
+        Me.TAXAmount.DataPropertyName = "1"
+        DataGridViewCellStyle22.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle22.Font = New System.Drawing.Font("Times New Roman", 9.75!, System.Drawing.FontStyle.Bold)
+        DataGridViewCellStyle22.ForeColor = System.Drawing.Color.Black
+        Me.TAXAmount.DefaultCellStyle = DataGridViewCellStyle22
+        Me.TAXAmount.HeaderText = "TAXAmount"
+        Me.TAXAmount.Name = "TAXAmount"
+        '
+        'NetAmount
+        '
+        DataGridViewCellStyle24.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        DataGridViewCellStyle24.ForeColor = System.Drawing.Color.Black
+        Me.NetAmount.DefaultCellStyle = DataGridViewCellStyle24
+        Me.NetAmount.HeaderText = "NETAMOUNT"
+        Me.NetAmount.Name = "NetAmount"
+        Me.NetAmount.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
+        '
+        'Salesman
+        '
+        Me.Salesman.HeaderText = "Salesman"
+        Me.Salesman.Name = "Salesman"
+        Me.Salesman.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.Salesman.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        '
+        'BSize
+        '
+        Me.BSize.HeaderText = "Size"
+        Me.BSize.Name = "BSize"
+        '
+        'BColor
+        '
+        Me.BColor.HeaderText = "Color"
+        Me.BColor.Name = "BColor"
+        '
+        'BStyle
+        '
+        Me.BStyle.HeaderText = "Style"
+        Me.BStyle.Name = "BStyle"
+        '
+        'BPattern
+        '
+        Me.BPattern.HeaderText = "Pattern"
+        Me.BPattern.Name = "BPattern"
+        '
+        'Remarks1
+        '
+        Me.Remarks1.HeaderText = "Remarks1"
+        Me.Remarks1.Name = "Remarks1"
+        '
+        'Remarks2
+        '
+        Me.Remarks2.HeaderText = "Remarks2"
+        Me.Remarks2.Name = "Remarks2"
+        '
+        'BDescription
+        '
+        Me.BDescription.HeaderText = "BDescription"
+        Me.BDescription.Name = "BDescription"
+        '
+        'BWeight
+        '
+        Me.BWeight.HeaderText = "BWeight"
+        Me.BWeight.Name = "BWeight"
+        '
+        'Salesinclrate
+        '
+        Me.Salesinclrate.HeaderText = "Salesinclrate"
+        Me.Salesinclrate.Name = "Salesinclrate"
+        '
+        'WeightPlusQty
+        '
+        Me.WeightPlusQty.HeaderText = "WeightPlusQty"
+        Me.WeightPlusQty.Name = "WeightPlusQty"
+        '
+        'Inc_GrossVat
+        '
+        Me.Inc_GrossVat.HeaderText = "Inc_GrossVat"
+        Me.Inc_GrossVat.Name = "Inc_GrossVat"
+        '
+        'Inc_GrossDiscount
+        '
+        Me.Inc_GrossDiscount.HeaderText = "Inc_GrossDiscount"
+        Me.Inc_GrossDiscount.Name = "Inc_GrossDiscount"
+        '
+        'Inc_Rate
+        '
+        Me.Inc_Rate.HeaderText = "Inc_Rate"
+        Me.Inc_Rate.Name = "Inc_Rate"
+        '
+        'Panel7
+        '
+        Me.Panel7.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel7.Controls.Add(Me.Label2)
+        Me.Panel7.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel7.Location = New System.Drawing.Point(5, 72)
+        Me.Panel7.Name = "Panel7"
+        Me.Panel7.Size = New System.Drawing.Size(766, 5)
+        Me.Panel7.TabIndex = 140
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label2.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label2.ForeColor = System.Drawing.Color.White
+        Me.Label2.Location = New System.Drawing.Point(0, 0)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(0, 15)
+        Me.Label2.TabIndex = 56
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TopPanel
+        '
+        Me.TopPanel.BackColor = System.Drawing.Color.FromArgb(CType(CType(212, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(252, Byte), Integer))
+        Me.TopPanel.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.TopPanel.Controls.Add(Me.Panel6)
+        Me.TopPanel.Dock = System.Windows.Forms.DockStyle.Top
+        Me.TopPanel.Location = New System.Drawing.Point(5, 0)
+        Me.TopPanel.Margin = New System.Windows.Forms.Padding(4)
+        Me.TopPanel.Name = "TopPanel"
+        Me.TopPanel.Size = New System.Drawing.Size(766, 72)
+        Me.TopPanel.TabIndex = 138
+        '
+        'Panel6
+        '
+        Me.Panel6.BackColor = System.Drawing.Color.Transparent
+        Me.Panel6.Controls.Add(Me.Panel5)
+        Me.Panel6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel6.Location = New System.Drawing.Point(0, 0)
+        Me.Panel6.Name = "Panel6"
+        Me.Panel6.Size = New System.Drawing.Size(766, 72)
+        Me.Panel6.TabIndex = 48
+        '
+        'Panel5
+        '
+        Me.Panel5.BackColor = System.Drawing.Color.Transparent
+        Me.Panel5.Controls.Add(Me.Panel16)
+        Me.Panel5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel5.Location = New System.Drawing.Point(0, 0)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(766, 72)
+        Me.Panel5.TabIndex = 0
+        '
+        'Panel16
+        '
+        Me.Panel16.BackColor = System.Drawing.Color.Transparent
+        Me.Panel16.BackgroundImage = My.Resources.Resources.mnu_back_2
+        Me.Panel16.Controls.Add(Me.LStatus)
+        Me.Panel16.Controls.Add(Me.Panel27)
+        Me.Panel16.Controls.Add(Me.BTNSearch)
+        Me.Panel16.Controls.Add(Me.BTN_Refresh)
+        Me.Panel16.Controls.Add(Me.BTNCancel)
+        Me.Panel16.Controls.Add(Me.BTNPrint)
+        Me.Panel16.Controls.Add(Me.Panel28)
+        Me.Panel16.Controls.Add(Me.Panel30)
+        Me.Panel16.Controls.Add(Me.BTNReprint)
+        Me.Panel16.Controls.Add(Me.BTNDELETE)
+        Me.Panel16.Controls.Add(Me.BTNSave)
+        Me.Panel16.Controls.Add(Me.BTNNew)
+        Me.Panel16.Controls.Add(Me.Panel37)
+        Me.Panel16.Controls.Add(Me.ErrorLable)
+        Me.Panel16.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel16.Location = New System.Drawing.Point(0, 0)
+        Me.Panel16.Name = "Panel16"
+        Me.Panel16.Size = New System.Drawing.Size(766, 72)
+        Me.Panel16.TabIndex = 1
+        '
+        'LStatus
+        '
+        Me.LStatus.BackColor = System.Drawing.Color.Transparent
+        Me.LStatus.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LStatus.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.LStatus.ForeColor = System.Drawing.Color.Brown
+        Me.LStatus.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.LStatus.Location = New System.Drawing.Point(580, 5)
+        Me.LStatus.Name = "LStatus"
+        Me.LStatus.Size = New System.Drawing.Size(113, 67)
+        Me.LStatus.TabIndex = 160
+        Me.LStatus.Text = "Refresh"
+        Me.LStatus.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'Panel27
+        '
+        Me.Panel27.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel27.Controls.Add(Me.Label20)
+        Me.Panel27.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Panel27.Location = New System.Drawing.Point(575, 5)
+        Me.Panel27.Name = "Panel27"
+        Me.Panel27.Size = New System.Drawing.Size(5, 67)
+        Me.Panel27.TabIndex = 159
+        '
+        'Label20
+        '
+        Me.Label20.AutoSize = True
+        Me.Label20.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label20.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label20.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label20.ForeColor = System.Drawing.Color.White
+        Me.Label20.Location = New System.Drawing.Point(0, 0)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(0, 15)
+        Me.Label20.TabIndex = 56
+        Me.Label20.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'BTNSearch
+        '
+        Me.BTNSearch.BackColor = System.Drawing.Color.Transparent
+        Me.BTNSearch.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.BTNSearch.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BTNSearch.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.BTNSearch.ForeColor = System.Drawing.Color.Black
+        Me.BTNSearch.Image = My.Resources.Resources.d_keyboard
+        Me.BTNSearch.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.BTNSearch.Location = New System.Drawing.Point(505, 5)
+        Me.BTNSearch.Name = "BTNSearch"
+        Me.BTNSearch.Size = New System.Drawing.Size(70, 67)
+        Me.BTNSearch.TabIndex = 158
+        Me.BTNSearch.Tag = "m10*"
+        Me.BTNSearch.Text = "Searc(H)"
+        Me.BTNSearch.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        '
+        'BTN_Refresh
+        '
+        Me.BTN_Refresh.BackColor = System.Drawing.Color.Transparent
+        Me.BTN_Refresh.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.BTN_Refresh.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BTN_Refresh.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.BTN_Refresh.ForeColor = System.Drawing.Color.Black
+        Me.BTN_Refresh.Image = My.Resources.Resources.bulkproduct
+        Me.BTN_Refresh.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.BTN_Refresh.Location = New System.Drawing.Point(420, 5)
+        Me.BTN_Refresh.Name = "BTN_Refresh"
+        Me.BTN_Refresh.Size = New System.Drawing.Size(85, 67)
+        Me.BTN_Refresh.TabIndex = 157
+        Me.BTN_Refresh.Text = "Refresh"
+        Me.BTN_Refresh.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        '
+        'BTNCancel
+        '
+        Me.BTNCancel.BackColor = System.Drawing.Color.Transparent
+        Me.BTNCancel.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.BTNCancel.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BTNCancel.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.BTNCancel.ForeColor = System.Drawing.Color.Black
+        Me.BTNCancel.Image = My.Resources.Resources.Cancel
+        Me.BTNCancel.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.BTNCancel.Location = New System.Drawing.Point(350, 5)
+        Me.BTNCancel.Name = "BTNCancel"
+        Me.BTNCancel.Size = New System.Drawing.Size(70, 67)
+        Me.BTNCancel.TabIndex = 156
+        Me.BTNCancel.Tag = "m3*"
+        Me.BTNCancel.Text = "Cance(L)"
+        Me.BTNCancel.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        '
+        'BTNPrint
+        '
+        Me.BTNPrint.BackColor = System.Drawing.Color.Transparent
+        Me.BTNPrint.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.BTNPrint.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BTNPrint.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.BTNPrint.ForeColor = System.Drawing.Color.Black
+        Me.BTNPrint.Image = My.Resources.Resources.reportopen
+        Me.BTNPrint.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.BTNPrint.Location = New System.Drawing.Point(280, 5)
+        Me.BTNPrint.Name = "BTNPrint"
+        Me.BTNPrint.Size = New System.Drawing.Size(70, 67)
+        Me.BTNPrint.TabIndex = 155
+        Me.BTNPrint.Tag = "m3*"
+        Me.BTNPrint.Text = "(P)rint"
+        Me.BTNPrint.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        '
+        'Panel28
+        '
+        Me.Panel28.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel28.Controls.Add(Me.Label53)
+        Me.Panel28.Dock = System.Windows.Forms.DockStyle.Right
+        Me.Panel28.Location = New System.Drawing.Point(693, 5)
+        Me.Panel28.Name = "Panel28"
+        Me.Panel28.Size = New System.Drawing.Size(5, 67)
+        Me.Panel28.TabIndex = 153
+        '
+        'Label53
+        '
+        Me.Label53.AutoSize = True
+        Me.Label53.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label53.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label53.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label53.ForeColor = System.Drawing.Color.White
+        Me.Label53.Location = New System.Drawing.Point(0, 0)
+        Me.Label53.Name = "Label53"
+        Me.Label53.Size = New System.Drawing.Size(0, 15)
+        Me.Label53.TabIndex = 56
+        Me.Label53.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel30
+        '
+        Me.Panel30.Controls.Add(Me.MenuStrip1)
+        Me.Panel30.Dock = System.Windows.Forms.DockStyle.Right
+        Me.Panel30.Location = New System.Drawing.Point(698, 5)
+        Me.Panel30.Name = "Panel30"
+        Me.Panel30.Size = New System.Drawing.Size(68, 67)
+        Me.Panel30.TabIndex = 152
+        '
+        'MenuStrip1
+        '
+        Me.MenuStrip1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
+        Me.MenuStrip1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolsToolStripMenuItem})
+        Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.MenuStrip1.Name = "MenuStrip1"
+        Me.MenuStrip1.Size = New System.Drawing.Size(68, 67)
+        Me.MenuStrip1.TabIndex = 1
+        Me.MenuStrip1.Text = "MenuStrip1"
+        '
+        'ToolsToolStripMenuItem
+        '
+        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BTN_Purchaseorder, Me.BTN_Materialreceipt, Me.BTN_Estimateamount, Me.BTN_Templateupdate, Me.btnincentives, Me.ToolStripSeparator5, Me.Salestype, Me.BTN_Username, Me.BTN_ChangeVNo})
+        Me.ToolsToolStripMenuItem.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.ToolsToolStripMenuItem.Image = My.Resources.Resources.unit
+        Me.ToolsToolStripMenuItem.Name = "ToolsToolStripMenuItem"
+        Me.ToolsToolStripMenuItem.Size = New System.Drawing.Size(54, 63)
+        Me.ToolsToolStripMenuItem.Text = "Tools"
+        Me.ToolsToolStripMenuItem.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageAboveText
+        '
+        'BTN_Purchaseorder
+        '
+        Me.BTN_Purchaseorder.BackColor = System.Drawing.Color.BlanchedAlmond
+        Me.BTN_Purchaseorder.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_Purchaseorder.Image = My.Resources.Resources.Right
+        Me.BTN_Purchaseorder.Name = "BTN_Purchaseorder"
+        Me.BTN_Purchaseorder.Size = New System.Drawing.Size(197, 22)
+        Me.BTN_Purchaseorder.Text = "Purchase Order"
+        '
+        'BTN_Materialreceipt
+        '
+        Me.BTN_Materialreceipt.BackColor = System.Drawing.Color.BlanchedAlmond
+        Me.BTN_Materialreceipt.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_Materialreceipt.Image = My.Resources.Resources.Right
+        Me.BTN_Materialreceipt.Name = "BTN_Materialreceipt"
+        Me.BTN_Materialreceipt.Size = New System.Drawing.Size(197, 22)
+        Me.BTN_Materialreceipt.Text = "Material Receipt"
+        '
+        'BTN_Estimateamount
+        '
+        Me.BTN_Estimateamount.BackColor = System.Drawing.Color.BlanchedAlmond
+        Me.BTN_Estimateamount.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_Estimateamount.Image = My.Resources.Resources.Right
+        Me.BTN_Estimateamount.Name = "BTN_Estimateamount"
+        Me.BTN_Estimateamount.Size = New System.Drawing.Size(197, 22)
+        Me.BTN_Estimateamount.Text = "Estimateamount"
+        '
+        'BTN_Templateupdate
+        '
+        Me.BTN_Templateupdate.BackColor = System.Drawing.Color.BlanchedAlmond
+        Me.BTN_Templateupdate.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_Templateupdate.Image = My.Resources.Resources.Right
+        Me.BTN_Templateupdate.Name = "BTN_Templateupdate"
+        Me.BTN_Templateupdate.Size = New System.Drawing.Size(197, 22)
+        Me.BTN_Templateupdate.Text = "Update Templates"
+        '
+        'btnincentives
+        '
+        Me.btnincentives.BackColor = System.Drawing.Color.BlanchedAlmond
+        Me.btnincentives.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnincentives.Image = My.Resources.Resources.Right
+        Me.btnincentives.Name = "btnincentives"
+        Me.btnincentives.Size = New System.Drawing.Size(197, 22)
+        Me.btnincentives.Text = "Incentives"
+        '
+        'ToolStripSeparator5
+        '
+        Me.ToolStripSeparator5.Name = "ToolStripSeparator5"
+        Me.ToolStripSeparator5.Size = New System.Drawing.Size(194, 6)
+        '
+        'Salestype
+        '
+        Me.Salestype.BackColor = System.Drawing.Color.BlanchedAlmond
+        Me.Salestype.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Salestype.Image = My.Resources.Resources.Right
+        Me.Salestype.Name = "Salestype"
+        Me.Salestype.Size = New System.Drawing.Size(197, 22)
+        Me.Salestype.Text = "Salestype"
+        '
+        'BTN_Username
+        '
+        Me.BTN_Username.BackColor = System.Drawing.Color.BlanchedAlmond
+        Me.BTN_Username.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_Username.Image = My.Resources.Resources.Right
+        Me.BTN_Username.Name = "BTN_Username"
+        Me.BTN_Username.Size = New System.Drawing.Size(197, 22)
+        Me.BTN_Username.Text = "Username"
+        '
+        'BTN_ChangeVNo
+        '
+        Me.BTN_ChangeVNo.BackColor = System.Drawing.Color.BlanchedAlmond
+        Me.BTN_ChangeVNo.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Italic, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.BTN_ChangeVNo.Image = My.Resources.Resources.Right
+        Me.BTN_ChangeVNo.Name = "BTN_ChangeVNo"
+        Me.BTN_ChangeVNo.Size = New System.Drawing.Size(197, 22)
+        Me.BTN_ChangeVNo.Text = "ChangeVNo"
+        '
+        'BTNReprint
+        '
+        Me.BTNReprint.BackColor = System.Drawing.Color.Transparent
+        Me.BTNReprint.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.BTNReprint.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BTNReprint.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.BTNReprint.ForeColor = System.Drawing.Color.Black
+        Me.BTNReprint.Image = My.Resources.Resources.recent
+        Me.BTNReprint.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.BTNReprint.Location = New System.Drawing.Point(210, 5)
+        Me.BTNReprint.Name = "BTNReprint"
+        Me.BTNReprint.Size = New System.Drawing.Size(70, 67)
+        Me.BTNReprint.TabIndex = 132
+        Me.BTNReprint.Tag = "m3*"
+        Me.BTNReprint.Text = "(R)e-Print"
+        Me.BTNReprint.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.BTNReprint.Visible = False
+        '
+        'BTNDELETE
+        '
+        Me.BTNDELETE.BackColor = System.Drawing.Color.Transparent
+        Me.BTNDELETE.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.BTNDELETE.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BTNDELETE.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.BTNDELETE.ForeColor = System.Drawing.Color.Black
+        Me.BTNDELETE.Image = My.Resources.Resources.d_delete
+        Me.BTNDELETE.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.BTNDELETE.Location = New System.Drawing.Point(140, 5)
+        Me.BTNDELETE.Name = "BTNDELETE"
+        Me.BTNDELETE.Size = New System.Drawing.Size(70, 67)
+        Me.BTNDELETE.TabIndex = 130
+        Me.BTNDELETE.Tag = "m2*"
+        Me.BTNDELETE.Text = "(D)elete"
+        Me.BTNDELETE.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.BTNDELETE.Visible = False
+        '
+        'BTNSave
+        '
+        Me.BTNSave.BackColor = System.Drawing.Color.Transparent
+        Me.BTNSave.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.BTNSave.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BTNSave.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.BTNSave.ForeColor = System.Drawing.Color.Black
+        Me.BTNSave.Image = My.Resources.Resources.d_Save
+        Me.BTNSave.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.BTNSave.Location = New System.Drawing.Point(70, 5)
+        Me.BTNSave.Name = "BTNSave"
+        Me.BTNSave.Size = New System.Drawing.Size(70, 67)
+        Me.BTNSave.TabIndex = 129
+        Me.BTNSave.Tag = "m1*"
+        Me.BTNSave.Text = "(S)ave"
+        Me.BTNSave.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        '
+        'BTNNew
+        '
+        Me.BTNNew.BackColor = System.Drawing.Color.Transparent
+        Me.BTNNew.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.BTNNew.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BTNNew.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.BTNNew.ForeColor = System.Drawing.Color.Black
+        Me.BTNNew.Image = My.Resources.Resources.searchbatch
+        Me.BTNNew.ImageAlign = System.Drawing.ContentAlignment.TopCenter
+        Me.BTNNew.Location = New System.Drawing.Point(0, 5)
+        Me.BTNNew.Name = "BTNNew"
+        Me.BTNNew.Size = New System.Drawing.Size(70, 67)
+        Me.BTNNew.TabIndex = 127
+        Me.BTNNew.Text = "(N)ew"
+        Me.BTNNew.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        '
+        'Panel37
+        '
+        Me.Panel37.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel37.Controls.Add(Me.Label5)
+        Me.Panel37.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel37.Location = New System.Drawing.Point(0, 0)
+        Me.Panel37.Name = "Panel37"
+        Me.Panel37.Size = New System.Drawing.Size(766, 5)
+        Me.Panel37.TabIndex = 116
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label5.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label5.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label5.ForeColor = System.Drawing.Color.White
+        Me.Label5.Location = New System.Drawing.Point(0, 0)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(0, 15)
+        Me.Label5.TabIndex = 56
+        Me.Label5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'ErrorLable
+        '
+        Me.ErrorLable.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ErrorLable.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.ErrorLable.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.ErrorLable.ForeColor = System.Drawing.Color.Black
+        Me.ErrorLable.Location = New System.Drawing.Point(0, 0)
+        Me.ErrorLable.Name = "ErrorLable"
+        Me.ErrorLable.Size = New System.Drawing.Size(766, 72)
+        Me.ErrorLable.TabIndex = 64
+        Me.ErrorLable.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Panel42
+        '
+        Me.Panel42.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel42.Controls.Add(Me.Label7)
+        Me.Panel42.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Panel42.Location = New System.Drawing.Point(0, 0)
+        Me.Panel42.Name = "Panel42"
+        Me.Panel42.Size = New System.Drawing.Size(5, 743)
+        Me.Panel42.TabIndex = 127
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label7.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label7.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label7.ForeColor = System.Drawing.Color.White
+        Me.Label7.Location = New System.Drawing.Point(0, 0)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(0, 15)
+        Me.Label7.TabIndex = 56
+        Me.Label7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel4
+        '
+        Me.Panel4.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel4.Controls.Add(Me.Label4)
+        Me.Panel4.Dock = System.Windows.Forms.DockStyle.Right
+        Me.Panel4.Location = New System.Drawing.Point(771, 0)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(5, 743)
+        Me.Panel4.TabIndex = 45
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label4.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label4.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label4.ForeColor = System.Drawing.Color.White
+        Me.Label4.Location = New System.Drawing.Point(0, 0)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(0, 15)
+        Me.Label4.TabIndex = 56
+        Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'PNL_SUMMARY
+        '
+        Me.PNL_SUMMARY.BackColor = System.Drawing.Color.Transparent
+        Me.PNL_SUMMARY.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.PNL_SUMMARY.Controls.Add(Me.Panel2)
+        Me.PNL_SUMMARY.Dock = System.Windows.Forms.DockStyle.Right
+        Me.PNL_SUMMARY.Location = New System.Drawing.Point(776, 0)
+        Me.PNL_SUMMARY.Name = "PNL_SUMMARY"
+        Me.PNL_SUMMARY.Size = New System.Drawing.Size(370, 743)
+        Me.PNL_SUMMARY.TabIndex = 40
+        '
+        'Panel2
+        '
+        Me.Panel2.BackColor = System.Drawing.Color.Transparent
+        Me.Panel2.BackgroundImage = My.Resources.Resources.mnu_back_3
+        Me.Panel2.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel2.Controls.Add(Me.Panel11)
+        Me.Panel2.Controls.Add(Me.Panel10)
+        Me.Panel2.Controls.Add(Me.Panel8)
+        Me.Panel2.Controls.Add(Me.Panel12)
+        Me.Panel2.Controls.Add(Me.Panel35)
+        Me.Panel2.Controls.Add(Me.Panel13)
+        Me.Panel2.Controls.Add(Me.Panel26)
+        Me.Panel2.Controls.Add(Me.Panel33)
+        Me.Panel2.Controls.Add(Me.Panel14)
+        Me.Panel2.Controls.Add(Me.Panel15)
+        Me.Panel2.Controls.Add(Me.Panel18)
+        Me.Panel2.Controls.Add(Me.Panel19)
+        Me.Panel2.Controls.Add(Me.Panel20)
+        Me.Panel2.Controls.Add(Me.Panel23)
+        Me.Panel2.Controls.Add(Me.Panel21)
+        Me.Panel2.Controls.Add(Me.PVoucherPanel)
+        Me.Panel2.Controls.Add(Me.Panel25)
+        Me.Panel2.Controls.Add(Me.Panel38)
+        Me.Panel2.Controls.Add(Me.Panel36)
+        Me.Panel2.Controls.Add(Me.TMessage)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel2.Location = New System.Drawing.Point(0, 0)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(370, 743)
+        Me.Panel2.TabIndex = 47
+        '
+        'Panel11
+        '
+        Me.Panel11.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel11.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel11.Controls.Add(Me.CGrid)
+        Me.Panel11.Controls.Add(Me.Panel32)
+        Me.Panel11.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel11.Location = New System.Drawing.Point(0, 112)
+        Me.Panel11.Name = "Panel11"
+        Me.Panel11.Size = New System.Drawing.Size(370, 258)
+        Me.Panel11.TabIndex = 430
+        '
+        'CGrid
+        '
+        Me.CGrid.AccessibleDescription = "212, 232, 252"
+        Me.CGrid.AllowUserToAddRows = False
+        DataGridViewCellStyle27.BackColor = System.Drawing.Color.LightYellow
+        Me.CGrid.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle27
+        Me.CGrid.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.CGrid.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(212, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(252, Byte), Integer))
+        Me.CGrid.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.CGrid.ColumnHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        DataGridViewCellStyle28.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle28.BackColor = System.Drawing.Color.White
+        DataGridViewCellStyle28.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle28.ForeColor = System.Drawing.Color.Brown
+        DataGridViewCellStyle28.SelectionBackColor = System.Drawing.SystemColors.Highlight
+        DataGridViewCellStyle28.SelectionForeColor = System.Drawing.SystemColors.HighlightText
+        DataGridViewCellStyle28.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.CGrid.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle28
+        Me.CGrid.ColumnHeadersHeight = 25
+        Me.CGrid.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
+        Me.CGrid.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.CGrid.GridColor = System.Drawing.Color.SteelBlue
+        Me.CGrid.Location = New System.Drawing.Point(0, 0)
+        Me.CGrid.Name = "CGrid"
+        Me.CGrid.ReadOnly = True
+        Me.CGrid.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.CGrid.RowHeadersBorderStyle = System.Windows.Forms.DataGridViewHeaderBorderStyle.[Single]
+        DataGridViewCellStyle29.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
+        DataGridViewCellStyle29.BackColor = System.Drawing.Color.White
+        DataGridViewCellStyle29.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        DataGridViewCellStyle29.ForeColor = System.Drawing.Color.Black
+        DataGridViewCellStyle29.SelectionBackColor = System.Drawing.Color.Black
+        DataGridViewCellStyle29.SelectionForeColor = System.Drawing.Color.Bisque
+        DataGridViewCellStyle29.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.CGrid.RowHeadersDefaultCellStyle = DataGridViewCellStyle29
+        Me.CGrid.RowHeadersVisible = False
+        Me.CGrid.RowHeadersWidth = 60
+        Me.CGrid.RowHeadersWidthSizeMode = System.Windows.Forms.DataGridViewRowHeadersWidthSizeMode.DisableResizing
+        DataGridViewCellStyle30.BackColor = System.Drawing.Color.LightCyan
+        DataGridViewCellStyle30.SelectionBackColor = System.Drawing.Color.Goldenrod
+        DataGridViewCellStyle30.SelectionForeColor = System.Drawing.Color.Black
+        Me.CGrid.RowsDefaultCellStyle = DataGridViewCellStyle30
+        Me.CGrid.RowTemplate.Height = 20
+        Me.CGrid.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.CGrid.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.CGrid.Size = New System.Drawing.Size(368, 236)
+        Me.CGrid.TabIndex = 433
+        '
+        'Panel32
+        '
+        Me.Panel32.BackColor = System.Drawing.Color.SpringGreen
+        Me.Panel32.Controls.Add(Me.hold11)
+        Me.Panel32.Controls.Add(Me.hold10)
+        Me.Panel32.Controls.Add(Me.hold9)
+        Me.Panel32.Controls.Add(Me.hold8)
+        Me.Panel32.Controls.Add(Me.hold7)
+        Me.Panel32.Controls.Add(Me.hold6)
+        Me.Panel32.Controls.Add(Me.hold5)
+        Me.Panel32.Controls.Add(Me.hold4)
+        Me.Panel32.Controls.Add(Me.hold3)
+        Me.Panel32.Controls.Add(Me.hold2)
+        Me.Panel32.Controls.Add(Me.hold1)
+        Me.Panel32.Controls.Add(Me.Label63)
+        Me.Panel32.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel32.Location = New System.Drawing.Point(0, 236)
+        Me.Panel32.Name = "Panel32"
+        Me.Panel32.Size = New System.Drawing.Size(368, 20)
+        Me.Panel32.TabIndex = 432
+        '
+        'hold11
+        '
+        Me.hold11.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold11.Dock = System.Windows.Forms.DockStyle.Right
+        Me.hold11.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold11.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold11.ForeColor = System.Drawing.Color.Blue
+        Me.hold11.Location = New System.Drawing.Point(270, 0)
+        Me.hold11.Name = "hold11"
+        Me.hold11.Size = New System.Drawing.Size(68, 20)
+        Me.hold11.TabIndex = 80
+        Me.hold11.Text = "11"
+        Me.hold11.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'hold10
+        '
+        Me.hold10.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold10.Dock = System.Windows.Forms.DockStyle.Right
+        Me.hold10.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold10.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold10.ForeColor = System.Drawing.Color.Blue
+        Me.hold10.Location = New System.Drawing.Point(338, 0)
+        Me.hold10.Name = "hold10"
+        Me.hold10.Size = New System.Drawing.Size(30, 20)
+        Me.hold10.TabIndex = 79
+        Me.hold10.Text = "10"
+        Me.hold10.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'hold9
+        '
+        Me.hold9.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold9.Dock = System.Windows.Forms.DockStyle.Left
+        Me.hold9.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold9.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold9.ForeColor = System.Drawing.Color.Blue
+        Me.hold9.Location = New System.Drawing.Point(240, 0)
+        Me.hold9.Name = "hold9"
+        Me.hold9.Size = New System.Drawing.Size(30, 20)
+        Me.hold9.TabIndex = 78
+        Me.hold9.Text = "9"
+        Me.hold9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'hold8
+        '
+        Me.hold8.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold8.Dock = System.Windows.Forms.DockStyle.Left
+        Me.hold8.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold8.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold8.ForeColor = System.Drawing.Color.Blue
+        Me.hold8.Location = New System.Drawing.Point(210, 0)
+        Me.hold8.Name = "hold8"
+        Me.hold8.Size = New System.Drawing.Size(30, 20)
+        Me.hold8.TabIndex = 77
+        Me.hold8.Text = "8"
+        Me.hold8.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'hold7
+        '
+        Me.hold7.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold7.Dock = System.Windows.Forms.DockStyle.Left
+        Me.hold7.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold7.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold7.ForeColor = System.Drawing.Color.Blue
+        Me.hold7.Location = New System.Drawing.Point(180, 0)
+        Me.hold7.Name = "hold7"
+        Me.hold7.Size = New System.Drawing.Size(30, 20)
+        Me.hold7.TabIndex = 76
+        Me.hold7.Text = "7"
+        Me.hold7.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'hold6
+        '
+        Me.hold6.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold6.Dock = System.Windows.Forms.DockStyle.Left
+        Me.hold6.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold6.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold6.ForeColor = System.Drawing.Color.Blue
+        Me.hold6.Location = New System.Drawing.Point(150, 0)
+        Me.hold6.Name = "hold6"
+        Me.hold6.Size = New System.Drawing.Size(30, 20)
+        Me.hold6.TabIndex = 75
+        Me.hold6.Text = "6"
+        Me.hold6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'hold5
+        '
+        Me.hold5.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold5.Dock = System.Windows.Forms.DockStyle.Left
+        Me.hold5.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold5.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold5.ForeColor = System.Drawing.Color.Blue
+        Me.hold5.Location = New System.Drawing.Point(120, 0)
+        Me.hold5.Name = "hold5"
+        Me.hold5.Size = New System.Drawing.Size(30, 20)
+        Me.hold5.TabIndex = 74
+        Me.hold5.Text = "5"
+        Me.hold5.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'hold4
+        '
+        Me.hold4.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold4.Dock = System.Windows.Forms.DockStyle.Left
+        Me.hold4.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold4.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold4.ForeColor = System.Drawing.Color.Blue
+        Me.hold4.Location = New System.Drawing.Point(90, 0)
+        Me.hold4.Name = "hold4"
+        Me.hold4.Size = New System.Drawing.Size(30, 20)
+        Me.hold4.TabIndex = 73
+        Me.hold4.Text = "4"
+        Me.hold4.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'hold3
+        '
+        Me.hold3.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold3.Dock = System.Windows.Forms.DockStyle.Left
+        Me.hold3.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold3.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold3.ForeColor = System.Drawing.Color.Blue
+        Me.hold3.Location = New System.Drawing.Point(60, 0)
+        Me.hold3.Name = "hold3"
+        Me.hold3.Size = New System.Drawing.Size(30, 20)
+        Me.hold3.TabIndex = 72
+        Me.hold3.Text = "3"
+        Me.hold3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'hold2
+        '
+        Me.hold2.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold2.Dock = System.Windows.Forms.DockStyle.Left
+        Me.hold2.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold2.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold2.ForeColor = System.Drawing.Color.Blue
+        Me.hold2.Location = New System.Drawing.Point(30, 0)
+        Me.hold2.Name = "hold2"
+        Me.hold2.Size = New System.Drawing.Size(30, 20)
+        Me.hold2.TabIndex = 71
+        Me.hold2.Text = "2"
+        Me.hold2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'hold1
+        '
+        Me.hold1.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.hold1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.hold1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.hold1.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.hold1.ForeColor = System.Drawing.Color.Blue
+        Me.hold1.Location = New System.Drawing.Point(0, 0)
+        Me.hold1.Name = "hold1"
+        Me.hold1.Size = New System.Drawing.Size(30, 20)
+        Me.hold1.TabIndex = 70
+        Me.hold1.Text = "1"
+        Me.hold1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label63
+        '
+        Me.Label63.AutoSize = True
+        Me.Label63.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label63.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label63.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label63.ForeColor = System.Drawing.Color.White
+        Me.Label63.Location = New System.Drawing.Point(0, 0)
+        Me.Label63.Name = "Label63"
+        Me.Label63.Size = New System.Drawing.Size(0, 15)
+        Me.Label63.TabIndex = 56
+        Me.Label63.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel10
+        '
+        Me.Panel10.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel10.Controls.Add(Me.TInvoice)
+        Me.Panel10.Controls.Add(Me.Label10)
+        Me.Panel10.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel10.Location = New System.Drawing.Point(0, 77)
+        Me.Panel10.Name = "Panel10"
+        Me.Panel10.Size = New System.Drawing.Size(370, 35)
+        Me.Panel10.TabIndex = 429
+        '
+        'TInvoice
+        '
+        Me.TInvoice.BackColor = System.Drawing.Color.Transparent
+        Me.TInvoice.ContextMenuStrip = Me.ContextMenuStrip1
+        Me.TInvoice.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TInvoice.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TInvoice.Font = New System.Drawing.Font("Arial Rounded MT Bold", 20.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TInvoice.ForeColor = System.Drawing.Color.White
+        Me.TInvoice.Location = New System.Drawing.Point(0, 0)
+        Me.TInvoice.Name = "TInvoice"
+        Me.TInvoice.Size = New System.Drawing.Size(370, 35)
+        Me.TInvoice.TabIndex = 71
+        Me.TInvoice.Text = "vno"
+        Me.TInvoice.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'ContextMenuStrip1
+        '
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.InsertManualBillToolStripMenuItem, Me.ChangeBillPrefixToolStripMenuItem})
+        Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
+        Me.ContextMenuStrip1.Size = New System.Drawing.Size(167, 48)
+        '
+        'InsertManualBillToolStripMenuItem
+        '
+        Me.InsertManualBillToolStripMenuItem.Name = "InsertManualBillToolStripMenuItem"
+        Me.InsertManualBillToolStripMenuItem.Size = New System.Drawing.Size(166, 22)
+        Me.InsertManualBillToolStripMenuItem.Text = "Insert Manual Bill"
+        '
+        'ChangeBillPrefixToolStripMenuItem
+        '
+        Me.ChangeBillPrefixToolStripMenuItem.Name = "ChangeBillPrefixToolStripMenuItem"
+        Me.ChangeBillPrefixToolStripMenuItem.Size = New System.Drawing.Size(166, 22)
+        Me.ChangeBillPrefixToolStripMenuItem.Text = "Change Bill Prefix"
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label10.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label10.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label10.ForeColor = System.Drawing.Color.White
+        Me.Label10.Location = New System.Drawing.Point(0, 0)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(0, 15)
+        Me.Label10.TabIndex = 56
+        Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel8
+        '
+        Me.Panel8.BackgroundImage = My.Resources.Resources.mnu_back_2
+        Me.Panel8.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel8.Controls.Add(Me.LAcccountinformation)
+        Me.Panel8.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel8.Font = New System.Drawing.Font("Verdana", 6.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Panel8.Location = New System.Drawing.Point(0, 20)
+        Me.Panel8.Name = "Panel8"
+        Me.Panel8.Size = New System.Drawing.Size(370, 57)
+        Me.Panel8.TabIndex = 428
+        '
+        'LAcccountinformation
+        '
+        Me.LAcccountinformation.BackColor = System.Drawing.Color.Transparent
+        Me.LAcccountinformation.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LAcccountinformation.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LAcccountinformation.Font = New System.Drawing.Font("Arial Rounded MT Bold", 11.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LAcccountinformation.ForeColor = System.Drawing.Color.Black
+        Me.LAcccountinformation.Location = New System.Drawing.Point(0, 0)
+        Me.LAcccountinformation.Name = "LAcccountinformation"
+        Me.LAcccountinformation.Size = New System.Drawing.Size(370, 57)
+        Me.LAcccountinformation.TabIndex = 144
+        Me.LAcccountinformation.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Panel12
+        '
+        Me.Panel12.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel12.Controls.Add(Me.TAccount)
+        Me.Panel12.Controls.Add(Me.LAccount)
+        Me.Panel12.Controls.Add(Me.Label9)
+        Me.Panel12.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel12.Location = New System.Drawing.Point(0, 0)
+        Me.Panel12.Name = "Panel12"
+        Me.Panel12.Size = New System.Drawing.Size(370, 20)
+        Me.Panel12.TabIndex = 427
+        '
+        'TAccount
+        '
+        Me.TAccount.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TAccount.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TAccount.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.TAccount.ForeColor = System.Drawing.Color.White
+        Me.TAccount.Location = New System.Drawing.Point(109, 0)
+        Me.TAccount.Name = "TAccount"
+        Me.TAccount.Size = New System.Drawing.Size(261, 20)
+        Me.TAccount.TabIndex = 70
+        Me.TAccount.Text = "CASH IN HAND"
+        Me.TAccount.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LAccount
+        '
+        Me.LAccount.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LAccount.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LAccount.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.LAccount.ForeColor = System.Drawing.Color.White
+        Me.LAccount.Location = New System.Drawing.Point(0, 0)
+        Me.LAccount.Name = "LAccount"
+        Me.LAccount.Size = New System.Drawing.Size(109, 20)
+        Me.LAccount.TabIndex = 69
+        Me.LAccount.Text = "(F7):Customer:"
+        Me.LAccount.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label9.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label9.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label9.ForeColor = System.Drawing.Color.White
+        Me.Label9.Location = New System.Drawing.Point(0, 0)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(0, 15)
+        Me.Label9.TabIndex = 56
+        Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel35
+        '
+        Me.Panel35.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel35.Controls.Add(Me.Panel1)
+        Me.Panel35.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel35.Location = New System.Drawing.Point(0, 370)
+        Me.Panel35.Name = "Panel35"
+        Me.Panel35.Size = New System.Drawing.Size(370, 18)
+        Me.Panel35.TabIndex = 426
+        '
+        'Panel1
+        '
+        Me.Panel1.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel1.Controls.Add(Me.LTaxType)
+        Me.Panel1.Controls.Add(Me.Label30)
+        Me.Panel1.Controls.Add(Me.LAdditional)
+        Me.Panel1.Controls.Add(Me.Label19)
+        Me.Panel1.Controls.Add(Me.Label21)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(370, 17)
+        Me.Panel1.TabIndex = 120
+        '
+        'LTaxType
+        '
+        Me.LTaxType.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LTaxType.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LTaxType.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LTaxType.ForeColor = System.Drawing.Color.Yellow
+        Me.LTaxType.Location = New System.Drawing.Point(142, 0)
+        Me.LTaxType.Name = "LTaxType"
+        Me.LTaxType.Size = New System.Drawing.Size(188, 17)
+        Me.LTaxType.TabIndex = 80
+        Me.LTaxType.Text = "STATE TAX"
+        Me.LTaxType.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label30
+        '
+        Me.Label30.Dock = System.Windows.Forms.DockStyle.Right
+        Me.Label30.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label30.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label30.ForeColor = System.Drawing.Color.White
+        Me.Label30.Location = New System.Drawing.Point(330, 0)
+        Me.Label30.Name = "Label30"
+        Me.Label30.Size = New System.Drawing.Size(40, 17)
+        Me.Label30.TabIndex = 79
+        Me.Label30.Text = "(C+E)"
+        Me.Label30.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LAdditional
+        '
+        Me.LAdditional.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LAdditional.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LAdditional.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LAdditional.ForeColor = System.Drawing.Color.LightYellow
+        Me.LAdditional.Location = New System.Drawing.Point(75, 0)
+        Me.LAdditional.Name = "LAdditional"
+        Me.LAdditional.Size = New System.Drawing.Size(67, 17)
+        Me.LAdditional.TabIndex = 73
+        Me.LAdditional.Text = "0.00"
+        Me.LAdditional.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label19
+        '
+        Me.Label19.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label19.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label19.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label19.ForeColor = System.Drawing.Color.White
+        Me.Label19.Location = New System.Drawing.Point(0, 0)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(75, 17)
+        Me.Label19.TabIndex = 71
+        Me.Label19.Text = "(F5) Extra:"
+        Me.Label19.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label21
+        '
+        Me.Label21.AutoSize = True
+        Me.Label21.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label21.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label21.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label21.ForeColor = System.Drawing.Color.White
+        Me.Label21.Location = New System.Drawing.Point(0, 0)
+        Me.Label21.Name = "Label21"
+        Me.Label21.Size = New System.Drawing.Size(0, 15)
+        Me.Label21.TabIndex = 56
+        Me.Label21.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel13
+        '
+        Me.Panel13.BackColor = System.Drawing.Color.Transparent
+        Me.Panel13.Controls.Add(Me.UnitqtyLBL)
+        Me.Panel13.Controls.Add(Me.Label13)
+        Me.Panel13.Controls.Add(Me.LQty)
+        Me.Panel13.Controls.Add(Me.Label28)
+        Me.Panel13.Controls.Add(Me.Label17)
+        Me.Panel13.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel13.Location = New System.Drawing.Point(0, 388)
+        Me.Panel13.Name = "Panel13"
+        Me.Panel13.Size = New System.Drawing.Size(370, 20)
+        Me.Panel13.TabIndex = 425
+        '
+        'UnitqtyLBL
+        '
+        Me.UnitqtyLBL.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.UnitqtyLBL.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.UnitqtyLBL.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.UnitqtyLBL.ForeColor = System.Drawing.Color.Black
+        Me.UnitqtyLBL.Location = New System.Drawing.Point(213, 0)
+        Me.UnitqtyLBL.Name = "UnitqtyLBL"
+        Me.UnitqtyLBL.Size = New System.Drawing.Size(157, 20)
+        Me.UnitqtyLBL.TabIndex = 78
+        Me.UnitqtyLBL.Text = "0.00"
+        Me.UnitqtyLBL.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label13
+        '
+        Me.Label13.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label13.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label13.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label13.ForeColor = System.Drawing.Color.Black
+        Me.Label13.Location = New System.Drawing.Point(172, 0)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(41, 20)
+        Me.Label13.TabIndex = 77
+        Me.Label13.Text = "Unit:"
+        Me.Label13.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LQty
+        '
+        Me.LQty.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LQty.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LQty.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LQty.ForeColor = System.Drawing.Color.Black
+        Me.LQty.Location = New System.Drawing.Point(76, 0)
+        Me.LQty.Name = "LQty"
+        Me.LQty.Size = New System.Drawing.Size(96, 20)
+        Me.LQty.TabIndex = 76
+        Me.LQty.Text = "0.00"
+        Me.LQty.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label28
+        '
+        Me.Label28.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label28.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label28.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label28.ForeColor = System.Drawing.Color.Black
+        Me.Label28.Location = New System.Drawing.Point(0, 0)
+        Me.Label28.Name = "Label28"
+        Me.Label28.Size = New System.Drawing.Size(76, 20)
+        Me.Label28.TabIndex = 75
+        Me.Label28.Text = "Qty:"
+        Me.Label28.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label17
+        '
+        Me.Label17.AutoSize = True
+        Me.Label17.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label17.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label17.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label17.ForeColor = System.Drawing.Color.White
+        Me.Label17.Location = New System.Drawing.Point(0, 0)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(0, 15)
+        Me.Label17.TabIndex = 56
+        Me.Label17.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel26
+        '
+        Me.Panel26.BackColor = System.Drawing.Color.Transparent
+        Me.Panel26.Controls.Add(Me.FreeQuantityLBL)
+        Me.Panel26.Controls.Add(Me.Label48)
+        Me.Panel26.Controls.Add(Me.LDiscount)
+        Me.Panel26.Controls.Add(Me.Label51)
+        Me.Panel26.Controls.Add(Me.Label52)
+        Me.Panel26.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel26.Location = New System.Drawing.Point(0, 408)
+        Me.Panel26.Name = "Panel26"
+        Me.Panel26.Size = New System.Drawing.Size(370, 20)
+        Me.Panel26.TabIndex = 424
+        '
+        'FreeQuantityLBL
+        '
+        Me.FreeQuantityLBL.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.FreeQuantityLBL.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.FreeQuantityLBL.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FreeQuantityLBL.ForeColor = System.Drawing.Color.Black
+        Me.FreeQuantityLBL.Location = New System.Drawing.Point(213, 0)
+        Me.FreeQuantityLBL.Name = "FreeQuantityLBL"
+        Me.FreeQuantityLBL.Size = New System.Drawing.Size(157, 20)
+        Me.FreeQuantityLBL.TabIndex = 78
+        Me.FreeQuantityLBL.Text = "0.00"
+        Me.FreeQuantityLBL.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label48
+        '
+        Me.Label48.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label48.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label48.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label48.ForeColor = System.Drawing.Color.Black
+        Me.Label48.Location = New System.Drawing.Point(172, 0)
+        Me.Label48.Name = "Label48"
+        Me.Label48.Size = New System.Drawing.Size(41, 20)
+        Me.Label48.TabIndex = 77
+        Me.Label48.Text = "Free:"
+        Me.Label48.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LDiscount
+        '
+        Me.LDiscount.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LDiscount.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LDiscount.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LDiscount.ForeColor = System.Drawing.Color.Black
+        Me.LDiscount.Location = New System.Drawing.Point(76, 0)
+        Me.LDiscount.Name = "LDiscount"
+        Me.LDiscount.Size = New System.Drawing.Size(96, 20)
+        Me.LDiscount.TabIndex = 76
+        Me.LDiscount.Text = "0.00"
+        Me.LDiscount.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label51
+        '
+        Me.Label51.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label51.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label51.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label51.ForeColor = System.Drawing.Color.Black
+        Me.Label51.Location = New System.Drawing.Point(0, 0)
+        Me.Label51.Name = "Label51"
+        Me.Label51.Size = New System.Drawing.Size(76, 20)
+        Me.Label51.TabIndex = 72
+        Me.Label51.Text = "Discount:"
+        Me.Label51.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label52
+        '
+        Me.Label52.AutoSize = True
+        Me.Label52.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label52.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label52.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label52.ForeColor = System.Drawing.Color.White
+        Me.Label52.Location = New System.Drawing.Point(0, 0)
+        Me.Label52.Name = "Label52"
+        Me.Label52.Size = New System.Drawing.Size(0, 15)
+        Me.Label52.TabIndex = 56
+        Me.Label52.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel33
+        '
+        Me.Panel33.BackColor = System.Drawing.Color.Transparent
+        Me.Panel33.Controls.Add(Me.LTax)
+        Me.Panel33.Controls.Add(Me.Label25)
+        Me.Panel33.Controls.Add(Me.LFreeQty)
+        Me.Panel33.Controls.Add(Me.Label33)
+        Me.Panel33.Controls.Add(Me.Label34)
+        Me.Panel33.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel33.Location = New System.Drawing.Point(0, 428)
+        Me.Panel33.Name = "Panel33"
+        Me.Panel33.Size = New System.Drawing.Size(370, 20)
+        Me.Panel33.TabIndex = 423
+        '
+        'LTax
+        '
+        Me.LTax.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LTax.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LTax.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LTax.ForeColor = System.Drawing.Color.Black
+        Me.LTax.Location = New System.Drawing.Point(213, 0)
+        Me.LTax.Name = "LTax"
+        Me.LTax.Size = New System.Drawing.Size(157, 20)
+        Me.LTax.TabIndex = 81
+        Me.LTax.Text = "0.00"
+        Me.LTax.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label25
+        '
+        Me.Label25.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label25.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label25.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label25.ForeColor = System.Drawing.Color.Black
+        Me.Label25.Location = New System.Drawing.Point(172, 0)
+        Me.Label25.Name = "Label25"
+        Me.Label25.Size = New System.Drawing.Size(41, 20)
+        Me.Label25.TabIndex = 80
+        Me.Label25.Text = "Tax:"
+        Me.Label25.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LFreeQty
+        '
+        Me.LFreeQty.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LFreeQty.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LFreeQty.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LFreeQty.ForeColor = System.Drawing.Color.Black
+        Me.LFreeQty.Location = New System.Drawing.Point(76, 0)
+        Me.LFreeQty.Name = "LFreeQty"
+        Me.LFreeQty.Size = New System.Drawing.Size(96, 20)
+        Me.LFreeQty.TabIndex = 79
+        Me.LFreeQty.Text = "0.00"
+        Me.LFreeQty.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label33
+        '
+        Me.Label33.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label33.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label33.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label33.ForeColor = System.Drawing.Color.Black
+        Me.Label33.Location = New System.Drawing.Point(0, 0)
+        Me.Label33.Name = "Label33"
+        Me.Label33.Size = New System.Drawing.Size(76, 20)
+        Me.Label33.TabIndex = 72
+        Me.Label33.Text = "Free:"
+        Me.Label33.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label34
+        '
+        Me.Label34.AutoSize = True
+        Me.Label34.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label34.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label34.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label34.ForeColor = System.Drawing.Color.White
+        Me.Label34.Location = New System.Drawing.Point(0, 0)
+        Me.Label34.Name = "Label34"
+        Me.Label34.Size = New System.Drawing.Size(0, 15)
+        Me.Label34.TabIndex = 56
+        Me.Label34.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel14
+        '
+        Me.Panel14.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel14.Controls.Add(Me.Panel22)
+        Me.Panel14.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel14.Location = New System.Drawing.Point(0, 448)
+        Me.Panel14.Name = "Panel14"
+        Me.Panel14.Size = New System.Drawing.Size(370, 21)
+        Me.Panel14.TabIndex = 422
+        '
+        'Panel22
+        '
+        Me.Panel22.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel22.Controls.Add(Me.Panel31)
+        Me.Panel22.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel22.Location = New System.Drawing.Point(0, 2)
+        Me.Panel22.Name = "Panel22"
+        Me.Panel22.Size = New System.Drawing.Size(370, 19)
+        Me.Panel22.TabIndex = 410
+        '
+        'Panel31
+        '
+        Me.Panel31.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel31.Controls.Add(Me.Pointscustomer)
+        Me.Panel31.Controls.Add(Me.Label15)
+        Me.Panel31.Controls.Add(Me.Label18)
+        Me.Panel31.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel31.Location = New System.Drawing.Point(0, 0)
+        Me.Panel31.Name = "Panel31"
+        Me.Panel31.Size = New System.Drawing.Size(370, 16)
+        Me.Panel31.TabIndex = 119
+        '
+        'Pointscustomer
+        '
+        Me.Pointscustomer.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Pointscustomer.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Pointscustomer.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Pointscustomer.ForeColor = System.Drawing.Color.White
+        Me.Pointscustomer.Location = New System.Drawing.Point(36, 0)
+        Me.Pointscustomer.Name = "Pointscustomer"
+        Me.Pointscustomer.Size = New System.Drawing.Size(334, 16)
+        Me.Pointscustomer.TabIndex = 73
+        Me.Pointscustomer.Text = "Message"
+        Me.Pointscustomer.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label15
+        '
+        Me.Label15.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label15.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label15.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label15.ForeColor = System.Drawing.Color.White
+        Me.Label15.Location = New System.Drawing.Point(0, 0)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(36, 16)
+        Me.Label15.TabIndex = 71
+        Me.Label15.Text = "(F4)"
+        Me.Label15.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label18
+        '
+        Me.Label18.AutoSize = True
+        Me.Label18.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label18.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label18.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label18.ForeColor = System.Drawing.Color.White
+        Me.Label18.Location = New System.Drawing.Point(0, 0)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(0, 15)
+        Me.Label18.TabIndex = 56
+        Me.Label18.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel15
+        '
+        Me.Panel15.BackColor = System.Drawing.Color.Transparent
+        Me.Panel15.Controls.Add(Me.LNetAmount)
+        Me.Panel15.Controls.Add(Me.Label46)
+        Me.Panel15.Controls.Add(Me.LGross)
+        Me.Panel15.Controls.Add(Me.LMrpValue)
+        Me.Panel15.Controls.Add(Me.Label23)
+        Me.Panel15.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel15.Location = New System.Drawing.Point(0, 469)
+        Me.Panel15.Name = "Panel15"
+        Me.Panel15.Size = New System.Drawing.Size(370, 20)
+        Me.Panel15.TabIndex = 421
+        '
+        'LNetAmount
+        '
+        Me.LNetAmount.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LNetAmount.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LNetAmount.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LNetAmount.ForeColor = System.Drawing.Color.Black
+        Me.LNetAmount.Location = New System.Drawing.Point(289, 0)
+        Me.LNetAmount.Name = "LNetAmount"
+        Me.LNetAmount.Size = New System.Drawing.Size(81, 20)
+        Me.LNetAmount.TabIndex = 75
+        Me.LNetAmount.Text = "0.00"
+        Me.LNetAmount.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label46
+        '
+        Me.Label46.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label46.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label46.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label46.ForeColor = System.Drawing.Color.Black
+        Me.Label46.Location = New System.Drawing.Point(200, 0)
+        Me.Label46.Name = "Label46"
+        Me.Label46.Size = New System.Drawing.Size(89, 20)
+        Me.Label46.TabIndex = 74
+        Me.Label46.Text = "Netamount:"
+        Me.Label46.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LGross
+        '
+        Me.LGross.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LGross.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LGross.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LGross.ForeColor = System.Drawing.Color.Black
+        Me.LGross.Location = New System.Drawing.Point(103, 0)
+        Me.LGross.Name = "LGross"
+        Me.LGross.Size = New System.Drawing.Size(97, 20)
+        Me.LGross.TabIndex = 73
+        Me.LGross.Text = "0.00"
+        Me.LGross.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LMrpValue
+        '
+        Me.LMrpValue.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LMrpValue.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LMrpValue.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.LMrpValue.ForeColor = System.Drawing.Color.Black
+        Me.LMrpValue.Location = New System.Drawing.Point(0, 0)
+        Me.LMrpValue.Name = "LMrpValue"
+        Me.LMrpValue.Size = New System.Drawing.Size(103, 20)
+        Me.LMrpValue.TabIndex = 72
+        Me.LMrpValue.Text = "Gross:"
+        Me.LMrpValue.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label23
+        '
+        Me.Label23.AutoSize = True
+        Me.Label23.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label23.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label23.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label23.ForeColor = System.Drawing.Color.White
+        Me.Label23.Location = New System.Drawing.Point(0, 0)
+        Me.Label23.Name = "Label23"
+        Me.Label23.Size = New System.Drawing.Size(0, 15)
+        Me.Label23.TabIndex = 56
+        Me.Label23.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel18
+        '
+        Me.Panel18.BackColor = System.Drawing.Color.Transparent
+        Me.Panel18.Controls.Add(Me.NetchargeLBL)
+        Me.Panel18.Controls.Add(Me.BTNNetcharges)
+        Me.Panel18.Controls.Add(Me.LDiscount_II)
+        Me.Panel18.Controls.Add(Me.Label1)
+        Me.Panel18.Controls.Add(Me.Label26)
+        Me.Panel18.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel18.Location = New System.Drawing.Point(0, 489)
+        Me.Panel18.Name = "Panel18"
+        Me.Panel18.Size = New System.Drawing.Size(370, 20)
+        Me.Panel18.TabIndex = 420
+        '
+        'NetchargeLBL
+        '
+        Me.NetchargeLBL.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.NetchargeLBL.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.NetchargeLBL.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.NetchargeLBL.ForeColor = System.Drawing.Color.Blue
+        Me.NetchargeLBL.Location = New System.Drawing.Point(289, 0)
+        Me.NetchargeLBL.Name = "NetchargeLBL"
+        Me.NetchargeLBL.Size = New System.Drawing.Size(81, 20)
+        Me.NetchargeLBL.TabIndex = 77
+        Me.NetchargeLBL.Text = "0.00"
+        Me.NetchargeLBL.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'BTNNetcharges
+        '
+        Me.BTNNetcharges.Dock = System.Windows.Forms.DockStyle.Left
+        Me.BTNNetcharges.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.BTNNetcharges.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.BTNNetcharges.ForeColor = System.Drawing.Color.Black
+        Me.BTNNetcharges.Location = New System.Drawing.Point(200, 0)
+        Me.BTNNetcharges.Name = "BTNNetcharges"
+        Me.BTNNetcharges.Size = New System.Drawing.Size(89, 20)
+        Me.BTNNetcharges.TabIndex = 76
+        Me.BTNNetcharges.Text = "Netcharges:"
+        Me.BTNNetcharges.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LDiscount_II
+        '
+        Me.LDiscount_II.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LDiscount_II.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LDiscount_II.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LDiscount_II.ForeColor = System.Drawing.Color.Blue
+        Me.LDiscount_II.Location = New System.Drawing.Point(109, 0)
+        Me.LDiscount_II.Name = "LDiscount_II"
+        Me.LDiscount_II.Size = New System.Drawing.Size(91, 20)
+        Me.LDiscount_II.TabIndex = 75
+        Me.LDiscount_II.Text = "0.00"
+        Me.LDiscount_II.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label1
+        '
+        Me.Label1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label1.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label1.ForeColor = System.Drawing.Color.Black
+        Me.Label1.Location = New System.Drawing.Point(0, 0)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(109, 20)
+        Me.Label1.TabIndex = 74
+        Me.Label1.Text = "(F9)    Disc_II:"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label26
+        '
+        Me.Label26.AutoSize = True
+        Me.Label26.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label26.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label26.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label26.ForeColor = System.Drawing.Color.White
+        Me.Label26.Location = New System.Drawing.Point(0, 0)
+        Me.Label26.Name = "Label26"
+        Me.Label26.Size = New System.Drawing.Size(0, 15)
+        Me.Label26.TabIndex = 56
+        Me.Label26.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel19
+        '
+        Me.Panel19.BackColor = System.Drawing.Color.Transparent
+        Me.Panel19.Controls.Add(Me.LInvoiceamount)
+        Me.Panel19.Controls.Add(Me.Label11)
+        Me.Panel19.Controls.Add(Me.Label3)
+        Me.Panel19.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel19.Location = New System.Drawing.Point(0, 509)
+        Me.Panel19.Name = "Panel19"
+        Me.Panel19.Size = New System.Drawing.Size(370, 20)
+        Me.Panel19.TabIndex = 419
+        '
+        'LInvoiceamount
+        '
+        Me.LInvoiceamount.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LInvoiceamount.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LInvoiceamount.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LInvoiceamount.ForeColor = System.Drawing.Color.Brown
+        Me.LInvoiceamount.Location = New System.Drawing.Point(109, 0)
+        Me.LInvoiceamount.Name = "LInvoiceamount"
+        Me.LInvoiceamount.Size = New System.Drawing.Size(132, 20)
+        Me.LInvoiceamount.TabIndex = 73
+        Me.LInvoiceamount.Text = "0.00"
+        Me.LInvoiceamount.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label11
+        '
+        Me.Label11.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label11.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label11.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label11.ForeColor = System.Drawing.Color.Black
+        Me.Label11.Location = New System.Drawing.Point(0, 0)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(109, 20)
+        Me.Label11.TabIndex = 72
+        Me.Label11.Text = "Invoicevalue:"
+        Me.Label11.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label3.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label3.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label3.ForeColor = System.Drawing.Color.White
+        Me.Label3.Location = New System.Drawing.Point(0, 0)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(0, 15)
+        Me.Label3.TabIndex = 56
+        Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel20
+        '
+        Me.Panel20.BackColor = System.Drawing.Color.Transparent
+        Me.Panel20.Controls.Add(Me.LInvoicevalue)
+        Me.Panel20.Controls.Add(Me.Label32)
+        Me.Panel20.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel20.Location = New System.Drawing.Point(0, 529)
+        Me.Panel20.Name = "Panel20"
+        Me.Panel20.Size = New System.Drawing.Size(370, 34)
+        Me.Panel20.TabIndex = 418
+        '
+        'LInvoicevalue
+        '
+        Me.LInvoicevalue.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.LInvoicevalue.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LInvoicevalue.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LInvoicevalue.Font = New System.Drawing.Font("Arial Rounded MT Bold", 24.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LInvoicevalue.ForeColor = System.Drawing.Color.SeaShell
+        Me.LInvoicevalue.Location = New System.Drawing.Point(0, 0)
+        Me.LInvoicevalue.Name = "LInvoicevalue"
+        Me.LInvoicevalue.Size = New System.Drawing.Size(370, 34)
+        Me.LInvoicevalue.TabIndex = 71
+        Me.LInvoicevalue.Text = "0.00"
+        Me.LInvoicevalue.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label32
+        '
+        Me.Label32.AutoSize = True
+        Me.Label32.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label32.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label32.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label32.ForeColor = System.Drawing.Color.White
+        Me.Label32.Location = New System.Drawing.Point(0, 0)
+        Me.Label32.Name = "Label32"
+        Me.Label32.Size = New System.Drawing.Size(0, 15)
+        Me.Label32.TabIndex = 56
+        Me.Label32.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel23
+        '
+        Me.Panel23.BackColor = System.Drawing.Color.Transparent
+        Me.Panel23.Controls.Add(Me.Panel34)
+        Me.Panel23.Controls.Add(Me.Label47)
+        Me.Panel23.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel23.Location = New System.Drawing.Point(0, 563)
+        Me.Panel23.Name = "Panel23"
+        Me.Panel23.Size = New System.Drawing.Size(370, 27)
+        Me.Panel23.TabIndex = 417
+        '
+        'Panel34
+        '
+        Me.Panel34.BackColor = System.Drawing.Color.Transparent
+        Me.Panel34.Controls.Add(Me.TCashreceipt)
+        Me.Panel34.Controls.Add(Me.Label37)
+        Me.Panel34.Controls.Add(Me.Label38)
+        Me.Panel34.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel34.Location = New System.Drawing.Point(0, 0)
+        Me.Panel34.Name = "Panel34"
+        Me.Panel34.Size = New System.Drawing.Size(370, 27)
+        Me.Panel34.TabIndex = 78
+        '
+        'TCashreceipt
+        '
+        Me.TCashreceipt.BackColor = System.Drawing.Color.Azure
+        Me.TCashreceipt.Dock = System.Windows.Forms.DockStyle.Top
+        Me.TCashreceipt.Font = New System.Drawing.Font("Verdana", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TCashreceipt.ForeColor = System.Drawing.Color.Black
+        Me.TCashreceipt.Location = New System.Drawing.Point(120, 0)
+        Me.TCashreceipt.Name = "TCashreceipt"
+        Me.TCashreceipt.Size = New System.Drawing.Size(250, 27)
+        Me.TCashreceipt.TabIndex = 70
+        '
+        'Label37
+        '
+        Me.Label37.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label37.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label37.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label37.ForeColor = System.Drawing.Color.Black
+        Me.Label37.Location = New System.Drawing.Point(0, 0)
+        Me.Label37.Name = "Label37"
+        Me.Label37.Size = New System.Drawing.Size(120, 27)
+        Me.Label37.TabIndex = 69
+        Me.Label37.Text = "Cashreceipt:"
+        Me.Label37.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label38
+        '
+        Me.Label38.AutoSize = True
+        Me.Label38.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label38.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label38.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label38.ForeColor = System.Drawing.Color.White
+        Me.Label38.Location = New System.Drawing.Point(0, 0)
+        Me.Label38.Name = "Label38"
+        Me.Label38.Size = New System.Drawing.Size(0, 15)
+        Me.Label38.TabIndex = 56
+        Me.Label38.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label47
+        '
+        Me.Label47.AutoSize = True
+        Me.Label47.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label47.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label47.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label47.ForeColor = System.Drawing.Color.White
+        Me.Label47.Location = New System.Drawing.Point(0, 0)
+        Me.Label47.Name = "Label47"
+        Me.Label47.Size = New System.Drawing.Size(0, 15)
+        Me.Label47.TabIndex = 56
+        Me.Label47.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel21
+        '
+        Me.Panel21.BackColor = System.Drawing.Color.Transparent
+        Me.Panel21.Controls.Add(Me.Panel39)
+        Me.Panel21.Controls.Add(Me.Label35)
+        Me.Panel21.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel21.Location = New System.Drawing.Point(0, 590)
+        Me.Panel21.Name = "Panel21"
+        Me.Panel21.Size = New System.Drawing.Size(370, 23)
+        Me.Panel21.TabIndex = 416
+        '
+        'Panel39
+        '
+        Me.Panel39.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel39.Controls.Add(Me.LBalances)
+        Me.Panel39.Controls.Add(Me.Label41)
+        Me.Panel39.Controls.Add(Me.LRefund)
+        Me.Panel39.Controls.Add(Me.Label36)
+        Me.Panel39.Controls.Add(Me.Label39)
+        Me.Panel39.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel39.Location = New System.Drawing.Point(0, 0)
+        Me.Panel39.Name = "Panel39"
+        Me.Panel39.Size = New System.Drawing.Size(370, 23)
+        Me.Panel39.TabIndex = 99
+        '
+        'LBalances
+        '
+        Me.LBalances.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LBalances.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LBalances.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBalances.ForeColor = System.Drawing.Color.White
+        Me.LBalances.Location = New System.Drawing.Point(251, 0)
+        Me.LBalances.Name = "LBalances"
+        Me.LBalances.Size = New System.Drawing.Size(119, 23)
+        Me.LBalances.TabIndex = 72
+        Me.LBalances.Text = "0.00"
+        Me.LBalances.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label41
+        '
+        Me.Label41.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label41.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label41.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label41.ForeColor = System.Drawing.Color.Black
+        Me.Label41.Location = New System.Drawing.Point(180, 0)
+        Me.Label41.Name = "Label41"
+        Me.Label41.Size = New System.Drawing.Size(71, 23)
+        Me.Label41.TabIndex = 71
+        Me.Label41.Text = "Balance:"
+        Me.Label41.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'LRefund
+        '
+        Me.LRefund.BackColor = System.Drawing.Color.Transparent
+        Me.LRefund.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LRefund.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LRefund.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LRefund.ForeColor = System.Drawing.Color.White
+        Me.LRefund.Location = New System.Drawing.Point(91, 0)
+        Me.LRefund.Name = "LRefund"
+        Me.LRefund.Size = New System.Drawing.Size(89, 23)
+        Me.LRefund.TabIndex = 70
+        Me.LRefund.Text = "0.00"
+        Me.LRefund.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label36
+        '
+        Me.Label36.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label36.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label36.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label36.ForeColor = System.Drawing.Color.Black
+        Me.Label36.Location = New System.Drawing.Point(0, 0)
+        Me.Label36.Name = "Label36"
+        Me.Label36.Size = New System.Drawing.Size(91, 23)
+        Me.Label36.TabIndex = 69
+        Me.Label36.Text = "Refund:"
+        Me.Label36.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label39
+        '
+        Me.Label39.AutoSize = True
+        Me.Label39.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label39.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label39.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label39.ForeColor = System.Drawing.Color.White
+        Me.Label39.Location = New System.Drawing.Point(0, 0)
+        Me.Label39.Name = "Label39"
+        Me.Label39.Size = New System.Drawing.Size(0, 15)
+        Me.Label39.TabIndex = 56
+        Me.Label39.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label35
+        '
+        Me.Label35.AutoSize = True
+        Me.Label35.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label35.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label35.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label35.ForeColor = System.Drawing.Color.White
+        Me.Label35.Location = New System.Drawing.Point(0, 0)
+        Me.Label35.Name = "Label35"
+        Me.Label35.Size = New System.Drawing.Size(0, 15)
+        Me.Label35.TabIndex = 56
+        Me.Label35.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'PVoucherPanel
+        '
+        Me.PVoucherPanel.BackColor = System.Drawing.Color.Transparent
+        Me.PVoucherPanel.Controls.Add(Me.Panel24)
+        Me.PVoucherPanel.Controls.Add(Me.Label24)
+        Me.PVoucherPanel.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.PVoucherPanel.Location = New System.Drawing.Point(0, 613)
+        Me.PVoucherPanel.Name = "PVoucherPanel"
+        Me.PVoucherPanel.Size = New System.Drawing.Size(370, 24)
+        Me.PVoucherPanel.TabIndex = 413
+        '
+        'Panel24
+        '
+        Me.Panel24.BackColor = System.Drawing.Color.Transparent
+        Me.Panel24.Controls.Add(Me.Panel40)
+        Me.Panel24.Controls.Add(Me.Label14)
+        Me.Panel24.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel24.Location = New System.Drawing.Point(0, 0)
+        Me.Panel24.Name = "Panel24"
+        Me.Panel24.Size = New System.Drawing.Size(370, 24)
+        Me.Panel24.TabIndex = 417
+        '
+        'Panel40
+        '
+        Me.Panel40.BackColor = System.Drawing.Color.Transparent
+        Me.Panel40.Controls.Add(Me.LBalance)
+        Me.Panel40.Controls.Add(Me.LTERM)
+        Me.Panel40.Controls.Add(Me.Label31)
+        Me.Panel40.Controls.Add(Me.Label8)
+        Me.Panel40.Controls.Add(Me.Label6)
+        Me.Panel40.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel40.Location = New System.Drawing.Point(0, 0)
+        Me.Panel40.Name = "Panel40"
+        Me.Panel40.Size = New System.Drawing.Size(370, 20)
+        Me.Panel40.TabIndex = 418
+        '
+        'LBalance
+        '
+        Me.LBalance.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LBalance.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LBalance.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LBalance.ForeColor = System.Drawing.Color.Black
+        Me.LBalance.Location = New System.Drawing.Point(51, 0)
+        Me.LBalance.Name = "LBalance"
+        Me.LBalance.Size = New System.Drawing.Size(154, 20)
+        Me.LBalance.TabIndex = 79
+        Me.LBalance.Text = "0.00"
+        Me.LBalance.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'LTERM
+        '
+        Me.LTERM.BackColor = System.Drawing.Color.Transparent
+        Me.LTERM.Dock = System.Windows.Forms.DockStyle.Right
+        Me.LTERM.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LTERM.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.LTERM.ForeColor = System.Drawing.Color.Green
+        Me.LTERM.Location = New System.Drawing.Point(205, 0)
+        Me.LTERM.Name = "LTERM"
+        Me.LTERM.Size = New System.Drawing.Size(124, 20)
+        Me.LTERM.TabIndex = 78
+        Me.LTERM.Text = "CASH"
+        Me.LTERM.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label31
+        '
+        Me.Label31.Dock = System.Windows.Forms.DockStyle.Right
+        Me.Label31.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label31.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!)
+        Me.Label31.ForeColor = System.Drawing.Color.Green
+        Me.Label31.Location = New System.Drawing.Point(329, 0)
+        Me.Label31.Name = "Label31"
+        Me.Label31.Size = New System.Drawing.Size(41, 20)
+        Me.Label31.TabIndex = 77
+        Me.Label31.Text = "(F3)"
+        Me.Label31.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label8
+        '
+        Me.Label8.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label8.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label8.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label8.ForeColor = System.Drawing.Color.Black
+        Me.Label8.Location = New System.Drawing.Point(0, 0)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(51, 20)
+        Me.Label8.TabIndex = 69
+        Me.Label8.Text = "Bal Rs:"
+        Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label6.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label6.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label6.ForeColor = System.Drawing.Color.White
+        Me.Label6.Location = New System.Drawing.Point(0, 0)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(0, 15)
+        Me.Label6.TabIndex = 56
+        Me.Label6.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label14
+        '
+        Me.Label14.AutoSize = True
+        Me.Label14.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label14.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label14.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label14.ForeColor = System.Drawing.Color.White
+        Me.Label14.Location = New System.Drawing.Point(0, 0)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(0, 15)
+        Me.Label14.TabIndex = 56
+        Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label24
+        '
+        Me.Label24.AutoSize = True
+        Me.Label24.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label24.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label24.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label24.ForeColor = System.Drawing.Color.White
+        Me.Label24.Location = New System.Drawing.Point(0, 0)
+        Me.Label24.Name = "Label24"
+        Me.Label24.Size = New System.Drawing.Size(0, 15)
+        Me.Label24.TabIndex = 56
+        Me.Label24.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel25
+        '
+        Me.Panel25.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel25.Controls.Add(Me.TDate)
+        Me.Panel25.Controls.Add(Me.Label81)
+        Me.Panel25.Controls.Add(Me.Label45)
+        Me.Panel25.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel25.Location = New System.Drawing.Point(0, 637)
+        Me.Panel25.Name = "Panel25"
+        Me.Panel25.Size = New System.Drawing.Size(370, 20)
+        Me.Panel25.TabIndex = 411
+        '
+        'TDate
+        '
+        Me.TDate.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TDate.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TDate.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.TDate.ForeColor = System.Drawing.Color.White
+        Me.TDate.Location = New System.Drawing.Point(51, 0)
+        Me.TDate.Name = "TDate"
+        Me.TDate.Size = New System.Drawing.Size(319, 20)
+        Me.TDate.TabIndex = 72
+        Me.TDate.Text = "Sunday , 17 , May , 2015"
+        Me.TDate.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label81
+        '
+        Me.Label81.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label81.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label81.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label81.ForeColor = System.Drawing.Color.White
+        Me.Label81.Location = New System.Drawing.Point(0, 0)
+        Me.Label81.Name = "Label81"
+        Me.Label81.Size = New System.Drawing.Size(51, 20)
+        Me.Label81.TabIndex = 71
+        Me.Label81.Text = "(C+T)  "
+        Me.Label81.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label45
+        '
+        Me.Label45.AutoSize = True
+        Me.Label45.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label45.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label45.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label45.ForeColor = System.Drawing.Color.White
+        Me.Label45.Location = New System.Drawing.Point(0, 0)
+        Me.Label45.Name = "Label45"
+        Me.Label45.Size = New System.Drawing.Size(0, 15)
+        Me.Label45.TabIndex = 56
+        Me.Label45.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel38
+        '
+        Me.Panel38.BackColor = System.Drawing.Color.Transparent
+        Me.Panel38.Controls.Add(Me.TPricelist)
+        Me.Panel38.Controls.Add(Me.Label27)
+        Me.Panel38.Controls.Add(Me.Label61)
+        Me.Panel38.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel38.Location = New System.Drawing.Point(0, 657)
+        Me.Panel38.Name = "Panel38"
+        Me.Panel38.Size = New System.Drawing.Size(370, 17)
+        Me.Panel38.TabIndex = 410
+        '
+        'TPricelist
+        '
+        Me.TPricelist.BackColor = System.Drawing.Color.Transparent
+        Me.TPricelist.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.TPricelist.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TPricelist.Font = New System.Drawing.Font("Arial Rounded MT Bold", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.TPricelist.ForeColor = System.Drawing.Color.Brown
+        Me.TPricelist.Location = New System.Drawing.Point(36, 0)
+        Me.TPricelist.Name = "TPricelist"
+        Me.TPricelist.Size = New System.Drawing.Size(334, 17)
+        Me.TPricelist.TabIndex = 73
+        Me.TPricelist.Text = "STANDARD"
+        Me.TPricelist.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label27
+        '
+        Me.Label27.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label27.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label27.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label27.ForeColor = System.Drawing.Color.Black
+        Me.Label27.Location = New System.Drawing.Point(0, 0)
+        Me.Label27.Name = "Label27"
+        Me.Label27.Size = New System.Drawing.Size(36, 17)
+        Me.Label27.TabIndex = 72
+        Me.Label27.Text = "(F6)"
+        Me.Label27.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label61
+        '
+        Me.Label61.AutoSize = True
+        Me.Label61.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label61.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label61.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label61.ForeColor = System.Drawing.Color.White
+        Me.Label61.Location = New System.Drawing.Point(0, 0)
+        Me.Label61.Name = "Label61"
+        Me.Label61.Size = New System.Drawing.Size(0, 15)
+        Me.Label61.TabIndex = 56
+        Me.Label61.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel36
+        '
+        Me.Panel36.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel36.Controls.Add(Me.PPoints)
+        Me.Panel36.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel36.Location = New System.Drawing.Point(0, 674)
+        Me.Panel36.Name = "Panel36"
+        Me.Panel36.Size = New System.Drawing.Size(370, 19)
+        Me.Panel36.TabIndex = 409
+        '
+        'PPoints
+        '
+        Me.PPoints.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.PPoints.Controls.Add(Me.LSalesman)
+        Me.PPoints.Controls.Add(Me.Label22)
+        Me.PPoints.Controls.Add(Me.Label29)
+        Me.PPoints.Controls.Add(Me.LPoint1)
+        Me.PPoints.Controls.Add(Me.Label77)
+        Me.PPoints.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PPoints.Location = New System.Drawing.Point(0, 0)
+        Me.PPoints.Name = "PPoints"
+        Me.PPoints.Size = New System.Drawing.Size(370, 19)
+        Me.PPoints.TabIndex = 119
+        '
+        'LSalesman
+        '
+        Me.LSalesman.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.LSalesman.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LSalesman.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.LSalesman.ForeColor = System.Drawing.Color.White
+        Me.LSalesman.Location = New System.Drawing.Point(181, 0)
+        Me.LSalesman.Name = "LSalesman"
+        Me.LSalesman.Size = New System.Drawing.Size(189, 19)
+        Me.LSalesman.TabIndex = 75
+        Me.LSalesman.Text = "Salesman"
+        Me.LSalesman.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label22
+        '
+        Me.Label22.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label22.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label22.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label22.ForeColor = System.Drawing.Color.White
+        Me.Label22.Location = New System.Drawing.Point(134, 0)
+        Me.Label22.Name = "Label22"
+        Me.Label22.Size = New System.Drawing.Size(47, 19)
+        Me.Label22.TabIndex = 74
+        Me.Label22.Text = "(F11)"
+        Me.Label22.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label29
+        '
+        Me.Label29.Dock = System.Windows.Forms.DockStyle.Left
+        Me.Label29.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label29.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label29.ForeColor = System.Drawing.Color.White
+        Me.Label29.Location = New System.Drawing.Point(36, 0)
+        Me.Label29.Name = "Label29"
+        Me.Label29.Size = New System.Drawing.Size(98, 19)
+        Me.Label29.TabIndex = 73
+        Me.Label29.Text = "Message"
+        Me.Label29.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'LPoint1
+        '
+        Me.LPoint1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.LPoint1.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.LPoint1.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.LPoint1.ForeColor = System.Drawing.Color.White
+        Me.LPoint1.Location = New System.Drawing.Point(0, 0)
+        Me.LPoint1.Name = "LPoint1"
+        Me.LPoint1.Size = New System.Drawing.Size(36, 19)
+        Me.LPoint1.TabIndex = 71
+        Me.LPoint1.Text = "(F1)"
+        Me.LPoint1.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Label77
+        '
+        Me.Label77.AutoSize = True
+        Me.Label77.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label77.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label77.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label77.ForeColor = System.Drawing.Color.White
+        Me.Label77.Location = New System.Drawing.Point(0, 0)
+        Me.Label77.Name = "Label77"
+        Me.Label77.Size = New System.Drawing.Size(0, 15)
+        Me.Label77.TabIndex = 56
+        Me.Label77.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'TMessage
+        '
+        Me.TMessage.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.TMessage.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.TMessage.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.TMessage.ForeColor = System.Drawing.Color.Black
+        Me.TMessage.Location = New System.Drawing.Point(0, 693)
+        Me.TMessage.Name = "TMessage"
+        Me.TMessage.Size = New System.Drawing.Size(370, 50)
+        Me.TMessage.TabIndex = 408
+        Me.TMessage.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Label12.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.Label12.Font = New System.Drawing.Font("Arial Rounded MT Bold", 9.75!)
+        Me.Label12.ForeColor = System.Drawing.Color.White
+        Me.Label12.Location = New System.Drawing.Point(0, 0)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(0, 15)
+        Me.Label12.TabIndex = 56
+        Me.Label12.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'Panel9
+        '
+        Me.Panel9.BackColor = System.Drawing.SystemColors.MenuHighlight
+        Me.Panel9.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel9.Location = New System.Drawing.Point(0, -2)
+        Me.Panel9.Name = "Panel9"
+        Me.Panel9.Size = New System.Drawing.Size(1144, 5)
+        Me.Panel9.TabIndex = 340
+        '
+        'Panel3
+        '
+        Me.Panel3.BackColor = System.Drawing.Color.MintCream
+        Me.Panel3.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.Panel3.Controls.Add(Me.Panel9)
+        Me.Panel3.Controls.Add(Me.Label12)
+        Me.Panel3.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel3.Location = New System.Drawing.Point(0, 743)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(1146, 5)
+        Me.Panel3.TabIndex = 44
+        '
+        'DataGridViewTextBoxColumn1
+        '
+        Me.DataGridViewTextBoxColumn1.HeaderText = "ID"
+        Me.DataGridViewTextBoxColumn1.Name = "DataGridViewTextBoxColumn1"
+        Me.DataGridViewTextBoxColumn1.Visible = False
+        '
+        'DataGridViewTextBoxColumn2
+        '
+        Me.DataGridViewTextBoxColumn2.HeaderText = "Com"
+        Me.DataGridViewTextBoxColumn2.Name = "DataGridViewTextBoxColumn2"
+        Me.DataGridViewTextBoxColumn2.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DataGridViewTextBoxColumn2.Visible = False
+        Me.DataGridViewTextBoxColumn2.Width = 70
+        '
+        'DataGridViewTextBoxColumn3
+        '
+        Me.DataGridViewTextBoxColumn3.HeaderText = "Product"
+        Me.DataGridViewTextBoxColumn3.Name = "DataGridViewTextBoxColumn3"
+        Me.DataGridViewTextBoxColumn3.Width = 128
+        '
+        'DataGridViewTextBoxColumn4
+        '
+        Me.DataGridViewTextBoxColumn4.HeaderText = "Package"
+        Me.DataGridViewTextBoxColumn4.Name = "DataGridViewTextBoxColumn4"
+        Me.DataGridViewTextBoxColumn4.Width = 55
+        '
+        'DataGridViewTextBoxColumn5
+        '
+        Me.DataGridViewTextBoxColumn5.HeaderText = "Discount"
+        Me.DataGridViewTextBoxColumn5.Name = "DataGridViewTextBoxColumn5"
+        Me.DataGridViewTextBoxColumn5.Width = 53
+        '
+        'DataGridViewTextBoxColumn6
+        '
+        Me.DataGridViewTextBoxColumn6.HeaderText = "Batch"
+        Me.DataGridViewTextBoxColumn6.Name = "DataGridViewTextBoxColumn6"
+        Me.DataGridViewTextBoxColumn6.Width = 60
+        '
+        'DataGridViewTextBoxColumn7
+        '
+        Me.DataGridViewTextBoxColumn7.HeaderText = "Expiry"
+        Me.DataGridViewTextBoxColumn7.Name = "DataGridViewTextBoxColumn7"
+        Me.DataGridViewTextBoxColumn7.Width = 47
+        '
+        'DataGridViewTextBoxColumn8
+        '
+        Me.DataGridViewTextBoxColumn8.HeaderText = "MRP"
+        Me.DataGridViewTextBoxColumn8.Name = "DataGridViewTextBoxColumn8"
+        Me.DataGridViewTextBoxColumn8.Width = 60
+        '
+        'DataGridViewTextBoxColumn9
+        '
+        DataGridViewCellStyle31.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomRight
+        Me.DataGridViewTextBoxColumn9.DefaultCellStyle = DataGridViewCellStyle31
+        Me.DataGridViewTextBoxColumn9.HeaderText = "Rate"
+        Me.DataGridViewTextBoxColumn9.Name = "DataGridViewTextBoxColumn9"
+        Me.DataGridViewTextBoxColumn9.Width = 60
+        '
+        'DataGridViewTextBoxColumn10
+        '
+        DataGridViewCellStyle32.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomRight
+        Me.DataGridViewTextBoxColumn10.DefaultCellStyle = DataGridViewCellStyle32
+        Me.DataGridViewTextBoxColumn10.HeaderText = "Qty"
+        Me.DataGridViewTextBoxColumn10.Name = "DataGridViewTextBoxColumn10"
+        Me.DataGridViewTextBoxColumn10.Width = 50
+        '
+        'DataGridViewTextBoxColumn11
+        '
+        DataGridViewCellStyle33.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomRight
+        Me.DataGridViewTextBoxColumn11.DefaultCellStyle = DataGridViewCellStyle33
+        Me.DataGridViewTextBoxColumn11.HeaderText = "Free"
+        Me.DataGridViewTextBoxColumn11.Name = "DataGridViewTextBoxColumn11"
+        Me.DataGridViewTextBoxColumn11.Width = 40
+        '
+        'DataGridViewTextBoxColumn12
+        '
+        DataGridViewCellStyle35.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomRight
+        Me.DataGridViewTextBoxColumn12.DefaultCellStyle = DataGridViewCellStyle35
+        Me.DataGridViewTextBoxColumn12.HeaderText = "Tax"
+        Me.DataGridViewTextBoxColumn12.Name = "DataGridViewTextBoxColumn12"
+        Me.DataGridViewTextBoxColumn12.Width = 45
+        '
+        'DataGridViewTextBoxColumn13
+        '
+        DataGridViewCellStyle36.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomRight
+        Me.DataGridViewTextBoxColumn13.DefaultCellStyle = DataGridViewCellStyle36
+        Me.DataGridViewTextBoxColumn13.HeaderText = "NetAmount"
+        Me.DataGridViewTextBoxColumn13.Name = "DataGridViewTextBoxColumn13"
+        Me.DataGridViewTextBoxColumn13.Width = 75
+        '
+        'DataGridViewTextBoxColumn14
+        '
+        DataGridViewCellStyle37.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomRight
+        Me.DataGridViewTextBoxColumn14.DefaultCellStyle = DataGridViewCellStyle37
+        Me.DataGridViewTextBoxColumn14.HeaderText = "NetAmount"
+        Me.DataGridViewTextBoxColumn14.Name = "DataGridViewTextBoxColumn14"
+        Me.DataGridViewTextBoxColumn14.Width = 120
+        '
+        'DataGridViewTextBoxColumn15
+        '
+        DataGridViewCellStyle38.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomRight
+        Me.DataGridViewTextBoxColumn15.DefaultCellStyle = DataGridViewCellStyle38
+        Me.DataGridViewTextBoxColumn15.HeaderText = "NetAmount"
+        Me.DataGridViewTextBoxColumn15.Name = "DataGridViewTextBoxColumn15"
+        Me.DataGridViewTextBoxColumn15.Width = 120
+        '
+        'DataGridViewTextBoxColumn16
+        '
+        DataGridViewCellStyle39.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomRight
+        Me.DataGridViewTextBoxColumn16.DefaultCellStyle = DataGridViewCellStyle39
+        Me.DataGridViewTextBoxColumn16.HeaderText = "NETAMOUNT"
+        Me.DataGridViewTextBoxColumn16.Name = "DataGridViewTextBoxColumn16"
+        Me.DataGridViewTextBoxColumn16.Width = 120
+        '
+        'NoEnterColumn1
+        '
+        Me.NoEnterColumn1.HeaderText = "Product"
+        Me.NoEnterColumn1.Name = "NoEnterColumn1"
+        Me.NoEnterColumn1.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.NoEnterColumn1.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
+        Me.NoEnterColumn1.Width = 160
+        '
+        'DataGridViewTextBoxColumn17
+        '
+        DataGridViewCellStyle40.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        Me.DataGridViewTextBoxColumn17.DefaultCellStyle = DataGridViewCellStyle40
+        Me.DataGridViewTextBoxColumn17.HeaderText = "Received Amount"
+        Me.DataGridViewTextBoxColumn17.Name = "DataGridViewTextBoxColumn17"
+        Me.DataGridViewTextBoxColumn17.Width = 150
+        '
+        'DataGridViewTextBoxColumn18
+        '
+        Me.DataGridViewTextBoxColumn18.HeaderText = "Status"
+        Me.DataGridViewTextBoxColumn18.Name = "DataGridViewTextBoxColumn18"
+        Me.DataGridViewTextBoxColumn18.ReadOnly = True
+        Me.DataGridViewTextBoxColumn18.Width = 113
+        '
+        'DataGridViewTextBoxColumn19
+        '
+        Me.DataGridViewTextBoxColumn19.HeaderText = "ChequeNo"
+        Me.DataGridViewTextBoxColumn19.Name = "DataGridViewTextBoxColumn19"
+        Me.DataGridViewTextBoxColumn19.Width = 112
+        '
+        'DataGridViewTextBoxColumn20
+        '
+        Me.DataGridViewTextBoxColumn20.HeaderText = "BankName"
+        Me.DataGridViewTextBoxColumn20.Name = "DataGridViewTextBoxColumn20"
+        Me.DataGridViewTextBoxColumn20.ReadOnly = True
+        Me.DataGridViewTextBoxColumn20.Width = 113
+        '
+        'DataGridViewTextBoxColumn21
+        '
+        DataGridViewCellStyle41.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        Me.DataGridViewTextBoxColumn21.DefaultCellStyle = DataGridViewCellStyle41
+        Me.DataGridViewTextBoxColumn21.HeaderText = "Pending Amount"
+        Me.DataGridViewTextBoxColumn21.Name = "DataGridViewTextBoxColumn21"
+        Me.DataGridViewTextBoxColumn21.ReadOnly = True
+        Me.DataGridViewTextBoxColumn21.Width = 150
+        '
+        'DataGridViewTextBoxColumn22
+        '
+        DataGridViewCellStyle42.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomLeft
+        Me.DataGridViewTextBoxColumn22.DefaultCellStyle = DataGridViewCellStyle42
+        Me.DataGridViewTextBoxColumn22.HeaderText = "Description"
+        Me.DataGridViewTextBoxColumn22.Name = "DataGridViewTextBoxColumn22"
+        Me.DataGridViewTextBoxColumn22.ReadOnly = True
+        Me.DataGridViewTextBoxColumn22.Width = 250
+        '
+        'DataGridViewTextBoxColumn23
+        '
+        DataGridViewCellStyle43.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomLeft
+        Me.DataGridViewTextBoxColumn23.DefaultCellStyle = DataGridViewCellStyle43
+        Me.DataGridViewTextBoxColumn23.HeaderText = "TowardVNO"
+        Me.DataGridViewTextBoxColumn23.Name = "DataGridViewTextBoxColumn23"
+        Me.DataGridViewTextBoxColumn23.ReadOnly = True
+        Me.DataGridViewTextBoxColumn23.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DataGridViewTextBoxColumn23.Width = 150
+        '
+        'DataGridViewTextBoxColumn24
+        '
+        DataGridViewCellStyle44.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
+        Me.DataGridViewTextBoxColumn24.DefaultCellStyle = DataGridViewCellStyle44
+        Me.DataGridViewTextBoxColumn24.HeaderText = "ID"
+        Me.DataGridViewTextBoxColumn24.Name = "DataGridViewTextBoxColumn24"
+        Me.DataGridViewTextBoxColumn24.Visible = False
+        '
+        'DataGridViewTextBoxColumn25
+        '
+        DataGridViewCellStyle46.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomLeft
+        Me.DataGridViewTextBoxColumn25.DefaultCellStyle = DataGridViewCellStyle46
+        Me.DataGridViewTextBoxColumn25.HeaderText = "CID"
+        Me.DataGridViewTextBoxColumn25.Name = "DataGridViewTextBoxColumn25"
+        Me.DataGridViewTextBoxColumn25.ReadOnly = True
+        Me.DataGridViewTextBoxColumn25.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DataGridViewTextBoxColumn25.Visible = False
+        Me.DataGridViewTextBoxColumn25.Width = 113
+        '
+        'DataGridViewTextBoxColumn26
+        '
+        DataGridViewCellStyle47.Alignment = System.Windows.Forms.DataGridViewContentAlignment.BottomLeft
+        Me.DataGridViewTextBoxColumn26.DefaultCellStyle = DataGridViewCellStyle47
+        Me.DataGridViewTextBoxColumn26.HeaderText = "PID"
+        Me.DataGridViewTextBoxColumn26.Name = "DataGridViewTextBoxColumn26"
+        Me.DataGridViewTextBoxColumn26.ReadOnly = True
+        Me.DataGridViewTextBoxColumn26.Visible = False
+        Me.DataGridViewTextBoxColumn26.Width = 112
+        '
+        'DataGridViewTextBoxColumn27
+        '
+        Me.DataGridViewTextBoxColumn27.HeaderText = "CollectionDate"
+        Me.DataGridViewTextBoxColumn27.Name = "DataGridViewTextBoxColumn27"
+        Me.DataGridViewTextBoxColumn27.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.DataGridViewTextBoxColumn27.Width = 112
+        '
+        'MASTER_SALES_RETAIL_SMARTAGENT
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.BackColor = System.Drawing.Color.White
+        Me.ClientSize = New System.Drawing.Size(1146, 748)
+        Me.Controls.Add(Me.CenterPanel)
+        Me.Controls.Add(Me.Panel3)
+        Me.DoubleBuffered = True
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
+        Me.KeyPreview = True
+        Me.Name = "MASTER_SALES_RETAIL_SMARTAGENT"
+        Me.RightToLeftLayout = True
+        Me.ShowIcon = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
+        Me.Text = "PURCHASE"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.TableLayoutPanel5.ResumeLayout(False)
+        Me.TableLayoutPanel5.PerformLayout()
+        Me.TableLayoutPanel3.ResumeLayout(False)
+        Me.CMsOPtion.ResumeLayout(False)
+        Me.CenterPanel.ResumeLayout(False)
+        Me.Panel29.ResumeLayout(False)
+        CType(Me.PGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel7.ResumeLayout(False)
+        Me.Panel7.PerformLayout()
+        Me.TopPanel.ResumeLayout(False)
+        Me.Panel6.ResumeLayout(False)
+        Me.Panel5.ResumeLayout(False)
+        Me.Panel16.ResumeLayout(False)
+        Me.Panel27.ResumeLayout(False)
+        Me.Panel27.PerformLayout()
+        Me.Panel28.ResumeLayout(False)
+        Me.Panel28.PerformLayout()
+        Me.Panel30.ResumeLayout(False)
+        Me.Panel30.PerformLayout()
+        Me.MenuStrip1.ResumeLayout(False)
+        Me.MenuStrip1.PerformLayout()
+        Me.Panel37.ResumeLayout(False)
+        Me.Panel37.PerformLayout()
+        Me.Panel42.ResumeLayout(False)
+        Me.Panel42.PerformLayout()
+        Me.Panel4.ResumeLayout(False)
+        Me.Panel4.PerformLayout()
+        Me.PNL_SUMMARY.ResumeLayout(False)
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel11.ResumeLayout(False)
+        CType(Me.CGrid, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel32.ResumeLayout(False)
+        Me.Panel32.PerformLayout()
+        Me.Panel10.ResumeLayout(False)
+        Me.Panel10.PerformLayout()
+        Me.ContextMenuStrip1.ResumeLayout(False)
+        Me.Panel8.ResumeLayout(False)
+        Me.Panel12.ResumeLayout(False)
+        Me.Panel12.PerformLayout()
+        Me.Panel35.ResumeLayout(False)
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.Panel13.ResumeLayout(False)
+        Me.Panel13.PerformLayout()
+        Me.Panel26.ResumeLayout(False)
+        Me.Panel26.PerformLayout()
+        Me.Panel33.ResumeLayout(False)
+        Me.Panel33.PerformLayout()
+        Me.Panel14.ResumeLayout(False)
+        Me.Panel22.ResumeLayout(False)
+        Me.Panel31.ResumeLayout(False)
+        Me.Panel31.PerformLayout()
+        Me.Panel15.ResumeLayout(False)
+        Me.Panel15.PerformLayout()
+        Me.Panel18.ResumeLayout(False)
+        Me.Panel18.PerformLayout()
+        Me.Panel19.ResumeLayout(False)
+        Me.Panel19.PerformLayout()
+        Me.Panel20.ResumeLayout(False)
+        Me.Panel20.PerformLayout()
+        Me.Panel23.ResumeLayout(False)
+        Me.Panel23.PerformLayout()
+        Me.Panel34.ResumeLayout(False)
+        Me.Panel34.PerformLayout()
+        Me.Panel21.ResumeLayout(False)
+        Me.Panel21.PerformLayout()
+        Me.Panel39.ResumeLayout(False)
+        Me.Panel39.PerformLayout()
+        Me.PVoucherPanel.ResumeLayout(False)
+        Me.PVoucherPanel.PerformLayout()
+        Me.Panel24.ResumeLayout(False)
+        Me.Panel24.PerformLayout()
+        Me.Panel40.ResumeLayout(False)
+        Me.Panel40.PerformLayout()
+        Me.Panel25.ResumeLayout(False)
+        Me.Panel25.PerformLayout()
+        Me.Panel38.ResumeLayout(False)
+        Me.Panel38.PerformLayout()
+        Me.Panel36.ResumeLayout(False)
+        Me.PPoints.ResumeLayout(False)
+        Me.PPoints.PerformLayout()
+        Me.Panel3.ResumeLayout(False)
+        Me.Panel3.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+End Class

@@ -1,0 +1,203 @@
+Imports Excel = Microsoft.Office.Interop.Excel
+Imports System.Data.SqlClient
+Partial Public Class MASTER_SALES_SUPERMART
+    Inherits System.Windows.Forms.Form
+
+    Public Sub VIEWRowAdd(ByVal TableName As String, ByVal VNo As String, Optional ByVal OrderNo As String = "")
+        Try
+
+            PGrid.Rows.Clear()
+
+            Dim VST As String = ""
+            If OrderNo <> "" Then
+                VST = " And SB.ID In (Select ID From Orderreport Where VNo='" & VNo & "')"
+            End If
+
+            If TableName = "HOLD" Then
+                VST = " And SH.Username='" & Val(MAINFORM.Username.Tag) & "' and Sb.Username='" & Val(MAINFORM.Username.Tag) & "' "
+            End If
+
+            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,SB.ID,IsNull(SH.PointsCustomer,0) as PointsCustomer, SB.Product ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName,SH.Discount1,SH.Netamount as TNetamount,IsNull(SH.CashRefund,0)+IsNull(Sh.Invoicevalue,0) as CashReceived From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo='" & VNo & "' " & VST & " Order By sb.ID")
+            If DT.Rows.Count = 0 Then VIEWDATA = True : Exit Sub
+            For I As Integer = 0 To DT.Rows.Count - 1 Step +1
+
+
+                PGrid.Rows.Add()
+
+                If I = 0 Then
+                    DateValue = DT.Rows(I).Item("Date")
+
+                    TDate.Text = Format(DateValue, "dddd, dd,MMMM,yyyy")
+                    TAccount.Tag = DT.Rows(I).Item("Account")
+
+                    LPointsCustomer.Tag = DT.Rows(I).Item("Pointscustomer")
+
+                    TAccount.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I).Item("Account") & "'")
+
+                    Dim Type As Integer = SingleInteger("Select accounttype From Master_Account Where ID='" & DT.Rows(I).Item("Account") & "'", False)
+                    If Type = 1 Then
+                        TCashreceipt.Text = Val(DT.Rows(I).Item("CashReceived"))
+                    Else
+                        TCashreceipt.Text = Val(SingleDecimal("Select CashReceipt From Sales_Header Where VNo='" & TInvoice.Text & "'"))
+                    End If
+                    TCashreceipt.Tag = "old"
+
+                    Try
+                        Dim Netamount As New Decimal, Discount1 As New Decimal, DiscountPerRate As New Decimal
+
+                        Netamount = Val(DT.Rows(I).Item("TNetamount"))
+                        Discount1 = Val(DT.Rows(I).Item("Discount1"))
+                        DiscountPerRate = (100 * Discount1) / Val(Netamount)
+                        LDiscount_II.Tag = DiscountPerRate
+                    Catch ex As Exception
+
+                    End Try
+
+                End If
+
+                PGrid.Rows(I).Tag = SingleInteger("Select Batch From Master_Product Where ID='" & DT.Rows(I).Item("Product") & "'", False)
+                PGrid.Rows(I).Cells("Weightscale").Tag = SingleInteger("Select Weightscale From Master_Product Where ID='" & DT.Rows(I).Item("Product") & "'", False)
+                PGrid.Rows(I).Cells("inclrate").Tag = SingleInteger("Select inclrate From Master_Product Where ID='" & DT.Rows(I).Item("Product") & "'", False)
+
+                If Val(PGrid.Rows(I).Cells("Inclrate").Tag) = 0 Then
+                    PGrid.Rows(I).Cells("Inclrate").Value = Decimal.Round(DT.Rows(I).Item("inclrate"), 4)
+                    PGrid.Rows(I).Cells("Inclrate").ToolTipText = Decimal.Round(DT.Rows(I).Item("inclrate"), 4)
+                End If
+                If PGrid.Rows(I).Cells("Weightscale").Tag = 0 Then
+                    PGrid.Rows(I).Cells("Weight").ReadOnly = True
+                Else
+                    PGrid.Rows(I).Cells("Weight").ReadOnly = False
+                End If
+
+
+                PGrid.Rows(I).Cells("BatchNO").Value = DT.Rows(I).Item("BatchNO")
+                PGrid.Rows(I).Cells("BatchNO").Tag = DT.Rows(I).Item("BatchID")
+                If PGrid.Rows(I).Tag = 0 Then
+                    PGrid.Rows(I).Cells("BatchNO").Value = "BASE"
+                End If
+
+                PGrid.Rows(I).Cells("Product").Tag = DT.Rows(I).Item("PRODUCT")
+                Try
+                    PGrid.Rows(I).Cells("Company").Tag = SingleString("Select Company From Master_Product where ID='" & DT.Rows(I).Item("Product") & "'")
+                    PGrid.Rows(I).Cells("Company").Value = SingleString("Select Name From Master_Company where ID='" & Val(PGrid.Rows(I).Cells("Company").Tag) & "'")
+                Catch ex As Exception
+
+                End Try
+                Try
+                    PGrid.Rows(I).Cells("BDescription").Value = SingleString("Select BDescription From Master_BatchList where ID='" & DT.Rows(I).Item("BatchID") & "'")
+                    PGrid.Rows(I).Cells("BWeight").Value = SingleString("Select BWeight From Master_BatchList where ID='" & DT.Rows(I).Item("BatchID") & "'")
+                Catch ex As Exception
+
+                End Try
+
+                PGrid.Rows(I).Cells("Benefit").Value = SingleString("SELECT NAME FROM Master_Benefit WHERE ID IN ( SELECT BenefitName FROM Master_Product WHERE ID='" & DT.Rows(I).Item("Product") & "')")
+                PGrid.Rows(I).Cells("Location").Value = SingleString("SELECT NAME FROM Master_Location WHERE ID IN ( SELECT Location FROM Master_Product WHERE ID='" & DT.Rows(I).Item("Product") & "')")
+
+
+                PGrid.Rows(I).Cells("Product").Value = SingleString("Select Name From Master_Product  Where ID='" & DT.Rows(I).Item("Product") & "'")
+
+                If PGrid.Rows(I).Tag = 0 Then
+                    PGrid.Rows(I).Cells("BALANCEQTY").Value = SingleDouble("Select Quantity From Master_Product Where ID='" & DT.Rows(I).Item("Product") & "'")
+                Else
+                    PGrid.Rows(I).Cells("BALANCEQTY").Value = SingleDouble("Select Quantity From Master_Batchlist Where ID='" & DT.Rows(I).Item("BatchID") & "'")
+                End If
+
+                PGrid.Rows(I).Cells("Package").Value = (DT.Rows(I).Item("Package"))
+                PGrid.Rows(I).Cells("DiscountRate").Value = Val(Decimal.Round(DT.Rows(I).Item("DiscountRate"), 4))
+                PGrid.Rows(I).Cells("DiscountAmount").Value = Val(Decimal.Round(DT.Rows(I).Item("DiscountAmount"), 4))
+                PGrid.Rows(I).Cells("PurchaseRate").Value = Val(Decimal.Round(DT.Rows(I).Item("PurchaseRate"), 4))
+                PGrid.Rows(I).Cells("MRPRate").Value = Val(Decimal.Round(DT.Rows(I).Item("MRPRate"), 4))
+                PGrid.Rows(I).Cells("SalesRate").Value = Val(Decimal.Round(DT.Rows(I).Item("SalesRate"), 4))
+                PGrid.Rows(I).Cells("Tax").Tag = Val(Decimal.Round(DT.Rows(I).Item("Tax"), 4))
+                PGrid.Rows(I).Cells("inclrate").Value = Val(Decimal.Round(DT.Rows(I).Item("inclrate"), 4))
+                PGrid.Rows(I).Cells("Tax").Value = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I).Item("Tax") & "'")
+                PGrid.Rows(I).Cells("Gross").Value = Val(Decimal.Round(DT.Rows(I).Item("Gross"), 4))
+                PGrid.Rows(I).Cells("TaxAmount").Value = Val(Decimal.Round(DT.Rows(I).Item("TaxAmount"), 4))
+
+                PGrid.Rows(I).Cells("TAXAmount").Tag = SingleDouble("Select TaxRate From Master_Account Where ID='" & DT.Rows(I).Item("Tax") & "'")
+
+                PGrid.Rows(I).Cells("Quantity").Value = Val(Decimal.Round(DT.Rows(I).Item("Quantity"), 4))
+                PGrid.Rows(I).Cells("Pricelist").Value = DT.Rows(I).Item("BPricelist")
+                If TableName.ToLower.Contains("salesorder") Or TableName.ToLower.Contains("deliverynote") Then
+                    Dim Qty As New Decimal
+                    Qty = SingleDecimal("Select Quantity From Orderreport Where VNo='" & VNo & "' And ID='" & DT.Rows(I).Item("ID") & "'")
+                    PGrid.Rows(I).Cells("Quantity").Value = Qty
+                    PGrid.Rows(I).Cells("OrderDeliveryVNo").Value = VNo
+
+                    TInvoice.Text = InvoiceID(Salestype.Text, TABLE & "_Header", Val(MAINFORM.Username.Tag), "", Val(TAccount.Tag), Format(DateValue, "dd/MM/yy"), "")
+                End If
+
+                PGrid.Rows(I).Cells("UnitQty").Value = DT.Rows(I).Item("UnitQty")
+                PGrid.Rows(I).Cells("UnitQty").Tag = SingleInteger("Select Qty From  Master_Pricelist Where ID='" & DT.Rows(I).Item("Unit") & "'", False)
+                PGrid.Rows(I).Cells("Unit").Tag = DT.Rows(I).Item("Unit")
+                PGrid.Rows(I).Cells("Unit").Value = SingleString("Select (Select Name From Master_Unit Where ID=P.Unit) From  Master_Pricelist P Where ID='" & DT.Rows(I).Item("Unit") & "'")
+                PGrid.Rows(I).Cells("FreeProduct").Value = DT.Rows(I).Item("FreeProductName")
+                PGrid.Rows(I).Cells("FreeProduct").Tag = DT.Rows(I).Item("FreeProduct")
+                PGrid.Rows(I).Cells("Salesman").Value = DT.Rows(I).Item("SalesmanName")
+                PGrid.Rows(I).Cells("Salesman").Tag = DT.Rows(I).Item("Salesman")
+
+                PGrid.Rows(I).Cells("weightscale").Value = DT.Rows(I).Item("weightscale")
+                PGrid.Rows(I).Cells("weight").Value = DT.Rows(I).Item("weight")
+                PGrid.Rows(I).Cells("othercostrate1").Value = Val(Decimal.Round(DT.Rows(I).Item("othercostrate1"), 4))
+                PGrid.Rows(I).Cells("othercostamount1").Value = Val(Decimal.Round(DT.Rows(I).Item("othercostamount1"), 4))
+                PGrid.Rows(I).Cells("othercostrate2").Value = DT.Rows(I).Item("othercostrate2")
+                PGrid.Rows(I).Cells("othercostamount2").Value = DT.Rows(I).Item("othercostamount2")
+
+                PGrid.Rows(I).Cells("FreeProductQty").Value = Val(Decimal.Round(DT.Rows(I).Item("FreeProductQty"), 4))
+                PGrid.Rows(I).Cells("NetAmount").Value = Val(Decimal.Round(DT.Rows(I).Item("NetAmount"), 4))
+
+                LPointsCustomer.Tag = DT.Rows(I).Item("PointsCustomer")
+
+
+                Try
+                    If IsDBNull(DT.Rows(I).Item("BatchID")) = True Then
+                        PGrid.Rows(I).Cells("BSize").Value = DT.Rows(I).Item("BSize")
+                        PGrid.Rows(I).Cells("Company").Tag = SingleString("Select Companyname From Master_BatchList where ID='" & DT.Rows(I).Item("BatchID") & "'")
+                        PGrid.Rows(I).Cells("Company").Value = SingleString("Select Name From Master_Company where ID='" & Val(PGrid.Rows(I).Cells("Company").Tag) & "'")
+                        PGrid.Rows(I).Cells("Remarks1").Value = DT.Rows(I).Item("Remarks1")
+                        PGrid.Rows(I).Cells("BColor").Value = DT.Rows(I).Item("BColor")
+                        PGrid.Rows(I).Cells("BStyle").Value = DT.Rows(I).Item("BStyle")
+                        PGrid.Rows(I).Cells("BPattern").Value = DT.Rows(I).Item("BPattern")
+                    End If
+                Catch ex As Exception
+
+                End Try
+
+
+                Dim Description As String = ""
+
+                Try
+                    Description = (SingleString("Select BWeight From Master_BatchList where ID='" & DT.Rows(I).Item("BatchID") & "'"))
+                Catch ex As Exception
+                End Try
+
+                PGrid.Rows(I).Cells("Description").Value = (SingleString("Select Description From Master_Product Where ID='" & DT.Rows(I).Item("Product") & "'") & Description)
+                If TableName.ToLower.Contains("salesorder") Or TableName.ToLower.Contains("deliverynote") Then
+                    RowSummations(I, "")
+                    Summations("")
+                End If
+            Next I
+
+        Catch ex As Exception
+        Finally
+        End Try
+        Summations("View")
+        ADDPOINTS(Val(LPointsCustomer.Tag))
+
+        Try
+            TAccount.Text = SingleString("Select Name From Master_Account Where ID='" & TAccount.Tag & "'")
+            LAcccountinformation.Text = SingleString("Select FullName from Master_Account Where ID='" & TAccount.Tag & "'") & vbCrLf
+            LAcccountinformation.Text += SingleString("Select Address1 from Master_Account Where ID='" & TAccount.Tag & "'") & vbCrLf
+            LAcccountinformation.Text += SingleString("Select City from Master_Account Where ID='" & TAccount.Tag & "'")
+        Catch ex As Exception
+        End Try
+        TBatchNo.Text = ""
+        TQuantity.Text = ""
+        TMrp.Text = ""
+        TDiscount.Text = ""
+        TRate.Text = ""
+
+        TCashreceipt_TextChanged(Nothing, Nothing)
+    End Sub
+
+End Class

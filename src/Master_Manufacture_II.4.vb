@@ -1,0 +1,66 @@
+Imports CrystalDecisions.Shared
+Imports Microsoft.Office.Interop
+Imports System.Runtime.InteropServices
+Imports System.Drawing.Printing
+Imports System.Drawing.Text
+Partial Public Class Master_Manufacture_II
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lstatus As System.Windows.Forms.Button
+    Dim GridName As String
+
+    Private Sub TEMPLATEToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim Flag As Boolean = False
+        ' Deleting first makes the inserts replace the saved layout instead of adding to it.
+        General_Class.Cmd_Execute("Delete From GridAdjustment Where GridName='RAWMATERIAL'")
+        For i As Integer = 0 To RGrid.ColumnCount - 1
+            ' Doubled single quotes let names and headers sit inside SQL string literals.
+            Flag = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Display_at,Visiblity)Values('" & "RAWMATERIAL" & "','" & RGrid.Columns(i).Name.Replace("'", "''") & "','" & RGrid.Columns(i).Width & "','" & RGrid.Columns(i).HeaderText.Replace("'", "''") & "','" & RGrid.Columns(i).DisplayIndex & "','" & RGrid.Columns(i).Visible & "')")
+        Next
+        Dim Str As String = ""
+
+        ' Flag holds only the last raw-material insert's result, and stays False when RGrid has no
+        ' columns.
+        If (Flag = True) Then
+            If (Flag = True) Then
+                Str = " Both"
+            End If
+        End If
+        General_Class.Cmd_Execute("Delete From GridAdjustment Where GridName='PRODUCTION'")
+        For i As Integer = 0 To PGrid.ColumnCount - 1
+            Flag = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Display_at,Visiblity)Values('" & "PRODUCTION" & "','" & PGrid.Columns(i).Name.Replace("'", "''") & "','" & PGrid.Columns(i).Width & "','" & PGrid.Columns(i).HeaderText.Replace("'", "''") & "','" & PGrid.Columns(i).DisplayIndex & "','" & PGrid.Columns(i).Visible & "')")
+        Next
+
+        ' This reflects only the last production insert; with no PGrid columns the raw-material
+        ' result carries over.
+        If Flag = True Then
+            If (Flag = True) Then
+                MsgBox(Str & "Template Saved")
+            End If
+
+        Else
+            MsgBox("Try Again! Failed")
+        End If
+    End Sub
+    Private Sub PGrid_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs)
+        ' The button text must match exactly, case included.
+        If lstatus.Text = "READ MODE" Then
+            e.Cancel = True
+        End If
+    End Sub
+    Private Sub RGrid_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs)
+        If lstatus.Text = "READ MODE" Then
+            e.Cancel = True
+        End If
+    End Sub
+    Private Sub Master_Sales_FormClosing(sender As Object, e As FormClosingEventArgs)
+        ' Closing is cancelled only when both grids are empty.
+        If PGrid.RowCount <> 0 Or RGrid.RowCount <> 0 Then
+
+        Else
+            e.Cancel = True
+            MsgBox("Please data not cleared in " & Me.Text)
+            PGrid.Focus()
+        End If
+    End Sub
+End Class

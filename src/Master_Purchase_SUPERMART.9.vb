@@ -1,0 +1,72 @@
+Imports System.Data.SqlClient
+Partial Public Class Master_Purchase_SUPERMART
+    Inherits System.Windows.Forms.Form
+
+    Private Sub BTNGrnvoucher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim NewVNo As String = InputBox("ENTER VNO:", "PURCHASE VNO", Me.RefVNO.Text)
+        Me.RefVNO.Text = NewVNo
+        Using DAD As New DATESEARCH
+            Dim V() As String
+            Try
+                ' The dd/MM/yyyy label text is reordered month-first for CDate. A blank or
+                ' malformed date is ignored, and the calendar keeps its default.
+                V = Me.RefDate.Text.Split("/")
+                DAD.MCalender.SetDate(CDate(V(1) & "/" & V(0) & "/" & V(2)))
+            Catch ex As Exception
+            End Try
+            If DAD.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Me.RefDate.Text = Format(DAD.MCalender.SelectionStart.Date, "dd/MM/yyyy")
+            End If
+        End Using
+    End Sub
+    Private Sub IToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Try
+            ' With no current row, nothing is inserted.
+            Me.PGrid.Rows.Insert(Me.PGrid.CurrentRow.Index, 1)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Sub Purchase_Return(ByVal VNO As String, ByVal AMOUNT As Decimal)
+        If TABLE.ToLower = "purchasereturn" Then
+            ' Accounts of type 1 get no return adjustment.
+            If SingleInteger("Select AccountType from Master_Account Where Name='" & Replace(CStr(Me.TAccount.Tag), "'", "''") & "'", False) = 1 Then
+                Exit Sub
+            End If
+            ' Old adjustment rows for this voucher are deleted first, so saving again replaces
+            ' them rather than duplicating them. If the delete fails, no dialog opens.
+            If Cmd_Execute("DELETE FROM RETURNBILLADJUSTMENT_BODY WHERE VNO='" & Replace(VNO, "'", "''") & "'") Then
+                Using p As New MASTER_RETURNADJUSTMENTS
+                    p.TVNo.Text = VNO
+                    p.TBILLAMOUNT.Text = AMOUNT
+                    p.PARTICULAR = "PURCHASE"
+                    p.MODES = "DEBIT"
+                    If p.ShowDialog = Windows.Forms.DialogResult.OK Then
+                        Dim TVNO As String
+                        Dim LineAmount As String
+                        For i As Integer = 0 To p.PGrid.Rows.Count - 1
+                            TVNO = p.PGrid.Rows(i).Cells("VNo").Value
+                            ' Val turns a blank or non-numeric cell into 0, and the check below
+                            ' skips it.
+                            LineAmount = CStr(Val(p.PGrid.Rows(i).Cells("Amount").Value))
+                            If LineAmount <> 0 Then
+                                ' Account and date are read from the Purchasereturn_Header row
+                                ' with the same VNo, so that header must already be saved.
+                                Cmd_Execute("INSERT INTO RETURNBILLADJUSTMENT_BODY(VNO,ACCOUNT,TOWARDSVNO,AMOUNT,TYPE,MODE,date)" _
+                                    & "VALUES('" & Replace(VNO, "'", "''") & "',(SELECT account from Purchasereturn_Header  where VNo='" & Replace(VNO, "'", "''") & "'),'" & Replace(TVNO, "'", "''") & "'," & LineAmount & ",'PURCHASERETURN','DEBIT',(SELECT date from Purchasereturn_Header  where VNo='" & Replace(VNO, "'", "''") & "'))")
+                            End If
+                        Next
+                    End If
+                End Using
+            End If
+        End If
+    End Sub
+
+    Private Sub BTNNew_ClickRelay(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNNew.Click
+        NewSales_Click(sender, e, True, False)
+    End Sub
+
+    Private Sub BTNSearch_ClickRelay(ByVal sender As Object, ByVal e As System.EventArgs)
+        BTNSearch_Click(sender, e, "")
+    End Sub
+End Class

@@ -4,12 +4,6 @@ Partial Public Class MASTER_CASHCLEAR
 #Region "Variable Description"
 #End Region
 
-    Private Function SqlText(ByVal Value As Object) As String
-        ' Doubles single quotes so the value stays inside a quoted SQL literal, e.g. it's becomes
-        ' it''s.
-        Return Convert.ToString(Value).Replace("'", "''")
-    End Function
-
     Private Sub BTNDELETE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNDELETE.Click
         ' Nothing happens while the delete control is hidden.
         If BTNDELETE.Visible = False Then Exit Sub

@@ -218,7 +218,7 @@ Partial Public Class MASTER_SALES_AGENCY
             ' 10 pt Bold. Any other shape or a failure leaves the fonts unchanged.
             Dim ARR As String() = MAINFORM.GENERAL_OPTIONS_1("GRIDBODYFONT").ToString.Split(",")
             If ARR.Length = 3 Then
-                FONT = New System.Drawing.Font(ARR(0), Val(ARR(1)), CType(CInt(Val(ARR(2))), System.Drawing.FontStyle))
+                FONT = New System.Drawing.Font(ARR(0), CSng(Val(ARR(1))), CType(CInt(Val(ARR(2))), System.Drawing.FontStyle))
             Else
                 FONT = Nothing
             End If

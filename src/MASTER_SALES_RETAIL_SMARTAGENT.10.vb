@@ -110,7 +110,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Catch ex As Exception
         End Try
         Dim Responce_Value As Boolean : Responce_Value = False : BillDate = Format(DateValue, "MM/dd/yyyy") : Billtime = Format(Now(), "hh:mm tt")
-        Dim RoundApart As Decimal : RoundApart = Math.Round(LInvoicevalue.Text, 0)
+        Dim RoundApart As Decimal : RoundApart = Math.Round(CDec(Val(LInvoicevalue.Text)), 0)
         RoundedPaise = (RoundApart + LDiscount_II.Text - LNetAmount.Text) - NetchargeLBL.Text
         Dim PointsDiscount As Integer : PointsDiscount = 0
         If Pointscustomer.Visible = True Then

@@ -13,27 +13,27 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Sub Roundof_info(ByVal RN As Integer, ByVal Rnd As Integer)
         Try
 
-            PGrid.Rows.Item(RN).Cells("NetAmount").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("NetAmount").Value), 2)
-            PGrid.Rows.Item(RN).Cells("TAXAmount").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Value), 4)
-            PGrid.Rows.Item(RN).Cells("DiscountAmount").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("DiscountAmount").Value), 2)
-            PGrid.Rows.Item(RN).Cells("DiscountRate").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("DiscountRate").Value), 5)
-            PGrid.Rows.Item(RN).Cells("Inclrate").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("Inclrate").Value), 3)
-            PGrid.Rows.Item(RN).Cells("splInclrate").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("splInclrate").Value), 2)
-            PGrid.Rows.Item(RN).Cells("GROSS").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("GROSS").Value), 2)
-            PGrid.Rows.Item(RN).Cells("deductionamount1").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("deductionamount1").Value), 4)
-            PGrid.Rows.Item(RN).Cells("deductionrate1").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("deductionrate1").Value), 4)
-            PGrid.Rows.Item(RN).Cells("deductionamount2").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("deductionamount2").Value), 4)
-            PGrid.Rows.Item(RN).Cells("deductionrate2").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("deductionrate2").Value), 4)
+            PGrid.Rows.Item(RN).Cells("NetAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("NetAmount").Value)), 2)
+            PGrid.Rows.Item(RN).Cells("TAXAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Value)), 4)
+            PGrid.Rows.Item(RN).Cells("DiscountAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("DiscountAmount").Value)), 2)
+            PGrid.Rows.Item(RN).Cells("DiscountRate").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("DiscountRate").Value)), 5)
+            PGrid.Rows.Item(RN).Cells("Inclrate").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("Inclrate").Value)), 3)
+            PGrid.Rows.Item(RN).Cells("splInclrate").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("splInclrate").Value)), 2)
+            PGrid.Rows.Item(RN).Cells("GROSS").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("GROSS").Value)), 2)
+            PGrid.Rows.Item(RN).Cells("deductionamount1").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("deductionamount1").Value)), 4)
+            PGrid.Rows.Item(RN).Cells("deductionrate1").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("deductionrate1").Value)), 4)
+            PGrid.Rows.Item(RN).Cells("deductionamount2").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("deductionamount2").Value)), 4)
+            PGrid.Rows.Item(RN).Cells("deductionrate2").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("deductionrate2").Value)), 4)
 
             ' Val turns the rounded Decimal into a Double before it is stored.
-            PGrid.Rows.Item(RN).Cells("SalesRate").Value = Val(Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("SalesRate").Value), 3))
+            PGrid.Rows.Item(RN).Cells("SalesRate").Value = Val(Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("SalesRate").Value)), 3))
             ' Val turns blank or non-numeric text into 0, so these quantity cells always hold
             ' numbers.
             PGrid.Rows.Item(RN).Cells("Quantity").Value = Val(PGrid.Rows.Item(RN).Cells("Quantity").Value)
             PGrid.Rows.Item(RN).Cells("UnitQty").Value = Val(PGrid.Rows.Item(RN).Cells("UnitQty").Value)
             PGrid.Rows.Item(RN).Cells("FreeProductQty").Value = Val(PGrid.Rows.Item(RN).Cells("FreeProductQty").Value)
             ' TAXAmount ends at 2 decimal places, which overrides the 4-place rounding above.
-            PGrid.Rows.Item(RN).Cells("TAXAmount").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Value), 2)
+            PGrid.Rows.Item(RN).Cells("TAXAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Value)), 2)
 
 
         Catch ex As Exception

@@ -10,25 +10,25 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         Try
 
 
-            PGrid.Rows.Item(RN).Cells("NetAmount").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("NetAmount").Value), 2)
+            PGrid.Rows.Item(RN).Cells("NetAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("NetAmount").Value)), 2)
 
-            PGrid.Rows.Item(RN).Cells("TAXAmount").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Value), 4)
+            PGrid.Rows.Item(RN).Cells("TAXAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Value)), 4)
 
-            PGrid.Rows.Item(RN).Cells("DiscountAmount").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("DiscountAmount").Value), 2)
-            PGrid.Rows.Item(RN).Cells("DiscountRate").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("DiscountRate").Value), 5)
+            PGrid.Rows.Item(RN).Cells("DiscountAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("DiscountAmount").Value)), 2)
+            PGrid.Rows.Item(RN).Cells("DiscountRate").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("DiscountRate").Value)), 5)
 
-            PGrid.Rows.Item(RN).Cells("Inclrate").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("Inclrate").Value), 2)
-            PGrid.Rows.Item(RN).Cells("splInclrate").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("splInclrate").Value), 2)
-            PGrid.Rows.Item(RN).Cells("GROSS").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("GROSS").Value), 2)
+            PGrid.Rows.Item(RN).Cells("Inclrate").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("Inclrate").Value)), 2)
+            PGrid.Rows.Item(RN).Cells("splInclrate").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("splInclrate").Value)), 2)
+            PGrid.Rows.Item(RN).Cells("GROSS").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("GROSS").Value)), 2)
 
-            PGrid.Rows.Item(RN).Cells("deductionamount1").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("deductionamount1").Value), 4)
-            PGrid.Rows.Item(RN).Cells("deductionrate1").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("deductionrate1").Value), 4)
+            PGrid.Rows.Item(RN).Cells("deductionamount1").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("deductionamount1").Value)), 4)
+            PGrid.Rows.Item(RN).Cells("deductionrate1").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("deductionrate1").Value)), 4)
 
-            PGrid.Rows.Item(RN).Cells("deductionamount2").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("deductionamount2").Value), 4)
-            PGrid.Rows.Item(RN).Cells("deductionrate2").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("deductionrate2").Value), 4)
+            PGrid.Rows.Item(RN).Cells("deductionamount2").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("deductionamount2").Value)), 4)
+            PGrid.Rows.Item(RN).Cells("deductionrate2").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("deductionrate2").Value)), 4)
 
 
-            PGrid.Rows.Item(RN).Cells("SalesRate").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("SalesRate").Value), 2)
+            PGrid.Rows.Item(RN).Cells("SalesRate").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("SalesRate").Value)), 2)
 
             ' Quantities are converted to numbers but not rounded.
             PGrid.Rows.Item(RN).Cells("Quantity").Value = Val(PGrid.Rows.Item(RN).Cells("Quantity").Value)
@@ -37,7 +37,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
 
             ' This runs last, so TAXAmount ends at 2 decimals; the earlier 4-place rounding only
             ' feeds this one.
-            PGrid.Rows.Item(RN).Cells("TAXAmount").Value = Decimal.Round(Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Value), 2)
+            PGrid.Rows.Item(RN).Cells("TAXAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Value)), 2)
 
 
         Catch ex As Exception

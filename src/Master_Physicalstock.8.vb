@@ -145,10 +145,6 @@ Partial Public Class Master_Physicalstock
 
 #Region "Grid Enter-Leave and Keydowns"
 
-    Private Function SqlText(ByVal value As Object) As String
-        Return CStr(value & "").Replace("'", "''")
-    End Function
-
     Private Sub PGrid_CellENTER(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         PGrid.CurrentCell.Style.SelectionBackColor = Drawing.Color.Goldenrod
         If PGrid.Rows.Count > OLDCellRIndex Then

@@ -121,7 +121,7 @@ Partial Public Class Master_Purchase_SUPERMART
                 PGrid.Rows(RowCount).Cells("PurchaseRate").Value = Val(DT.Rows(RowCount).Item("PurchaseRate"))
                 Try
                     ' Same half-up nudge as for Remarks1, so an MRP of 2.665 shows as 2.67.
-                    PGrid.Rows(RowCount).Cells("MRPRate").Value = Decimal.Round(Val(DT.Rows(RowCount).Item("MRPRate")) * (1 + (0.0000001)), 2)
+                    PGrid.Rows(RowCount).Cells("MRPRate").Value = Decimal.Round(CDec(Val(DT.Rows(RowCount).Item("MRPRate")) * (1 + (0.0000001))), 2)
                 Catch ex As Exception
 
                 End Try

@@ -12,22 +12,22 @@ Partial Public Class Master_Purchase_SUPERMART
     ''' </summary>
     Public Sub Roundof_info(ByVal RN As Integer, ByVal Rnd As Integer)
         Try
-            PGrid.Rows(RN).Cells("NetAmount").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("NetAmount").Value), 2)
-            PGrid.Rows(RN).Cells("TAXAmount").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("TAXAmount").Value), 4)
-            PGrid.Rows(RN).Cells("DiscountAmount").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("DiscountAmount").Value), 2)
-            PGrid.Rows(RN).Cells("DiscountRate").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("DiscountRate").Value), 2)
-            PGrid.Rows(RN).Cells("Inclrate").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("Inclrate").Value), 4)
-            PGrid.Rows(RN).Cells("splInclrate").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("splInclrate").Value), 2)
-            PGrid.Rows(RN).Cells("GROSS").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("GROSS").Value), 2)
+            PGrid.Rows(RN).Cells("NetAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("NetAmount").Value)), 2)
+            PGrid.Rows(RN).Cells("TAXAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("TAXAmount").Value)), 4)
+            PGrid.Rows(RN).Cells("DiscountAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("DiscountAmount").Value)), 2)
+            PGrid.Rows(RN).Cells("DiscountRate").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("DiscountRate").Value)), 2)
+            PGrid.Rows(RN).Cells("Inclrate").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("Inclrate").Value)), 4)
+            PGrid.Rows(RN).Cells("splInclrate").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("splInclrate").Value)), 2)
+            PGrid.Rows(RN).Cells("GROSS").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("GROSS").Value)), 2)
 
-            PGrid.Rows(RN).Cells("deductionamount1").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("deductionamount1").Value), 2)
-            PGrid.Rows(RN).Cells("deductionrate1").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("deductionrate1").Value), 2)
-            PGrid.Rows(RN).Cells("PurchaseRate").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("PurchaseRate").Value), 4)
+            PGrid.Rows(RN).Cells("deductionamount1").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("deductionamount1").Value)), 2)
+            PGrid.Rows(RN).Cells("deductionrate1").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("deductionrate1").Value)), 2)
+            PGrid.Rows(RN).Cells("PurchaseRate").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("PurchaseRate").Value)), 4)
             PGrid.Rows(RN).Cells("Quantity").Value = Val(PGrid.Rows(RN).Cells("Quantity").Value)
             PGrid.Rows(RN).Cells("FreeProductQty").Value = Val(PGrid.Rows(RN).Cells("FreeProductQty").Value)
 
-            PGrid.Rows(RN).Cells("othercostamount1").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("othercostamount1").Value), 2)
-            PGrid.Rows(RN).Cells("othercostamount2").Value = Decimal.Round(Val(PGrid.Rows(RN).Cells("othercostamount2").Value), 2)
+            PGrid.Rows(RN).Cells("othercostamount1").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("othercostamount1").Value)), 2)
+            PGrid.Rows(RN).Cells("othercostamount2").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("othercostamount2").Value)), 2)
 
         Catch ex As Exception
 

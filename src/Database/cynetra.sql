@@ -1,0 +1,1421 @@
+-- cynetra database schema, written for SQL Server (T-SQL). Run it on an empty database, batch by
+-- batch (GO separates the batches). The rows at the end are the ones the program needs before it
+-- can do anything: the ADMIN user, the company, the options, the accounts the screens look up and
+-- the voucher number series.
+
+-- The vouchers kept under the table prefix SALES: one header row a voucher, one body row a line.
+CREATE TABLE Sales_Header (
+    VNo nvarchar(50) NOT NULL,
+    Account int NULL,
+    Contra int NULL,
+    Doctor int NULL,
+    Patient int NULL,
+    Salesman int NULL,
+    Pricelist nvarchar(50) NULL,
+    Date datetime NULL,
+    BillTime nvarchar(30) NULL,
+    Billingtime nvarchar(40) NULL,
+    Quantity decimal(18,3) NULL,
+    FreeProductQty decimal(18,3) NULL,
+    TotalItems decimal(18,3) NULL,
+    Tax decimal(18,2) NULL,
+    Discount decimal(18,2) NULL,
+    Discount1 decimal(18,2) NULL,
+    PointDiscount decimal(18,2) NULL,
+    PointsCustomer int NULL,
+    NetAmount decimal(18,2) NULL,
+    Gross decimal(18,2) NULL,
+    Netcharges decimal(18,2) NULL,
+    RoundedPaise decimal(18,2) NULL,
+    InvoiceValue decimal(18,2) NULL,
+    CashAccount int NULL,
+    CashReceipt decimal(18,2) NULL,
+    CashRefund decimal(18,2) NULL,
+    BankAccount int NULL,
+    BankReceipt decimal(18,2) NULL,
+    DiscountID int NULL,
+    ESTIMATEVALUE decimal(18,2) NULL,
+    Status int NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL,
+    TowardsVNo nvarchar(50) NULL,
+    RefVNo nvarchar(50) NULL,
+    RefDate nvarchar(20) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    Remarks4 nvarchar(200) NULL,
+    Remarks5 nvarchar(200) NULL,
+    Remarks6 nvarchar(200) NULL,
+    GSTNo nvarchar(50) NULL,
+    TERM nvarchar(50) NULL,
+    TaxType nvarchar(50) NULL,
+    Message nvarchar(500) NULL
+)
+GO
+
+CREATE TABLE Sales_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    Package nvarchar(50) NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Pricelist nvarchar(50) NULL,
+    SalesRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    UnitPurchaseRate decimal(18,3) NULL,
+    Quantity decimal(18,3) NULL,
+    Gross decimal(18,2) NULL,
+    FreeProduct int NULL,
+    FreeProductQty decimal(18,3) NULL,
+    Salesman int NULL,
+    DiscountRate decimal(18,3) NULL,
+    DiscountAmount decimal(18,2) NULL,
+    Tax int NULL,
+    TaxAmount decimal(18,2) NULL,
+    NetAmount decimal(18,2) NULL,
+    Variance decimal(18,3) NULL,
+    Weightscale nvarchar(50) NULL,
+    Weight decimal(18,3) NULL,
+    Inclrate decimal(18,3) NULL,
+    PInclRate decimal(18,3) NULL,
+    othercostrate1 decimal(18,3) NULL,
+    othercostrate2 decimal(18,3) NULL,
+    othercostamount1 decimal(18,2) NULL,
+    othercostamount2 decimal(18,2) NULL,
+    deductionrate1 decimal(18,3) NULL,
+    deductionrate2 decimal(18,3) NULL,
+    deductionamount1 decimal(18,2) NULL,
+    deductionamount2 decimal(18,2) NULL,
+    Inc_GrossRate decimal(18,3) NULL,
+    Inc_GrossDiscount decimal(18,3) NULL,
+    Inc_Rate decimal(18,3) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    OrderNo nvarchar(50) NULL,
+    MaterialNo nvarchar(50) NULL,
+    DeliveryNo nvarchar(50) NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+-- The vouchers kept under the table prefix SALESRETURN: one header row a voucher, one body row a line.
+CREATE TABLE SalesReturn_Header (
+    VNo nvarchar(50) NOT NULL,
+    Account int NULL,
+    Contra int NULL,
+    Doctor int NULL,
+    Patient int NULL,
+    Salesman int NULL,
+    Pricelist nvarchar(50) NULL,
+    Date datetime NULL,
+    BillTime nvarchar(30) NULL,
+    Billingtime nvarchar(40) NULL,
+    Quantity decimal(18,3) NULL,
+    FreeProductQty decimal(18,3) NULL,
+    TotalItems decimal(18,3) NULL,
+    Tax decimal(18,2) NULL,
+    Discount decimal(18,2) NULL,
+    Discount1 decimal(18,2) NULL,
+    PointDiscount decimal(18,2) NULL,
+    PointsCustomer int NULL,
+    NetAmount decimal(18,2) NULL,
+    Gross decimal(18,2) NULL,
+    Netcharges decimal(18,2) NULL,
+    RoundedPaise decimal(18,2) NULL,
+    InvoiceValue decimal(18,2) NULL,
+    CashAccount int NULL,
+    CashReceipt decimal(18,2) NULL,
+    CashRefund decimal(18,2) NULL,
+    BankAccount int NULL,
+    BankReceipt decimal(18,2) NULL,
+    DiscountID int NULL,
+    ESTIMATEVALUE decimal(18,2) NULL,
+    Status int NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL,
+    TowardsVNo nvarchar(50) NULL,
+    RefVNo nvarchar(50) NULL,
+    RefDate nvarchar(20) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    Remarks4 nvarchar(200) NULL,
+    Remarks5 nvarchar(200) NULL,
+    Remarks6 nvarchar(200) NULL,
+    GSTNo nvarchar(50) NULL,
+    TERM nvarchar(50) NULL,
+    TaxType nvarchar(50) NULL,
+    Message nvarchar(500) NULL
+)
+GO
+
+CREATE TABLE SalesReturn_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    Package nvarchar(50) NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Pricelist nvarchar(50) NULL,
+    SalesRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    UnitPurchaseRate decimal(18,3) NULL,
+    Quantity decimal(18,3) NULL,
+    Gross decimal(18,2) NULL,
+    FreeProduct int NULL,
+    FreeProductQty decimal(18,3) NULL,
+    Salesman int NULL,
+    DiscountRate decimal(18,3) NULL,
+    DiscountAmount decimal(18,2) NULL,
+    Tax int NULL,
+    TaxAmount decimal(18,2) NULL,
+    NetAmount decimal(18,2) NULL,
+    Variance decimal(18,3) NULL,
+    Weightscale nvarchar(50) NULL,
+    Weight decimal(18,3) NULL,
+    Inclrate decimal(18,3) NULL,
+    PInclRate decimal(18,3) NULL,
+    othercostrate1 decimal(18,3) NULL,
+    othercostrate2 decimal(18,3) NULL,
+    othercostamount1 decimal(18,2) NULL,
+    othercostamount2 decimal(18,2) NULL,
+    deductionrate1 decimal(18,3) NULL,
+    deductionrate2 decimal(18,3) NULL,
+    deductionamount1 decimal(18,2) NULL,
+    deductionamount2 decimal(18,2) NULL,
+    Inc_GrossRate decimal(18,3) NULL,
+    Inc_GrossDiscount decimal(18,3) NULL,
+    Inc_Rate decimal(18,3) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    OrderNo nvarchar(50) NULL,
+    MaterialNo nvarchar(50) NULL,
+    DeliveryNo nvarchar(50) NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+-- The vouchers kept under the table prefix PURCHASE: one header row a voucher, one body row a line.
+CREATE TABLE Purchase_Header (
+    VNo nvarchar(50) NOT NULL,
+    Account int NULL,
+    Contra int NULL,
+    Doctor int NULL,
+    Patient int NULL,
+    Salesman int NULL,
+    Pricelist nvarchar(50) NULL,
+    Date datetime NULL,
+    BillTime nvarchar(30) NULL,
+    Billingtime nvarchar(40) NULL,
+    Quantity decimal(18,3) NULL,
+    FreeProductQty decimal(18,3) NULL,
+    TotalItems decimal(18,3) NULL,
+    Tax decimal(18,2) NULL,
+    Discount decimal(18,2) NULL,
+    Discount1 decimal(18,2) NULL,
+    PointDiscount decimal(18,2) NULL,
+    PointsCustomer int NULL,
+    NetAmount decimal(18,2) NULL,
+    Gross decimal(18,2) NULL,
+    Netcharges decimal(18,2) NULL,
+    RoundedPaise decimal(18,2) NULL,
+    InvoiceValue decimal(18,2) NULL,
+    CashAccount int NULL,
+    CashReceipt decimal(18,2) NULL,
+    CashRefund decimal(18,2) NULL,
+    BankAccount int NULL,
+    BankReceipt decimal(18,2) NULL,
+    DiscountID int NULL,
+    ESTIMATEVALUE decimal(18,2) NULL,
+    Status int NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL,
+    TowardsVNo nvarchar(50) NULL,
+    RefVNo nvarchar(50) NULL,
+    RefDate nvarchar(20) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    Remarks4 nvarchar(200) NULL,
+    Remarks5 nvarchar(200) NULL,
+    Remarks6 nvarchar(200) NULL,
+    GSTNo nvarchar(50) NULL,
+    TERM nvarchar(50) NULL,
+    TaxType nvarchar(50) NULL,
+    Message nvarchar(500) NULL
+)
+GO
+
+CREATE TABLE Purchase_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    Package nvarchar(50) NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Pricelist nvarchar(50) NULL,
+    SalesRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    UnitPurchaseRate decimal(18,3) NULL,
+    Quantity decimal(18,3) NULL,
+    Gross decimal(18,2) NULL,
+    FreeProduct int NULL,
+    FreeProductQty decimal(18,3) NULL,
+    Salesman int NULL,
+    DiscountRate decimal(18,3) NULL,
+    DiscountAmount decimal(18,2) NULL,
+    Tax int NULL,
+    TaxAmount decimal(18,2) NULL,
+    NetAmount decimal(18,2) NULL,
+    Variance decimal(18,3) NULL,
+    Weightscale nvarchar(50) NULL,
+    Weight decimal(18,3) NULL,
+    Inclrate decimal(18,3) NULL,
+    PInclRate decimal(18,3) NULL,
+    othercostrate1 decimal(18,3) NULL,
+    othercostrate2 decimal(18,3) NULL,
+    othercostamount1 decimal(18,2) NULL,
+    othercostamount2 decimal(18,2) NULL,
+    deductionrate1 decimal(18,3) NULL,
+    deductionrate2 decimal(18,3) NULL,
+    deductionamount1 decimal(18,2) NULL,
+    deductionamount2 decimal(18,2) NULL,
+    Inc_GrossRate decimal(18,3) NULL,
+    Inc_GrossDiscount decimal(18,3) NULL,
+    Inc_Rate decimal(18,3) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    OrderNo nvarchar(50) NULL,
+    MaterialNo nvarchar(50) NULL,
+    DeliveryNo nvarchar(50) NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+-- The vouchers kept under the table prefix PURCHASERETURN: one header row a voucher, one body row a line.
+CREATE TABLE PurchaseReturn_Header (
+    VNo nvarchar(50) NOT NULL,
+    Account int NULL,
+    Contra int NULL,
+    Doctor int NULL,
+    Patient int NULL,
+    Salesman int NULL,
+    Pricelist nvarchar(50) NULL,
+    Date datetime NULL,
+    BillTime nvarchar(30) NULL,
+    Billingtime nvarchar(40) NULL,
+    Quantity decimal(18,3) NULL,
+    FreeProductQty decimal(18,3) NULL,
+    TotalItems decimal(18,3) NULL,
+    Tax decimal(18,2) NULL,
+    Discount decimal(18,2) NULL,
+    Discount1 decimal(18,2) NULL,
+    PointDiscount decimal(18,2) NULL,
+    PointsCustomer int NULL,
+    NetAmount decimal(18,2) NULL,
+    Gross decimal(18,2) NULL,
+    Netcharges decimal(18,2) NULL,
+    RoundedPaise decimal(18,2) NULL,
+    InvoiceValue decimal(18,2) NULL,
+    CashAccount int NULL,
+    CashReceipt decimal(18,2) NULL,
+    CashRefund decimal(18,2) NULL,
+    BankAccount int NULL,
+    BankReceipt decimal(18,2) NULL,
+    DiscountID int NULL,
+    ESTIMATEVALUE decimal(18,2) NULL,
+    Status int NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL,
+    TowardsVNo nvarchar(50) NULL,
+    RefVNo nvarchar(50) NULL,
+    RefDate nvarchar(20) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    Remarks4 nvarchar(200) NULL,
+    Remarks5 nvarchar(200) NULL,
+    Remarks6 nvarchar(200) NULL,
+    GSTNo nvarchar(50) NULL,
+    TERM nvarchar(50) NULL,
+    TaxType nvarchar(50) NULL,
+    Message nvarchar(500) NULL
+)
+GO
+
+CREATE TABLE PurchaseReturn_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    Package nvarchar(50) NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Pricelist nvarchar(50) NULL,
+    SalesRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    UnitPurchaseRate decimal(18,3) NULL,
+    Quantity decimal(18,3) NULL,
+    Gross decimal(18,2) NULL,
+    FreeProduct int NULL,
+    FreeProductQty decimal(18,3) NULL,
+    Salesman int NULL,
+    DiscountRate decimal(18,3) NULL,
+    DiscountAmount decimal(18,2) NULL,
+    Tax int NULL,
+    TaxAmount decimal(18,2) NULL,
+    NetAmount decimal(18,2) NULL,
+    Variance decimal(18,3) NULL,
+    Weightscale nvarchar(50) NULL,
+    Weight decimal(18,3) NULL,
+    Inclrate decimal(18,3) NULL,
+    PInclRate decimal(18,3) NULL,
+    othercostrate1 decimal(18,3) NULL,
+    othercostrate2 decimal(18,3) NULL,
+    othercostamount1 decimal(18,2) NULL,
+    othercostamount2 decimal(18,2) NULL,
+    deductionrate1 decimal(18,3) NULL,
+    deductionrate2 decimal(18,3) NULL,
+    deductionamount1 decimal(18,2) NULL,
+    deductionamount2 decimal(18,2) NULL,
+    Inc_GrossRate decimal(18,3) NULL,
+    Inc_GrossDiscount decimal(18,3) NULL,
+    Inc_Rate decimal(18,3) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    OrderNo nvarchar(50) NULL,
+    MaterialNo nvarchar(50) NULL,
+    DeliveryNo nvarchar(50) NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+-- The vouchers kept under the table prefix HOLD: one header row a voucher, one body row a line.
+CREATE TABLE Hold_Header (
+    VNo nvarchar(50) NOT NULL,
+    Account int NULL,
+    Contra int NULL,
+    Doctor int NULL,
+    Patient int NULL,
+    Salesman int NULL,
+    Pricelist nvarchar(50) NULL,
+    Date datetime NULL,
+    BillTime nvarchar(30) NULL,
+    Billingtime nvarchar(40) NULL,
+    Quantity decimal(18,3) NULL,
+    FreeProductQty decimal(18,3) NULL,
+    TotalItems decimal(18,3) NULL,
+    Tax decimal(18,2) NULL,
+    Discount decimal(18,2) NULL,
+    Discount1 decimal(18,2) NULL,
+    PointDiscount decimal(18,2) NULL,
+    PointsCustomer int NULL,
+    NetAmount decimal(18,2) NULL,
+    Gross decimal(18,2) NULL,
+    Netcharges decimal(18,2) NULL,
+    RoundedPaise decimal(18,2) NULL,
+    InvoiceValue decimal(18,2) NULL,
+    CashAccount int NULL,
+    CashReceipt decimal(18,2) NULL,
+    CashRefund decimal(18,2) NULL,
+    BankAccount int NULL,
+    BankReceipt decimal(18,2) NULL,
+    DiscountID int NULL,
+    ESTIMATEVALUE decimal(18,2) NULL,
+    Status int NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL,
+    TowardsVNo nvarchar(50) NULL,
+    RefVNo nvarchar(50) NULL,
+    RefDate nvarchar(20) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    Remarks4 nvarchar(200) NULL,
+    Remarks5 nvarchar(200) NULL,
+    Remarks6 nvarchar(200) NULL,
+    GSTNo nvarchar(50) NULL,
+    TERM nvarchar(50) NULL,
+    TaxType nvarchar(50) NULL,
+    Message nvarchar(500) NULL
+)
+GO
+
+CREATE TABLE Hold_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    Package nvarchar(50) NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Pricelist nvarchar(50) NULL,
+    SalesRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    UnitPurchaseRate decimal(18,3) NULL,
+    Quantity decimal(18,3) NULL,
+    Gross decimal(18,2) NULL,
+    FreeProduct int NULL,
+    FreeProductQty decimal(18,3) NULL,
+    Salesman int NULL,
+    DiscountRate decimal(18,3) NULL,
+    DiscountAmount decimal(18,2) NULL,
+    Tax int NULL,
+    TaxAmount decimal(18,2) NULL,
+    NetAmount decimal(18,2) NULL,
+    Variance decimal(18,3) NULL,
+    Weightscale nvarchar(50) NULL,
+    Weight decimal(18,3) NULL,
+    Inclrate decimal(18,3) NULL,
+    PInclRate decimal(18,3) NULL,
+    othercostrate1 decimal(18,3) NULL,
+    othercostrate2 decimal(18,3) NULL,
+    othercostamount1 decimal(18,2) NULL,
+    othercostamount2 decimal(18,2) NULL,
+    deductionrate1 decimal(18,3) NULL,
+    deductionrate2 decimal(18,3) NULL,
+    deductionamount1 decimal(18,2) NULL,
+    deductionamount2 decimal(18,2) NULL,
+    Inc_GrossRate decimal(18,3) NULL,
+    Inc_GrossDiscount decimal(18,3) NULL,
+    Inc_Rate decimal(18,3) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    OrderNo nvarchar(50) NULL,
+    MaterialNo nvarchar(50) NULL,
+    DeliveryNo nvarchar(50) NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+-- The vouchers kept under the table prefix SALESORDER: one header row a voucher, one body row a line.
+CREATE TABLE SalesOrder_Header (
+    VNo nvarchar(50) NOT NULL,
+    Account int NULL,
+    Contra int NULL,
+    Doctor int NULL,
+    Patient int NULL,
+    Salesman int NULL,
+    Pricelist nvarchar(50) NULL,
+    Date datetime NULL,
+    BillTime nvarchar(30) NULL,
+    Billingtime nvarchar(40) NULL,
+    Quantity decimal(18,3) NULL,
+    FreeProductQty decimal(18,3) NULL,
+    TotalItems decimal(18,3) NULL,
+    Tax decimal(18,2) NULL,
+    Discount decimal(18,2) NULL,
+    Discount1 decimal(18,2) NULL,
+    PointDiscount decimal(18,2) NULL,
+    PointsCustomer int NULL,
+    NetAmount decimal(18,2) NULL,
+    Gross decimal(18,2) NULL,
+    Netcharges decimal(18,2) NULL,
+    RoundedPaise decimal(18,2) NULL,
+    InvoiceValue decimal(18,2) NULL,
+    CashAccount int NULL,
+    CashReceipt decimal(18,2) NULL,
+    CashRefund decimal(18,2) NULL,
+    BankAccount int NULL,
+    BankReceipt decimal(18,2) NULL,
+    DiscountID int NULL,
+    ESTIMATEVALUE decimal(18,2) NULL,
+    Status int NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL,
+    TowardsVNo nvarchar(50) NULL,
+    RefVNo nvarchar(50) NULL,
+    RefDate nvarchar(20) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    Remarks4 nvarchar(200) NULL,
+    Remarks5 nvarchar(200) NULL,
+    Remarks6 nvarchar(200) NULL,
+    GSTNo nvarchar(50) NULL,
+    TERM nvarchar(50) NULL,
+    TaxType nvarchar(50) NULL,
+    Message nvarchar(500) NULL
+)
+GO
+
+CREATE TABLE SalesOrder_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    Package nvarchar(50) NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Pricelist nvarchar(50) NULL,
+    SalesRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    UnitPurchaseRate decimal(18,3) NULL,
+    Quantity decimal(18,3) NULL,
+    Gross decimal(18,2) NULL,
+    FreeProduct int NULL,
+    FreeProductQty decimal(18,3) NULL,
+    Salesman int NULL,
+    DiscountRate decimal(18,3) NULL,
+    DiscountAmount decimal(18,2) NULL,
+    Tax int NULL,
+    TaxAmount decimal(18,2) NULL,
+    NetAmount decimal(18,2) NULL,
+    Variance decimal(18,3) NULL,
+    Weightscale nvarchar(50) NULL,
+    Weight decimal(18,3) NULL,
+    Inclrate decimal(18,3) NULL,
+    PInclRate decimal(18,3) NULL,
+    othercostrate1 decimal(18,3) NULL,
+    othercostrate2 decimal(18,3) NULL,
+    othercostamount1 decimal(18,2) NULL,
+    othercostamount2 decimal(18,2) NULL,
+    deductionrate1 decimal(18,3) NULL,
+    deductionrate2 decimal(18,3) NULL,
+    deductionamount1 decimal(18,2) NULL,
+    deductionamount2 decimal(18,2) NULL,
+    Inc_GrossRate decimal(18,3) NULL,
+    Inc_GrossDiscount decimal(18,3) NULL,
+    Inc_Rate decimal(18,3) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    OrderNo nvarchar(50) NULL,
+    MaterialNo nvarchar(50) NULL,
+    DeliveryNo nvarchar(50) NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+-- The vouchers kept under the table prefix DELIVERYNOTE: one header row a voucher, one body row a line.
+CREATE TABLE DeliveryNote_Header (
+    VNo nvarchar(50) NOT NULL,
+    Account int NULL,
+    Contra int NULL,
+    Doctor int NULL,
+    Patient int NULL,
+    Salesman int NULL,
+    Pricelist nvarchar(50) NULL,
+    Date datetime NULL,
+    BillTime nvarchar(30) NULL,
+    Billingtime nvarchar(40) NULL,
+    Quantity decimal(18,3) NULL,
+    FreeProductQty decimal(18,3) NULL,
+    TotalItems decimal(18,3) NULL,
+    Tax decimal(18,2) NULL,
+    Discount decimal(18,2) NULL,
+    Discount1 decimal(18,2) NULL,
+    PointDiscount decimal(18,2) NULL,
+    PointsCustomer int NULL,
+    NetAmount decimal(18,2) NULL,
+    Gross decimal(18,2) NULL,
+    Netcharges decimal(18,2) NULL,
+    RoundedPaise decimal(18,2) NULL,
+    InvoiceValue decimal(18,2) NULL,
+    CashAccount int NULL,
+    CashReceipt decimal(18,2) NULL,
+    CashRefund decimal(18,2) NULL,
+    BankAccount int NULL,
+    BankReceipt decimal(18,2) NULL,
+    DiscountID int NULL,
+    ESTIMATEVALUE decimal(18,2) NULL,
+    Status int NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL,
+    TowardsVNo nvarchar(50) NULL,
+    RefVNo nvarchar(50) NULL,
+    RefDate nvarchar(20) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    Remarks4 nvarchar(200) NULL,
+    Remarks5 nvarchar(200) NULL,
+    Remarks6 nvarchar(200) NULL,
+    GSTNo nvarchar(50) NULL,
+    TERM nvarchar(50) NULL,
+    TaxType nvarchar(50) NULL,
+    Message nvarchar(500) NULL
+)
+GO
+
+CREATE TABLE DeliveryNote_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    Package nvarchar(50) NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Pricelist nvarchar(50) NULL,
+    SalesRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    UnitPurchaseRate decimal(18,3) NULL,
+    Quantity decimal(18,3) NULL,
+    Gross decimal(18,2) NULL,
+    FreeProduct int NULL,
+    FreeProductQty decimal(18,3) NULL,
+    Salesman int NULL,
+    DiscountRate decimal(18,3) NULL,
+    DiscountAmount decimal(18,2) NULL,
+    Tax int NULL,
+    TaxAmount decimal(18,2) NULL,
+    NetAmount decimal(18,2) NULL,
+    Variance decimal(18,3) NULL,
+    Weightscale nvarchar(50) NULL,
+    Weight decimal(18,3) NULL,
+    Inclrate decimal(18,3) NULL,
+    PInclRate decimal(18,3) NULL,
+    othercostrate1 decimal(18,3) NULL,
+    othercostrate2 decimal(18,3) NULL,
+    othercostamount1 decimal(18,2) NULL,
+    othercostamount2 decimal(18,2) NULL,
+    deductionrate1 decimal(18,3) NULL,
+    deductionrate2 decimal(18,3) NULL,
+    deductionamount1 decimal(18,2) NULL,
+    deductionamount2 decimal(18,2) NULL,
+    Inc_GrossRate decimal(18,3) NULL,
+    Inc_GrossDiscount decimal(18,3) NULL,
+    Inc_Rate decimal(18,3) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    OrderNo nvarchar(50) NULL,
+    MaterialNo nvarchar(50) NULL,
+    DeliveryNo nvarchar(50) NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+-- The vouchers kept under the table prefix SALESDELIVERYNOTE: one header row a voucher, one body row a line.
+CREATE TABLE SalesDeliveryNote_Header (
+    VNo nvarchar(50) NOT NULL,
+    Account int NULL,
+    Contra int NULL,
+    Doctor int NULL,
+    Patient int NULL,
+    Salesman int NULL,
+    Pricelist nvarchar(50) NULL,
+    Date datetime NULL,
+    BillTime nvarchar(30) NULL,
+    Billingtime nvarchar(40) NULL,
+    Quantity decimal(18,3) NULL,
+    FreeProductQty decimal(18,3) NULL,
+    TotalItems decimal(18,3) NULL,
+    Tax decimal(18,2) NULL,
+    Discount decimal(18,2) NULL,
+    Discount1 decimal(18,2) NULL,
+    PointDiscount decimal(18,2) NULL,
+    PointsCustomer int NULL,
+    NetAmount decimal(18,2) NULL,
+    Gross decimal(18,2) NULL,
+    Netcharges decimal(18,2) NULL,
+    RoundedPaise decimal(18,2) NULL,
+    InvoiceValue decimal(18,2) NULL,
+    CashAccount int NULL,
+    CashReceipt decimal(18,2) NULL,
+    CashRefund decimal(18,2) NULL,
+    BankAccount int NULL,
+    BankReceipt decimal(18,2) NULL,
+    DiscountID int NULL,
+    ESTIMATEVALUE decimal(18,2) NULL,
+    Status int NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL,
+    TowardsVNo nvarchar(50) NULL,
+    RefVNo nvarchar(50) NULL,
+    RefDate nvarchar(20) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    Remarks4 nvarchar(200) NULL,
+    Remarks5 nvarchar(200) NULL,
+    Remarks6 nvarchar(200) NULL,
+    GSTNo nvarchar(50) NULL,
+    TERM nvarchar(50) NULL,
+    TaxType nvarchar(50) NULL,
+    Message nvarchar(500) NULL
+)
+GO
+
+CREATE TABLE SalesDeliveryNote_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    Package nvarchar(50) NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Pricelist nvarchar(50) NULL,
+    SalesRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    UnitPurchaseRate decimal(18,3) NULL,
+    Quantity decimal(18,3) NULL,
+    Gross decimal(18,2) NULL,
+    FreeProduct int NULL,
+    FreeProductQty decimal(18,3) NULL,
+    Salesman int NULL,
+    DiscountRate decimal(18,3) NULL,
+    DiscountAmount decimal(18,2) NULL,
+    Tax int NULL,
+    TaxAmount decimal(18,2) NULL,
+    NetAmount decimal(18,2) NULL,
+    Variance decimal(18,3) NULL,
+    Weightscale nvarchar(50) NULL,
+    Weight decimal(18,3) NULL,
+    Inclrate decimal(18,3) NULL,
+    PInclRate decimal(18,3) NULL,
+    othercostrate1 decimal(18,3) NULL,
+    othercostrate2 decimal(18,3) NULL,
+    othercostamount1 decimal(18,2) NULL,
+    othercostamount2 decimal(18,2) NULL,
+    deductionrate1 decimal(18,3) NULL,
+    deductionrate2 decimal(18,3) NULL,
+    deductionamount1 decimal(18,2) NULL,
+    deductionamount2 decimal(18,2) NULL,
+    Inc_GrossRate decimal(18,3) NULL,
+    Inc_GrossDiscount decimal(18,3) NULL,
+    Inc_Rate decimal(18,3) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    OrderNo nvarchar(50) NULL,
+    MaterialNo nvarchar(50) NULL,
+    DeliveryNo nvarchar(50) NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+-- The vouchers kept under the table prefix PHYSICALSTOCK: one header row a voucher, one body row a line.
+CREATE TABLE PhysicalStock_Header (
+    VNo nvarchar(50) NOT NULL,
+    Account int NULL,
+    Contra int NULL,
+    Doctor int NULL,
+    Patient int NULL,
+    Salesman int NULL,
+    Pricelist nvarchar(50) NULL,
+    Date datetime NULL,
+    BillTime nvarchar(30) NULL,
+    Billingtime nvarchar(40) NULL,
+    Quantity decimal(18,3) NULL,
+    FreeProductQty decimal(18,3) NULL,
+    TotalItems decimal(18,3) NULL,
+    Tax decimal(18,2) NULL,
+    Discount decimal(18,2) NULL,
+    Discount1 decimal(18,2) NULL,
+    PointDiscount decimal(18,2) NULL,
+    PointsCustomer int NULL,
+    NetAmount decimal(18,2) NULL,
+    Gross decimal(18,2) NULL,
+    Netcharges decimal(18,2) NULL,
+    RoundedPaise decimal(18,2) NULL,
+    InvoiceValue decimal(18,2) NULL,
+    CashAccount int NULL,
+    CashReceipt decimal(18,2) NULL,
+    CashRefund decimal(18,2) NULL,
+    BankAccount int NULL,
+    BankReceipt decimal(18,2) NULL,
+    DiscountID int NULL,
+    ESTIMATEVALUE decimal(18,2) NULL,
+    Status int NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL,
+    TowardsVNo nvarchar(50) NULL,
+    RefVNo nvarchar(50) NULL,
+    RefDate nvarchar(20) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    Remarks4 nvarchar(200) NULL,
+    Remarks5 nvarchar(200) NULL,
+    Remarks6 nvarchar(200) NULL,
+    GSTNo nvarchar(50) NULL,
+    TERM nvarchar(50) NULL,
+    TaxType nvarchar(50) NULL,
+    Message nvarchar(500) NULL
+)
+GO
+
+CREATE TABLE PhysicalStock_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    Package nvarchar(50) NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Pricelist nvarchar(50) NULL,
+    SalesRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    UnitPurchaseRate decimal(18,3) NULL,
+    Quantity decimal(18,3) NULL,
+    Gross decimal(18,2) NULL,
+    FreeProduct int NULL,
+    FreeProductQty decimal(18,3) NULL,
+    Salesman int NULL,
+    DiscountRate decimal(18,3) NULL,
+    DiscountAmount decimal(18,2) NULL,
+    Tax int NULL,
+    TaxAmount decimal(18,2) NULL,
+    NetAmount decimal(18,2) NULL,
+    Variance decimal(18,3) NULL,
+    Weightscale nvarchar(50) NULL,
+    Weight decimal(18,3) NULL,
+    Inclrate decimal(18,3) NULL,
+    PInclRate decimal(18,3) NULL,
+    othercostrate1 decimal(18,3) NULL,
+    othercostrate2 decimal(18,3) NULL,
+    othercostamount1 decimal(18,2) NULL,
+    othercostamount2 decimal(18,2) NULL,
+    deductionrate1 decimal(18,3) NULL,
+    deductionrate2 decimal(18,3) NULL,
+    deductionamount1 decimal(18,2) NULL,
+    deductionamount2 decimal(18,2) NULL,
+    Inc_GrossRate decimal(18,3) NULL,
+    Inc_GrossDiscount decimal(18,3) NULL,
+    Inc_Rate decimal(18,3) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    OrderNo nvarchar(50) NULL,
+    MaterialNo nvarchar(50) NULL,
+    DeliveryNo nvarchar(50) NULL,
+    Systemname nvarchar(50) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+-- Cash, bank, journal and bill-clearing vouchers.
+CREATE TABLE Cash_Header (
+    VNo nvarchar(50) NOT NULL,
+    Date datetime NULL,
+    Type nvarchar(50) NULL,
+    Account int NULL,
+    Contra int NULL,
+    AccountType nvarchar(10) NULL,
+    NetAmount decimal(18,2) NULL,
+    Remarks nvarchar(200) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+CREATE TABLE Cash_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Date datetime NULL,
+    Type nvarchar(50) NULL,
+    TowardsVNo nvarchar(50) NULL,
+    Account int NULL,
+    Contra int NULL,
+    AccountType nvarchar(10) NULL,
+    Amount decimal(18,2) NULL,
+    NetAmount decimal(18,2) NULL,
+    Bank nvarchar(100) NULL,
+    ChequeNo nvarchar(50) NULL,
+    CollectionDate nvarchar(20) NULL,
+    Comment1 nvarchar(200) NULL,
+    Comment2 nvarchar(200) NULL,
+    Comment3 nvarchar(200) NULL,
+    Billingtime nvarchar(40) NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+-- Extra charges of a voucher (freight, packing ...), added to or taken from its amount.
+CREATE TABLE Netcharges_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Contra int NULL,
+    Account int NULL,
+    Type nvarchar(20) NULL,
+    Debit decimal(18,2) NULL,
+    Credit decimal(18,2) NULL,
+    Amount decimal(18,2) NULL,
+    Remarks1 nvarchar(200) NULL,
+    Remarks2 nvarchar(200) NULL,
+    Remarks3 nvarchar(200) NULL,
+    Remarks4 nvarchar(200) NULL,
+    Remarks5 nvarchar(200) NULL,
+    Remarks6 nvarchar(200) NULL,
+    Date datetime NULL
+)
+GO
+
+-- Loyalty points given (Credit) and spent (Debit) by a points customer.
+CREATE TABLE PointsIssue (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NULL,
+    Date datetime NULL,
+    PointsCustomer int NULL,
+    Type nvarchar(20) NULL,
+    Credit decimal(18,2) NULL,
+    Debit decimal(18,2) NULL,
+    Amount decimal(18,2) NULL,
+    Comments nvarchar(200) NULL
+)
+GO
+
+-- The bills that a purchase return is set against.
+CREATE TABLE ReturnBillAdjustment_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NULL,
+    Account int NULL,
+    TowardsVNo nvarchar(50) NULL,
+    Amount decimal(18,2) NULL,
+    Type nvarchar(50) NULL,
+    Mode nvarchar(20) NULL,
+    Date datetime NULL
+)
+GO
+
+-- Production vouchers: the products made and the raw materials used.
+CREATE TABLE Production_Header (
+    VNo nvarchar(50) NOT NULL,
+    Date datetime NULL,
+    Username int NULL,
+    Company int NULL
+)
+GO
+
+CREATE TABLE Production_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Package nvarchar(50) NULL,
+    Quantity decimal(18,3) NULL,
+    SalesRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    NetAmount decimal(18,2) NULL
+)
+GO
+
+CREATE TABLE Rawmaterial_Body (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    VNo nvarchar(50) NOT NULL,
+    Product int NULL,
+    BatchNo int NULL,
+    Unit int NULL,
+    UnitQty decimal(18,3) NULL,
+    Package nvarchar(50) NULL,
+    Quantity decimal(18,3) NULL,
+    SalesRate decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    NetAmount decimal(18,2) NULL
+)
+GO
+
+-- Accounts: parties, cash, banks, salesmen, taxes and the groups they sit under.
+CREATE TABLE Master_Account (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(100) NOT NULL,
+    FullName nvarchar(200) NULL,
+    Address1 nvarchar(200) NULL,
+    City nvarchar(100) NULL,
+    Phone1 nvarchar(50) NULL,
+    AccountType int NULL,
+    Parent nvarchar(100) NULL,
+    Root nvarchar(100) NULL,
+    LineSNo int NULL,
+    IsGroup bit NULL,
+    Balance decimal(18,2) NULL,
+    TaxRate decimal(18,3) NULL,
+    CreditLimit decimal(18,2) NULL,
+    PartyType nvarchar(50) NULL,
+    PRICELIST nvarchar(50) NULL,
+    DISCOUNT decimal(18,3) NULL,
+    Duedays int NULL,
+    PointsCredit decimal(18,2) NULL,
+    EmployeeID nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE Master_User (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(100) NOT NULL,
+    Password nvarchar(100) NULL,
+    UserType nvarchar(50) NULL
+)
+GO
+
+CREATE TABLE Master_Company (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(100) NOT NULL
+)
+GO
+
+CREATE TABLE Master_Unit (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(50) NOT NULL
+)
+GO
+
+CREATE TABLE Master_Location (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(100) NOT NULL
+)
+GO
+
+CREATE TABLE Master_Size (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(100) NOT NULL
+)
+GO
+
+CREATE TABLE Master_Style (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(100) NOT NULL
+)
+GO
+
+CREATE TABLE Master_Color (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(100) NOT NULL
+)
+GO
+
+CREATE TABLE Master_Pattern (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(100) NOT NULL
+)
+GO
+
+CREATE TABLE Master_Benefit (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(100) NOT NULL,
+    Description1 nvarchar(200) NULL,
+    Description2 nvarchar(200) NULL,
+    Description3 nvarchar(200) NULL
+)
+GO
+
+-- Products (and the groups, IsGroup, they sit under).
+CREATE TABLE Master_Product (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Name nvarchar(200) NOT NULL,
+    ShortName nvarchar(50) NULL,
+    Parent nvarchar(200) NULL,
+    Description nvarchar(200) NULL,
+    Package nvarchar(50) NULL,
+    Barcode nvarchar(50) NULL,
+    Code nvarchar(50) NULL,
+    Quantity decimal(18,3) NULL,
+    DefaultQty decimal(18,3) NULL,
+    DiscountRate decimal(18,3) NULL,
+    MRP decimal(18,3) NULL,
+    SalesRate decimal(18,3) NULL,
+    SalesRate1 decimal(18,3) NULL,
+    SalesRate2 decimal(18,3) NULL,
+    SalesRate3 decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    Tax int NULL,
+    DefaultUnit int NULL,
+    BenefitName int NULL,
+    Location int NULL,
+    Company int NULL,
+    Batch int NULL,
+    Weightscale int NULL,
+    InclRate decimal(18,3) NULL,
+    PInclRate decimal(18,3) NULL,
+    IsGroup bit NULL,
+    Username int NULL
+)
+GO
+
+-- The units a product is sold in: Qty base units at these rates. ProductName holds the product's ID.
+CREATE TABLE Master_Pricelist (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    ProductName int NOT NULL,
+    Unit int NULL,
+    Qty decimal(18,3) NULL,
+    Type nvarchar(20) NULL,
+    SalesRate decimal(18,3) NULL,
+    SalesRate1 decimal(18,3) NULL,
+    SalesRate2 decimal(18,3) NULL,
+    SalesRate3 decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    MRPRate decimal(18,3) NULL,
+    DiscountRate decimal(18,3) NULL,
+    Freeproduct int NULL,
+    Freeproductqty decimal(18,3) NULL
+)
+GO
+
+-- Batches of a product, each with its own rates, stock and expiry.
+CREATE TABLE Master_BatchList (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    Product int NOT NULL,
+    BatchNo nvarchar(50) NULL,
+    Package nvarchar(50) NULL,
+    Code nvarchar(50) NULL,
+    BWeight nvarchar(50) NULL,
+    BDescription nvarchar(200) NULL,
+    Comment1 nvarchar(200) NULL,
+    Comment2 nvarchar(200) NULL,
+    Comment3 nvarchar(200) NULL,
+    Discount decimal(18,3) NULL,
+    MRP decimal(18,3) NULL,
+    SalesRate decimal(18,3) NULL,
+    SalesRate1 decimal(18,3) NULL,
+    SalesRate2 decimal(18,3) NULL,
+    SalesRate3 decimal(18,3) NULL,
+    PurchaseRate decimal(18,3) NULL,
+    FreeProduct int NULL,
+    FreeProductQty decimal(18,3) NULL,
+    Quantity decimal(18,3) NULL,
+    STax int NULL,
+    Size int NULL,
+    Style int NULL,
+    Color int NULL,
+    Pattern int NULL,
+    Companyname int NULL,
+    ExpiryDate datetime NULL,
+    StopSales int NULL,
+    SPLInclRate decimal(18,3) NULL
+)
+GO
+
+-- Grid and header layouts of the voucher screens, saved by their template buttons.
+CREATE TABLE GridAdjustment (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    GridName nvarchar(100) NOT NULL,
+    Field nvarchar(100) NOT NULL,
+    Width int NULL,
+    LabelName nvarchar(100) NULL,
+    Visiblity bit NULL,
+    Display_at int NULL,
+    Readonlyfield bit NULL
+)
+GO
+
+CREATE TABLE HeaderAdjustment (
+    ID int IDENTITY(1,1) PRIMARY KEY,
+    HeaderName nvarchar(100) NOT NULL,
+    Field nvarchar(100) NOT NULL,
+    LabelName nvarchar(100) NULL,
+    Width int NULL,
+    LabelWidth int NULL,
+    Visiblity bit NULL
+)
+GO
+
+-- Switches read directly by the screens.
+CREATE TABLE General_Settings (
+    Description nvarchar(100) NOT NULL,
+    Value1 int NULL
+)
+GO
+
+-- The options that the main window loads into GENERAL_OPTIONS_1..4, one value column each.
+CREATE TABLE General_Options (
+    Description nvarchar(100) NOT NULL,
+    Value1 nvarchar(500) NULL,
+    Value2 nvarchar(500) NULL,
+    Value3 nvarchar(500) NULL,
+    Value4 nvarchar(500) NULL
+)
+GO
+
+-- The prefix of each voucher type's numbers: PREFIX-1, PREFIX-2 ...
+CREATE TABLE Voucher_Series (
+    Type nvarchar(100) NOT NULL,
+    Prefix nvarchar(20) NOT NULL
+)
+GO
+
+-- The digits of a text, e.g. of a voucher number.
+CREATE FUNCTION dbo.RemoveChar (@Text nvarchar(100))
+RETURNS nvarchar(100)
+AS
+BEGIN
+    WHILE PATINDEX('%[^0-9]%', @Text) > 0
+        SET @Text = STUFF(@Text, PATINDEX('%[^0-9]%', @Text), 1, '')
+    RETURN @Text
+END
+GO
+
+-- Every bill with what it came to (InvoiceValue), what was paid against it (Paid, from the
+-- clearing receipts' lines) and what is still open (Balance). Debit bills are owed to us (sales,
+-- Process 1), Credit bills are owed by us (purchases, Process 6).
+CREATE VIEW Balancevoucher AS
+SELECT 'Debit' AS Mode, VNo, Account, Contra, ISNULL(InvoiceValue, 0) AS InvoiceValue, ISNULL(CashReceipt, 0) AS Paid,
+       ISNULL(InvoiceValue, 0) - ISNULL(CashReceipt, 0) AS Balance, Date, 1 AS Process
+FROM Sales_Header
+UNION ALL
+SELECT 'Credit', VNo, Account, Contra, ISNULL(InvoiceValue, 0), ISNULL(CashReceipt, 0),
+       ISNULL(InvoiceValue, 0) - ISNULL(CashReceipt, 0), Date, 6
+FROM Purchase_Header
+UNION ALL
+SELECT ISNULL(Comment3, 'Debit'), TowardsVNo, Account, Contra, 0, ISNULL(Amount, 0), 0 - ISNULL(Amount, 0), Date, 2
+FROM Cash_Body
+WHERE ISNULL(TowardsVNo, '') <> ''
+GO
+
+-- Every debit and credit to an account: cash, bank and journal vouchers (the line's account on
+-- its side, the counter account on the other), sales bills (the party is debited) and purchase
+-- bills (the party is credited).
+CREATE VIEW S_B_AccountLedger AS
+SELECT Account, CASE WHEN AccountType = '+' THEN ISNULL(Amount, 0) ELSE 0 END AS Debit,
+       CASE WHEN AccountType = '+' THEN 0 ELSE ISNULL(Amount, 0) END AS Credit
+FROM Cash_Body
+UNION ALL
+SELECT Contra, CASE WHEN AccountType = '+' THEN 0 ELSE ISNULL(Amount, 0) END,
+       CASE WHEN AccountType = '+' THEN ISNULL(Amount, 0) ELSE 0 END
+FROM Cash_Body
+UNION ALL
+SELECT Account, ISNULL(InvoiceValue, 0), 0 FROM Sales_Header
+UNION ALL
+SELECT Account, 0, ISNULL(InvoiceValue, 0) FROM Purchase_Header
+GO
+
+CREATE VIEW AccountLedger AS
+SELECT Account, Debit, Credit FROM S_B_AccountLedger
+GO
+
+-- The quantity of each sales order line not yet billed.
+CREATE VIEW Orderreport AS
+SELECT ob.ID, ob.VNo, ISNULL(ob.Quantity, 0) - ISNULL((SELECT SUM(sb.Quantity) FROM Sales_Body sb WHERE sb.OrderNo = ob.VNo AND sb.Product = ob.Product), 0) AS Quantity
+FROM SalesOrder_Body ob
+GO
+
+-- The quantities of products on sales orders and delivery notes, by voucher, product and batch.
+CREATE VIEW Sales_OrderReceipt AS
+SELECT VNo, Product, BatchNo, SUM(Quantity) AS Quantity FROM SalesOrder_Body GROUP BY VNo, Product, BatchNo
+UNION ALL
+SELECT VNo, Product, BatchNo, SUM(Quantity) FROM DeliveryNote_Body GROUP BY VNo, Product, BatchNo
+GO
+-- The rows the program needs before it can do anything.
+INSERT INTO Master_User (Name, Password, UserType) VALUES ('ADMIN', 'ADMIN', 'ADMIN');
+INSERT INTO Master_Company (Name) VALUES ('CYNETRA');
+INSERT INTO Master_Unit (Name) VALUES ('NOS');
+GO
+
+-- The accounts the screens look up by type or by name.
+INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root, EmployeeID) VALUES ('CASH', 'CASH', 1, 'False', 'cash', 'OWN');
+INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('CREDITCASHIER', 'CREDIT CASHIER', 3, 'False', 'customer');
+INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('OPENINGBALANCE', 'OPENING BALANCE', 99, 'False', 'capital');
+INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('CREDITCARD', 'CREDIT CARD', 5, 'False', 'bank');
+INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('DISCOUNT', 'DISCOUNT', 16, 'False', 'expense');
+INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root, TaxRate) VALUES ('TAX 0%', 'TAX 0%', 50, 'False', 'tax', 0);
+GO
+
+-- The voucher number series.
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('BILLAMOUNT_31', 'BC');
+GO
+
+-- Switches read directly by the screens.
+INSERT INTO General_Settings (Description, Value1) VALUES ('BENEFIT_SEARCH', 0);
+INSERT INTO General_Settings (Description, Value1) VALUES ('ZEROQTY', 0);
+GO
+
+-- The options of GENERAL_OPTIONS_1..4 with their defaults.
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('Allow_Edit_Sales', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('ALLOW_NEW_SALES_VOUCHER_EDIT_MODE', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('ALTERNATEBARCODE', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('BARCODESEARCH', 'BARCODE', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('Cash_Split_VNO_Based', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('CLASS_INCH_FEET_ADJUSTMENT_CALCULATION', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('CODE', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('CREDIT_ALLOW', '1', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('DATESEARCH', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('DISABLE_SEARCH_EXCEPT_ADMIN', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('DISCOUNT1TYPE', 'GROSSVAT', 'MANUAL', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('DISCOUNT2TYPE', 'GROSSVAT', 'MANUAL', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('DISCOUNT3TYPE', 'GROSSVAT', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('DISCOUNT2_FROM_MRP_INCL', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('EDITCOMPANYUSER', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('EXPIRYPRODUCT', 'ALLOW', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('GRIDBODYFONT', 'Microsoft Sans Serif,9,0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('GRIDHEADERFONT', 'Microsoft Sans Serif,9,1', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('GRID_ROW_HEIGHT', '22', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('MEDICAL', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('MEDICAL_PRESCRIPTION_SALES', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('MULTIUSER_BILLING', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('NEGATIVESTOCK', 'ALLOW', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('NETAMOUNT_ADJUST_QTY', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('NEWBILL_PRICELIST_CHANGE', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('NO_NEED_SALES_CASHRECEIPT', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('ONEDAY_CASH', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PACKQTY', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('Petrolbunk', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('POINTS', '0', '100', '1', 'SPOTPOINTDISCOUNT');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('POINTSDISCOUNT', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PRICELIST_COUNT', '3', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PRINTKEY', 'F8', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PURCHASECASHDIALOG', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PurchaseRateLessThanSalesrate', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PURCHASEZEROQTY', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PURCHASE_EST_NETAMOUNT', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PURCHASE_MANUAL_VNO', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PURDISCOUNT1TYPE', 'GROSSVAT', 'MANUAL', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PURDISCOUNT2TYPE', 'GROSSVAT', 'MANUAL', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('PURDISCOUNT3TYPE', 'GROSSVAT', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SALESBARCODEDOWN', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SALESCASHDIALOG', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SALESSUMMARYWIDTH', '300', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('Sales_Attendar_Must_Enter', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('Sales_Barcode_Search_Visible', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SALES_THREAD_SLEEP', '0', '0', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SEPARATE_ROW_UNIT', '', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SET_DISABLE_SEARCH_ONLY_CASHIER', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SET_DISABLE_USERDATE_CHANGE_ONLY_CASHIER', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SET_DISABLE_USERDISCOUNT_ONLY_CASHIER', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SET_ENABLE_QTY_ONLY_CASHIER', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SET_ENABLE_QTY_ONLY_CASHIER_SALES_HEADER', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('SUPERDISCOUNT', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('TEXTILES', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('TOPSEARCH', '50', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('UNSET_INCLRATE_PURCHASEFORM', '0', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('VATTYPE', 'GROSS', '', '', '');
+INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('WEIGHTSCALE', '0', '', '', '');
+GO

@@ -1,0 +1,182 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class MAINFORM
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
+        Me.StatusStrip1 = New System.Windows.Forms.StatusStrip()
+        Me.Username = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.Usertype = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.CompanyName = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.Systemname = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.SERVERNAME = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.VouchersMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExitMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PLogin = New System.Windows.Forms.Panel()
+        Me.LUser = New System.Windows.Forms.Label()
+        Me.TUser = New System.Windows.Forms.TextBox()
+        Me.LPassword = New System.Windows.Forms.Label()
+        Me.TPassword = New System.Windows.Forms.TextBox()
+        Me.BTNLogin = New System.Windows.Forms.Button()
+        Me.MenuStrip1.SuspendLayout()
+        Me.StatusStrip1.SuspendLayout()
+        Me.PLogin.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'MenuStrip1
+        '
+        Me.MenuStrip1.Enabled = False
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VouchersMenu, Me.ExitMenu})
+        Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.MenuStrip1.Name = "MenuStrip1"
+        Me.MenuStrip1.Size = New System.Drawing.Size(1024, 24)
+        Me.MenuStrip1.TabIndex = 0
+        '
+        'StatusStrip1
+        '
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Username, Me.Usertype, Me.CompanyName, Me.Systemname, Me.SERVERNAME})
+        Me.StatusStrip1.Location = New System.Drawing.Point(0, 706)
+        Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.Size = New System.Drawing.Size(1024, 22)
+        Me.StatusStrip1.TabIndex = 1
+        '
+        'Username
+        '
+        Me.Username.Name = "Username"
+        '
+        'Usertype
+        '
+        Me.Usertype.Name = "Usertype"
+        '
+        'CompanyName
+        '
+        Me.CompanyName.Name = "CompanyName"
+        '
+        'Systemname
+        '
+        Me.Systemname.Name = "Systemname"
+        '
+        'SERVERNAME
+        '
+        Me.SERVERNAME.Name = "SERVERNAME"
+        '
+        'VouchersMenu
+        '
+        Me.VouchersMenu.Name = "VouchersMenu"
+        Me.VouchersMenu.Text = "&Vouchers"
+        '
+        'ExitMenu
+        '
+        Me.ExitMenu.Name = "ExitMenu"
+        Me.ExitMenu.Text = "E&xit"
+        '
+        'PLogin
+        '
+        Me.PLogin.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.PLogin.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PLogin.Controls.Add(Me.LUser)
+        Me.PLogin.Controls.Add(Me.TUser)
+        Me.PLogin.Controls.Add(Me.LPassword)
+        Me.PLogin.Controls.Add(Me.TPassword)
+        Me.PLogin.Controls.Add(Me.BTNLogin)
+        Me.PLogin.Location = New System.Drawing.Point(362, 280)
+        Me.PLogin.Name = "PLogin"
+        Me.PLogin.Size = New System.Drawing.Size(300, 130)
+        Me.PLogin.TabIndex = 2
+        '
+        'LUser
+        '
+        Me.LUser.AutoSize = True
+        Me.LUser.Location = New System.Drawing.Point(20, 23)
+        Me.LUser.Name = "LUser"
+        Me.LUser.Text = "User name"
+        '
+        'TUser
+        '
+        Me.TUser.Location = New System.Drawing.Point(110, 20)
+        Me.TUser.Name = "TUser"
+        Me.TUser.Size = New System.Drawing.Size(170, 20)
+        Me.TUser.TabIndex = 0
+        '
+        'LPassword
+        '
+        Me.LPassword.AutoSize = True
+        Me.LPassword.Location = New System.Drawing.Point(20, 53)
+        Me.LPassword.Name = "LPassword"
+        Me.LPassword.Text = "Password"
+        '
+        'TPassword
+        '
+        Me.TPassword.Location = New System.Drawing.Point(110, 50)
+        Me.TPassword.Name = "TPassword"
+        Me.TPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me.TPassword.Size = New System.Drawing.Size(170, 20)
+        Me.TPassword.TabIndex = 1
+        '
+        'BTNLogin
+        '
+        Me.BTNLogin.Location = New System.Drawing.Point(205, 85)
+        Me.BTNLogin.Name = "BTNLogin"
+        Me.BTNLogin.Size = New System.Drawing.Size(75, 25)
+        Me.BTNLogin.TabIndex = 2
+        Me.BTNLogin.Text = "Login"
+        '
+        'MAINFORM
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1024, 728)
+        Me.AcceptButton = Me.BTNLogin
+        Me.Controls.Add(Me.PLogin)
+        Me.Controls.Add(Me.StatusStrip1)
+        Me.Controls.Add(Me.MenuStrip1)
+        Me.IsMdiContainer = True
+        Me.MainMenuStrip = Me.MenuStrip1
+        Me.Name = "MAINFORM"
+        Me.Text = "cynetra"
+        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
+        Me.MenuStrip1.ResumeLayout(False)
+        Me.MenuStrip1.PerformLayout()
+        Me.PLogin.ResumeLayout(False)
+        Me.PLogin.PerformLayout()
+        Me.StatusStrip1.ResumeLayout(False)
+        Me.StatusStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents Username As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Usertype As System.Windows.Forms.ToolStripStatusLabel
+    Friend Shadows WithEvents CompanyName As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Systemname As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents SERVERNAME As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents VouchersMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PLogin As System.Windows.Forms.Panel
+    Friend WithEvents LUser As System.Windows.Forms.Label
+    Friend WithEvents TUser As System.Windows.Forms.TextBox
+    Friend WithEvents LPassword As System.Windows.Forms.Label
+    Friend WithEvents TPassword As System.Windows.Forms.TextBox
+    Friend WithEvents BTNLogin As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,67 @@
+Imports System.Data.Common
+
+''' <summary>
+''' The MDI main window. It logs the user in against Master_User, holds the user, the company and
+''' the option tables that every screen reads through the default instance, and opens the screens
+''' from its menu.
+''' </summary>
+Public Class MAINFORM
+
+    ' Option values by key, for the four value columns of the option rows (General_Options). Keys
+    ' are compared without regard to case, as the screens spell them both ways.
+    Public GENERAL_OPTIONS_1 As New Hashtable(StringComparer.OrdinalIgnoreCase)
+    Public GENERAL_OPTIONS_2 As New Hashtable(StringComparer.OrdinalIgnoreCase)
+    Public GENERAL_OPTIONS_3 As New Hashtable(StringComparer.OrdinalIgnoreCase)
+    Public GENERAL_OPTIONS_4 As New Hashtable(StringComparer.OrdinalIgnoreCase)
+
+    ' The users that may bill on this machine, each "userid~username~usertype".
+    Public UList As New ArrayList
+    Public Current_Grid_Form As String = ""
+    ' The window number (Me.Tag) of the last voucher screen of each kind.
+    Public SalesFNO As Object
+    Public InventoryFNO As Object
+    Public PurchaseFNO As Object
+    Public CashFNO As Object
+    ' Milliseconds added to the sales screens' option SALES_THREAD_SLEEP.
+    Public Timeout As Integer = 0
+
+    Private Sub BTNLogin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNLogin.Click
+        Dim user As DataTable = Get_Datatable("Select ID, Name, UserType From Master_User Where Name = @name And Password = @password", "@name", TUser.Text.Trim, "@password", TPassword.Text)
+        If user.Rows.Count = 0 Then
+            TPassword.Clear()
+            MsgBox("Wrong user name or password", MsgBoxStyle.Exclamation)
+            TPassword.Focus()
+            Exit Sub
+        End If
+        Username.Tag = user.Rows(0)("ID")
+        Username.Text = user.Rows(0)("Name").ToString
+        Usertype.Text = user.Rows(0)("UserType").ToString
+        Dim company As DataTable = Get_Datatable("Select TOP(1) ID, Name From Master_Company Order By ID")
+        If company.Rows.Count > 0 Then
+            CompanyName.Tag = company.Rows(0)("ID")
+            CompanyName.Text = company.Rows(0)("Name").ToString
+        End If
+        Dim sets() As Hashtable = {GENERAL_OPTIONS_1, GENERAL_OPTIONS_2, GENERAL_OPTIONS_3, GENERAL_OPTIONS_4}
+        For Each row As DataRow In Get_Datatable("Select Description, Value1, Value2, Value3, Value4 From General_Options").Rows
+            For i As Integer = 0 To 3
+                sets(i)(row("Description").ToString) = C_String(row(i + 1))
+            Next
+        Next
+        UList.Clear()
+        For Each row As DataRow In Get_Datatable("Select ID, Name, UserType From Master_User Order By ID").Rows
+            UList.Add(row("ID").ToString & "~" & row("Name").ToString & "~" & row("UserType").ToString)
+        Next
+        Systemname.Text = Environment.MachineName
+        Using cn As DbConnection = Connect()
+            SERVERNAME.Text = cn.DataSource
+        End Using
+        TPassword.Clear()
+        PLogin.Visible = False
+        MenuStrip1.Enabled = True
+    End Sub
+
+    Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click
+        Close()
+    End Sub
+
+End Class

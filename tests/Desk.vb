@@ -1,0 +1,96 @@
+Imports System.Collections.Concurrent
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+''' <summary>
+''' Runs test bodies on one STA thread, as the program's own UI thread: the screens reach MAINFORM
+''' through its default instance, which is kept per thread. While a body waits in a modal dialog or
+''' message box, the answers queued with Answer and Reply are given to it, as a user would.
+''' </summary>
+Public NotInheritable Class Desk
+
+    Private Shared ReadOnly Work As New BlockingCollection(Of Action)
+    Private Shared ReadOnly Answers As New List(Of Func(Of Form, Boolean))
+    Private Shared ReadOnly Replies As New Queue(Of DialogResult)
+    ''' <summary>The texts of the message boxes shown since the last Clear.</summary>
+    Public Shared ReadOnly Messages As New List(Of String)
+    Private Shared Ticker As System.Windows.Forms.Timer
+
+    Shared Sub New()
+        Dim thread As New Thread(AddressOf Serve) With {.IsBackground = True}
+        thread.SetApartmentState(ApartmentState.STA)
+        thread.Start()
+    End Sub
+
+    Private Sub New()
+    End Sub
+
+    Private Shared Sub Serve()
+        Ticker = New System.Windows.Forms.Timer With {.Interval = 30}
+        AddHandler Ticker.Tick, AddressOf Tick
+        Ticker.Start()
+        For Each job As Action In Work.GetConsumingEnumerable()
+            job()
+        Next
+    End Sub
+
+    ''' <summary>Runs body on the UI thread and waits for it; its failure is the test's.</summary>
+    Public Shared Sub Run(body As Action)
+        Dim failure As Exception = Nothing
+        Using done As New ManualResetEventSlim
+            Work.Add(Sub()
+                         Try
+                             Answers.Clear()
+                             Replies.Clear()
+                             Messages.Clear()
+                             body()
+                         Catch ex As Exception
+                             failure = ex
+                         Finally
+                             done.Set()
+                         End Try
+                     End Sub)
+            If Not done.Wait(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("The UI thread did not finish the test body.")
+        End Using
+        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>The next dialog of type T that opens is handed to respond (which closes it).</summary>
+    Public Shared Sub Answer(Of T As Form)(respond As Action(Of T))
+        Answers.Add(Function(f)
+                        If Not TypeOf f Is T Then Return False
+                        respond(DirectCast(f, T))
+                        Return True
+                    End Function)
+    End Sub
+
+    ''' <summary>The next message box is closed with this button; unanswered ones close with OK.</summary>
+    Public Shared Sub Reply(result As DialogResult)
+        Replies.Enqueue(result)
+    End Sub
+
+    ''' <summary>Lets the UI thread handle its pending messages (layout, focus, posted events).</summary>
+    Public Shared Sub Idle()
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Sub Tick(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible OrElse Not f.Modal Then Continue For
+            Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+            If text IsNot Nothing Then
+                Messages.Add(CStr(text.GetValue(f)))
+                f.DialogResult = If(Replies.Count > 0, Replies.Dequeue(), DialogResult.OK)
+                Return
+            End If
+            For Each respond As Func(Of Form, Boolean) In Answers.ToList()
+                If respond(f) Then
+                    Answers.Remove(respond)
+                    Return
+                End If
+            Next
+        Next
+    End Sub
+
+End Class

@@ -76,10 +76,13 @@ Public Module General_Class
         Return CDbl(value)
     End Function
 
-    ''' <summary>Runs an INSERT, UPDATE or DELETE; True when it ran.</summary>
-    Public Function Cmd_Execute(ByVal sql As String) As Boolean
+    ''' <summary>
+    ''' Runs an INSERT, UPDATE or DELETE; True when it ran. Values for @name parameters follow the
+    ''' text as name, value pairs.
+    ''' </summary>
+    Public Function Cmd_Execute(ByVal sql As String, ByVal ParamArray values As Object()) As Boolean
         Try
-            Using cn As DbConnection = Connect(), cmd As DbCommand = Command(cn, sql, New Object() {})
+            Using cn As DbConnection = Connect(), cmd As DbCommand = Command(cn, sql, values)
                 cmd.ExecuteNonQuery()
             End Using
             Return True
@@ -167,5 +170,99 @@ Public Module General_Class
         Next
         Return code
     End Function
+
+    ''' <summary>
+    ''' Opens the account editor to make the named account of the given type (kind is its root:
+    ''' customer, supplier ...) and puts the saved account's name and ID into target.
+    ''' </summary>
+    Public Sub EDIT_ACCOUNT(ByVal target As Control, ByVal id As Integer, ByVal kind As String, ByVal accountType As Integer, ByVal name As String)
+        Using editor As New MASTER_EDITOR
+            editor.Text = "ACCOUNT"
+            editor.TableName = "Master_Account"
+            editor.RecordID = id
+            editor.Fields = {"Name", "FullName", "Address1", "City", "Phone1"}
+            editor.Fixed.Add("AccountType", accountType)
+            editor.Fixed.Add("Root", kind.ToLower)
+            editor.Fixed.Add("IsGroup", "False")
+            editor.Start("Name", name)
+            If editor.ShowDialog() = DialogResult.OK Then
+                target.Text = editor.Value("Name")
+                target.Tag = editor.RecordID
+            End If
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Opens the product editor on a product (id 0 makes a new one named name, sold in its base
+    ''' unit) and gives the saved product's name, or "" when the editor is cancelled.
+    ''' </summary>
+    Public Function EDIT_PRODUCT(ByVal id As Integer, ByVal name As String) As String
+        Using editor As New MASTER_EDITOR
+            editor.Text = "PRODUCT"
+            editor.TableName = "Master_Product"
+            editor.RecordID = id
+            editor.Fields = {"Name", "ShortName", "Barcode", "PurchaseRate", "SalesRate", "MRP"}
+            If id = 0 Then
+                editor.Fixed.Add("Username", CInt(Val(MAINFORM.Username.Tag)))
+                editor.Fixed.Add("IsGroup", "False")
+                editor.Fixed.Add("Batch", 0)
+                editor.Fixed.Add("DefaultQty", 1)
+                editor.Fixed.Add("Tax", SingleInteger("Select MIN(ID) From Master_Account Where AccountType=50 And TaxRate=0"))
+            End If
+            editor.Start("Name", name)
+            If editor.ShowDialog() <> DialogResult.OK Then Return ""
+            Dim product As Integer = editor.RecordID
+            If id = 0 Then
+                Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, Type) Values (@product, (Select MIN(ID) From Master_Unit), 1, 'BASE')", "@product", product)
+                Cmd_Execute("Update Master_Product Set DefaultUnit = (Select MIN(ID) From Master_Pricelist Where ProductName = @product) Where ID = @product", "@product", product)
+            End If
+            ' The base unit sells at the product's rates.
+            Cmd_Execute("Update Master_Pricelist Set PurchaseRate = (Select PurchaseRate From Master_Product Where ID = @product), SalesRate = (Select SalesRate From Master_Product Where ID = @product), MRPRate = (Select MRP From Master_Product Where ID = @product) Where ID = (Select DefaultUnit From Master_Product Where ID = @product)", "@product", product)
+            Return editor.Value("Name")
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Opens the editor of the product (what = "EditProduct", value its name) or of the batch
+    ''' ("EditBatch", value its batch number) that a grid row shows. The user the screen bills
+    ''' for is passed too; the editors do not depend on it.
+    ''' </summary>
+    Public Sub Goto_Info(ByVal what As String, ByVal value As Object, ByVal userId As Integer)
+        Select Case what
+            Case "EditProduct"
+                Dim id As Integer = CInt(Val(C_String(Scalar("Select ID From Master_Product Where Name = @name", "@name", C_String(value)))))
+                If id <> 0 Then EDIT_PRODUCT(id, C_String(value))
+            Case "EditBatch"
+                Dim id As Integer = CInt(Val(C_String(Scalar("Select MIN(ID) From Master_BatchList Where BatchNo = @batch", "@batch", C_String(value)))))
+                If id = 0 Then Exit Sub
+                Using editor As New MASTER_EDITOR
+                    editor.Text = "BATCH"
+                    editor.TableName = "Master_BatchList"
+                    editor.RecordID = id
+                    editor.Fields = {"BatchNo", "PurchaseRate", "SalesRate", "MRP"}
+                    editor.Start("BatchNo", C_String(value))
+                    editor.ShowDialog()
+                End Using
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' The keys the screens' KeyDown handlers pass on when they are done with them: Escape closes
+    ''' the screen in front (its FormClosing check still applies).
+    ''' </summary>
+    Public Sub KeyChar(ByVal key As Keys)
+        If key = Keys.Escape AndAlso MAINFORM.ActiveMdiChild IsNot Nothing Then MAINFORM.ActiveMdiChild.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Puts the focus on the named control of the screen in front. The callers pass False; nothing
+    ''' here depends on it.
+    ''' </summary>
+    Public Sub Set_accFOCUS(ByVal controlName As String, ByVal flag As Boolean)
+        Dim screen As Form = If(MAINFORM.ActiveMdiChild, Form.ActiveForm)
+        If screen Is Nothing Then Exit Sub
+        Dim found As Control() = screen.Controls.Find(controlName, True)
+        If found.Length > 0 Then found(0).Focus()
+    End Sub
 
 End Module

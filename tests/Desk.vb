@@ -16,6 +16,7 @@ Public NotInheritable Class Desk
     ''' <summary>The texts of the message boxes shown since the last Clear.</summary>
     Public Shared ReadOnly Messages As New List(Of String)
     Private Shared Ticker As System.Windows.Forms.Timer
+    Private Shared ReadOnly Waiting As New Dictionary(Of Form, DateTime)
 
     Shared Sub New()
         Dim thread As New Thread(AddressOf Serve) With {.IsBackground = True}
@@ -75,6 +76,16 @@ Public NotInheritable Class Desk
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Presses a key on a control, as its KeyDown handlers see it.</summary>
+    Public Shared Sub Key(target As Control, key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {New KeyEventArgs(key)})
+    End Sub
+
+    ''' <summary>Clicks a control (a label, a panel ...), as its Click handlers see it.</summary>
+    Public Shared Sub Click(target As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {EventArgs.Empty})
+    End Sub
+
     Private Shared Sub Tick(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Visible OrElse Not f.Modal Then Continue For
@@ -90,6 +101,14 @@ Public NotInheritable Class Desk
                     Return
                 End If
             Next
+            ' A dialog nobody answers is cancelled after a while, so the test fails instead of
+            ' hanging the thread.
+            If Not Waiting.ContainsKey(f) Then Waiting(f) = DateTime.Now
+            If DateTime.Now - Waiting(f) > TimeSpan.FromSeconds(10) Then
+                Waiting.Remove(f)
+                Messages.Add("Unanswered " & f.GetType().Name)
+                f.DialogResult = DialogResult.Cancel
+            End If
         Next
     End Sub
 

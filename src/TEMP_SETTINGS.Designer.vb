@@ -1,0 +1,91 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class TEMP_SETTINGS
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.CHKBenefitSearch = New System.Windows.Forms.CheckBox()
+        Me.CHKDirectGridFocus = New System.Windows.Forms.CheckBox()
+        Me.BTNOK = New System.Windows.Forms.Button()
+        Me.BTNCancel = New System.Windows.Forms.Button()
+        Me.SuspendLayout()
+        '
+        'CHKBenefitSearch
+        '
+        Me.CHKBenefitSearch.AutoSize = True
+        Me.CHKBenefitSearch.Location = New System.Drawing.Point(12, 12)
+        Me.CHKBenefitSearch.Name = "CHKBenefitSearch"
+        Me.CHKBenefitSearch.TabIndex = 0
+        Me.CHKBenefitSearch.Text = "Search products by benefit"
+        '
+        'CHKDirectGridFocus
+        '
+        Me.CHKDirectGridFocus.AutoSize = True
+        Me.CHKDirectGridFocus.Location = New System.Drawing.Point(12, 38)
+        Me.CHKDirectGridFocus.Name = "CHKDirectGridFocus"
+        Me.CHKDirectGridFocus.TabIndex = 1
+        Me.CHKDirectGridFocus.Text = "Go straight to the item grid"
+        '
+        'BTNOK
+        '
+        Me.BTNOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.BTNOK.Location = New System.Drawing.Point(90, 70)
+        Me.BTNOK.Name = "BTNOK"
+        Me.BTNOK.Size = New System.Drawing.Size(75, 25)
+        Me.BTNOK.TabIndex = 8
+        Me.BTNOK.Text = "OK"
+        '
+        'BTNCancel
+        '
+        Me.BTNCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.BTNCancel.Location = New System.Drawing.Point(172, 70)
+        Me.BTNCancel.Name = "BTNCancel"
+        Me.BTNCancel.Size = New System.Drawing.Size(75, 25)
+        Me.BTNCancel.TabIndex = 9
+        Me.BTNCancel.Text = "Cancel"
+        '
+        'TEMP_SETTINGS
+        '
+        Me.AcceptButton = Me.BTNOK
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.BTNCancel
+        Me.ClientSize = New System.Drawing.Size(260, 106)
+        Me.Controls.Add(Me.CHKBenefitSearch)
+        Me.Controls.Add(Me.CHKDirectGridFocus)
+        Me.Controls.Add(Me.BTNOK)
+        Me.Controls.Add(Me.BTNCancel)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "TEMP_SETTINGS"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "LOCAL SETTINGS"
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents CHKBenefitSearch As System.Windows.Forms.CheckBox
+    Friend WithEvents CHKDirectGridFocus As System.Windows.Forms.CheckBox
+    Friend WithEvents BTNOK As System.Windows.Forms.Button
+    Friend WithEvents BTNCancel As System.Windows.Forms.Button
+End Class

@@ -40,7 +40,7 @@ Public Class INVOICE_BILL
                 Dim Receipt As Decimal = Math.Max(0D, Math.Min(CDec(Val(TCash.Text)), CDec(Val(LRoundedNetamount.Text))))
                 Dim CashAccount As Integer = 0
                 If Receipt <> 0 Then CashAccount = SingleInteger("Select Min(ID) From Master_Account Where AccountType=1 and isgroup=0", False)
-                Get_Datatable("Update " & Me.Tag & "_Header Set CashAccount=NullIf(@cash,0),CashReceipt=@receipt Where VNo=@vno", "@cash", CashAccount, "@receipt", Receipt, "@vno", INVOICETEXT.Text)
+                Cmd_Execute("Update " & Me.Tag & "_Header Set CashAccount=NullIf(@cash,0),CashReceipt=@receipt Where VNo=@vno", "@cash", CashAccount, "@receipt", Receipt, "@vno", INVOICETEXT.Text)
             End If
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Catch ex As Exception

@@ -30,6 +30,11 @@ Partial Class MAINFORM
         Me.Systemname = New System.Windows.Forms.ToolStripStatusLabel()
         Me.SERVERNAME = New System.Windows.Forms.ToolStripStatusLabel()
         Me.VouchersMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CashMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ClearingMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PLogin = New System.Windows.Forms.Panel()
         Me.LUser = New System.Windows.Forms.Label()
@@ -81,8 +86,34 @@ Partial Class MAINFORM
         '
         'VouchersMenu
         '
+        Me.VouchersMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CashMenu, Me.ClearingMenu, Me.SalesMenu, Me.PurchaseMenu, Me.StockMenu})
         Me.VouchersMenu.Name = "VouchersMenu"
         Me.VouchersMenu.Text = "&Vouchers"
+        '
+        'CashMenu
+        '
+        Me.CashMenu.Name = "CashMenu"
+        Me.CashMenu.Text = "&Cash and bank"
+        '
+        'ClearingMenu
+        '
+        Me.ClearingMenu.Name = "ClearingMenu"
+        Me.ClearingMenu.Text = "&Bill clearing"
+        '
+        'SalesMenu
+        '
+        Me.SalesMenu.Name = "SalesMenu"
+        Me.SalesMenu.Text = "&Sales"
+        '
+        'PurchaseMenu
+        '
+        Me.PurchaseMenu.Name = "PurchaseMenu"
+        Me.PurchaseMenu.Text = "&Purchase"
+        '
+        'StockMenu
+        '
+        Me.StockMenu.Name = "StockMenu"
+        Me.StockMenu.Text = "S&tock"
         '
         'ExitMenu
         '
@@ -172,6 +203,11 @@ Partial Class MAINFORM
     Friend WithEvents Systemname As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents SERVERNAME As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents VouchersMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CashMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClearingMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PLogin As System.Windows.Forms.Panel
     Friend WithEvents LUser As System.Windows.Forms.Label

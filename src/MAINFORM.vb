@@ -24,6 +24,8 @@ Public Class MAINFORM
     Public CashFNO As Object
     ' Milliseconds added to the sales screens' option SALES_THREAD_SLEEP.
     Public Timeout As Integer = 0
+    ' The number of the last window opened; each screen keeps its own in its Tag.
+    Private WindowNumber As Integer = 0
 
     Private Sub BTNLogin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNLogin.Click
         Dim user As DataTable = Get_Datatable("Select ID, Name, UserType From Master_User Where Name = @name And Password = @password", "@name", TUser.Text.Trim, "@password", TPassword.Text)
@@ -58,6 +60,17 @@ Public Class MAINFORM
         TPassword.Clear()
         PLogin.Visible = False
         MenuStrip1.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Shows a voucher screen, set up by the menu entry that made it, as a window of this one,
+    ''' numbered in its Tag.
+    ''' </summary>
+    Private Sub Open(ByVal screen As Form)
+        WindowNumber += 1
+        screen.Tag = WindowNumber
+        screen.MdiParent = Me
+        screen.Show()
     End Sub
 
     Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click

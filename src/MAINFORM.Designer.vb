@@ -30,6 +30,7 @@ Partial Class MAINFORM
         Me.Systemname = New System.Windows.Forms.ToolStripStatusLabel()
         Me.SERVERNAME = New System.Windows.Forms.ToolStripStatusLabel()
         Me.VouchersMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PrintLayoutMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PLogin = New System.Windows.Forms.Panel()
         Me.LUser = New System.Windows.Forms.Label()
@@ -45,7 +46,7 @@ Partial Class MAINFORM
         'MenuStrip1
         '
         Me.MenuStrip1.Enabled = False
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VouchersMenu, Me.ExitMenu})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VouchersMenu, Me.PrintLayoutMenu, Me.ExitMenu})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1024, 24)
@@ -83,6 +84,11 @@ Partial Class MAINFORM
         '
         Me.VouchersMenu.Name = "VouchersMenu"
         Me.VouchersMenu.Text = "&Vouchers"
+        '
+        'PrintLayoutMenu
+        '
+        Me.PrintLayoutMenu.Name = "PrintLayoutMenu"
+        Me.PrintLayoutMenu.Text = "Print &Layout"
         '
         'ExitMenu
         '
@@ -172,6 +178,7 @@ Partial Class MAINFORM
     Friend WithEvents Systemname As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents SERVERNAME As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents VouchersMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintLayoutMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PLogin As System.Windows.Forms.Panel
     Friend WithEvents LUser As System.Windows.Forms.Label

@@ -60,6 +60,12 @@ Public Class MAINFORM
         MenuStrip1.Enabled = True
     End Sub
 
+    Private Sub PrintLayoutMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintLayoutMenu.Click
+        Dim layout As New CUI_Voucher
+        layout.MdiParent = Me
+        layout.Show()
+    End Sub
+
     Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click
         Close()
     End Sub

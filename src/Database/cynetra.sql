@@ -1273,6 +1273,31 @@ CREATE TABLE Voucher_Series (
 )
 GO
 
+-- The print layout of each voucher type, kept by the print-layout window (CUI_Voucher). Margins
+-- and paper size in hundredths of an inch.
+CREATE TABLE Print_Layout (
+    BillFor nvarchar(100) NOT NULL,
+    BillID nvarchar(50) NULL,
+    BillName nvarchar(100) NULL,
+    MarginLeft int NULL,
+    MarginTop int NULL,
+    MarginRight int NULL,
+    MarginBottom int NULL,
+    SetDefault bit NULL,
+    PageType nvarchar(20) NULL,
+    PageRows nvarchar(10) NULL,
+    PaperWidth int NULL,
+    PaperHeight int NULL,
+    PaperName nvarchar(100) NULL,
+    PrinterName nvarchar(200) NULL,
+    TableList nvarchar(100) NULL,
+    BaseTable nvarchar(100) NULL,
+    BaseField nvarchar(100) NULL,
+    Zoom nvarchar(10) NULL,
+    PrintCondition nvarchar(500) NULL
+)
+GO
+
 -- The digits of a text, e.g. of a voucher number.
 CREATE FUNCTION dbo.RemoveChar (@Text nvarchar(100))
 RETURNS nvarchar(100)

@@ -35,6 +35,7 @@ Partial Class MAINFORM
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PrintLayoutMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PLogin = New System.Windows.Forms.Panel()
         Me.LUser = New System.Windows.Forms.Label()
@@ -50,7 +51,7 @@ Partial Class MAINFORM
         'MenuStrip1
         '
         Me.MenuStrip1.Enabled = False
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VouchersMenu, Me.ExitMenu})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.VouchersMenu, Me.PrintLayoutMenu, Me.ExitMenu})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1024, 24)
@@ -114,6 +115,11 @@ Partial Class MAINFORM
         '
         Me.StockMenu.Name = "StockMenu"
         Me.StockMenu.Text = "S&tock"
+        '
+        'PrintLayoutMenu
+        '
+        Me.PrintLayoutMenu.Name = "PrintLayoutMenu"
+        Me.PrintLayoutMenu.Text = "Print &Layout"
         '
         'ExitMenu
         '
@@ -208,6 +214,7 @@ Partial Class MAINFORM
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PrintLayoutMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PLogin As System.Windows.Forms.Panel
     Friend WithEvents LUser As System.Windows.Forms.Label

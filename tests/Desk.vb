@@ -86,6 +86,16 @@ Public NotInheritable Class Desk
         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>
+    ''' Raises an event of a control or form through its protected On... method, e.g.
+    ''' Raise(grid, "OnCellEndEdit", New DataGridViewCellEventArgs(column, row)), as the user's
+    ''' action would raise it.
+    ''' </summary>
+    Public Shared Sub Raise(target As Object, method As String, args As EventArgs)
+        Dim found As MethodInfo = target.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).First(Function(m) m.Name = method AndAlso m.GetParameters().Length = 1 AndAlso m.GetParameters()(0).ParameterType.IsInstanceOfType(args))
+        found.Invoke(target, {args})
+    End Sub
+
     Private Shared Sub Tick(sender As Object, e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Visible OrElse Not f.Modal Then Continue For

@@ -1019,7 +1019,9 @@ CREATE TABLE Production_Header (
     VNo nvarchar(50) NOT NULL,
     Date datetime NULL,
     Username int NULL,
-    Company int NULL
+    Company int NULL,
+    Account int NULL,
+    InvoiceValue decimal(18,2) NULL
 )
 GO
 

@@ -73,6 +73,10 @@ Public Class MAINFORM
         screen.Show()
     End Sub
 
+    Private Sub ProductionMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProductionMenu.Click
+        Open(New Master_Manufacture_II)
+    End Sub
+
     Private Sub PrintLayoutMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintLayoutMenu.Click
         Dim layout As New CUI_Voucher
         layout.MdiParent = Me

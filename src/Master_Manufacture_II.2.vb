@@ -224,11 +224,11 @@ Partial Public Class Master_Manufacture_II
 
                     'Checking Indiviual Column Names Which one is Really Having the Error
                     If RGrid.Rows(i).Cells("rproduct").Value.ToString.ToLower <> (SingleString("Select Name from Master_Product Where ID='" & Val(RGrid.Rows(i).Cells("RProduct").Tag) & "'").ToLower) Then
-                        RGrid.Rows(i).Cells("rproduct").ErrorText = "Invalid " & RGrid.Columns("rproduct").Name
+                        RGrid.Rows(i).Cells("rproduct").ErrorText = "Invalid " & RGrid.Columns("RProduct").Name
                     End If
                     If RGrid.Rows(i).Cells("rbatchno").Value.ToString.ToLower <> (SingleString("Select BatchNo from Master_Batchlist Where ID='" & Val(RGrid.Rows(i).Cells("rbatchno").Tag) & "'").ToLower) Then
                         If RGrid.Rows(i).Cells("rbatchno").Value.ToString.ToLower <> ("base") Then
-                            RGrid.Rows(i).Cells("rbatchno").ErrorText = "Invalid " & RGrid.Columns("rbatchno").Name
+                            RGrid.Rows(i).Cells("rbatchno").ErrorText = "Invalid " & RGrid.Columns("RBatchNO").Name
                         Else
                             ' A "base" batch is stored with the text "Null" as its Tag, not a
                             ' batch ID.
@@ -236,12 +236,12 @@ Partial Public Class Master_Manufacture_II
                         End If
                     End If
                     If RGrid.Rows(i).Cells("runit").Value.ToString.ToLower <> (SingleString("Select (Select Name From Master_Unit Where ID=Mp.Unit) from Master_Pricelist mp Where ID='" & Val(RGrid.Rows(i).Cells("RUnit").Tag) & "'").ToLower) Then
-                        RGrid.Rows(i).Cells("runit").ErrorText = "Invalid " & RGrid.Columns("runit").Name
+                        RGrid.Rows(i).Cells("runit").ErrorText = "Invalid " & RGrid.Columns("RUnit").Name
                     End If
                     ' A net amount of 0 counts as invalid, so a row needs both a quantity and a
                     ' purchase rate.
                     If Val(RGrid.Rows(i).Cells("rnetamount").Value) = 0 Then
-                        RGrid.Rows(i).Cells("rnetamount").ErrorText = "Invalid " & RGrid.Columns("rnetamount").Name
+                        RGrid.Rows(i).Cells("rnetamount").ErrorText = "Invalid " & RGrid.Columns("RNetAmount").Name
                     End If
                     If Val(RGrid.Rows(i).Cells("RQuantity").Value) = 0 Then
                         RGrid.Rows(i).Cells("RQuantity").ErrorText = "Invalid " & RGrid.Columns("RQuantity").Name
@@ -270,21 +270,21 @@ Partial Public Class Master_Manufacture_II
 
                     'Checking Indiviual Column Names Which one is Really Having the Error
                     If PGrid.Rows(i).Cells("pproduct").Value.ToString.ToLower <> (SingleString("Select Name from Master_Product Where ID='" & Val(PGrid.Rows(i).Cells("pProduct").Tag) & "'").ToLower) Then
-                        PGrid.Rows(i).Cells("pproduct").ErrorText = "Invalid " & PGrid.Columns("pproduct").Name
+                        PGrid.Rows(i).Cells("pproduct").ErrorText = "Invalid " & PGrid.Columns("PProduct").Name
                     End If
                     If PGrid.Rows(i).Cells("pbatchno").Value.ToString.ToLower <> (SingleString("Select BatchNo from Master_Batchlist Where ID='" & Val(PGrid.Rows(i).Cells("pbatchno").Tag) & "'").ToLower) Then
                         If PGrid.Rows(i).Cells("pbatchno").Value.ToString.ToLower <> ("base") Then
-                            PGrid.Rows(i).Cells("pbatchno").ErrorText = "Invalid " & PGrid.Columns("pbatchno").Name
+                            PGrid.Rows(i).Cells("pbatchno").ErrorText = "Invalid " & PGrid.Columns("PBatchNO").Name
                         Else
 
                             PGrid.Rows(i).Cells("pbatchno").Tag = "Null"
                         End If
                     End If
                     If PGrid.Rows(i).Cells("punit").Value.ToString.ToLower <> (SingleString("Select (Select Name From Master_Unit Where ID=Mp.Unit) from Master_Pricelist mp Where ID='" & Val(PGrid.Rows(i).Cells("pUnit").Tag) & "'").ToLower) Then
-                        PGrid.Rows(i).Cells("punit").ErrorText = "Invalid " & PGrid.Columns("punit").Name
+                        PGrid.Rows(i).Cells("punit").ErrorText = "Invalid " & PGrid.Columns("PUnit").Name
                     End If
                     If Val(PGrid.Rows(i).Cells("pnetamount").Value) = 0 Then
-                        PGrid.Rows(i).Cells("pnetamount").ErrorText = "Invalid " & PGrid.Columns("pnetamount").Name
+                        PGrid.Rows(i).Cells("pnetamount").ErrorText = "Invalid " & PGrid.Columns("PNetAmount").Name
                     End If
                     If Val(PGrid.Rows(i).Cells("PQuantity").Value) = 0 Then
                         PGrid.Rows(i).Cells("PQuantity").ErrorText = "Invalid " & PGrid.Columns("PQuantity").Name

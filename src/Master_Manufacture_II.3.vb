@@ -7,7 +7,7 @@ Partial Public Class Master_Manufacture_II
             RGrid.Rows.Clear()
             Dim dt As Object
             ' Doubling apostrophes keeps VNo inside the quoted SQL literal.
-            dt = General_Class.Get_Datatable("Select VNo,Product,(Select Date from Production_Header where vno=mp.vno ) as Date, (Select Name from Master_Product where id=mp.Product ) as ProductName,BatchNo as BatchID,(Select BatchNo from Master_BatchList where id=mp.BatchNo ) as BatchNo,(Select (Select Name from Master_Unit Where ID=mpl.Unit ) From Master_Pricelist mpl where ID=mp.Unit ) as UnitName,Unit,UnitQty ,SalesRate,PurchaseRate,NetAmount,Quantity  from Rawmaterial_Body mp where VNo ='" & Replace(VNo, "'", "''") & "' Order by ID ")
+            dt = General_Class.Get_Datatable("Select VNo,Product,(Select Date from Production_Header where vno=mp.vno ) as Date, (Select Name from Master_Product where id=mp.Product ) as ProductName,BatchNo as BatchID,(Select BDescription from Master_BatchList where id=mp.BatchNo ) AS BDescription,(Select Package from Master_BatchList where id=mp.BatchNo ) AS BPackage,(Select BatchNo from Master_BatchList where id=mp.BatchNo ) as BatchNo,(Select (Select Name from Master_Unit Where ID=mpl.Unit ) From Master_Pricelist mpl where ID=mp.Unit ) as UnitName,Unit,UnitQty ,SalesRate,PurchaseRate,NetAmount,Quantity  from Rawmaterial_Body mp where VNo ='" & Replace(VNo, "'", "''") & "' Order by ID ")
             For I As Integer = 0 To dt.Rows.Count - 1
                 If I = 0 Then
                     ' The header date is taken only from the first raw material row, so if there

@@ -9,7 +9,7 @@ Partial Public Class Master_Manufacture_II
     Friend WithEvents lstatus As System.Windows.Forms.Button
     Dim GridName As String
 
-    Private Sub TEMPLATEToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TEMPLATEToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TEMPLATEToolStripMenuItem.Click
         Dim Flag As Boolean = False
         ' Deleting first makes the inserts replace the saved layout instead of adding to it.
         General_Class.Cmd_Execute("Delete From GridAdjustment Where GridName='RAWMATERIAL'")
@@ -42,20 +42,20 @@ Partial Public Class Master_Manufacture_II
             MsgBox("Try Again! Failed")
         End If
     End Sub
-    Private Sub PGrid_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs)
+    Private Sub PGrid_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs) Handles PGrid.UserDeletingRow
         ' The button text must match exactly, case included.
         If lstatus.Text = "READ MODE" Then
             e.Cancel = True
         End If
     End Sub
-    Private Sub RGrid_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs)
+    Private Sub RGrid_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs) Handles RGrid.UserDeletingRow
         If lstatus.Text = "READ MODE" Then
             e.Cancel = True
         End If
     End Sub
-    Private Sub Master_Sales_FormClosing(sender As Object, e As FormClosingEventArgs)
-        ' Closing is cancelled only when both grids are empty.
-        If PGrid.RowCount <> 0 Or RGrid.RowCount <> 0 Then
+    Private Sub Master_Sales_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Closing is cancelled while either grid holds a line besides its entry row.
+        If PGrid.RowCount <= 1 And RGrid.RowCount <= 1 Then
 
         Else
             e.Cancel = True

@@ -1,6 +1,21 @@
 Partial Class Master_Manufacture_II
     Inherits System.Windows.Forms.Form
 
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
@@ -1219,4 +1234,73 @@ Partial Class Master_Manufacture_II
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel8 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel9 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel17 As System.Windows.Forms.Panel
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents TopPanel As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents RawAmount As System.Windows.Forms.Button
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents TDate As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TInvoice As System.Windows.Forms.Button
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents BTNNew As System.Windows.Forms.Button
+    Friend WithEvents BTNSearch As System.Windows.Forms.Button
+    Friend WithEvents BTNDelete As System.Windows.Forms.Button
+    Friend WithEvents BTNSave As System.Windows.Forms.Button
+    Friend WithEvents BTNEdit As System.Windows.Forms.Button
+    Friend WithEvents CenterPanel As System.Windows.Forms.Panel
+    Friend WithEvents Rawtab As System.Windows.Forms.TabPage
+    Friend WithEvents RCompany As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RBarcode As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RBatchNO As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RDESCRIPTION As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RPACKAGE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RUnitQty As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RPurchaseRate As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RLOCATION As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RBALANCEQTY As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RSalesRate As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents RNetAmount As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents CMsOPtion As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents BTNBarcodePrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EditProduct As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditBatch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents TEMPLATEToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Protab As System.Windows.Forms.TabPage
+    Friend WithEvents PBarcode As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PLOCATION As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PBALANCEQTY As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn8 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn11 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn12 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn13 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn14 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn15 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn16 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents NoEnterColumn1 As cynetra.NoEnterColumn
 End Class

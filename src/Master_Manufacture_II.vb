@@ -90,8 +90,8 @@ Partial Public Class Master_Manufacture_II
             RawAmount.Text = NAmt
         End Try
     End Sub
-    Public Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
-        C_E_i_t = 1
+    Public Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
+        p_C_E_i_t = 1
         Select Case PGrid.Columns(e.ColumnIndex).Name
             Case "PQuantity", "PPurchaseRate", "PNetAmount"
                 PGrid_RowSummations(e.RowIndex, "")
@@ -120,7 +120,7 @@ Partial Public Class Master_Manufacture_II
         PGrid.Rows(RN).Cells("PPurchaseRate").Value = 0
         PGrid.Rows(RN).Cells("PNetAmount").Value = 0
     End Sub
-    Private Sub PGridInvoice_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub PGridInvoice_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEnter
         PGridcellenter()
         GridName = "P"
     End Sub
@@ -139,7 +139,7 @@ Partial Public Class Master_Manufacture_II
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub PGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub PGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles PGrid.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 Select Case PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name
@@ -193,7 +193,7 @@ Partial Public Class Master_Manufacture_II
                     Qty = Val(S.DGV.Rows(0).Cells("BQty").Value)
                 Catch ex As Exception
                 End Try
-                PGrid_Row_BatchAdd_Only(S.BATCHTXT.Tag, INDEXFROM, r, 0D)
+                PGrid_Row_BatchAdd_Only(S.BATCHTXT.Tag, INDEXFROM, r, Qty)
             Else
                 Return False
             End If
@@ -227,7 +227,7 @@ Partial Public Class Master_Manufacture_II
                 If Val(SEARCHID) = 0 Then
                     pBARCODESEARCH = False
                 Else
-                    PGrid_Row_Product_Only(0, Indexfrom, SEARCHID)
+                    PGrid_Row_Product_Only(r, Indexfrom, SEARCHID)
                     pBARCODESEARCH = True
                 End If
             End If
@@ -266,7 +266,7 @@ Partial Public Class Master_Manufacture_II
                             pBARCODESEARCH = True
                         End If
                     Else
-                        PGrid_Row_Product_Only(0, Indexfrom, BATCHID)
+                        PGrid_Row_Product_Only(r, Indexfrom, BATCHID)
                         pBARCODESEARCH = True
                     End If
 
@@ -286,9 +286,9 @@ Partial Public Class Master_Manufacture_II
         If SELECTNAME.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' '#' is stripped from the typed name before any lookup.
             SELECTNAME.SEARCHTXT.Text = SELECTNAME.SEARCHTXT.Text.Replace("#", "")
-            ' No match in Master_Account and no ID picked opens EDIT_PRODUCT. The new product's ID
+            ' No match in Master_Product and no ID picked opens EDIT_PRODUCT. The new product's ID
             ' is then found by the returned name.
-            If SingleInteger("Select ID From Master_Account Where Name='" & SELECTNAME.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 And Val(SELECTNAME.SEARCHTXT.Tag) = 0 Then
+            If SingleInteger("Select ID From Master_Product Where Name='" & SELECTNAME.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 And Val(SELECTNAME.SEARCHTXT.Tag) = 0 Then
                 Dim NAME As String
                 NAME = EDIT_PRODUCT(0, SELECTNAME.SEARCHTXT.Text)
                 SELECTNAME.SEARCHTXT.Text = NAME
@@ -334,7 +334,7 @@ LINE1:
         SELECTNAME.TITLELabel.Text = "PRODUCT NAME"
         If SELECTNAME.ShowDialog = Windows.Forms.DialogResult.OK Then
             SELECTNAME.SEARCHTXT.Text = SELECTNAME.SEARCHTXT.Text.Replace("#", "")
-            If SingleInteger("Select ID From Master_Account Where Name='" & SELECTNAME.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 And Val(SELECTNAME.SEARCHTXT.Tag) = 0 Then
+            If SingleInteger("Select ID From Master_Product Where Name='" & SELECTNAME.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 And Val(SELECTNAME.SEARCHTXT.Tag) = 0 Then
                 Dim NAME As String
                 NAME = EDIT_PRODUCT(0, SELECTNAME.SEARCHTXT.Text)
                 SELECTNAME.SEARCHTXT.Text = NAME

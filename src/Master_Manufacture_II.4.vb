@@ -54,8 +54,9 @@ Partial Public Class Master_Manufacture_II
         End If
     End Sub
     Private Sub Master_Sales_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing is cancelled while either grid holds a line besides its entry row.
-        If PGrid.RowCount <= 1 And RGrid.RowCount <= 1 Then
+        ' Closing is cancelled while either grid holds a line besides its entry row that is not a
+        ' saved voucher shown in READ MODE.
+        If (PGrid.RowCount <= 1 And RGrid.RowCount <= 1) Or lstatus.Text = "READ MODE" Then
 
         Else
             e.Cancel = True

@@ -80,7 +80,9 @@ Public Class ManufactureTests
                      Assert.Equal(45.0, Val(M.ProAmount.Text))
                      Assert.Equal("READ MODE", M.lstatus.Text)
                      Assert.True(M.PGrid.ReadOnly)
-                     Done(M)
+                     ' A saved voucher shown read-only holds nothing unsaved, so the screen closes.
+                     M.Close()
+                     Assert.True(M.IsDisposed)
                  End Sub)
     End Sub
 

@@ -32,6 +32,9 @@ Partial Class MAINFORM
         Me.VouchersMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.CashMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ClearingMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CashClearMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BillClearMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AgencyClearMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -98,8 +101,24 @@ Partial Class MAINFORM
         '
         'ClearingMenu
         '
+        Me.ClearingMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CashClearMenu, Me.BillClearMenu, Me.AgencyClearMenu})
         Me.ClearingMenu.Name = "ClearingMenu"
         Me.ClearingMenu.Text = "&Bill clearing"
+        '
+        'CashClearMenu
+        '
+        Me.CashClearMenu.Name = "CashClearMenu"
+        Me.CashClearMenu.Text = "&Cash clearing (bill barcode)"
+        '
+        'BillClearMenu
+        '
+        Me.BillClearMenu.Name = "BillClearMenu"
+        Me.BillClearMenu.Text = "&Bill clearing"
+        '
+        'AgencyClearMenu
+        '
+        Me.AgencyClearMenu.Name = "AgencyClearMenu"
+        Me.AgencyClearMenu.Text = "&Agency clearing (route order)"
         '
         'SalesMenu
         '
@@ -211,6 +230,9 @@ Partial Class MAINFORM
     Friend WithEvents VouchersMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CashMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ClearingMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CashClearMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BillClearMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgencyClearMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem

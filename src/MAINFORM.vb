@@ -73,6 +73,26 @@ Public Class MAINFORM
         screen.Show()
     End Sub
 
+    ' The bill-clearing receipts. SalesType.Text is the voucher type (Cash_Header.Type, the grid
+    ' layout's and the print layout's key), SalesType.Tag the account types of the counter account.
+    Private Sub CashClearMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CashClearMenu.Click
+        Dim screen As New MASTER_CASHCLEAR
+        screen.SalesType.Text = "CASHCLEAR" : screen.SalesType.Tag = "1"
+        Open(screen)
+    End Sub
+
+    Private Sub BillClearMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BillClearMenu.Click
+        Dim screen As New MASTER_BILLCLEAR
+        screen.SalesType.Text = "BILLCLEAR" : screen.SalesType.Tag = "1"
+        Open(screen)
+    End Sub
+
+    Private Sub AgencyClearMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AgencyClearMenu.Click
+        Dim screen As New MASTER_AGENCYCLEAR
+        screen.SalesType.Text = "AGENCYCLEAR" : screen.SalesType.Tag = "1"
+        Open(screen)
+    End Sub
+
     Private Sub PrintLayoutMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintLayoutMenu.Click
         Dim layout As New CUI_Voucher
         layout.MdiParent = Me

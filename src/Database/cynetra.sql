@@ -1309,9 +1309,12 @@ BEGIN
 END
 GO
 
--- Every bill with what it came to (InvoiceValue), what was paid against it (Paid, from the
--- clearing receipts' lines) and what is still open (Balance). Debit bills are owed to us (sales,
--- Process 1), Credit bills are owed by us (purchases, Process 6).
+-- Every bill with what it came to (InvoiceValue), what was paid against it (Paid: the cash taken
+-- with the bill, then the clearing receipts' lines) and what is still open (Balance). Debit bills
+-- are owed to us (sales, Process 1), Credit bills are owed by us (purchases, Process 6). A clearing
+-- line (Cash_Body with TowardsVNo, Comment3 the bill's Mode) holds the party as its Account on a
+-- Debit bill and as its Contra on a Credit bill, the counter account on the other side; it is
+-- listed under the party, so the bill's rows and its clearings sum to what is still open.
 CREATE VIEW Balancevoucher AS
 SELECT 'Debit' AS Mode, VNo, Account, Contra, ISNULL(InvoiceValue, 0) AS InvoiceValue, ISNULL(CashReceipt, 0) AS Paid,
        ISNULL(InvoiceValue, 0) - ISNULL(CashReceipt, 0) AS Balance, Date, 1 AS Process
@@ -1321,7 +1324,8 @@ SELECT 'Credit', VNo, Account, Contra, ISNULL(InvoiceValue, 0), ISNULL(CashRecei
        ISNULL(InvoiceValue, 0) - ISNULL(CashReceipt, 0), Date, 6
 FROM Purchase_Header
 UNION ALL
-SELECT ISNULL(Comment3, 'Debit'), TowardsVNo, Account, Contra, 0, ISNULL(Amount, 0), 0 - ISNULL(Amount, 0), Date, 2
+SELECT ISNULL(Comment3, 'Debit'), TowardsVNo, CASE WHEN Comment3 = 'Credit' THEN Contra ELSE Account END,
+       CASE WHEN Comment3 = 'Credit' THEN Account ELSE Contra END, 0, ISNULL(Amount, 0), 0 - ISNULL(Amount, 0), Date, 2
 FROM Cash_Body
 WHERE ISNULL(TowardsVNo, '') <> ''
 GO
@@ -1443,4 +1447,16 @@ INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('UNSET_INCLRATE_PURCHASEFORM', '0', '', '', '');
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('VATTYPE', 'GROSS', '', '', '');
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('WEIGHTSCALE', '0', '', '', '');
+GO
+
+-- MASTER_CASHCLEAR, MASTER_BILLCLEAR, MASTER_AGENCYCLEAR (bill clearing): the grid layout of the
+-- voucher type each is opened with from the main window. Their numbers come from the series
+-- BILLAMOUNT_31 and their counter account is the first cash account (CASH).
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES
+('CASHCLEAR', 'Description', 250, 'Bill', 'True', 0), ('CASHCLEAR', 'MODE', 60, 'Mode', 'True', 1), ('CASHCLEAR', 'VNO', 80, 'VNo', 'True', 2), ('CASHCLEAR', 'AMOUNT', 90, 'Amount', 'True', 3),
+('CASHCLEAR', 'PAID', 90, 'Paid', 'True', 4), ('CASHCLEAR', 'Netamount', 90, 'Cash Receipt', 'True', 5), ('CASHCLEAR', 'BALANCE', 90, 'Balance', 'True', 6), ('CASHCLEAR', 'COMMENT1', 150, 'Comments', 'True', 7),
+('BILLCLEAR', 'Description', 250, 'Bill', 'True', 0), ('BILLCLEAR', 'MODE', 60, 'Mode', 'True', 1), ('BILLCLEAR', 'VNO', 80, 'VNo', 'True', 2), ('BILLCLEAR', 'AMOUNT', 90, 'Amount', 'True', 3),
+('BILLCLEAR', 'PAID', 90, 'Paid', 'True', 4), ('BILLCLEAR', 'Netamount', 90, 'Cash Receipt', 'True', 5), ('BILLCLEAR', 'BALANCE', 90, 'Balance', 'True', 6), ('BILLCLEAR', 'COMMENT1', 150, 'Comments', 'True', 7),
+('AGENCYCLEAR', 'Description', 250, 'Bill', 'True', 0), ('AGENCYCLEAR', 'MODE', 60, 'Mode', 'True', 1), ('AGENCYCLEAR', 'VNO', 80, 'VNo', 'True', 2), ('AGENCYCLEAR', 'AMOUNT', 90, 'Amount', 'True', 3),
+('AGENCYCLEAR', 'PAID', 90, 'Paid', 'True', 4), ('AGENCYCLEAR', 'Netamount', 90, 'Cash Receipt', 'True', 5), ('AGENCYCLEAR', 'BALANCE', 90, 'Balance', 'True', 6), ('AGENCYCLEAR', 'COMMENT1', 150, 'Comments', 'True', 7);
 GO

@@ -142,7 +142,7 @@ Partial Public Class MASTER_AGENCYCLEAR
         ' Matches accounts whose parent or own name equals TAccount.Text, doubling quotes so a
         ' name like O'Neil stays inside the literal. Only voucher groups whose summed balance is
         ' not zero are kept.
-        TDtTable = Get_Datatable("Select Mode,VNo,Account,(Select Name from Master_account where id=bv.Account) as Accountname,Sum(InvoiceValue) as Invoicevalue,Sum(Paid) as Paid,Sum(Balance) As Balance FROM Balancevoucher bv where account in (Select Id from master_account where parent='" & Replace(TAccount.Text, "'", "''") & "' Or name='" & Replace(TAccount.Text, "'", "''") & "' )  Group by Mode,Account,VNo Having Sum(Balance)<>0 Order By (Select isnull(LineSNo,0) from Master_account where id=bv.Account),Account,Date,VNo")
+        TDtTable = Get_Datatable("Select Mode,VNo,Account,(Select Name from Master_account where id=bv.Account) as Accountname,Sum(InvoiceValue) as Invoicevalue,Sum(Paid) as Paid,Sum(Balance) As Balance FROM Balancevoucher bv where account in (Select Id from master_account where parent='" & Replace(TAccount.Text, "'", "''") & "' Or name='" & Replace(TAccount.Text, "'", "''") & "' )  Group by Mode,Account,VNo Having Sum(Balance)<>0 Order By (Select isnull(LineSNo,0) from Master_account where id=bv.Account),Account,Min(Date),VNo")
 
         For I As Integer = 0 To TDtTable.Rows.Count - 1
             PGrid.Rows.Add()

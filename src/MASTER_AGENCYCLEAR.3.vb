@@ -11,23 +11,15 @@ Partial Public Class MASTER_AGENCYCLEAR
                 Exit Sub
             End If
         Next
-        ' Keeps the selected account across Clear("") so the grid can be rebuilt for the same
-        ' party.
-        Dim LTag = TAccount.Tag
-        Dim LTChargeTag = TAccount.Text
-        Clear("")
-        TAccount.Tag = LTag
-        TAccount.Text = LTChargeTag
         Dim DT As New DataTable
-        PGrid.Rows.Clear()
 
         ' Only vouchers with a nonzero summed balance are listed. Rows are ordered by the
-        ' account's LineSNo, with a missing value treated as 0, and then by account, date and
-        ' voucher.
+        ' account's LineSNo, with a missing value treated as 0, and then by account, first date
+        ' and voucher.
         DT = Get_Datatable("Select Mode,VNo,Account,(Select Name from Master_account where id=bv.Account) as Accountname,Sum(InvoiceValue) as Invoicevalue,Sum(Paid) as Paid,Sum(Balance) As Balance FROM Balancevoucher bv where VNO='" & Replace(VNO, "'", "''") & "' " & _
-        " Group by Mode,Account,VNo Having Sum(Balance)<>0 Order By (Select isnull(LineSNo,0) from Master_account where id=bv.Account),Account,Date,VNo")
+        " Group by Mode,Account,VNo Having Sum(Balance)<>0 Order By (Select isnull(LineSNo,0) from Master_account where id=bv.Account),Account,Min(Date),VNo")
         For i As Integer = 0 To DT.Rows.Count - 1
-            PGrid.Rows.Add()
+            PGrid.Rows.Insert(i)
             PGrid.Rows(i).Cells("MODE").Value = DT.Rows(i)("MODE")
             If PGrid.Rows(i).Cells("MODE").Value.ToString.ToLower = "credit" Then
                 PGrid.Rows(i).Cells("Contra").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(i)("Account")) & "'")
@@ -76,16 +68,16 @@ Partial Public Class MASTER_AGENCYCLEAR
     Sub Set_addBalance_Info(ByVal data As String)
         Dim DT As New DataTable
         DT = Get_Datatable("Select Mode,VNo,Account,(Select Name from Master_account where id=bv.Account) as Accountname,Sum(InvoiceValue) as Invoicevalue,Sum(Paid) as Paid,Sum(Balance) As Balance FROM Balancevoucher bv where account in (Select Id from master_account where name='" & Replace(data, "'", "''") & "' )  " & _
-        "Group by Mode,Account,VNo Having Sum(Balance)<>0 Order By (Select isnull(LineSNo,0) from Master_account where id=bv.Account),Account,Date,VNo")
+        "Group by Mode,Account,VNo Having Sum(Balance)<>0 Order By (Select isnull(LineSNo,0) from Master_account where id=bv.Account),Account,Min(Date),VNo")
         Dim kl As Integer = 0
-        ' i runs over the positions the new rows will take after the existing ones, and kl indexes
-        ' the query result.
-        For i As Integer = PGrid.RowCount To PGrid.RowCount + DT.Rows.Count - 1
+        ' kl indexes the query result, and i is the position each new row takes after the
+        ' existing ones.
+        For kl = 0 To DT.Rows.Count - 1
             If Checkvno(DT.Rows(kl)("VNo")) = 1 Then
                 GoTo line
 
             End If
-            PGrid.Rows.Add()
+            Dim i As Integer = PGrid.Rows.Add()
             PGrid.Rows(i).Cells("MODE").Value = DT.Rows(kl)("MODE")
             If PGrid.Rows(i).Cells("MODE").Value.ToString.ToLower = "credit" Then
                 PGrid.Rows(i).Cells("Contra").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(kl)("Account")) & "'")
@@ -112,7 +104,6 @@ Partial Public Class MASTER_AGENCYCLEAR
             PGrid.Rows(i).Cells("BALANCE").Tag = DT.Rows(kl)("BALANCE")
 
             Rowsummary(i, "NO")
-            kl = kl + 1
 line:
 
         Next
@@ -125,7 +116,7 @@ line:
     End Sub
     Function Checkvno(Optional ByVal vno As String = "") As Integer
         For i As Integer = 0 To PGrid.RowCount - 1
-            If PGrid.Rows(i).Cells("VNo").Value.ToString.ToLower = vno Then Return 1
+            If PGrid.Rows(i).Cells("VNo").Value.ToString.ToLower = vno.ToLower Then Return 1
         Next
         Return 0
     End Function
@@ -139,19 +130,20 @@ line:
         PGrid.Rows.Clear()
         ' Reopens a saved settlement from Cash_Body. The invoice, paid and balance figures are
         ' totals of every balancevoucher row for the voucher each line settles.
-        DT = Get_Datatable("Select ID,COMMENT3 AS Mode,TowardsVNo,Contra,Account,(Select Account From Cash_Header Where VNo=bv.VNo) as HAccount,(Select Contra From Cash_Header Where VNo=bv.VNo) as HContra,(Select Name From Master_Account Where ID=bv.account) as AccountName,(Select Name From Master_Account Where ID=bv.contra) as ContraName,(Select Sum(Invoicevalue) from balancevoucher where vno=bv.towardsvno) as invoicevalue,(Select Sum(balance) from balancevoucher where vno=bv.towardsvno) as balance,(Select Sum(paid) from balancevoucher where vno=bv.towardsvno) as paid,VNo,Date,amount as Netamount,comment1,comment2 FROM Cash_Body bv where vno='" & Replace(vno, "'", "''") & "' Order By (Select isnull(LineSNo,0) from Master_account where id=(case when bv.mode='DEBIT' THEN bv.CONTRA ELSE bv.ACCOUNT END)),Account,Date,VNo")
+        DT = Get_Datatable("Select ID,COMMENT3 AS Mode,TowardsVNo,Contra,Account,(Select Account From Cash_Header Where VNo=bv.VNo) as HAccount,(Select Contra From Cash_Header Where VNo=bv.VNo) as HContra,(Select Name From Master_Account Where ID=bv.account) as AccountName,(Select Name From Master_Account Where ID=bv.contra) as ContraName,(Select Sum(Invoicevalue) from balancevoucher where vno=bv.towardsvno) as invoicevalue,(Select Sum(balance) from balancevoucher where vno=bv.towardsvno) as balance,(Select Sum(paid) from balancevoucher where vno=bv.towardsvno) as paid,VNo,Date,amount as Netamount,comment1,comment2 FROM Cash_Body bv where vno='" & Replace(vno, "'", "''") & "' Order By (Select isnull(LineSNo,0) from Master_account where id=(case when bv.COMMENT3='DEBIT' THEN bv.CONTRA ELSE bv.ACCOUNT END)),Account,Date,VNo")
         For i As Integer = 0 To DT.Rows.Count - 1
             ' The header account and contra come from the first line only.
             If i = 0 Then
                 TAccount.Tag = DT.Rows(0)("HAccount")
                 Accountxt.Tag = DT.Rows(0)("HContra")
                 TAccount.Text = SingleString("Select Name From Master_Account Where  ID= '" & SqlText(TAccount.Tag) & "' ")
+                Accountxt.Text = ""
                 set_accounttxt(Accountxt.Tag)
             End If
             PGrid.Rows.Add()
             TVNo.Text = DT.Rows(i)("VNo")
             TDate.Text = Format(CDate(DT.Rows(0)("Date")), "dd/MM/yyyy")
-            DateValue = Format(CDate(DT.Rows(0)("Date")), "MM/dd/yyyy")
+            DateValue = CDate(DT.Rows(0)("Date"))
             ' Each row's Tag keeps its Cash_Body ID.
             PGrid.Rows(i).Tag = DT.Rows(i)("ID")
             PGrid.Rows(i).Cells("MODE").Value = DT.Rows(i)("MODE")

@@ -15,11 +15,11 @@ Partial Public Class MASTER_BILLCLEAR
         dtable = Get_Datatable(Str)
         Dim cnt As Integer = 0
         Dim inc As Integer = PGrid.RowCount
-        For x As Integer = inc To PGrid.RowCount + dtable.Rows.Count - 1
+        For cnt = 0 To dtable.Rows.Count - 1
             If Checkvno(dtable.Rows(cnt).Item("VNo")) = 1 Then
                 Continue For
             End If
-            PGrid.Rows.Add()
+            Dim x As Integer = PGrid.Rows.Add()
             PGrid.Rows(x).Cells("MODE").Value = dtable.Rows(cnt).Item("MODE")
             If PGrid.Rows(x).Cells("MODE").Value.ToString.ToLower = "credit" Then
                 PGrid.Rows(x).Cells("Contra").Value = SingleString("Select Name from Master_Account Where ID='" & dtable.Rows(cnt).Item("Account") & "'")
@@ -45,7 +45,6 @@ Partial Public Class MASTER_BILLCLEAR
             PGrid.Rows(x).Cells("PAID").Value = dtable.Rows(cnt).Item("PAID")
             PGrid.Rows(x).Cells("BALANCE").Tag = dtable.Rows(cnt).Item("BALANCE")
             Rowsummary(x, "NO")
-            cnt += 1
         Next
         Summary()
         Try
@@ -55,7 +54,7 @@ Partial Public Class MASTER_BILLCLEAR
     End Sub
     Public Function Checkvno(Optional ByVal voucherNo As String = "") As Integer
         For x As Integer = 0 To PGrid.RowCount - 1
-            If PGrid.Rows(x).Cells("VNo").Value.ToString.ToLower = voucherNo Then
+            If PGrid.Rows(x).Cells("VNo").Value.ToString.ToLower = voucherNo.ToLower Then
                 Return 1
             End If
         Next
@@ -74,6 +73,7 @@ Partial Public Class MASTER_BILLCLEAR
 
 
                 TAccount.Text = SingleString("Select Name From Master_Account Where  ID= '" & TAccount.Tag & "' ")
+                Accountxt.Text = ""
                 set_accounttxt(Accountxt.Tag)
             End If
 
@@ -82,7 +82,7 @@ Partial Public Class MASTER_BILLCLEAR
             TVNo.Text = datatable.Rows(a).Item("VNo")
             TDate.Text = Format(CDate(datatable.Rows(0).Item("Date")), "dd/MM/yyyy")
 
-            DateValue = CDate(Format(CDate(datatable.Rows(0).Item("Date")), "MM/dd/yyyy"))
+            DateValue = CDate(datatable.Rows(0).Item("Date"))
             PGrid.Rows(a).Tag = datatable.Rows(a).Item("ID")
             PGrid.Rows(a).Cells("MODE").Value = datatable.Rows(a).Item("MODE")
             PGrid.Rows(a).Cells("VNO").Value = datatable.Rows(a).Item("TowardsVNo")

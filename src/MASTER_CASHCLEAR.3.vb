@@ -10,21 +10,13 @@ Partial Public Class MASTER_CASHCLEAR
                 Exit Sub
             End If
         Next
-        ' The account is kept and restored around Clear so the selected account survives it.
-        Dim accountTag = TAccount.Tag
-        Dim accountText As Object = TAccount.Text
-        Clear("")
-        TAccount.Tag = accountTag
-        TAccount.Text = accountText
-
         Dim DT As New DataTable
-        PGrid.Rows.Clear()
 
         ' Only bills whose summed balance is non-zero are loaded, one row per Mode, Account and
         ' VNo. Quotes in VNO are doubled to keep it inside the literal.
         DT = Get_Datatable("Select Mode,VNo,Account,(Select Name from Master_account where id=bv.Account) as Accountname,Sum(InvoiceValue) as Invoicevalue,Sum(Paid) as Paid,Sum(Balance) As Balance FROM Balancevoucher bv where VNO='" & Replace(VNO, "'", "''") & "'  Group by Mode,Account,VNo Having Sum(Balance)<>0 Order By Accountname,VNo")
         For I As Integer = 0 To DT.Rows.Count - 1
-            PGrid.Rows.Add()
+            PGrid.Rows.Insert(I)
             PGrid.Rows(I).Cells("MODE").Value = DT.Rows(I).Item("MODE")
             ' For credit rows the bill's account becomes Contra and the form's account becomes
             ' Account. Other modes swap the two.
@@ -81,13 +73,13 @@ Partial Public Class MASTER_CASHCLEAR
         DT = Get_Datatable("Select Mode,VNo,Account,(Select Name from Master_account where id=bv.Account) as Accountname,Sum(InvoiceValue) as Invoicevalue,Sum(Paid) as Paid,Sum(Balance) As Balance FROM Balancevoucher bv where account in (Select Id from master_account where name='" & Replace(data, "'", "''") & "' )  Group by Mode,Account,VNo Having Sum(Balance)<>0 Order By Accountname,VNo")
         Dim N As Integer = 0
 
-        For I As Integer = PGrid.RowCount To PGrid.RowCount + DT.Rows.Count - 1
+        For N = 0 To DT.Rows.Count - 1
 
             'Add Single Cell Value in Grid
             If Checkvno(DT.Rows(N).Item("VNo")) = 1 Then
             Else
 
-            PGrid.Rows.Add()
+            Dim I As Integer = PGrid.Rows.Add()
             PGrid.Rows(I).Cells("MODE").Value = DT.Rows(N).Item("MODE")
             If PGrid.Rows(I).Cells("MODE").Value.ToString.ToLower = "credit" Then
                 'Contra
@@ -121,7 +113,6 @@ Partial Public Class MASTER_CASHCLEAR
             PGrid.Rows(I).Cells("BALANCE").Tag = DT.Rows(N).Item("BALANCE")
 
             Rowsummary(I, "NO")
-                N = N + 1
             End If
 
         Next
@@ -132,12 +123,12 @@ Partial Public Class MASTER_CASHCLEAR
         End Try
     End Sub
     ''' <summary>
-    ''' Returns 1 when any grid row's VNo, lowercased, equals vno as passed, and 0 otherwise,
+    ''' Returns 1 when any grid row's VNo equals vno, compared lowercased, and 0 otherwise,
     ''' including when the grid is empty.
     ''' </summary>
     Public Function Checkvno(Optional ByVal vno As String = "") As Integer
         For I As Integer = 0 To PGrid.RowCount - 1
-            If PGrid.Rows(I).Cells("VNo").Value.ToString.ToLower = vno Then Return 1
+            If PGrid.Rows(I).Cells("VNo").Value.ToString.ToLower = vno.ToLower Then Return 1
         Next
         Return 0
     End Function
@@ -161,12 +152,13 @@ Partial Public Class MASTER_CASHCLEAR
                 TAccount.Tag = DT.Rows(0).Item("HAccount")
                 Accountxt.Tag = DT.Rows(0).Item("HContra")
                 TAccount.Text = SingleString("Select Name From Master_Account Where  ID= '" & SqlText(TAccount.Tag) & "' ")
+                Accountxt.Text = ""
                 set_accounttxt(CInt(Accountxt.Tag))
             End If
             PGrid.Rows.Add()
             TVNo.Text = DT.Rows(I).Item("VNo")
             TDate.Text = Format(CDate(DT.Rows(0).Item("Date")), "dd/MM/yyyy")
-            DateValue = CDate(Format(CDate(DT.Rows(0).Item("Date")), "MM/dd/yyyy"))
+            DateValue = CDate(DT.Rows(0).Item("Date"))
             PGrid.Rows(I).Tag = DT.Rows(I).Item("ID")
             PGrid.Rows(I).Cells("MODE").Value = DT.Rows(I).Item("MODE")
             PGrid.Rows(I).Cells("VNO").Value = DT.Rows(I).Item("TowardsVNo")

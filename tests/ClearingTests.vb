@@ -1,0 +1,402 @@
+Imports cynetra
+
+''' <summary>
+''' The bill-clearing receipts (MASTER_CASHCLEAR, MASTER_BILLCLEAR, MASTER_AGENCYCLEAR), opened from
+''' the main window's Bill clearing menu: a party's open bills (Balancevoucher) are listed, amounts
+''' allocated to them, and one Cash_Header with a Cash_Body line a settled bill is saved.
+''' </summary>
+Public Class ClearingTests
+
+    ''' <summary>A party account; its bills are kept under its ID.</summary>
+    Private Shared Function Party(ByVal name As String, Optional ByVal type As Integer = 3, Optional ByVal parent As String = "", Optional ByVal route As Integer = 0) As Integer
+        Assert.True(Cmd_Execute("Insert Into Master_Account (Name, FullName, AccountType, IsGroup, Parent, LineSNo) Values (@name, @name, @type, 'False', @parent, @route)", "@name", name, "@type", type, "@parent", parent, "@route", route))
+        Return SingleInteger("Select ID From Master_Account Where Name='" & name & "'")
+    End Function
+
+    ''' <summary>A bill's header as the billing screens save it: SALES (Debit) or PURCHASE (Credit).</summary>
+    Private Shared Sub Bill(ByVal table As String, ByVal vno As String, ByVal party As Integer, ByVal amount As Decimal, Optional ByVal paid As Decimal = 0, Optional ByVal day As Date = #1/15/2025#)
+        Assert.True(Cmd_Execute("Insert Into " & table & "_Header (VNo, Account, Date, InvoiceValue, CashReceipt) Values (@vno, @party, @day, @amount, @paid)", "@vno", vno, "@party", party, "@day", day, "@amount", amount, "@paid", paid))
+    End Sub
+
+    Private Shared Function Cash() As Integer
+        Return SingleInteger("Select ID From Master_Account Where Name='CASH'")
+    End Function
+
+    ''' <summary>Clicks the menu entry and gives the screen it opened.</summary>
+    Private Shared Function Open(Of T As Form)(ByVal menu As ToolStripMenuItem) As T
+        menu.PerformClick()
+        Return DirectCast(Main.ActiveMdiChild, T)
+    End Function
+
+    ''' <summary>Answers the next account or voucher search with the first row found for text.</summary>
+    Private Shared Sub Pick(ByVal text As String)
+        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
+                                         f.SEARCHTXT.Text = text
+                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
+                                     End Sub)
+    End Sub
+
+    ''' <summary>Answers the next InputBox with text.</summary>
+    Private Shared Sub Type(ByVal text As String)
+        Desk.Answer(Of Form)(Sub(f)
+                                 f.Controls.OfType(Of TextBox).Single.Text = text
+                                 f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                             End Sub)
+    End Sub
+
+    ''' <summary>Types a bill number into the barcode box and presses Enter.</summary>
+    Private Shared Sub Scan(ByVal box As TextBox, ByVal vno As String)
+        box.Text = vno
+        Desk.Key(box, Keys.Enter)
+    End Sub
+
+    ''' <summary>Picks the party and spreads amount over its bills (bulk amount), then saves.</summary>
+    Private Shared Sub Settle(ByVal screen As MASTER_CASHCLEAR, ByVal party As String, ByVal amount As String)
+        Pick(party)
+        Desk.Click(screen.TAccount)
+        Type(amount)
+        Type("")
+        Desk.Click(screen.BTN_Bulkamount)
+        Desk.Click(screen.BTNSave)
+    End Sub
+
+    ''' <summary>The grid's rows as "VNO:Netamount:BALANCE".</summary>
+    Private Shared Function Rows(ByVal grid As DataGridView) As String()
+        Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) C_String(r.Cells("VNO").Value) & ":" & Val(C_String(r.Cells("Netamount").Value)) & ":" & Val(C_String(r.Cells("BALANCE").Value))).ToArray
+    End Function
+
+    ''' <summary>A voucher's lines as "TowardsVNo:Account:Contra:Amount:Comment3".</summary>
+    Private Shared Function Lines(ByVal vno As String) As String()
+        Return Get_Datatable("Select TowardsVNo, Account, Contra, Amount, Comment3 From Cash_Body Where VNo=@vno Order By TowardsVNo", "@vno", vno).Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", C_String(r(0)), C_String(r(1)), C_String(r(2)), Val(C_String(r(3))), C_String(r(4)))).ToArray
+    End Function
+
+    <Fact>
+    Public Sub CASHCLEAR_opens_with_a_new_number_and_the_cash_account_and_lists_a_party_s_open_bills()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim shop As Integer = Party("CC SHOP")
+                     Dim branch As Integer = Party("CC SHOP BRANCH", 3, "CC SHOP")
+                     Party("CC SUPPLIER", 4)
+                     Bill("SALES", "CCS-1", shop, 500)
+                     Bill("SALES", "CCS-2", branch, 300, 100)
+                     Bill("SALES", "CCS-3", shop, 200, 200)
+                     Bill("PURCHASE", "CCP-1", shop, 400)
+                     Dim number As String = InvoiceID("BILLAMOUNT_31", "CASH_HEADER")
+                     Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
+                     Assert.Equal(number, screen.TVNo.Text)
+                     Assert.Equal(Cash(), CInt(screen.Accountxt.Tag))
+                     Assert.Equal("Search Account", screen.TAccount.Text)
+                     Assert.True(screen.PGrid.Columns("Netamount").Visible)
+                     Assert.False(screen.PGrid.Columns("Account").Visible)
+
+                     ' The party and its branch, less the bill paid at the counter; the purchase
+                     ' bill (Credit) has the party on the Contra side.
+                     Pick("CC SHOP")
+                     Desk.Click(screen.TAccount)
+                     Assert.Equal(shop, CInt(screen.TAccount.Tag))
+                     Assert.Equal({"CCP-1:0:400", "CCS-1:0:500", "CCS-2:0:200"}, Rows(screen.PGrid))
+                     Assert.Equal({shop, Cash()}, {CInt(screen.PGrid.Rows(0).Cells("Contra").Tag), CInt(screen.PGrid.Rows(0).Cells("Account").Tag)})
+                     Assert.Equal({shop, Cash()}, {CInt(screen.PGrid.Rows(1).Cells("Account").Tag), CInt(screen.PGrid.Rows(1).Cells("Contra").Tag)})
+                     Assert.Equal("1100", screen.LBalance.Text)
+
+                     ' F9 finds a bill by the start of its description.
+                     Type("cc shop b")
+                     Desk.Key(screen, Keys.F9)
+                     Assert.Equal(2, screen.PGrid.CurrentCell.RowIndex)
+
+                     ' F5 searches too, among suppliers only for a user set to search suppliers.
+                     Dim listed As New List(Of String)
+                     Main.GENERAL_OPTIONS_1("Usercashsearch" & Main.Username.Tag.ToString) = "Supplier"
+                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
+                                                      f.SEARCHTXT.Text = "CC S"
+                                                      listed.AddRange(f.SGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) C_String(r.Cells("Name").Value)))
+                                                      Desk.Key(f.SEARCHTXT, Keys.Escape)
+                                                  End Sub)
+                     Desk.Key(screen, Keys.F5)
+                     Main.GENERAL_OPTIONS_1.Remove("Usercashsearch" & Main.Username.Tag.ToString)
+                     Assert.Equal({"CC SUPPLIER"}, listed)
+                     Assert.Equal(3, screen.PGrid.Rows.Count)
+
+                     ' A credit cashier starts (F7, New) on the CREDITCASHIER account's bills.
+                     Bill("SALES", "CCC-1", SingleInteger("Select ID From Master_Account Where Name='CREDITCASHIER'"), 90)
+                     Main.Usertype.Text = "CREDITCASHIER"
+                     Try
+                         Desk.Key(screen, Keys.F7)
+                     Finally
+                         Main.Usertype.Text = "ADMIN"
+                     End Try
+                     Assert.Equal("CREDITCASHIER", screen.TAccount.Text)
+                     Assert.Equal({"CCC-1:0:90"}, Rows(screen.PGrid))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CASHCLEAR_barcode_box_adds_each_bill_scanned_at_its_open_balance_once()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim shop As Integer = Party("CB SHOP")
+                     Bill("SALES", "CCB-1", shop, 400, 100)
+                     Bill("PURCHASE", "CCB-2", Party("CB SUPPLIER", 4), 250)
+                     Bill("SALES", "CCB-3", shop, 80)
+                     Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
+                     Scan(screen.TBatchNo, "CCB-1")
+                     Scan(screen.TBatchNo, "CCB-2")
+                     Scan(screen.TBatchNo, "CCB-3")
+                     Assert.Equal({"CCB-3:80:0", "CCB-2:250:0", "CCB-1:300:0"}, Rows(screen.PGrid))
+                     Assert.Equal("CB SUPPLIER", screen.TAccount.Text)
+                     Scan(screen.TBatchNo, "ccb-1")
+                     Assert.Equal({"Alreay Exist In (3 Row)"}, Desk.Messages)
+                     ' Delete in the box takes the current bill out, once confirmed.
+                     Desk.Reply(DialogResult.Yes)
+                     Desk.Key(screen.TBatchNo, Keys.Delete)
+                     Assert.Equal({"CCB-2:250:0", "CCB-1:300:0"}, Rows(screen.PGrid))
+                     Dim vno As String = screen.TVNo.Text
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal({"CCB-1:" & shop & ":" & Cash() & ":300:Debit", "CCB-2:" & Cash() & ":" & SingleInteger("Select ID From Master_Account Where Name='CB SUPPLIER'") & ":250:Credit"}, Lines(vno))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CASHCLEAR_saves_a_line_a_settled_bill_and_a_cleared_bill_is_no_longer_open()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim trader As Integer = Party("CV TRADER")
+                     Bill("SALES", "CVS-1", trader, 500)
+                     Bill("PURCHASE", "CVP-1", trader, 300)
+                     Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
+                     Dim vno As String = screen.TVNo.Text
+                     Pick("CV TRADER")
+                     Desk.Click(screen.TAccount)
+                     ' Nothing allocated: nothing is saved.
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Header Where VNo='" & vno & "'"))
+                     ' A bulk amount fills the bills in their order.
+                     Type("600")
+                     Type("ON ACCOUNT")
+                     Desk.Click(screen.BTN_Bulkamount)
+                     Assert.Equal({"CVP-1:300:0", "CVS-1:300:200"}, Rows(screen.PGrid))
+                     Assert.Equal("600", screen.LNetAmount.Text)
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal({"Stored successfully"}, Desk.Messages)
+                     Dim header As DataRow = Get_Datatable("Select Type, Account, Contra, NetAmount From Cash_Header Where VNo=@vno", "@vno", vno).Rows(0)
+                     Assert.Equal("CASHCLEAR:" & trader & ":" & Cash() & ":600", header(0) & ":" & header(1) & ":" & header(2) & ":" & Val(header(3).ToString))
+                     Assert.Equal({"CVP-1:" & Cash() & ":" & trader & ":300:Credit", "CVS-1:" & trader & ":" & Cash() & ":300:Debit"}, Lines(vno))
+                     Assert.Equal(2, SingleInteger("Select Count(*) From Cash_Body Where VNo='" & vno & "' And Comment1='ON ACCOUNT'"))
+                     Assert.NotEqual(vno, screen.TVNo.Text)
+                     ' The purchase bill is cleared; 200 of the sales bill is still open.
+                     Pick("CV TRADER")
+                     Desk.Click(screen.TAccount)
+                     Assert.Equal({"CVS-1:0:200"}, Rows(screen.PGrid))
+                     Assert.Equal(300, Val(screen.PGrid.Rows(0).Cells("PAID").Value))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CASHCLEAR_reopens_a_saved_voucher_by_search_or_at_load_with_its_date_and_what_others_paid()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim shop As Integer = Party("CR SHOP")
+                     Bill("SALES", "CRS-1", shop, 1000, 100)
+                     Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
+                     Dim first As String = screen.TVNo.Text
+                     Pick("CR SHOP")
+                     Desk.Click(screen.TAccount)
+                     Desk.Answer(Of DATESEARCH)(Sub(f)
+                                                    f.MCalender.SetDate(#3/5/2025#)
+                                                    GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MCalender, {New DateRangeEventArgs(#3/5/2025#, #3/5/2025#)})
+                                                End Sub)
+                     Desk.Click(screen.TDate)
+                     Assert.Equal("05/03/2025", screen.TDate.Text)
+                     Type("400")
+                     Type("")
+                     Desk.Click(screen.BTN_Bulkamount)
+                     Desk.Click(screen.BTNSave)
+                     Dim other As String = screen.TVNo.Text
+                     Settle(screen, "CR SHOP", "200")
+
+                     Pick(first)
+                     Desk.Click(screen.BTNSearch)
+                     Assert.Equal(first, screen.TVNo.Text)
+                     Assert.Equal("05/03/2025", screen.TDate.Text)
+                     Assert.Equal("CR SHOP", screen.TAccount.Text)
+                     Assert.Equal("CASHCASH", screen.Accountxt.Text)
+                     ' Paid shows what the counter and the other voucher paid, 100 + 200.
+                     Assert.Equal({"CRS-1:400:300"}, Rows(screen.PGrid))
+                     Assert.Equal(300, Val(screen.PGrid.Rows(0).Cells("PAID").Value))
+                     ' Reopened and saved again where dates are written day first, it keeps its
+                     ' date and its one line.
+                     Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+                     Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                     Try
+                         Pick(first)
+                         Desk.Click(screen.BTNSearch)
+                         Desk.Click(screen.BTNSave)
+                     Finally
+                         Threading.Thread.CurrentThread.CurrentCulture = culture
+                     End Try
+                     Assert.Equal(#3/5/2025#, CDate(Get_Datatable("Select Date From Cash_Header Where VNo=@vno", "@vno", first).Rows(0)(0)))
+                     Assert.Equal({"CRS-1:" & shop & ":" & Cash() & ":400:Debit"}, Lines(first))
+                     screen.Close()
+
+                     ' A screen given Searchvno opens with that voucher.
+                     Dim again As New MASTER_CASHCLEAR With {.Searchvno = other, .MdiParent = Main}
+                     again.SalesType.Text = "CASHCLEAR" : again.SalesType.Tag = "1"
+                     again.Show()
+                     Assert.Equal(other, again.TVNo.Text)
+                     Assert.Equal({"CRS-1:200:300"}, Rows(again.PGrid))
+                     again.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CASHCLEAR_Add_Data_adds_a_party_s_bills_to_a_saved_voucher_leaving_out_those_listed()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim shop As Integer = Party("CA SHOP")
+                     Bill("SALES", "Cad-1", shop, 100)
+                     Bill("SALES", "CAD-2", shop, 200)
+                     Bill("SALES", "CAD-3", shop, 300)
+                     Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
+                     Dim vno As String = screen.TVNo.Text
+                     Settle(screen, "CA SHOP", "50")
+                     ' On a voucher not saved yet, Add Data opens no search.
+                     screen.BTNData.PerformClick()
+                     Assert.DoesNotContain("Unanswered SEARCHDIALOG", Desk.Messages)
+
+                     Pick(vno)
+                     Desk.Click(screen.BTNSearch)
+                     Assert.Equal({"Cad-1:50:50"}, Rows(screen.PGrid))
+                     Pick("CA SHOP")
+                     screen.BTNData.PerformClick()
+                     Assert.Equal({"Cad-1:50:50", "CAD-2:0:200", "CAD-3:0:300"}, Rows(screen.PGrid))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CASHCLEAR_deletes_a_saved_voucher_only_with_an_ADMIN_password()
+        Desk.Run(Sub()
+                     LogIn()
+                     Bill("SALES", "CDL-1", Party("CD SHOP"), 100)
+                     Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
+                     Dim vno As String = screen.TVNo.Text
+                     Scan(screen.TBatchNo, "CDL-1")
+                     Desk.Click(screen.BTNSave)
+                     For Each password As String In {"GUESS", "admin"}
+                         Pick(vno)
+                         Desk.Click(screen.BTNSearch)
+                         Desk.Answer(Of PASSWORDFORM)(Sub(f)
+                                                          f.TextBox1.Text = password
+                                                          f.BTNOK.PerformClick()
+                                                      End Sub)
+                         Desk.Reply(DialogResult.Yes)
+                         Desk.Click(screen.BTNDELETE)
+                         If password = "GUESS" Then
+                             Assert.Contains("Wrong Password! Can't Delete It", Desk.Messages)
+                             Assert.Equal(1, SingleInteger("Select Count(*) From Cash_Body Where VNo='" & vno & "'"))
+                         End If
+                     Next
+                     Assert.Contains("Deleted Successfully", Desk.Messages)
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Body Where VNo='" & vno & "'"))
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Header Where VNo='" & vno & "'"))
+                     Scan(screen.TBatchNo, "CDL-1")
+                     Assert.Equal({"CDL-1:100:0"}, Rows(screen.PGrid))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CASHCLEAR_prints_a_voucher_as_it_saves_it_reprints_it_and_saves_its_grid_layout()
+        Desk.Run(Sub()
+                     LogIn()
+                     Bill("SALES", "CPR-1", Party("CP SHOP"), 75)
+                     Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
+                     Dim vno As String = screen.TVNo.Text
+                     Scan(screen.TBatchNo, "CPR-1")
+                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(screen.BTNPrint))))
+                     Assert.Equal({"CPR-1:" & SingleInteger("Select ID From Master_Account Where Name='CP SHOP'") & ":" & Cash() & ":75:Debit"}, Lines(vno))
+                     Pick(vno)
+                     Desk.Click(screen.BTNSearch)
+                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(screen.BTNReprint))))
+
+                     ' The layout keeps every column, the hidden ones as hidden.
+                     Desk.Click(screen.BTNSaveTemplate)
+                     Assert.Contains("Template Saved", Desk.Messages)
+                     Assert.Equal(11, SingleInteger("Select Count(*) From GridAdjustment Where GridName='CASHCLEAR'"))
+                     Assert.Equal(1, SingleInteger("Select Count(*) From GridAdjustment Where GridName='CASHCLEAR' And Field='Account' And Visiblity=0"))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BILLCLEAR_numbers_a_new_voucher_at_save_and_refuses_more_than_a_bill_s_balance()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim shop As Integer = Party("BC SHOP")
+                     Bill("SALES", "BCS-1", shop, 500, 100)
+                     Bill("SALES", "BCS-2", shop, 200)
+                     Dim screen = Open(Of MASTER_BILLCLEAR)(Main.BillClearMenu)
+                     Dim shown As String = screen.TVNo.Text
+                     Pick("BC SHOP")
+                     Desk.Click(screen.TAccount)
+                     Dim Enter = Sub(row As Integer, amount As String)
+                                     screen.PGrid.Rows(row).Cells("Netamount").Value = amount
+                                     Desk.Raise(screen.PGrid, "OnCellEndEdit", New DataGridViewCellEventArgs(screen.Netamount.Index, row))
+                                 End Sub
+                     Enter(1, "150")
+                     ' 450 and the 100 paid at the counter come to more than the bill.
+                     Enter(0, "450")
+                     Assert.Equal({"BCS-1:0:400", "BCS-2:150:50"}, Rows(screen.PGrid))
+                     Assert.Equal("Amount Exceeded Balance ", screen.PGrid.Rows(0).ErrorText)
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal({"Check Amount Exceeded Balance  In Row Number 1"}, Desk.Messages)
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Body Where TowardsVNo='BCS-2'"))
+                     Enter(0, "400")
+                     Assert.Equal("", screen.PGrid.Rows(0).ErrorText)
+
+                     ' Another terminal saved a voucher under the number shown meanwhile.
+                     Assert.True(Cmd_Execute("Insert Into Cash_Header (VNo, Type, NetAmount) Values (@vno, 'BILLCLEAR', 1)", "@vno", shown))
+                     Dim saved As String = InvoiceID("BILLAMOUNT_31", "CASH_HEADER")
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal({"BCS-1:" & shop & ":" & Cash() & ":400:Debit", "BCS-2:" & shop & ":" & Cash() & ":150:Debit"}, Lines(saved))
+                     Assert.Equal(1D, SingleDecimal("Select NetAmount From Cash_Header Where VNo='" & shown & "'"))
+                     Assert.Empty(Lines(shown))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AGENCYCLEAR_lists_a_route_s_bills_in_route_order_and_scans_adds_and_reopens_them()
+        Desk.Run(Sub()
+                     LogIn()
+                     Party("AG ROUTE")
+                     Dim zeta As Integer = Party("AG ZETA", 3, "AG ROUTE", 1)
+                     Dim alpha As Integer = Party("AG ALPHA", 3, "AG ROUTE", 2)
+                     Bill("SALES", "AGZ-2", zeta, 100, 0, #1/10/2025#)
+                     Bill("SALES", "AGZ-1", zeta, 200, 0, #1/20/2025#)
+                     Bill("SALES", "AGA-1", alpha, 300)
+                     Dim screen = Open(Of MASTER_AGENCYCLEAR)(Main.AgencyClearMenu)
+                     Pick("AG ROUTE")
+                     Desk.Click(screen.TAccount)
+                     Assert.Equal({"AGZ-2:0:100", "AGZ-1:0:200", "AGA-1:0:300"}, Rows(screen.PGrid))
+
+                     Desk.Click(screen.BTNNew)
+                     Dim vno As String = screen.TVNo.Text
+                     Scan(screen.TBatchNo, "AGA-1")
+                     Scan(screen.TBatchNo, "AGZ-1")
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal({"AGA-1:" & alpha & ":" & Cash() & ":300:Debit", "AGZ-1:" & zeta & ":" & Cash() & ":200:Debit"}, Lines(vno))
+                     Pick(vno)
+                     Desk.Click(screen.BTNSearch)
+                     Assert.Equal({"AGZ-1:200:0", "AGA-1:300:0"}, Rows(screen.PGrid))
+                     Pick("AG ZETA")
+                     screen.BTNData.PerformClick()
+                     Assert.Equal({"AGZ-1:200:0", "AGA-1:300:0", "AGZ-2:0:100"}, Rows(screen.PGrid))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+End Class

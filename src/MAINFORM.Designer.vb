@@ -35,6 +35,8 @@ Partial Class MAINFORM
         Me.CashClearMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.BillClearMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.AgencyClearMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AgencyCashClearMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AgencyBankClearMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -101,7 +103,7 @@ Partial Class MAINFORM
         '
         'ClearingMenu
         '
-        Me.ClearingMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CashClearMenu, Me.BillClearMenu, Me.AgencyClearMenu})
+        Me.ClearingMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CashClearMenu, Me.BillClearMenu, Me.AgencyClearMenu, Me.AgencyCashClearMenu, Me.AgencyBankClearMenu})
         Me.ClearingMenu.Name = "ClearingMenu"
         Me.ClearingMenu.Text = "&Bill clearing"
         '
@@ -119,6 +121,16 @@ Partial Class MAINFORM
         '
         Me.AgencyClearMenu.Name = "AgencyClearMenu"
         Me.AgencyClearMenu.Text = "&Agency clearing (route order)"
+        '
+        'AgencyCashClearMenu
+        '
+        Me.AgencyCashClearMenu.Name = "AgencyCashClearMenu"
+        Me.AgencyCashClearMenu.Text = "Agency clearing by ca&sh"
+        '
+        'AgencyBankClearMenu
+        '
+        Me.AgencyBankClearMenu.Name = "AgencyBankClearMenu"
+        Me.AgencyBankClearMenu.Text = "Agency clearing by ba&nk"
         '
         'SalesMenu
         '
@@ -233,6 +245,8 @@ Partial Class MAINFORM
     Friend WithEvents CashClearMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BillClearMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AgencyClearMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgencyCashClearMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgencyBankClearMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem

@@ -93,6 +93,14 @@ Public Class MAINFORM
         Open(screen)
     End Sub
 
+    ' The agency clearing by cash, or by bank (Text BANK), whose counter account is a bank (type 5).
+    Private Sub AgencyCashClearMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AgencyCashClearMenu.Click, AgencyBankClearMenu.Click
+        Dim screen As New MASTER_AGENCYCASHCLEAR
+        screen.Text = If(sender Is AgencyBankClearMenu, "BANK", "CASH")
+        screen.SalesType.Text = "AGENCY" & screen.Text & "CLEAR" : screen.SalesType.Tag = If(screen.Text = "BANK", "5", "1")
+        Open(screen)
+    End Sub
+
     Private Sub PrintLayoutMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintLayoutMenu.Click
         Dim layout As New CUI_Voucher
         layout.MdiParent = Me

@@ -118,7 +118,7 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
     Private Sub MASTER_BILLCLEAR_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         PGrid.Focus()
     End Sub
-    Private Sub BTN_Bulkamount_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub BTN_Bulkamount_Click(sender As System.Object, e As System.EventArgs) Handles BTN_Bulkamount.Click
         Dim COMMENT1 As String, N_AMNT As Decimal, N_Value As String, BULKAMOUNT As String
         If PGrid.RowCount = 0 Then Exit Sub
         N_Value = InputBox("Enter Value", "Bulk Value")

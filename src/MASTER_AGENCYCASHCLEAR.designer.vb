@@ -102,6 +102,8 @@ Partial Class MASTER_AGENCYCASHCLEAR
         Me.Panel39 = New System.Windows.Forms.Panel()
         Me.Label82 = New System.Windows.Forms.Label()
         Me.Panel17 = New System.Windows.Forms.Panel()
+        Me.Panel18 = New System.Windows.Forms.Panel()
+        Me.BTN_Bulkamount = New System.Windows.Forms.Label()
         Me.SalesType = New System.Windows.Forms.Label()
         Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DataGridViewTextBoxColumn2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -144,6 +146,7 @@ Partial Class MASTER_AGENCYCASHCLEAR
         Me.Panel12.SuspendLayout()
         Me.Panel39.SuspendLayout()
         Me.Panel17.SuspendLayout()
+        Me.Panel18.SuspendLayout()
         Me.SuspendLayout()
         '
         'Panel11
@@ -751,6 +754,7 @@ Partial Class MASTER_AGENCYCASHCLEAR
         Me.FlowLayoutPanel1.Controls.Add(Me.Panel12)
         Me.FlowLayoutPanel1.Controls.Add(Me.Panel39)
         Me.FlowLayoutPanel1.Controls.Add(Me.Panel17)
+        Me.FlowLayoutPanel1.Controls.Add(Me.Panel18)
         Me.FlowLayoutPanel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FlowLayoutPanel1.Location = New System.Drawing.Point(0, 0)
         Me.FlowLayoutPanel1.Name = "FlowLayoutPanel1"
@@ -1100,6 +1104,27 @@ Partial Class MASTER_AGENCYCASHCLEAR
         Me.SalesType.Text = "VNo"
         Me.SalesType.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
+        'Panel18
+        '
+        Me.Panel18.Controls.Add(Me.BTN_Bulkamount)
+        Me.Panel18.Location = New System.Drawing.Point(3, 353)
+        Me.Panel18.Name = "Panel18"
+        Me.Panel18.Size = New System.Drawing.Size(250, 26)
+        Me.Panel18.TabIndex = 112
+        '
+        'BTN_Bulkamount
+        '
+        Me.BTN_Bulkamount.BackColor = System.Drawing.Color.Tomato
+        Me.BTN_Bulkamount.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.BTN_Bulkamount.Font = New System.Drawing.Font("Californian FB", 11.25!, System.Drawing.FontStyle.Bold)
+        Me.BTN_Bulkamount.ForeColor = System.Drawing.Color.Blue
+        Me.BTN_Bulkamount.Location = New System.Drawing.Point(0, 0)
+        Me.BTN_Bulkamount.Name = "BTN_Bulkamount"
+        Me.BTN_Bulkamount.Size = New System.Drawing.Size(250, 26)
+        Me.BTN_Bulkamount.TabIndex = 51
+        Me.BTN_Bulkamount.Text = "Bulkamount"
+        Me.BTN_Bulkamount.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
         'DataGridViewTextBoxColumn1
         '
         DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
@@ -1255,6 +1280,7 @@ Partial Class MASTER_AGENCYCASHCLEAR
         Me.Panel39.ResumeLayout(False)
         Me.Panel39.PerformLayout()
         Me.Panel17.ResumeLayout(False)
+        Me.Panel18.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

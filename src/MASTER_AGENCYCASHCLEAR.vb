@@ -13,6 +13,8 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
     Friend WithEvents Panel17 As System.Windows.Forms.Panel
     Friend WithEvents SalesType As System.Windows.Forms.Label
     Friend WithEvents TDate As System.Windows.Forms.Label
+    Friend WithEvents Panel18 As System.Windows.Forms.Panel
+    Friend WithEvents BTN_Bulkamount As System.Windows.Forms.Label
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents BTNData As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Account As System.Windows.Forms.DataGridViewTextBoxColumn

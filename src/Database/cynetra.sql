@@ -1460,3 +1460,12 @@ INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Displa
 ('AGENCYCLEAR', 'Description', 250, 'Bill', 'True', 0), ('AGENCYCLEAR', 'MODE', 60, 'Mode', 'True', 1), ('AGENCYCLEAR', 'VNO', 80, 'VNo', 'True', 2), ('AGENCYCLEAR', 'AMOUNT', 90, 'Amount', 'True', 3),
 ('AGENCYCLEAR', 'PAID', 90, 'Paid', 'True', 4), ('AGENCYCLEAR', 'Netamount', 90, 'Cash Receipt', 'True', 5), ('AGENCYCLEAR', 'BALANCE', 90, 'Balance', 'True', 6), ('AGENCYCLEAR', 'COMMENT1', 150, 'Comments', 'True', 7);
 GO
+
+-- MASTER_AGENCYCASHCLEAR (agency clearing by cash and by bank): the grid layouts of its two
+-- voucher types.
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES
+('AGENCYCASHCLEAR', 'Description', 250, 'Bill', 'True', 0), ('AGENCYCASHCLEAR', 'MODE', 60, 'Mode', 'True', 1), ('AGENCYCASHCLEAR', 'VNO', 80, 'VNo', 'True', 2), ('AGENCYCASHCLEAR', 'AMOUNT', 90, 'Amount', 'True', 3),
+('AGENCYCASHCLEAR', 'PAID', 90, 'Paid', 'True', 4), ('AGENCYCASHCLEAR', 'Netamount', 90, 'Receipt', 'True', 5), ('AGENCYCASHCLEAR', 'BALANCE', 90, 'Balance', 'True', 6), ('AGENCYCASHCLEAR', 'COMMENT1', 150, 'Comments', 'True', 7),
+('AGENCYBANKCLEAR', 'Description', 250, 'Bill', 'True', 0), ('AGENCYBANKCLEAR', 'MODE', 60, 'Mode', 'True', 1), ('AGENCYBANKCLEAR', 'VNO', 80, 'VNo', 'True', 2), ('AGENCYBANKCLEAR', 'AMOUNT', 90, 'Amount', 'True', 3),
+('AGENCYBANKCLEAR', 'PAID', 90, 'Paid', 'True', 4), ('AGENCYBANKCLEAR', 'Netamount', 90, 'Receipt', 'True', 5), ('AGENCYBANKCLEAR', 'BALANCE', 90, 'Balance', 'True', 6), ('AGENCYBANKCLEAR', 'COMMENT1', 150, 'Comments', 'True', 7);
+GO

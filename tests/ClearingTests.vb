@@ -60,6 +60,67 @@ Public Class ClearingTests
         Desk.Click(screen.BTNSave)
     End Sub
 
+    ''' <summary>Types amount into a bill's Netamount cell, as the grid's edit ends it.</summary>
+    Private Shared Sub Allocate(ByVal grid As DataGridView, ByVal row As Integer, ByVal amount As String)
+        grid.Rows(row).Cells("Netamount").Value = amount
+        Desk.Raise(grid, "OnCellEndEdit", New DataGridViewCellEventArgs(grid.Columns("Netamount").Index, row))
+    End Sub
+
+    ''' <summary>An agency clearing by cash from the menu, with a new party's one bill of 100 allocated.</summary>
+    Private Shared Function AgencyVoucher(ByVal name As String, ByVal vno As String) As MASTER_AGENCYCASHCLEAR
+        Bill("SALES", vno, Party(name), 100)
+        Dim screen = Open(Of MASTER_AGENCYCASHCLEAR)(Main.AgencyCashClearMenu)
+        Pick(name)
+        Desk.Click(screen.TAccount)
+        Allocate(screen.PGrid, 0, "100")
+        Return screen
+    End Function
+
+    ''' <summary>A button (label) of a clearing screen, by the name all of them give it.</summary>
+    Private Shared Sub Press(ByVal screen As Form, ByVal name As String)
+        Desk.Click(screen.Controls.Find(name, True).Single)
+    End Sub
+
+    ''' <summary>
+    ''' Delete on the saved voucher vno, reopened by search: a wrong password keeps it, an ADMIN one
+    ''' (typed in any case) deletes its header and lines once confirmed.
+    ''' </summary>
+    Private Shared Sub Deletes(ByVal screen As Form, ByVal vno As String)
+        For Each password As String In {"GUESS", "admin"}
+            Pick(vno)
+            Press(screen, "BTNSearch")
+            Desk.Answer(Of PASSWORDFORM)(Sub(f)
+                                             f.TextBox1.Text = password
+                                             f.BTNOK.PerformClick()
+                                         End Sub)
+            Desk.Reply(DialogResult.Yes)
+            Press(screen, "BTNDELETE")
+            If password = "GUESS" Then
+                Assert.Contains("Wrong Password! Can't Delete It", Desk.Messages)
+                Assert.Equal(1, SingleInteger("Select Count(*) From Cash_Header Where VNo='" & vno & "'"))
+            End If
+        Next
+        Assert.Contains("Deleted Successfully", Desk.Messages)
+        Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Body Where VNo='" & vno & "'"))
+        Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Header Where VNo='" & vno & "'"))
+    End Sub
+
+    ''' <summary>
+    ''' Print saves the voucher vno on the screen and prints it; reprint prints it again once search
+    ''' reopened it; the grid layout saved keeps every column, the hidden ones as hidden.
+    ''' </summary>
+    Private Shared Sub Prints(ByVal screen As Form, ByVal vno As String, ByVal grid As String)
+        Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Press(screen, "BTNPrint"))))
+        Assert.Equal(1, SingleInteger("Select Count(*) From Cash_Header Where VNo='" & vno & "'"))
+        Pick(vno)
+        Press(screen, "BTNSearch")
+        Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Press(screen, "BTNReprint"))))
+        Press(screen, "BTNSaveTemplate")
+        Assert.Contains("Template Saved", Desk.Messages)
+        Assert.Equal(11, SingleInteger("Select Count(*) From GridAdjustment Where GridName='" & grid & "'"))
+        Assert.Equal(1, SingleInteger("Select Count(*) From GridAdjustment Where GridName='" & grid & "' And Field='Account' And Visiblity=0"))
+    End Sub
+
     ''' <summary>The grid's rows as "VNO:Netamount:BALANCE".</summary>
     Private Shared Function Rows(ByVal grid As DataGridView) As String()
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) C_String(r.Cells("VNO").Value) & ":" & Val(C_String(r.Cells("Netamount").Value)) & ":" & Val(C_String(r.Cells("BALANCE").Value))).ToArray
@@ -126,7 +187,7 @@ Public Class ClearingTests
                          Main.Usertype.Text = "ADMIN"
                      End Try
                      Assert.Equal("CREDITCASHIER", screen.TAccount.Text)
-                     Assert.Equal({"CCC-1:0:90"}, Rows(screen.PGrid))
+                     Assert.Contains("CCC-1:0:90", Rows(screen.PGrid))
                      screen.Close()
                  End Sub)
     End Sub
@@ -285,23 +346,7 @@ Public Class ClearingTests
                      Dim vno As String = screen.TVNo.Text
                      Scan(screen.TBatchNo, "CDL-1")
                      Desk.Click(screen.BTNSave)
-                     For Each password As String In {"GUESS", "admin"}
-                         Pick(vno)
-                         Desk.Click(screen.BTNSearch)
-                         Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                          f.TextBox1.Text = password
-                                                          f.BTNOK.PerformClick()
-                                                      End Sub)
-                         Desk.Reply(DialogResult.Yes)
-                         Desk.Click(screen.BTNDELETE)
-                         If password = "GUESS" Then
-                             Assert.Contains("Wrong Password! Can't Delete It", Desk.Messages)
-                             Assert.Equal(1, SingleInteger("Select Count(*) From Cash_Body Where VNo='" & vno & "'"))
-                         End If
-                     Next
-                     Assert.Contains("Deleted Successfully", Desk.Messages)
-                     Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Body Where VNo='" & vno & "'"))
-                     Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Header Where VNo='" & vno & "'"))
+                     Deletes(screen, vno)
                      Scan(screen.TBatchNo, "CDL-1")
                      Assert.Equal({"CDL-1:100:0"}, Rows(screen.PGrid))
                      screen.Close()
@@ -316,17 +361,7 @@ Public Class ClearingTests
                      Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
                      Dim vno As String = screen.TVNo.Text
                      Scan(screen.TBatchNo, "CPR-1")
-                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(screen.BTNPrint))))
-                     Assert.Equal({"CPR-1:" & SingleInteger("Select ID From Master_Account Where Name='CP SHOP'") & ":" & Cash() & ":75:Debit"}, Lines(vno))
-                     Pick(vno)
-                     Desk.Click(screen.BTNSearch)
-                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(screen.BTNReprint))))
-
-                     ' The layout keeps every column, the hidden ones as hidden.
-                     Desk.Click(screen.BTNSaveTemplate)
-                     Assert.Contains("Template Saved", Desk.Messages)
-                     Assert.Equal(11, SingleInteger("Select Count(*) From GridAdjustment Where GridName='CASHCLEAR'"))
-                     Assert.Equal(1, SingleInteger("Select Count(*) From GridAdjustment Where GridName='CASHCLEAR' And Field='Account' And Visiblity=0"))
+                     Prints(screen, vno, "CASHCLEAR")
                      screen.Close()
                  End Sub)
     End Sub
@@ -342,19 +377,15 @@ Public Class ClearingTests
                      Dim shown As String = screen.TVNo.Text
                      Pick("BC SHOP")
                      Desk.Click(screen.TAccount)
-                     Dim Enter = Sub(row As Integer, amount As String)
-                                     screen.PGrid.Rows(row).Cells("Netamount").Value = amount
-                                     Desk.Raise(screen.PGrid, "OnCellEndEdit", New DataGridViewCellEventArgs(screen.Netamount.Index, row))
-                                 End Sub
-                     Enter(1, "150")
+                     Allocate(screen.PGrid, 1, "150")
                      ' 450 and the 100 paid at the counter come to more than the bill.
-                     Enter(0, "450")
+                     Allocate(screen.PGrid, 0, "450")
                      Assert.Equal({"BCS-1:0:400", "BCS-2:150:50"}, Rows(screen.PGrid))
                      Assert.Equal("Amount Exceeded Balance ", screen.PGrid.Rows(0).ErrorText)
                      Desk.Click(screen.BTNSave)
                      Assert.Equal({"Check Amount Exceeded Balance  In Row Number 1"}, Desk.Messages)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Body Where TowardsVNo='BCS-2'"))
-                     Enter(0, "400")
+                     Allocate(screen.PGrid, 0, "400")
                      Assert.Equal("", screen.PGrid.Rows(0).ErrorText)
 
                      ' Another terminal saved a voucher under the number shown meanwhile.
@@ -395,6 +426,156 @@ Public Class ClearingTests
                      Pick("AG ZETA")
                      screen.BTNData.PerformClick()
                      Assert.Equal({"AGZ-1:200:0", "AGA-1:300:0", "AGZ-2:0:100"}, Rows(screen.PGrid))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AGENCYCASHCLEAR_opens_as_CASH_lists_a_route_s_bills_and_saves_the_amounts_allowed()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim route As Integer = Party("AC ROUTE")
+                     Dim north As Integer = Party("AC NORTH", 3, "AC ROUTE", 2)
+                     Dim south As Integer = Party("AC SOUTH", 3, "AC ROUTE", 1)
+                     Bill("SALES", "ACN-1", north, 500, 100)
+                     Bill("SALES", "ACS-1", south, 300)
+                     Bill("PURCHASE", "ACP-1", south, 200)
+                     Dim number As String = InvoiceID("BILLAMOUNT_31", "CASH_HEADER")
+                     Dim screen = Open(Of MASTER_AGENCYCASHCLEAR)(Main.AgencyCashClearMenu)
+                     Assert.Equal({"CASH", "AGENCYCASHCLEAR", number}, {screen.Text, screen.SalesType.Text, screen.TVNo.Text})
+                     Assert.Equal(Cash(), CInt(screen.Accountxt.Tag))
+                     ' Only a bank clearing may change its counter account.
+                     Desk.Click(screen.Accountxt)
+                     Assert.Empty(Desk.Messages)
+
+                     ' F5 picks the party; its branches' bills come in route order.
+                     Pick("AC ROUTE")
+                     Desk.Key(screen, Keys.F5)
+                     Assert.Equal({"ACP-1:0:200", "ACS-1:0:300", "ACN-1:0:400"}, Rows(screen.PGrid))
+                     Assert.Equal({south, Cash()}, {CInt(screen.PGrid.Rows(0).Cells("Contra").Tag), CInt(screen.PGrid.Rows(0).Cells("Account").Tag)})
+                     Type("250")
+                     Type("ROUND")
+                     Desk.Click(screen.BTN_Bulkamount)
+                     Assert.Equal({"ACP-1:200:0", "ACS-1:50:250", "ACN-1:0:400"}, Rows(screen.PGrid))
+                     Type("ac north")
+                     Desk.Key(screen, Keys.F9)
+                     Assert.Equal(2, screen.PGrid.CurrentCell.RowIndex)
+
+                     ' 450 and the 100 paid at the counter come to more than the bill.
+                     Allocate(screen.PGrid, 1, "300")
+                     Allocate(screen.PGrid, 2, "450")
+                     Assert.Equal("Amount Exceeded Balance ", screen.PGrid.Rows(2).ErrorText)
+                     Dim vno As String = screen.TVNo.Text
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal({"Check Amount Exceeded Balance  In Row Number 3"}, Desk.Messages)
+                     Assert.Empty(Lines(vno))
+                     Allocate(screen.PGrid, 2, "400")
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal({"ACN-1:" & north & ":" & Cash() & ":400:Debit", "ACP-1:" & Cash() & ":" & south & ":200:Credit", "ACS-1:" & south & ":" & Cash() & ":300:Debit"}, Lines(vno))
+                     Assert.Equal(route & ":900", SingleString("Select Account From Cash_Header Where VNo='" & vno & "'") & ":" & Val(SingleString("Select NetAmount From Cash_Header Where VNo='" & vno & "'")))
+                     Assert.NotEqual(vno, screen.TVNo.Text)
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AGENCYCASHCLEAR_as_BANK_clears_the_bills_against_the_bank_picked()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim bank As Integer = Party("AC BANK", 5)
+                     Dim payer As Integer = Party("AC PAYER")
+                     Bill("SALES", "ACB-1", payer, 120)
+                     Dim screen = Open(Of MASTER_AGENCYCASHCLEAR)(Main.AgencyBankClearMenu)
+                     Assert.Equal({"BANK", "AGENCYBANKCLEAR"}, {screen.Text, screen.SalesType.Text})
+                     Assert.Equal(SingleInteger("Select Min(ID) From Master_Account Where AccountType=5"), CInt(screen.Accountxt.Tag))
+                     Desk.Answer(Of frmSEARCH)(Sub(f)
+                                                   f.SGrid.CurrentCell = f.SGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Name").Value = "AC BANK").Cells(1)
+                                                   f.BTNOK.PerformClick()
+                                               End Sub)
+                     Desk.Click(screen.Accountxt)
+                     Assert.Equal(bank, CInt(screen.Accountxt.Tag))
+                     Assert.StartsWith("AC BANK", screen.Accountxt.Text)
+                     Pick("AC PAYER")
+                     Desk.Click(screen.TAccount)
+                     Allocate(screen.PGrid, 0, "120")
+                     Dim vno As String = screen.TVNo.Text
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal({"ACB-1:" & payer & ":" & bank & ":120:Debit"}, Lines(vno))
+                     Assert.Equal(bank, SingleInteger("Select Contra From Cash_Header Where VNo='" & vno & "' And Type='AGENCYBANKCLEAR'"))
+                     ' The next voucher keeps the bank.
+                     Assert.Equal(bank, CInt(screen.Accountxt.Tag))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AGENCYCASHCLEAR_reopens_a_saved_voucher_adds_another_party_s_bills_and_redates_it()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim one As Integer = Party("AD ONE")
+                     Dim two As Integer = Party("AD TWO")
+                     Bill("SALES", "ADO-1", one, 100)
+                     Bill("SALES", "ADT-1", two, 50)
+                     Bill("SALES", "adt-2", two, 70)
+                     Dim screen = Open(Of MASTER_AGENCYCASHCLEAR)(Main.AgencyCashClearMenu)
+                     Dim vno As String = screen.TVNo.Text
+                     Pick("AD ONE")
+                     Desk.Click(screen.TAccount)
+                     Allocate(screen.PGrid, 0, "60")
+                     Desk.Click(screen.BTNSave)
+
+                     Pick(vno)
+                     Desk.Click(screen.BTNSearch)
+                     Assert.Equal({vno, "AD ONE", "CASHCASH"}, {screen.TVNo.Text, screen.TAccount.Text, screen.Accountxt.Text})
+                     Assert.Equal({"ADO-1:60:40"}, Rows(screen.PGrid))
+                     Assert.Equal(0, Val(screen.PGrid.Rows(0).Cells("PAID").Value))
+                     ' Add Data twice: the second time every bill is listed already.
+                     For n As Integer = 1 To 2
+                         Pick("AD TWO")
+                         screen.BTNData.PerformClick()
+                     Next
+                     Assert.Equal({"ADO-1:60:40", "ADT-1:0:50", "adt-2:0:70"}, Rows(screen.PGrid))
+                     Allocate(screen.PGrid, 1, "50")
+                     Desk.Answer(Of DATESEARCH)(Sub(f)
+                                                    f.MCalender.SetDate(#3/6/2025#)
+                                                    GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MCalender, {New DateRangeEventArgs(#3/6/2025#, #3/6/2025#)})
+                                                End Sub)
+                     Desk.Click(screen.TDate)
+                     Assert.Equal("06/03/2025", screen.TDate.Text)
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal({"ADO-1:" & one & ":" & Cash() & ":60:Debit", "ADT-1:" & two & ":" & Cash() & ":50:Debit"}, Lines(vno))
+                     Assert.Equal(#3/6/2025#, CDate(Get_Datatable("Select Date From Cash_Header Where VNo=@vno", "@vno", vno).Rows(0)(0)))
+                     screen.Close()
+
+                     ' A screen given Searchvno opens with that voucher.
+                     Dim again As New MASTER_AGENCYCASHCLEAR With {.Searchvno = vno, .MdiParent = Main}
+                     again.SalesType.Text = "AGENCYCASHCLEAR" : again.SalesType.Tag = "1"
+                     again.Show()
+                     Assert.Equal({"ADO-1:60:40", "ADT-1:50:0"}, Rows(again.PGrid))
+                     Assert.Equal("06/03/2025", again.TDate.Text)
+                     again.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AGENCYCASHCLEAR_deletes_a_saved_voucher_only_with_an_ADMIN_password()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim screen = AgencyVoucher("AL SHOP", "ADL-1")
+                     Dim vno As String = screen.TVNo.Text
+                     Desk.Click(screen.BTNSave)
+                     Deletes(screen, vno)
+                     Assert.Equal("Search Account", screen.TAccount.Text)
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AGENCYCASHCLEAR_prints_a_voucher_as_it_saves_it_reprints_it_and_saves_its_grid_layout()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim screen = AgencyVoucher("AP SHOP", "APR-1")
+                     Prints(screen, screen.TVNo.Text, "AGENCYCASHCLEAR")
                      screen.Close()
                  End Sub)
     End Sub

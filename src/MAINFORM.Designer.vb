@@ -32,6 +32,11 @@ Partial Class MAINFORM
         Me.VouchersMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.CashMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ClearingMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CashClearMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BillClearMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AgencyClearMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AgencyCashClearMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AgencyBankClearMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -99,8 +104,34 @@ Partial Class MAINFORM
         '
         'ClearingMenu
         '
+        Me.ClearingMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CashClearMenu, Me.BillClearMenu, Me.AgencyClearMenu, Me.AgencyCashClearMenu, Me.AgencyBankClearMenu})
         Me.ClearingMenu.Name = "ClearingMenu"
         Me.ClearingMenu.Text = "&Bill clearing"
+        '
+        'CashClearMenu
+        '
+        Me.CashClearMenu.Name = "CashClearMenu"
+        Me.CashClearMenu.Text = "&Cash clearing (bill barcode)"
+        '
+        'BillClearMenu
+        '
+        Me.BillClearMenu.Name = "BillClearMenu"
+        Me.BillClearMenu.Text = "&Bill clearing"
+        '
+        'AgencyClearMenu
+        '
+        Me.AgencyClearMenu.Name = "AgencyClearMenu"
+        Me.AgencyClearMenu.Text = "&Agency clearing (route order)"
+        '
+        'AgencyCashClearMenu
+        '
+        Me.AgencyCashClearMenu.Name = "AgencyCashClearMenu"
+        Me.AgencyCashClearMenu.Text = "Agency clearing by ca&sh"
+        '
+        'AgencyBankClearMenu
+        '
+        Me.AgencyBankClearMenu.Name = "AgencyBankClearMenu"
+        Me.AgencyBankClearMenu.Text = "Agency clearing by ba&nk"
         '
         'SalesMenu
         '
@@ -218,6 +249,11 @@ Partial Class MAINFORM
     Friend WithEvents VouchersMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CashMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ClearingMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CashClearMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BillClearMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgencyClearMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgencyCashClearMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgencyBankClearMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem

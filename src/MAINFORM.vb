@@ -77,6 +77,34 @@ Public Class MAINFORM
         Open(New Master_Manufacture_II)
     End Sub
 
+    ' The bill-clearing receipts. SalesType.Text is the voucher type (Cash_Header.Type, the grid
+    ' layout's and the print layout's key), SalesType.Tag the account types of the counter account.
+    Private Sub CashClearMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CashClearMenu.Click
+        Dim screen As New MASTER_CASHCLEAR
+        screen.SalesType.Text = "CASHCLEAR" : screen.SalesType.Tag = "1"
+        Open(screen)
+    End Sub
+
+    Private Sub BillClearMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BillClearMenu.Click
+        Dim screen As New MASTER_BILLCLEAR
+        screen.SalesType.Text = "BILLCLEAR" : screen.SalesType.Tag = "1"
+        Open(screen)
+    End Sub
+
+    Private Sub AgencyClearMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AgencyClearMenu.Click
+        Dim screen As New MASTER_AGENCYCLEAR
+        screen.SalesType.Text = "AGENCYCLEAR" : screen.SalesType.Tag = "1"
+        Open(screen)
+    End Sub
+
+    ' The agency clearing by cash, or by bank (Text BANK), whose counter account is a bank (type 5).
+    Private Sub AgencyCashClearMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AgencyCashClearMenu.Click, AgencyBankClearMenu.Click
+        Dim screen As New MASTER_AGENCYCASHCLEAR
+        screen.Text = If(sender Is AgencyBankClearMenu, "BANK", "CASH")
+        screen.SalesType.Text = "AGENCY" & screen.Text & "CLEAR" : screen.SalesType.Tag = If(screen.Text = "BANK", "5", "1")
+        Open(screen)
+    End Sub
+
     Private Sub PrintLayoutMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintLayoutMenu.Click
         Dim layout As New CUI_Voucher
         layout.MdiParent = Me

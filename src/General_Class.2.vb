@@ -111,7 +111,8 @@ Partial Module General_Class
         Dim rows As New List(Of String())
         For Each line As DataRowView In lines.DefaultView
             Dim name As Object = If(lines.Columns.Contains("Product"), Scalar("SELECT Name FROM Master_Product WHERE ID = @id", "@id", line("Product")), Nothing)
-            If name Is Nothing AndAlso lines.Columns.Contains("Account") Then name = Scalar("SELECT Name FROM Master_Account WHERE ID = @id", "@id", line("Account"))
+            ' A cash voucher's line of its own (header) account names the party on its other side.
+            If name Is Nothing AndAlso lines.Columns.Contains("Account") Then name = Scalar("SELECT Name FROM Master_Account WHERE ID = @id", "@id", If(lines.Columns.Contains("Contra") AndAlso head.Columns.Contains("Account") AndAlso C_String(line("Account")) = C_String(h("Account")), line("Contra"), line("Account")))
             rows.Add({CStr(rows.Count + 1), C_String(name), Bill_Value(line.Row, "Quantity", "0.000"), Bill_Value(line.Row, rate, "0.00"), Bill_Value(line.Row, amount, "0.00")})
         Next
         Bill_Heads.Add(heads)

@@ -81,6 +81,22 @@ Public NotInheritable Class Desk
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {New KeyEventArgs(key)})
     End Sub
 
+    ''' <summary>
+    ''' Presses Ctrl with a key on a control. The screens ask the keyboard whether Ctrl is down
+    ''' (My.Computer.Keyboard.CtrlKeyDown), which Mono answers from its X11 key-state table, so Ctrl
+    ''' is marked down there while the key is pressed.
+    ''' </summary>
+    Public Shared Sub CtrlKey(target As Control, key As Keys)
+        Dim keyboard As Object = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim state As Byte() = DirectCast(keyboard.GetType().GetField("key_state_table", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(keyboard), Byte())
+        state(Keys.ControlKey) = CByte(state(Keys.ControlKey) Or &H80)
+        Try
+            Desk.Key(target, key Or Keys.Control)
+        Finally
+            state(Keys.ControlKey) = CByte(state(Keys.ControlKey) And &H7F)
+        End Try
+    End Sub
+
     ''' <summary>Clicks a control (a label, a panel ...), as its Click handlers see it.</summary>
     Public Shared Sub Click(target As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {EventArgs.Empty})

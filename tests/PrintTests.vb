@@ -10,7 +10,7 @@ Imports cynetra
 Public Class PrintTests
 
     ''' <summary>Runs print and gives the PDF file of the job it sent, once the printer has written it.</summary>
-    Private Shared Function Printed(ByVal print As Action) As String
+    Friend Shared Function Printed(ByVal print As Action) As String
         Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim before As String() = If(Directory.Exists(folder), Directory.GetFiles(folder), New String() {})
         print()
@@ -23,7 +23,7 @@ Public Class PrintTests
         Throw New TimeoutException("The printer wrote no file.")
     End Function
 
-    Private Shared Function Text(ByVal pdf As String) As String
+    Friend Shared Function Text(ByVal pdf As String) As String
         Return Run("gs", "-q -dNOPAUSE -dBATCH -sDEVICE=txtwrite -sOutputFile=- """ & pdf & """")
     End Function
 
@@ -91,15 +91,15 @@ Public Class PrintTests
 
                      ' A receipt as the bill-clearing screens save it (MASTER_CASHCLEAR.4.vb), in Cash_Header/Cash_Body.
                      Dim cash As Integer = SingleInteger("SELECT ID FROM Master_Account WHERE Name = 'CASH'")
-                     Assert.True(Cmd_Execute("INSERT INTO Cash_Header (VNo, Date, Type, Account, Contra, NetAmount) VALUES ('CR-3', '12/24/2024', 'CASHRECEIPT', " & cash & ", " & cash & ", '150')"))
+                     Assert.True(Cmd_Execute("INSERT INTO Cash_Header (VNo, Date, Type, Account, Contra, NetAmount) VALUES ('PT-9', '12/24/2024', 'CASHRECEIPT', " & cash & ", " & cash & ", '150')"))
                      For Each amount As String In {"100", "50"}
-                         Assert.True(Cmd_Execute("INSERT INTO Cash_Body(VNo,Date,Type,TowardsVNo,Account,Contra,Amount,NetAmount) VALUES ('CR-3','12/24/2024','CASHRECEIPT','PT-1'," & cash & "," & cash & ",'" & amount & "','" & amount & "')"))
+                         Assert.True(Cmd_Execute("INSERT INTO Cash_Body(VNo,Date,Type,TowardsVNo,Account,Contra,Amount,NetAmount) VALUES ('PT-9','12/24/2024','CASHRECEIPT','PT-1'," & cash & "," & cash & ",'" & amount & "','" & amount & "')"))
                      Next
-                     Dim pdf As String = Printed(Sub() Set_PrintInfo("CASHRECEIPT", "CR-3"))
+                     Dim pdf As String = Printed(Sub() Set_PrintInfo("CASHRECEIPT", "PT-9"))
                      Dim receipt As String = Text(pdf)
                      ' One row a page: two pages, each with the heading.
                      Assert.Equal(2, Count(receipt, "RECEIPT VOUCHER"))
-                     Assert.Equal(2, Count(receipt, "No: CR-3"))
+                     Assert.Equal(2, Count(receipt, "No: PT-9"))
                      Assert.Contains("100.00", receipt)
                      Assert.Contains("150.00", receipt)
                      ' A5 is 420 x 595 points.

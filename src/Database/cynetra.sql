@@ -1326,10 +1326,15 @@ FROM Cash_Body
 WHERE ISNULL(TowardsVNo, '') <> ''
 GO
 
--- Every debit and credit to an account: cash, bank and journal vouchers (the line's account on
--- its side, the counter account on the other), sales bills (the party is debited) and purchase
--- bills (the party is credited).
-CREATE VIEW S_B_AccountLedger AS
+-- Every debit and credit to an account, one row an entry. A cash, bank or journal voucher posts
+-- its lines only; its header (its own account, its cash or bank account, the lines' total) posts
+-- nothing more. A line with AccountType '+' debits its Account and credits its Contra (the lines
+-- of MASTER_CASH: a receipt debits the cash, a payment the party, the TYPE column DEBIT); any other
+-- line credits its Account and debits its Contra (the TYPE CREDIT, and the bill-clearing lines,
+-- whose Account is the cash when they pay a purchase bill). A sales bill debits its party with its
+-- value and a purchase bill credits it; the cash recorded on a bill (CashReceipt) pays against it
+-- through its CashAccount, as Balancevoucher counts it paid.
+CREATE VIEW AccountLedger AS
 SELECT Account, CASE WHEN AccountType = '+' THEN ISNULL(Amount, 0) ELSE 0 END AS Debit,
        CASE WHEN AccountType = '+' THEN 0 ELSE ISNULL(Amount, 0) END AS Credit
 FROM Cash_Body
@@ -1338,13 +1343,18 @@ SELECT Contra, CASE WHEN AccountType = '+' THEN 0 ELSE ISNULL(Amount, 0) END,
        CASE WHEN AccountType = '+' THEN ISNULL(Amount, 0) ELSE 0 END
 FROM Cash_Body
 UNION ALL
-SELECT Account, ISNULL(InvoiceValue, 0), 0 FROM Sales_Header
+SELECT Account, ISNULL(InvoiceValue, 0), ISNULL(CashReceipt, 0) FROM Sales_Header
 UNION ALL
-SELECT Account, 0, ISNULL(InvoiceValue, 0) FROM Purchase_Header
+SELECT CashAccount, ISNULL(CashReceipt, 0), 0 FROM Sales_Header WHERE CashAccount IS NOT NULL
+UNION ALL
+SELECT Account, ISNULL(CashReceipt, 0), ISNULL(InvoiceValue, 0) FROM Purchase_Header
+UNION ALL
+SELECT CashAccount, 0, ISNULL(CashReceipt, 0) FROM Purchase_Header WHERE CashAccount IS NOT NULL
 GO
 
-CREATE VIEW AccountLedger AS
-SELECT Account, Debit, Credit FROM S_B_AccountLedger
+-- The balance of each account, one row an account: its debits and its credits summed.
+CREATE VIEW S_B_AccountLedger AS
+SELECT Account, SUM(Debit) AS Debit, SUM(Credit) AS Credit FROM AccountLedger GROUP BY Account
 GO
 
 -- The quantity of each sales order line not yet billed.

@@ -31,6 +31,15 @@ Partial Class MAINFORM
         Me.SERVERNAME = New System.Windows.Forms.ToolStripStatusLabel()
         Me.VouchersMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.CashMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CashReceiptMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BankReceiptMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CashPaymentMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.BankPaymentMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CreditNoteMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DebitNoteMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.JournalEntryMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CreditBalanceMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DebitBalanceMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ClearingMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -93,8 +102,63 @@ Partial Class MAINFORM
         '
         'CashMenu
         '
+        Me.CashMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CashReceiptMenu, Me.BankReceiptMenu, Me.CashPaymentMenu, Me.BankPaymentMenu, Me.CreditNoteMenu, Me.DebitNoteMenu, Me.JournalEntryMenu, Me.CreditBalanceMenu, Me.DebitBalanceMenu})
         Me.CashMenu.Name = "CashMenu"
         Me.CashMenu.Text = "&Cash and bank"
+        '
+        'CashReceiptMenu
+        '
+        Me.CashReceiptMenu.Name = "CashReceiptMenu"
+        Me.CashReceiptMenu.Tag = "CASHRECEIPT"
+        Me.CashReceiptMenu.Text = "Cash &receipt"
+        '
+        'BankReceiptMenu
+        '
+        Me.BankReceiptMenu.Name = "BankReceiptMenu"
+        Me.BankReceiptMenu.Tag = "BANKRECEIPT"
+        Me.BankReceiptMenu.Text = "&Bank receipt"
+        '
+        'CashPaymentMenu
+        '
+        Me.CashPaymentMenu.Name = "CashPaymentMenu"
+        Me.CashPaymentMenu.Tag = "CASHPAYMENT"
+        Me.CashPaymentMenu.Text = "Cash &payment"
+        '
+        'BankPaymentMenu
+        '
+        Me.BankPaymentMenu.Name = "BankPaymentMenu"
+        Me.BankPaymentMenu.Tag = "BANKPAYMENT"
+        Me.BankPaymentMenu.Text = "Ban&k payment"
+        '
+        'CreditNoteMenu
+        '
+        Me.CreditNoteMenu.Name = "CreditNoteMenu"
+        Me.CreditNoteMenu.Tag = "CREDITNOTE"
+        Me.CreditNoteMenu.Text = "&Credit note"
+        '
+        'DebitNoteMenu
+        '
+        Me.DebitNoteMenu.Name = "DebitNoteMenu"
+        Me.DebitNoteMenu.Tag = "DEBITNOTE"
+        Me.DebitNoteMenu.Text = "&Debit note"
+        '
+        'JournalEntryMenu
+        '
+        Me.JournalEntryMenu.Name = "JournalEntryMenu"
+        Me.JournalEntryMenu.Tag = "JOURNALENTRY"
+        Me.JournalEntryMenu.Text = "&Journal entry"
+        '
+        'CreditBalanceMenu
+        '
+        Me.CreditBalanceMenu.Name = "CreditBalanceMenu"
+        Me.CreditBalanceMenu.Tag = "CREDITBALANCE"
+        Me.CreditBalanceMenu.Text = "Opening balance, cr&edit"
+        '
+        'DebitBalanceMenu
+        '
+        Me.DebitBalanceMenu.Name = "DebitBalanceMenu"
+        Me.DebitBalanceMenu.Tag = "DEBITBALANCE"
+        Me.DebitBalanceMenu.Text = "Opening balance, deb&it"
         '
         'ClearingMenu
         '
@@ -210,6 +274,15 @@ Partial Class MAINFORM
     Friend WithEvents SERVERNAME As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents VouchersMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CashMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CashReceiptMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BankReceiptMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CashPaymentMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BankPaymentMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreditNoteMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DebitNoteMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents JournalEntryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreditBalanceMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DebitBalanceMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ClearingMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem

@@ -73,6 +73,29 @@ Public Class MAINFORM
         screen.Show()
     End Sub
 
+    ''' <summary>
+    ''' Opens the cash and bank voucher screen for the voucher kind in the menu entry's Tag: the kind
+    ''' is its number series and type, the counter account is the first bank account for the bank
+    ''' kinds and the first cash account for the others, and the header account is picked from the
+    ''' account types of the kind (407 and 410 are the hidden header accounts of the journal and
+    ''' of the opening balances).
+    ''' </summary>
+    Private Sub CashVoucherMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CashReceiptMenu.Click, BankReceiptMenu.Click, CashPaymentMenu.Click, BankPaymentMenu.Click, CreditNoteMenu.Click, DebitNoteMenu.Click, JournalEntryMenu.Click, CreditBalanceMenu.Click, DebitBalanceMenu.Click
+        Dim kind As String = CStr(DirectCast(sender, ToolStripMenuItem).Tag)
+        Dim screen As New MASTER_CASH
+        screen.TSType.Text = kind
+        screen.BTN_Type.Text = kind
+        screen.BTN_Type.Tag = SingleInteger("Select MIN(ID) From Master_Account Where AccountType = " & If(kind.StartsWith("BANK"), 5, 1))
+        Select Case kind
+            Case "CASHRECEIPT", "CASHPAYMENT" : screen.TAccount.AccessibleName = "1"
+            Case "BANKRECEIPT", "BANKPAYMENT" : screen.TAccount.AccessibleName = "5"
+            Case "CREDITNOTE", "DEBITNOTE" : screen.TAccount.AccessibleName = "16"
+            Case "JOURNALENTRY" : screen.TAccount.AccessibleName = "407"
+            Case Else : screen.TAccount.AccessibleName = "410"
+        End Select
+        Open(screen)
+    End Sub
+
     Private Sub PrintLayoutMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintLayoutMenu.Click
         Dim layout As New CUI_Voucher
         layout.MdiParent = Me

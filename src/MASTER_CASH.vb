@@ -108,6 +108,7 @@ Public Class MASTER_CASH
 
                 PGrid.Rows(count).Cells("TYPE").Tag = DT.Rows(count)("ACCOUNTTYPE")
                 PGrid.Rows(count).Cells("AMOUNT").Value = DT.Rows(count)("AMOUNT")
+                PGrid.Rows(count).Cells("AMOUNT").Tag = DT.Rows(count)("AMOUNT")
                 PGrid.Rows(count).Cells("NETAMOUNT").Value = DT.Rows(count)("NETAMOUNT")
                 PGrid.Rows(count).Cells("COMMENT1").Value = DT.Rows(count)("COMMENT1")
                 PGrid.Rows(count).Cells("COMMENT2").Value = DT.Rows(count)("COMMENT2")
@@ -209,6 +210,7 @@ Public Class MASTER_CASH
 
         PGrid.Rows(RowIndex).Cells("Contra").ErrorText = ""
         PGrid.Rows(RowIndex).Cells("Account").ErrorText = ""
+        PGrid.Rows(RowIndex).Cells("Type").Tag = IIf(UCase(PGrid.Rows(RowIndex).Cells("Type").Value) = "CREDIT", "-", "+")
         If Val(PGrid.Rows(RowIndex).Cells("AMOUNT").Value) <= 0 Then
             PGrid.Rows(RowIndex).Cells("AMOUNT").ErrorText = "Required amount"
             Err = True
@@ -265,6 +267,7 @@ Public Class MASTER_CASH
         Dim FieldName As String = PGrid.Columns(e.ColumnIndex).Name.ToLower
         C_E_i_t = 1
         If FieldName = "account" Or FieldName = "contra" Then
+            PGrid_CellENTER(sender, e)
             Grid_Row_Clear(PGrid.CurrentRow.Index, FieldName)
             If CGrid.RowCount = 0 Then
                 Exit Sub
@@ -328,7 +331,7 @@ Public Class MASTER_CASH
         OPENING_ID = SingleInteger("SELECT ID FROM MASTER_ACCOUNT WHERE NAME='" & OPENING_NAME & "'", False)
         LastField = SingleString("SELECT Field FROM HeaderAdjustment Where ID=(Select MAX(ID) From HeaderAdjustment Where HeaderName='SALES' AND VISIBLITY='TRUE' )")
         PGrid.RowTemplate.Height = MAINFORM.GENERAL_OPTIONS_1("GRID_ROW_HEIGHT")
-        If BTN_Type.Text.ToString.ToLower.Contains("note") Or BTN_Type.Text.ToString.ToLower.Contains("receipt") Or BTN_Type.Text.ToString.ToLower.Contains("payment") Then PGrid.Columns("type").Visible = False
+        If BTN_Type.Text.ToString.ToLower.Contains("note") Or BTN_Type.Text.ToString.ToLower.Contains("receipt") Or BTN_Type.Text.ToString.ToLower.Contains("payment") Then PGrid.Columns("TYPE").Visible = False
         Setfont()
         Onedaycash()
 
@@ -407,10 +410,11 @@ Public Class MASTER_CASH
 
         Onedaycash()
     End Sub
-    Dim Mode As String = ""
+    Dim Mode As String = "NEW"
     Dim EditVNO As Boolean = False
     Public MSales As Boolean = False
     Dim Re_Print As Boolean = False
+    Dim Saved_VNo As String = ""
     Dim LoadDT As New DataTable
     Public Sub Clear()
         TVNo.Text = InvoiceID(TSType.Text, "CASH_HEADER", "", "", 0, "", "")
@@ -532,7 +536,7 @@ Public Class MASTER_CASH
         If PGrid.RowCount = 0 Then Exit Sub
 
         Dim CompanyUser As String = ""
-        If MAINFORM.GENERAL_OPTIONS_1("EDITCOMPANYUSER") = 1 Then CompanyUser = ",Username='" & Val(MAINFORM.Username.Tag) & "',Companyname='" & Val(MAINFORM.CompanyName.Tag) & "'"
+        If MAINFORM.GENERAL_OPTIONS_1("EDITCOMPANYUSER") = 1 Then CompanyUser = ",Username='" & Val(MAINFORM.Username.Tag) & "',Company='" & Val(MAINFORM.CompanyName.Tag) & "'"
 
         If SingleInteger("Select Count(*) From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'", False) <> 0 Then
             If MsgBox("Want You Update Details?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
@@ -622,6 +626,7 @@ EndSave:
                     Exit Sub
                 End If
             Next
+            Saved_VNo = TVNo.Text
             MsgBox("Voucher No:" & TVNo.Text & " Stored")
         Else
             MsgBox("Invalid Details,Check Header File")
@@ -696,8 +701,10 @@ EndSave:
     Private Sub PrintToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNPrint.Click
         SaveProcess = False
         Dim RN As String = TVNo.Text
+        Saved_VNo = ""
         Try
             If Not (Re_Print) Then SaveToolStripButton_Click(sender, e)
+            If Saved_VNo <> "" Then RN = Saved_VNo
             Set_PrintInfo(TSType.Text, RN, False)
         Catch ex As Exception
         End Try
@@ -742,6 +749,7 @@ EndSave:
         Grid_Search_By = "Body"
         Select Case PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name.ToLower
             Case "account", "contra"
+                PGridSearch = PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name.ToLower
                 Me.CGrid.DataSource = Get_Datatable("Select ID,Name,Convert(decimal(15,2),Balance) as Balance from Master_Account Where ISGroup='False'" & _
                                         " And (Name Like '%" & SqlText(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name.ToLower).Value) & "%' ) And ID<>'" & TAccount.Tag & "' AND (accounttype not between 100 and 1000) and root not in ('vehicle','nosil') Order By Name")
                 Try

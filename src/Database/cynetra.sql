@@ -1454,3 +1454,46 @@ INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('VATTYPE', 'GROSS', '', '', '');
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('WEIGHTSCALE', '0', '', '', '');
 GO
+
+-- MASTER_CASH (cash and bank vouchers, opened from MAINFORM's Cash and bank menu, one entry a
+-- kind): the number series of each kind, the hidden header accounts of the journal (type 407) and
+-- of the opening balances (type 410, the OPENINGBALANCE account their lines post against), and
+-- the grid columns each kind shows.
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('CASHRECEIPT', 'CR');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('BANKRECEIPT', 'BR');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('CASHPAYMENT', 'CP');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('BANKPAYMENT', 'BP');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('CREDITNOTE', 'CN');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('DEBITNOTE', 'DN');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('JOURNALENTRY', 'JE');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('CREDITBALANCE', 'CB');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('DEBITBALANCE', 'DB');
+INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('JOURNAL', 'JOURNAL', 407, 'False', 'capital');
+UPDATE Master_Account SET AccountType = 410 WHERE Name = 'OPENINGBALANCE';
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES
+    ('CASHRECEIPT', 'CONTRA', 200, 'Received from', 'True', 0), ('CASHRECEIPT', 'AMOUNT', 80, 'Receipt', 'True', 1),
+    ('CASHRECEIPT', 'COMMENT1', 150, 'Narration', 'True', 2), ('CASHRECEIPT', 'OPENINGBALANCEAMT', 80, 'Opening', 'True', 3),
+    ('CASHRECEIPT', 'Balanceamt', 80, 'Balance', 'True', 4),
+    ('BANKRECEIPT', 'CONTRA', 200, 'Received from', 'True', 0), ('BANKRECEIPT', 'AMOUNT', 80, 'Receipt', 'True', 1),
+    ('BANKRECEIPT', 'CHEQUENO', 80, 'Cheque no', 'True', 2), ('BANKRECEIPT', 'BANK', 100, 'Bank', 'True', 3),
+    ('BANKRECEIPT', 'COLLECTIONDATE', 80, 'Cheque date', 'True', 4), ('BANKRECEIPT', 'COMMENT1', 150, 'Narration', 'True', 5),
+    ('BANKRECEIPT', 'OPENINGBALANCEAMT', 80, 'Opening', 'True', 6), ('BANKRECEIPT', 'Balanceamt', 80, 'Balance', 'True', 7),
+    ('CASHPAYMENT', 'ACCOUNT', 200, 'Paid to', 'True', 0), ('CASHPAYMENT', 'AMOUNT', 80, 'Payment', 'True', 1),
+    ('CASHPAYMENT', 'COMMENT1', 150, 'Narration', 'True', 2), ('CASHPAYMENT', 'OPENINGBALANCEAMT', 80, 'Opening', 'True', 3),
+    ('CASHPAYMENT', 'Balanceamt', 80, 'Balance', 'True', 4),
+    ('BANKPAYMENT', 'ACCOUNT', 200, 'Paid to', 'True', 0), ('BANKPAYMENT', 'AMOUNT', 80, 'Payment', 'True', 1),
+    ('BANKPAYMENT', 'CHEQUENO', 80, 'Cheque no', 'True', 2), ('BANKPAYMENT', 'COLLECTIONDATE', 80, 'Cheque date', 'True', 3),
+    ('BANKPAYMENT', 'COMMENT1', 150, 'Narration', 'True', 4), ('BANKPAYMENT', 'OPENINGBALANCEAMT', 80, 'Opening', 'True', 5),
+    ('BANKPAYMENT', 'Balanceamt', 80, 'Balance', 'True', 6),
+    ('CREDITNOTE', 'CONTRA', 200, 'Party', 'True', 0), ('CREDITNOTE', 'AMOUNT', 80, 'Amount', 'True', 1),
+    ('CREDITNOTE', 'COMMENT1', 200, 'Narration', 'True', 2),
+    ('DEBITNOTE', 'ACCOUNT', 200, 'Party', 'True', 0), ('DEBITNOTE', 'AMOUNT', 80, 'Amount', 'True', 1),
+    ('DEBITNOTE', 'COMMENT1', 200, 'Narration', 'True', 2),
+    ('JOURNALENTRY', 'TYPE', 60, 'Debit/Credit', 'True', 0), ('JOURNALENTRY', 'ACCOUNT', 150, 'Account', 'True', 1),
+    ('JOURNALENTRY', 'CONTRA', 150, 'Contra', 'True', 2), ('JOURNALENTRY', 'AMOUNT', 80, 'Amount', 'True', 3),
+    ('JOURNALENTRY', 'COMMENT1', 150, 'Narration', 'True', 4),
+    ('CREDITBALANCE', 'CONTRA', 200, 'Party', 'True', 0), ('CREDITBALANCE', 'AMOUNT', 80, 'Credit balance', 'True', 1),
+    ('CREDITBALANCE', 'OPENINGBALANCEAMT', 80, 'Before', 'True', 2), ('CREDITBALANCE', 'Balanceamt', 80, 'Balance', 'True', 3),
+    ('DEBITBALANCE', 'ACCOUNT', 200, 'Party', 'True', 0), ('DEBITBALANCE', 'AMOUNT', 80, 'Debit balance', 'True', 1),
+    ('DEBITBALANCE', 'OPENINGBALANCEAMT', 80, 'Before', 'True', 2), ('DEBITBALANCE', 'Balanceamt', 80, 'Balance', 'True', 3);
+GO

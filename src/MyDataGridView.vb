@@ -1,15 +1,26 @@
 ''' <summary>
 ''' The grid type that the voucher screens' designers place as PGrid, CGrid and RGrid. The screens'
-''' code uses only what DataGridView gives.
+''' code uses only what DataGridView gives; under Mono it also behaves as .NET's grid where the
+''' screens depend on it.
 ''' </summary>
 Public Class MyDataGridView
     Inherits System.Windows.Forms.DataGridView
 
     ''' <summary>
+    ''' Mono's grid binds itself again whenever its form's binding context changes, bound or not, and
+    ''' loses its current cell; the form makes that context when a grid beside it first gets a
+    ''' DataSource (CGrid's list, while PGrid's cell is being entered). As in .NET, only a bound grid
+    ''' binds again.
+    ''' </summary>
+    Protected Overrides Sub OnBindingContextChanged(ByVal e As System.EventArgs)
+        If DataSource IsNot Nothing Then MyBase.OnBindingContextChanged(e)
+    End Sub
+
+    ''' <summary>
     ''' .NET makes a line typed into the entry row a real row as soon as typing starts, so the
     ''' screens' CellEndEdit handlers read what was typed. Mono keeps it the entry row (its cells
-    ''' read empty) until after CellEndEdit; here it is made a real row first, as Mono's EndEdit
-    ''' does afterwards.
+    ''' read empty, and the current cell then jumps to the next entry row) until after CellEndEdit;
+    ''' here it is made a real row first, as Mono's EndEdit does afterwards.
     ''' </summary>
     Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
         Const Hidden As System.Reflection.BindingFlags = System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic

@@ -1332,10 +1332,15 @@ FROM Cash_Body
 WHERE ISNULL(TowardsVNo, '') <> ''
 GO
 
--- Every debit and credit to an account: cash, bank and journal vouchers (the line's account on
--- its side, the counter account on the other), sales bills (the party is debited) and purchase
--- bills (the party is credited).
-CREATE VIEW S_B_AccountLedger AS
+-- Every debit and credit to an account, one row an entry. A cash, bank or journal voucher posts
+-- its lines only; its header (its own account, its cash or bank account, the lines' total) posts
+-- nothing more. A line with AccountType '+' debits its Account and credits its Contra (the lines
+-- of MASTER_CASH: a receipt debits the cash, a payment the party, the TYPE column DEBIT); any other
+-- line credits its Account and debits its Contra (the TYPE CREDIT, and the bill-clearing lines,
+-- whose Account is the cash when they pay a purchase bill). A sales bill debits its party with its
+-- value and a purchase bill credits it; the cash recorded on a bill (CashReceipt) pays against it
+-- through its CashAccount, as Balancevoucher counts it paid.
+CREATE VIEW AccountLedger AS
 SELECT Account, CASE WHEN AccountType = '+' THEN ISNULL(Amount, 0) ELSE 0 END AS Debit,
        CASE WHEN AccountType = '+' THEN 0 ELSE ISNULL(Amount, 0) END AS Credit
 FROM Cash_Body
@@ -1344,13 +1349,18 @@ SELECT Contra, CASE WHEN AccountType = '+' THEN 0 ELSE ISNULL(Amount, 0) END,
        CASE WHEN AccountType = '+' THEN ISNULL(Amount, 0) ELSE 0 END
 FROM Cash_Body
 UNION ALL
-SELECT Account, ISNULL(InvoiceValue, 0), 0 FROM Sales_Header
+SELECT Account, ISNULL(InvoiceValue, 0), ISNULL(CashReceipt, 0) FROM Sales_Header
 UNION ALL
-SELECT Account, 0, ISNULL(InvoiceValue, 0) FROM Purchase_Header
+SELECT CashAccount, ISNULL(CashReceipt, 0), 0 FROM Sales_Header WHERE CashAccount IS NOT NULL
+UNION ALL
+SELECT Account, ISNULL(CashReceipt, 0), ISNULL(InvoiceValue, 0) FROM Purchase_Header
+UNION ALL
+SELECT CashAccount, 0, ISNULL(CashReceipt, 0) FROM Purchase_Header WHERE CashAccount IS NOT NULL
 GO
 
-CREATE VIEW AccountLedger AS
-SELECT Account, Debit, Credit FROM S_B_AccountLedger
+-- The balance of each account, one row an account: its debits and its credits summed.
+CREATE VIEW S_B_AccountLedger AS
+SELECT Account, SUM(Debit) AS Debit, SUM(Credit) AS Credit FROM AccountLedger GROUP BY Account
 GO
 
 -- The quantity of each sales order line not yet billed.
@@ -1374,7 +1384,7 @@ GO
 -- The accounts the screens look up by type or by name.
 INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root, EmployeeID) VALUES ('CASH', 'CASH', 1, 'False', 'cash', 'OWN');
 INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('CREDITCASHIER', 'CREDIT CASHIER', 3, 'False', 'customer');
-INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('OPENINGBALANCE', 'OPENING BALANCE', 99, 'False', 'capital');
+INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('OPENINGBALANCE', 'OPENING BALANCE', 410, 'False', 'capital');
 INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('CREDITCARD', 'CREDIT CARD', 5, 'False', 'bank');
 INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('DISCOUNT', 'DISCOUNT', 16, 'False', 'expense');
 INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root, TaxRate) VALUES ('TAX 0%', 'TAX 0%', 50, 'False', 'tax', 0);
@@ -1470,4 +1480,45 @@ INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Displa
 ('AGENCYCASHCLEAR', 'PAID', 90, 'Paid', 'True', 4), ('AGENCYCASHCLEAR', 'Netamount', 90, 'Receipt', 'True', 5), ('AGENCYCASHCLEAR', 'BALANCE', 90, 'Balance', 'True', 6), ('AGENCYCASHCLEAR', 'COMMENT1', 150, 'Comments', 'True', 7),
 ('AGENCYBANKCLEAR', 'Description', 250, 'Bill', 'True', 0), ('AGENCYBANKCLEAR', 'MODE', 60, 'Mode', 'True', 1), ('AGENCYBANKCLEAR', 'VNO', 80, 'VNo', 'True', 2), ('AGENCYBANKCLEAR', 'AMOUNT', 90, 'Amount', 'True', 3),
 ('AGENCYBANKCLEAR', 'PAID', 90, 'Paid', 'True', 4), ('AGENCYBANKCLEAR', 'Netamount', 90, 'Receipt', 'True', 5), ('AGENCYBANKCLEAR', 'BALANCE', 90, 'Balance', 'True', 6), ('AGENCYBANKCLEAR', 'COMMENT1', 150, 'Comments', 'True', 7);
+
+-- MASTER_CASH (cash and bank vouchers, opened from MAINFORM's Cash and bank menu, one entry a
+-- kind): the number series of each kind, the hidden header accounts of the journal (type 407) and
+-- of the opening balances (type 410, the OPENINGBALANCE account their lines post against), and
+-- the grid columns each kind shows.
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('CASHRECEIPT', 'CR');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('BANKRECEIPT', 'BR');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('CASHPAYMENT', 'CP');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('BANKPAYMENT', 'BP');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('CREDITNOTE', 'CN');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('DEBITNOTE', 'DN');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('JOURNALENTRY', 'JE');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('CREDITBALANCE', 'CB');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('DEBITBALANCE', 'DB');
+INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('JOURNAL', 'JOURNAL', 407, 'False', 'capital');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES
+    ('CASHRECEIPT', 'CONTRA', 200, 'Received from', 'True', 0), ('CASHRECEIPT', 'AMOUNT', 80, 'Receipt', 'True', 1),
+    ('CASHRECEIPT', 'COMMENT1', 150, 'Narration', 'True', 2), ('CASHRECEIPT', 'OPENINGBALANCEAMT', 80, 'Opening', 'True', 3),
+    ('CASHRECEIPT', 'Balanceamt', 80, 'Balance', 'True', 4),
+    ('BANKRECEIPT', 'CONTRA', 200, 'Received from', 'True', 0), ('BANKRECEIPT', 'AMOUNT', 80, 'Receipt', 'True', 1),
+    ('BANKRECEIPT', 'CHEQUENO', 80, 'Cheque no', 'True', 2), ('BANKRECEIPT', 'BANK', 100, 'Bank', 'True', 3),
+    ('BANKRECEIPT', 'COLLECTIONDATE', 80, 'Cheque date', 'True', 4), ('BANKRECEIPT', 'COMMENT1', 150, 'Narration', 'True', 5),
+    ('BANKRECEIPT', 'OPENINGBALANCEAMT', 80, 'Opening', 'True', 6), ('BANKRECEIPT', 'Balanceamt', 80, 'Balance', 'True', 7),
+    ('CASHPAYMENT', 'ACCOUNT', 200, 'Paid to', 'True', 0), ('CASHPAYMENT', 'AMOUNT', 80, 'Payment', 'True', 1),
+    ('CASHPAYMENT', 'COMMENT1', 150, 'Narration', 'True', 2), ('CASHPAYMENT', 'OPENINGBALANCEAMT', 80, 'Opening', 'True', 3),
+    ('CASHPAYMENT', 'Balanceamt', 80, 'Balance', 'True', 4),
+    ('BANKPAYMENT', 'ACCOUNT', 200, 'Paid to', 'True', 0), ('BANKPAYMENT', 'AMOUNT', 80, 'Payment', 'True', 1),
+    ('BANKPAYMENT', 'CHEQUENO', 80, 'Cheque no', 'True', 2), ('BANKPAYMENT', 'COLLECTIONDATE', 80, 'Cheque date', 'True', 3),
+    ('BANKPAYMENT', 'COMMENT1', 150, 'Narration', 'True', 4), ('BANKPAYMENT', 'OPENINGBALANCEAMT', 80, 'Opening', 'True', 5),
+    ('BANKPAYMENT', 'Balanceamt', 80, 'Balance', 'True', 6),
+    ('CREDITNOTE', 'CONTRA', 200, 'Party', 'True', 0), ('CREDITNOTE', 'AMOUNT', 80, 'Amount', 'True', 1),
+    ('CREDITNOTE', 'COMMENT1', 200, 'Narration', 'True', 2),
+    ('DEBITNOTE', 'ACCOUNT', 200, 'Party', 'True', 0), ('DEBITNOTE', 'AMOUNT', 80, 'Amount', 'True', 1),
+    ('DEBITNOTE', 'COMMENT1', 200, 'Narration', 'True', 2),
+    ('JOURNALENTRY', 'TYPE', 60, 'Debit/Credit', 'True', 0), ('JOURNALENTRY', 'ACCOUNT', 150, 'Account', 'True', 1),
+    ('JOURNALENTRY', 'CONTRA', 150, 'Contra', 'True', 2), ('JOURNALENTRY', 'AMOUNT', 80, 'Amount', 'True', 3),
+    ('JOURNALENTRY', 'COMMENT1', 150, 'Narration', 'True', 4),
+    ('CREDITBALANCE', 'CONTRA', 200, 'Party', 'True', 0), ('CREDITBALANCE', 'AMOUNT', 80, 'Credit balance', 'True', 1),
+    ('CREDITBALANCE', 'OPENINGBALANCEAMT', 80, 'Before', 'True', 2), ('CREDITBALANCE', 'Balanceamt', 80, 'Balance', 'True', 3),
+    ('DEBITBALANCE', 'ACCOUNT', 200, 'Party', 'True', 0), ('DEBITBALANCE', 'AMOUNT', 80, 'Debit balance', 'True', 1),
+    ('DEBITBALANCE', 'OPENINGBALANCEAMT', 80, 'Before', 'True', 2), ('DEBITBALANCE', 'Balanceamt', 80, 'Balance', 'True', 3);
 GO

@@ -33,6 +33,7 @@ Partial Class MAINFORM
         Me.CashMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ClearingMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PrintLayoutMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -103,8 +104,14 @@ Partial Class MAINFORM
         '
         'SalesMenu
         '
+        Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SupermartMenu})
         Me.SalesMenu.Name = "SalesMenu"
         Me.SalesMenu.Text = "&Sales"
+        '
+        'SupermartMenu
+        '
+        Me.SupermartMenu.Name = "SupermartMenu"
+        Me.SupermartMenu.Text = "Supermarket &counter bill"
         '
         'PurchaseMenu
         '
@@ -212,6 +219,7 @@ Partial Class MAINFORM
     Friend WithEvents CashMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ClearingMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PrintLayoutMenu As System.Windows.Forms.ToolStripMenuItem

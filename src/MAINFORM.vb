@@ -73,6 +73,17 @@ Public Class MAINFORM
         screen.Show()
     End Sub
 
+    ' The supermarket counter bill: its vouchers are kept under the prefix SALES, numbered in the
+    ' series of the voucher type SUPERMART, against the sales account.
+    Private Sub SupermartMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SupermartMenu.Click
+        Dim screen As New MASTER_SALES_SUPERMART
+        screen.TABLE = "SALES"
+        screen.ORIGINALTABLE = "SALES"
+        screen.Salestype.Text = "SUPERMART"
+        screen.Salestype.Tag = Get_Datatable("Select Min(ID) From Master_Account Where Name = @name", "@name", "SALES").Rows(0)(0)
+        Open(screen)
+    End Sub
+
     Private Sub PrintLayoutMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintLayoutMenu.Click
         Dim layout As New CUI_Voucher
         layout.MdiParent = Me

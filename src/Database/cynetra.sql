@@ -1444,3 +1444,18 @@ INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('VATTYPE', 'GROSS', '', '', '');
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('WEIGHTSCALE', '0', '', '', '');
 GO
+
+-- MASTER_SALES_SUPERMART (supermarket counter bill): the number series of its voucher type
+-- SUPERMART, the sales account its bills are made against (Contra), and the grid columns it shows.
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SUPERMART', 'SM');
+INSERT INTO Master_Account (Name, FullName, IsGroup, Root) VALUES ('SALES', 'SALES', 'False', 'income');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SUPERMART', 'Product', 250, 'PRODUCT', 'True', 0);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SUPERMART', 'BatchNO', 80, 'BATCH', 'True', 1);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SUPERMART', 'Unit', 50, 'UNIT', 'True', 2);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SUPERMART', 'Quantity', 60, 'QTY', 'True', 3);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SUPERMART', 'SalesRate', 70, 'RATE', 'True', 4);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SUPERMART', 'MRPRate', 70, 'MRP', 'True', 5);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SUPERMART', 'DiscountRate', 50, 'DISC%', 'True', 6);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SUPERMART', 'TAXAmount', 60, 'TAX', 'True', 7);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SUPERMART', 'NetAmount', 80, 'NETAMOUNT', 'True', 8);
+GO

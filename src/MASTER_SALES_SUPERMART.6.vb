@@ -59,7 +59,7 @@ Partial Public Class MASTER_SALES_SUPERMART
                 PGrid.Rows(I).Cells("Weightscale").Tag = SingleInteger("Select Weightscale From Master_Product Where ID='" & DT.Rows(I).Item("Product") & "'", False)
                 PGrid.Rows(I).Cells("inclrate").Tag = SingleInteger("Select inclrate From Master_Product Where ID='" & DT.Rows(I).Item("Product") & "'", False)
 
-                If Val(PGrid.Rows(I).Cells("Inclrate").Tag) = 0 Then
+                If Val(PGrid.Rows(I).Cells("Inclrate").Tag) = 1 Then
                     PGrid.Rows(I).Cells("Inclrate").Value = Decimal.Round(DT.Rows(I).Item("inclrate"), 4)
                     PGrid.Rows(I).Cells("Inclrate").ToolTipText = Decimal.Round(DT.Rows(I).Item("inclrate"), 4)
                 End If
@@ -150,7 +150,7 @@ Partial Public Class MASTER_SALES_SUPERMART
 
 
                 Try
-                    If IsDBNull(DT.Rows(I).Item("BatchID")) = True Then
+                    If IsDBNull(DT.Rows(I).Item("BatchID")) = False Then
                         PGrid.Rows(I).Cells("BSize").Value = DT.Rows(I).Item("BSize")
                         PGrid.Rows(I).Cells("Company").Tag = SingleString("Select Companyname From Master_BatchList where ID='" & DT.Rows(I).Item("BatchID") & "'")
                         PGrid.Rows(I).Cells("Company").Value = SingleString("Select Name From Master_Company where ID='" & Val(PGrid.Rows(I).Cells("Company").Tag) & "'")

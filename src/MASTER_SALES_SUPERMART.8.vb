@@ -53,6 +53,8 @@ Partial Public Class MASTER_SALES_SUPERMART
             If SEARCH.ShowDialog = Windows.Forms.DialogResult.OK Then
                 TInvoice.Text = SEARCH.SEARCHTXT.Text
                 VIEWRowAdd(TABLE, TInvoice.Text)
+                ' A number that is no saved bill leaves a new bill.
+                If PGrid.RowCount = 0 Then BTNNew_Click(sender, e) : Exit Sub
                 MODE = "EDIT"
                 BTNDELETE.Visible = True
                 BTNReprint.Visible = True

@@ -35,6 +35,28 @@ Public Class SalesSupermartTests
         Desk.Raise(screen.TCashreceipt, "OnGotFocus", EventArgs.Empty)
     End Sub
 
+    ''' <summary>Tenders cash in the highlighted cash box and presses Enter there, which saves.</summary>
+    Private Shared Sub Pay(ByVal screen As MASTER_SALES_SUPERMART, ByVal cash As String)
+        Tender(screen, cash)
+        Desk.Key(screen.TCashreceipt, Keys.Enter)
+    End Sub
+
+    ''' <summary>The next search dialog picks what typing text finds.</summary>
+    Private Shared Sub Pick(ByVal text As String)
+        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
+                                         f.SEARCHTXT.Text = text
+                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
+                                     End Sub)
+    End Sub
+
+    ''' <summary>The next InputBox (a plain form under Mono) is answered with text.</summary>
+    Private Shared Sub Answer(ByVal text As String)
+        Desk.Answer(Of Form)(Sub(f)
+                                 f.Controls.OfType(Of TextBox).Single.Text = text
+                                 f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                             End Sub)
+    End Sub
+
     Private Shared Function Header(ByVal vno As String, ByVal column As String) As String
         Return SingleString("Select " & column & " From Sales_Header Where VNo='" & vno & "'")
     End Function
@@ -109,9 +131,15 @@ Public Class SalesSupermartTests
                      Scan(screen, "SM LINE OIL")
                      Assert.Equal("OIL-B2", screen.PGrid.Rows(2).Cells("BatchNO").Value)
                      Assert.Equal(160, Val(screen.PGrid.Rows(2).Cells("NetAmount").Value))
+                     ' F6 turns to the next price list, whose rate the next line takes.
+                     Assert.True(Cmd_Execute("Update Master_Pricelist Set SalesRate1=38 Where ProductName=(Select ID From Master_Product Where Name='SM LINE RICE')"))
+                     Desk.Key(screen, Keys.F6)
+                     Assert.Equal("PRICE1", Part(screen, "TPricelist").Text)
+                     Scan(screen, "SM LINE RICE")
+                     Assert.Equal(38, Val(screen.PGrid.Rows(3).Cells("SalesRate").Value))
                      ' An unknown code adds nothing.
                      Scan(screen, "NO SUCH CODE")
-                     Assert.Equal(3, screen.PGrid.RowCount)
+                     Assert.Equal(4, screen.PGrid.RowCount)
                      Assert.Equal("No Product Or Batch NO SUCH CODE", screen.LStatus.Text)
                      Done(screen)
                  End Sub)
@@ -150,10 +178,7 @@ Public Class SalesSupermartTests
                      Assert.Equal("CREDITCARD", Part(screen, "TAccount").Text)
                      Desk.Key(screen, Keys.F3)
                      Assert.Equal("CASH", Part(screen, "TAccount").Text)
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = "SM RAVI"
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
+                     Pick("SM RAVI")
                      Desk.Key(screen, Keys.F7)
                      Assert.Equal("SM RAVI", Part(screen, "TAccount").Text)
                      Assert.Contains("RAVI KUMAR", Part(screen, "LAcccountinformation").Text)
@@ -163,8 +188,7 @@ Public Class SalesSupermartTests
                      screen.TCashreceipt.BackColor = Drawing.Color.Azure
                      Desk.Key(screen, Keys.Control Or Keys.S)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
-                     Tender(screen, "20")
-                     Desk.Key(screen.TCashreceipt, Keys.Enter)
+                     Pay(screen, "20")
                      Assert.Equal(SingleInteger("Select ID From Master_Account Where Name='SM RAVI'").ToString, Header(vno, "Account"))
                      Assert.Equal(SingleInteger("Select ID From Master_Account Where Name='CASH'").ToString, Header(vno, "CashAccount"))
                      Assert.Equal("20.00", Header(vno, "CashReceipt"))
@@ -183,10 +207,7 @@ Public Class SalesSupermartTests
                      Try
                          Dim screen As MASTER_SALES_SUPERMART = Opened()
                          Scan(screen, "SM POINTS MILK")
-                         Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                          f.SEARCHTXT.Text = "SM MEENA"
-                                                          Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                      End Sub)
+                         Pick("SM MEENA")
                          Desk.Key(screen, Keys.F1)
                          Assert.Equal("SM MEENA-MEENA S", Part(screen, "LPointsCustomer").Text)
                          Assert.Equal("9400000001-THRISSUR", Part(screen, "LPointscustomerdetails").Text)
@@ -196,13 +217,20 @@ Public Class SalesSupermartTests
                          screen.TQuantity.Text = "2"
                          Assert.Equal("5", Part(screen, "LCurrentpoints").Text)
                          Dim vno As String = Part(screen, "TInvoice").Text
-                         Tender(screen, "600")
-                         Desk.Key(screen.TCashreceipt, Keys.Enter)
+                         Pay(screen, "600")
                          Assert.Equal(SingleInteger("Select ID From Master_Account Where Name='SM MEENA'").ToString, Header(vno, "PointsCustomer"))
                          Assert.Equal("5.00", SingleString("Select PointsCredit From Master_Account Where Name='SM MEENA'"))
+                         ' Credit points add the points of the customer's other bills.
+                         Main.GENERAL_OPTIONS_4("POINTS") = "CREDITPOINTDISCOUNT"
+                         Scan(screen, "SM POINTS MILK")
+                         Pick("SM MEENA")
+                         Desk.Click(Part(screen, "LPoint1"))
+                         Assert.Equal("5.2", Part(screen, "LOldpoints").Text)
+                         Assert.Equal("8.2", Part(screen, "LBalancepoint").Text)
                          Done(screen)
                      Finally
                          Main.GENERAL_OPTIONS_1("POINTS") = "0"
+                         Main.GENERAL_OPTIONS_4("POINTS") = "SPOTPOINTDISCOUNT"
                      End Try
                  End Sub)
     End Sub
@@ -217,24 +245,17 @@ Public Class SalesSupermartTests
                          Dim screen As MASTER_SALES_SUPERMART = Opened()
                          Scan(screen, "SM DISC BREAD")
                          ' The InputBox: 10% of the net 400.
-                         Desk.Answer(Of Form)(Sub(f)
-                                                  f.Controls.OfType(Of TextBox).Single.Text = "10%"
-                                                  f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                              End Sub)
+                         Answer("10%")
                          screen.TQuantity.Text = "2"
                          Desk.Key(screen, Keys.F9)
                          Assert.Equal("40", Part(screen, "LDiscount_II").Text)
                          Assert.Equal("360", Part(screen, "LInvoicevalue").Text)
                          ' More than the option allows is not given.
-                         Desk.Answer(Of Form)(Sub(f)
-                                                  f.Controls.OfType(Of TextBox).Single.Text = "15%"
-                                                  f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                              End Sub)
+                         Answer("15%")
                          Desk.Key(screen, Keys.F9)
                          Assert.Equal("360", Part(screen, "LInvoicevalue").Text)
                          Dim vno As String = Part(screen, "TInvoice").Text
-                         Tender(screen, "360")
-                         Desk.Key(screen.TCashreceipt, Keys.Enter)
+                         Pay(screen, "360")
                          Assert.Equal("40.00", Header(vno, "Discount1"))
                          Assert.Equal("360.00", Header(vno, "InvoiceValue"))
                          Done(screen)
@@ -257,8 +278,7 @@ Public Class SalesSupermartTests
                      Desk.Key(screen, Keys.F2)
                      Assert.Equal("Tuesday,  05 , March,  2024", Part(screen, "TDate").Text)
                      Dim vno As String = Part(screen, "TInvoice").Text
-                     Tender(screen, "15")
-                     Desk.Key(screen.TCashreceipt, Keys.Enter)
+                     Pay(screen, "15")
                      Assert.Equal("05/03/2024", Header(vno, "Convert(nvarchar(10), Date, 103)"))
                      Done(screen)
                  End Sub)
@@ -337,13 +357,13 @@ Public Class SalesSupermartTests
                      Desk.Key(screen, Keys.Control Or Keys.H)
                      Assert.Equal("Cancel/Save Current Records!, Can't Search", screen.LStatus.Text)
                      Dim vno As String = Part(screen, "TInvoice").Text
-                     Tender(screen, "410")
-                     Desk.Key(screen.TCashreceipt, Keys.Enter)
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = vno
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
-                     Desk.Click(screen.BTNSearch)
+                     Pay(screen, "410")
+                     Dim fresh As String = Part(screen, "TInvoice").Text
+                     For Each typed As String In {"NO SUCH BILL", vno}
+                         Pick(typed)
+                         Desk.Click(screen.BTNSearch)
+                         If typed <> vno Then Assert.Equal(fresh, Part(screen, "TInvoice").Text) : Assert.False(screen.BTNDELETE.Visible)
+                     Next
                      Assert.Equal(vno, Part(screen, "TInvoice").Text)
                      Assert.Equal(2, screen.PGrid.RowCount)
                      Assert.True(screen.BTNDELETE.Visible)
@@ -353,8 +373,7 @@ Public Class SalesSupermartTests
                      Assert.Equal(220, Val(screen.PGrid.Rows(1).Cells("NetAmount").Value))
                      Assert.Equal("520", Part(screen, "LInvoicevalue").Text)
                      ' The cash of a loaded bill is asked for once more before it is kept.
-                     Tender(screen, "520")
-                     Desk.Key(screen.TCashreceipt, Keys.Enter)
+                     Pay(screen, "520")
                      Assert.Equal("410.00", Header(vno, "InvoiceValue"))
                      Desk.Key(screen.TCashreceipt, Keys.Enter)
                      Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
@@ -371,13 +390,9 @@ Public Class SalesSupermartTests
                      Dim screen As MASTER_SALES_SUPERMART = Opened()
                      Scan(screen, "SM DELETE EGG")
                      Dim vno As String = Part(screen, "TInvoice").Text
-                     Tender(screen, "6")
-                     Desk.Key(screen.TCashreceipt, Keys.Enter)
+                     Pay(screen, "6")
                      For Each password As String In {"WRONG", "ADMIN"}
-                         Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                          f.SEARCHTXT.Text = vno
-                                                          Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                      End Sub)
+                         Pick(vno)
                          Desk.Key(screen, Keys.Control Or Keys.H)
                          Desk.Answer(Of PASSWORDFORM)(Sub(f)
                                                           f.TextBox1.Text = password
@@ -403,15 +418,11 @@ Public Class SalesSupermartTests
                      Assert.Equal({"Bill No Not Available For Reprint?"}, Desk.Messages)
                      Scan(screen, "SM REPRINT PEN")
                      Dim vno As String = Part(screen, "TInvoice").Text
-                     Tender(screen, "10")
-                     Desk.Key(screen.TCashreceipt, Keys.Enter)
+                     Pay(screen, "10")
                      Dim page As String = PrintTests.Text(PrintTests.Printed(Sub() Desk.Key(screen, Keys.F12)))
                      Assert.Contains("SUPERMART (DUPLICATE)", page)
                      Assert.Contains("No: " & vno, page)
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = vno
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
+                     Pick(vno)
                      Desk.Click(screen.BTNSearch)
                      page = PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(screen.BTNReprint)))
                      Assert.Contains("SUPERMART (DUPLICATE)", page)

@@ -47,6 +47,7 @@ Partial Class MAINFORM
         Me.AgencyCashClearMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.AgencyBankClearMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ProductionMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -199,8 +200,14 @@ Partial Class MAINFORM
         '
         'SalesMenu
         '
+        Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SupermartMenu})
         Me.SalesMenu.Name = "SalesMenu"
         Me.SalesMenu.Text = "&Sales"
+        '
+        'SupermartMenu
+        '
+        Me.SupermartMenu.Name = "SupermartMenu"
+        Me.SupermartMenu.Text = "Supermarket &counter bill"
         '
         'PurchaseMenu
         '
@@ -328,6 +335,7 @@ Partial Class MAINFORM
     Friend WithEvents AgencyCashClearMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AgencyBankClearMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ProductionMenu As System.Windows.Forms.ToolStripMenuItem

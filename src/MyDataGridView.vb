@@ -11,6 +11,19 @@ Public Class MyDataGridView
     ' the real row with the current cell still on it, as .NET raises it.
     Private Pending_End_Edit As DataGridViewCellEventArgs
 
+    ' Mono parses what is typed into a cell with the converter of the type of the value the cell
+    ' holds, so a cell holding the number 1 refuses "1.5"; .NET takes the text. Under Mono the
+    ' value goes into the edit as text.
+    Private Shared ReadOnly On_Mono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+
+    Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
+        If On_Mono AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
+            Dim cell As DataGridViewCell = Rows(e.RowIndex).Cells(e.ColumnIndex)
+            If cell.Value IsNot Nothing AndAlso Not IsDBNull(cell.Value) AndAlso Not TypeOf cell.Value Is String Then cell.Value = cell.Value.ToString
+        End If
+        MyBase.OnCellBeginEdit(e)
+    End Sub
+
     Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
         If AllowUserToAddRows AndAlso e.RowIndex = NewRowIndex Then Pending_End_Edit = e : Exit Sub
         MyBase.OnCellEndEdit(e)

@@ -6,7 +6,7 @@ Public Class Billingdialog
         Me.Close()
     End Sub
 
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNCancel.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
@@ -55,7 +55,7 @@ Public Class Billingdialog
         End Try
     End Sub
 
-    Private Sub AManID_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles AManID.LostFocus, SMan.LostFocus, CAddress.LostFocus, CName.LostFocus, CPhone.LostFocus, CPlace.LostFocus, CGSTNO.LostFocus
+    Private Sub AManID_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles AManID.LostFocus, SManID.LostFocus, CAddress.LostFocus, CName.LostFocus, CPhone.LostFocus, CPlace.LostFocus, CGSTNO.LostFocus
         ' Undoes the orange set on focus.
         sender.Backcolor = Color.White
     End Sub

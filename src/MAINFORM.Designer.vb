@@ -33,6 +33,8 @@ Partial Class MAINFORM
         Me.CashMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ClearingMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RetailSmartagentMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RetailSmartagentReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PrintLayoutMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -105,6 +107,17 @@ Partial Class MAINFORM
         '
         Me.SalesMenu.Name = "SalesMenu"
         Me.SalesMenu.Text = "&Sales"
+        Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RetailSmartagentMenu, Me.RetailSmartagentReturnMenu})
+        '
+        'RetailSmartagentMenu
+        '
+        Me.RetailSmartagentMenu.Name = "RetailSmartagentMenu"
+        Me.RetailSmartagentMenu.Text = "Smart &retail bill"
+        '
+        'RetailSmartagentReturnMenu
+        '
+        Me.RetailSmartagentReturnMenu.Name = "RetailSmartagentReturnMenu"
+        Me.RetailSmartagentReturnMenu.Text = "Smart retail bill r&eturn"
         '
         'PurchaseMenu
         '
@@ -212,6 +225,8 @@ Partial Class MAINFORM
     Friend WithEvents CashMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ClearingMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RetailSmartagentMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RetailSmartagentReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PrintLayoutMenu As System.Windows.Forms.ToolStripMenuItem

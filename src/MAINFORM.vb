@@ -79,6 +79,19 @@ Public Class MAINFORM
         layout.Show()
     End Sub
 
+    ''' <summary>
+    ''' The fullest retail bill, for sales (TABLE SALES) or sales returns (SALESRETURN): its voucher
+    ''' type names its number series, grid layout and print layout; the Tag is the bills' counter
+    ''' account (Contra), 1 as the update of a saved bill writes it.
+    ''' </summary>
+    Private Sub RetailSmartagentMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RetailSmartagentMenu.Click, RetailSmartagentReturnMenu.Click
+        Dim screen As New MASTER_SALES_RETAIL_SMARTAGENT
+        screen.TABLE = If(sender Is RetailSmartagentReturnMenu, "SALESRETURN", "SALES")
+        screen.Salestype.Text = screen.TABLE & "_SMARTRETAIL"
+        screen.Salestype.Tag = 1
+        Open(screen)
+    End Sub
+
     Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click
         Close()
     End Sub

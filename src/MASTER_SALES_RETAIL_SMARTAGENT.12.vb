@@ -32,6 +32,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         ' Tells the rest of the form that the lookup list came from the item grid.
         Grid_Search_By = "Body"
         Dim ColName As String = PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name
+        If ColName <> "Quantity" Then PGridSearch = ColName
         Select Case ColName
             Case "BENEFIT"
                 ' The TOPSEARCH option caps how many rows each lookup returns.
@@ -59,7 +60,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 Dim B As String = "Select  MP.ID,MP.NAME, MP.SHORTNAME AS SN,MP.BARCODE AS BC,(Select Convert(Decimal(15,2),Salesrate) from Master_Pricelist  Where Mp.ID=ProductName and id=mp.DefaultUnit and type='BASE' ) as Price,cONVERT(DECIMAL(15,2),Quantity) as Stock From Master_Product MP Where Mp.name like '" & Searchstr & "'  AND MP.ISGroup='False' And  (" & SqlGroup & "='' Or Parent=" & SqlGroup & ") " & Uid & " "
                 CGrid.DataSource = Get_Datatable(B)
                 CGrid.Columns("ID").Visible = False
-                CGrid.Columns("Name").FillWeight = 60
+                CGrid.Columns("NAME").FillWeight = 60
                 Try
                     ' Option value 1 shows the barcode and hides the short name. Any other value,
                     ' or a missing option, shows the short name instead.
@@ -92,7 +93,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             Case "Unit"
                 ' Units come from the price list of the product whose ID is held in the Product
                 ' cell's Tag.
-                CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") ID,(Select Name From Master_Unit Where ID=P.Unit) As Name,Qty,DiscountRate,Purchaserate ,MRPRate,Salesrate  From  Master_Pricelist P Where ProductName ='" & EscapeSqlText(PGrid.CurrentRow.Cells("Product").Tag) & "' Order By Name ")
+                CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") ID,(Select Name From Master_Unit Where ID=P.Unit) As Name,Qty,IsNull(DiscountRate,0) As DiscountRate,IsNull(Salesrate,0) As Salesrate,IsNull(MRPRate,0) As MRPRate,IsNull(Freeproduct,0) As Freeproduct,IsNull(Freeproductqty,0) As Freeproductqty,IsNull(Purchaserate,0) As Purchaserate,IsNull(Salesrate1,0) As Salesrate1,IsNull(Salesrate2,0) As Salesrate2  From  Master_Pricelist P Where ProductName ='" & EscapeSqlText(PGrid.CurrentRow.Cells("Product").Tag) & "' Order By Name ")
                 If CGrid.DataSource IsNot Nothing Then
                     CGrid.Columns("ID").Visible = False
                     Try : CGrid.Columns("DiscountRate").Visible = False : CGrid.Columns("Salesrate").Visible = False
@@ -126,7 +127,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     End Sub
 
 
-    Private Sub Label30_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Label30_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label30.Click
 
         TaxType()
     End Sub

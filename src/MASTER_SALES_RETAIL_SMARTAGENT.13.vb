@@ -226,7 +226,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         End If
     End Sub
 
-    Private Sub Creditaccount_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Creditaccount_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LAccount.Click
         Using chgage As New SEARCHDIALOG
             chgage.Tag = "ACCOUNT"
             chgage.TITLELabel.Text = "CREDIT CUSTOMER"

@@ -6,7 +6,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
 
 
 #Region "CGRID KEY TAB"
-    Private Sub CGrid_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub CGrid_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         ' Any failed lookup or cast ends the whole handler silently. The row can be left part
         ' filled.
         Try

@@ -180,7 +180,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 Catch ex As Exception
                 End Try
                 Try
-                    If (IsDBNull(DT.Rows(i)("BatchID"))) Then
+                    If Not (IsDBNull(DT.Rows(i)("BatchID"))) Then
                         PGrid.Rows(i).Cells("BSize").Value = DT.Rows(i)("BSize")
                         PGrid.Rows(i).Cells("Company").Tag = General_Class.SingleString("Select Companyname From Master_BatchList where ID='" & DT.Rows(i)("BatchID") & "'")
                         PGrid.Rows(i).Cells("Company").Value = General_Class.SingleString("Select Name From Master_Company where ID='" & Val(PGrid.Rows(i).Cells("Company").Tag) & "'")

@@ -317,7 +317,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     ''' As the user moves through the lookup list, this previews the highlighted product in the
     ''' current row and recalculates the row and bill totals each time.
     ''' </summary>
-    Private Sub CGrid_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub CGrid_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyUp
         Try
             If PGridSearch = "Product" Then
                 PGrid.CurrentRow.Cells("Product").Tag = CGrid.CurrentRow.Cells("ID").Value

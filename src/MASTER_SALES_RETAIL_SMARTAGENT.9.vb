@@ -31,7 +31,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Private WithEvents LBalance As System.Windows.Forms.Label
     Private WithEvents LTaxType As System.Windows.Forms.Label
 
-    Private Sub CGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs)
+    Private Sub CGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles CGrid.RowsAdded
         For Z As Integer = 0 To CGrid.Rows.Count - 1
             CGrid.Rows(Z).HeaderCell.Value = (Z + 1).ToString
         Next
@@ -83,7 +83,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         LDiscount_II.Tag = "0"
         If MULTIUSER_BILLING = 0 Then
             Try
-                If TInvoice.Text <> "vno" Then TInvoice.Tag = TInvoice.Text.Split("-")(0)
+                If TInvoice.Text <> "vno" And TABLE <> "HOLD" Then TInvoice.Tag = TInvoice.Text.Split("-")(0)
             Catch ex As Exception
 
             End Try
@@ -136,7 +136,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         LInvoicevalue.Text = 0 : LInvoiceamount.Text = 0 : LSalesman.Text = "" : LSalesman.Tag = 0
         Accountinfo()
     End Sub
-    Private Sub HOLDCLICK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HOLDCLICK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles hold1.Click, hold2.Click, hold3.Click, hold4.Click, hold5.Click, hold6.Click, hold7.Click, hold8.Click, hold9.Click, hold10.Click, hold11.Click
         Dim HNO As String = MAINFORM.Username.Tag.ToString & sender.Name.ToString.ToLower, PTable As String
         Dim VNO As String = "", PVNo As String = ""
         Try
@@ -178,7 +178,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
 
 
     End Sub
-    Private Sub hold_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub hold_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles hold1.MouseHover, hold2.MouseHover, hold3.MouseHover, hold4.MouseHover, hold5.MouseHover, hold6.MouseHover, hold7.MouseHover, hold8.MouseHover, hold9.MouseHover, hold10.MouseHover, hold11.MouseHover
         Try
             LStatus.Text = ""
             If sender.ForeColor = Color.Blue Then sender.ForeColor = Color.Brown
@@ -193,7 +193,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         End Try
     End Sub
 
-    Private Sub Hold_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Hold_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles hold1.MouseLeave, hold2.MouseLeave, hold3.MouseLeave, hold4.MouseLeave, hold5.MouseLeave, hold6.MouseLeave, hold7.MouseLeave, hold8.MouseLeave, hold9.MouseLeave, hold10.MouseLeave, hold11.MouseLeave
         Try
             If sender.ForeColor = Color.Brown Then sender.ForeColor = Color.Blue
             Try

@@ -1444,3 +1444,39 @@ INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('VATTYPE', 'GROSS', '', '', '');
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('WEIGHTSCALE', '0', '', '', '');
 GO
+
+-- MASTER_SALES_RETAIL_SMARTAGENT (menu Sales > Smart retail bill / return): the number series of
+-- its two voucher types, the grid columns each shows, and the price list (STANDARD) the bill
+-- starts on for the accounts that name none.
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_SMARTRETAIL', 'RB');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALESRETURN_SMARTRETAIL', 'RR');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'Barcode', 90, 'Barcode', 'True', 0);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'Product', 200, 'Product', 'True', 1);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'BatchNO', 70, 'Batch', 'True', 2);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'Unit', 60, 'Unit', 'True', 3);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'Quantity', 60, 'Qty', 'True', 4);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'SalesRate', 70, 'Rate', 'True', 5);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'Inclrate', 70, 'Incl.Rate', 'True', 6);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'MRPRate', 60, 'MRP', 'True', 7);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'DiscountRate', 50, 'Disc %', 'True', 8);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'Weightscale', 60, 'Scale', 'True', 9);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'Weight', 60, 'Weight', 'True', 10);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'TAX', 70, 'Tax', 'True', 11);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'TAXAmount', 60, 'Tax Amt', 'True', 12);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALES_SMARTRETAIL', 'NetAmount', 80, 'Amount', 'True', 13);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'Barcode', 90, 'Barcode', 'True', 0);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'Product', 200, 'Product', 'True', 1);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'BatchNO', 70, 'Batch', 'True', 2);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'Unit', 60, 'Unit', 'True', 3);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'Quantity', 60, 'Qty', 'True', 4);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'SalesRate', 70, 'Rate', 'True', 5);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'Inclrate', 70, 'Incl.Rate', 'True', 6);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'MRPRate', 60, 'MRP', 'True', 7);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'DiscountRate', 50, 'Disc %', 'True', 8);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'Weightscale', 60, 'Scale', 'True', 9);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'Weight', 60, 'Weight', 'True', 10);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'TAX', 70, 'Tax', 'True', 11);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'TAXAmount', 60, 'Tax Amt', 'True', 12);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'NetAmount', 80, 'Amount', 'True', 13);
+UPDATE Master_Account SET PRICELIST = 'STANDARD' WHERE PRICELIST IS NULL;
+GO

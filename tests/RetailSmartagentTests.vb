@@ -1,0 +1,641 @@
+Imports System.Drawing
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports System.Windows.Forms
+Imports cynetra
+
+''' <summary>
+''' MASTER_SALES_RETAIL_SMARTAGENT, the fullest retail bill, opened from MAINFORM's Sales menu as a
+''' user opens it, and its billing details dialog (Billingdialog).
+''' </summary>
+Public Class RetailSmartagentTests
+
+    Private Shared Function Open(Optional ByVal returns As Boolean = False) As MASTER_SALES_RETAIL_SMARTAGENT
+        LogIn()
+        If returns Then Main.RetailSmartagentReturnMenu.PerformClick() Else Main.RetailSmartagentMenu.PerformClick()
+        Return DirectCast(Main.ActiveMdiChild, MASTER_SALES_RETAIL_SMARTAGENT)
+    End Function
+
+    ''' <summary>Cancels what the screen holds, as its close guard asks, and closes it.</summary>
+    Private Shared Sub Done(ByVal screen As MASTER_SALES_RETAIL_SMARTAGENT)
+        Desk.Click(screen.BTNCancel)
+        screen.Close()
+        Assert.True(screen.IsDisposed)
+    End Sub
+
+    ''' <summary>The text of a control of the screen (most are private to it).</summary>
+    Private Shared Function Ctl(ByVal screen As Form, ByVal name As String) As Control
+        Return screen.Controls.Find(name, True).Single
+    End Function
+
+    ''' <summary>
+    ''' Types text into a grid cell as a user does: the cell is entered (its lookup list shows), the
+    ''' row named pick is chosen in that list, and the cell is edited and left.
+    ''' </summary>
+    Private Shared Sub Type(ByVal screen As MASTER_SALES_RETAIL_SMARTAGENT, ByVal row As Integer, ByVal column As String, ByVal text As String, Optional ByVal pick As String = Nothing)
+        screen.PGrid.CurrentCell = screen.PGrid.Rows(row).Cells(column)
+        If pick IsNot Nothing Then screen.CGrid.CurrentCell = screen.CGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) C_String(r.Cells(1).Value) = pick).Cells(1)
+        screen.PGrid.BeginEdit(True)
+        screen.PGrid.EditingControl.Text = text
+        screen.PGrid.NotifyCurrentCellDirty(True)
+        screen.PGrid.EndEdit()
+    End Sub
+
+    ''' <summary>Presses a key with Ctrl held down, as My.Computer.Keyboard sees the keyboard under Mono.</summary>
+    Private Shared Sub CtrlKey(ByVal target As Control, ByVal key As Keys)
+        Dim keyboard As Object = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim state As Byte() = DirectCast(keyboard.GetType().GetField("key_state_table", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(keyboard), Byte())
+        state(Keys.ControlKey) = &H80
+        Try
+            Desk.Key(target, key)
+        Finally
+            state(Keys.ControlKey) = 0
+        End Try
+    End Sub
+
+    ''' <summary>The next InputBox is answered with text.</summary>
+    Private Shared Sub AnswerInput(ByVal text As String)
+        Desk.Answer(Of Form)(Sub(f)
+                                 f.Controls.OfType(Of TextBox).First.Text = text
+                                 DirectCast(f.AcceptButton, Button).PerformClick()
+                             End Sub)
+    End Sub
+
+    ''' <summary>The next search dialog picks the row named name.</summary>
+    Private Shared Sub AnswerSearch(ByVal name As String)
+        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
+                                         f.SEARCHTXT.Text = name
+                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
+                                     End Sub)
+    End Sub
+
+    ''' <summary>A product sold in NOS at rate (PRICE1: rate1), with its barcode, batch flag and tax.</summary>
+    Private Shared Function NewProduct(ByVal name As String, ByVal rate As Decimal, Optional ByVal barcode As String = "", Optional ByVal batch As Integer = 0, Optional ByVal tax As String = "TAX 0%", Optional ByVal rate1 As Decimal = 0) As Integer
+        Assert.True(Cmd_Execute("Insert Into Master_Product (Name, Barcode, Batch, Tax, InclRate, Weightscale, Quantity, Company, IsGroup) Values (@name, @barcode, @batch, (Select ID From Master_Account Where Name=@tax), 0, 0, 50, 1, 'False')", "@name", name, "@barcode", barcode, "@batch", batch, "@tax", tax))
+        Dim id As Integer = SingleInteger("Select ID From Master_Product Where Name='" & name & "'")
+        Assert.True(Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, Type, SalesRate, SalesRate1, PurchaseRate, MRPRate) Values (@id, 1, 1, 'BASE', @rate, @rate1, @rate * 0.8, @rate)", "@id", id, "@rate", rate, "@rate1", rate1))
+        Assert.True(Cmd_Execute("Update Master_Product Set DefaultUnit = (Select Min(ID) From Master_Pricelist Where ProductName = @id) Where ID = @id", "@id", id))
+        Return id
+    End Function
+
+    Private Shared Function NewBatch(ByVal product As Integer, ByVal number As String, ByVal rate As Decimal) As Integer
+        Assert.True(Cmd_Execute("Insert Into Master_BatchList (Product, BatchNo, SalesRate, PurchaseRate, MRP, Quantity, Companyname) Values (@p, @n, @rate, @rate * 0.8, @rate, 10, 1)", "@p", product, "@n", number, "@rate", rate))
+        Return SingleInteger("Select Max(ID) From Master_BatchList Where BatchNo='" & number & "'")
+    End Function
+
+    Private Shared Function NewAccount(ByVal name As String, ByVal type As Integer) As Integer
+        Assert.True(Cmd_Execute("Insert Into Master_Account (Name, FullName, AccountType, IsGroup, PRICELIST, TaxRate) Values (@n, @n, @t, 'False', 'STANDARD', 5)", "@n", name, "@t", type))
+        Return SingleInteger("Select ID From Master_Account Where Name='" & name & "'")
+    End Function
+
+    Private Shared Function Header(ByVal vno As String, Optional ByVal table As String = "Sales") As DataRow
+        Return Get_Datatable("Select * From " & table & "_Header Where VNo=@v", "@v", vno).Rows.Cast(Of DataRow).Single
+    End Function
+
+    ''' <summary>Whether action printed a page with all the texts on it: the stand-in printer's PDF file of it, in ~/PDF.</summary>
+    Private Shared Function Printed(ByVal action As Action, ByVal ParamArray texts As String()) As Boolean
+        Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim files As Func(Of String()) = Function() If(Directory.Exists(folder), Directory.GetFiles(folder), New String() {})
+        Dim before As String() = files()
+        action()
+        Dim deadline As Date = Now.AddSeconds(60)
+        Do
+            For Each pdf As String In files().Except(before)
+                Using gs As Process = Process.Start(New ProcessStartInfo("gs", "-q -dNOPAUSE -dBATCH -sDEVICE=txtwrite -sOutputFile=- """ & pdf & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    Dim page As String = gs.StandardOutput.ReadToEnd()
+                    If texts.All(Function(t) page.Contains(t)) Then Return True
+                End Using
+            Next
+            Thread.Sleep(250)
+        Loop Until Now > deadline
+        Return False
+    End Function
+
+    <Fact>
+    Public Sub A_bill_opens_numbered_in_its_series_and_new_clears_it()
+        Desk.Run(Sub()
+                     Dim returns = Open(True)
+                     Assert.StartsWith("RR-", Ctl(returns, "TInvoice").Text)
+                     Done(returns)
+                     Dim screen = Open()
+                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Assert.StartsWith("RB-", vno)
+                     Assert.Equal("CASH", Ctl(screen, "TAccount").Text)
+                     Assert.Equal("CASH", Ctl(screen, "LTERM").Text)
+                     Assert.Equal(Format(Now, "dddd,  dd , MMMM,  yyyy"), Ctl(screen, "TDate").Text)
+                     NewProduct("RSA TEAPOT", 45, "RSA-111")
+                     Type(screen, 0, "Barcode", "RSA-111")
+                     Assert.Equal("RSA TEAPOT", screen.PGrid.Rows(0).Cells("Product").Value)
+                     Assert.Equal("45", Ctl(screen, "LInvoicevalue").Text)
+                     Desk.Click(screen.BTNNew)
+                     Assert.Equal(1, screen.PGrid.RowCount)
+                     Assert.Equal(vno, Ctl(screen, "TInvoice").Text)
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_batch_products_barcode_adds_its_batch_picked_in_the_batch_list_when_it_has_several()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     Dim one = NewProduct("RSA LENS", 0, "RSA-222", 1)
+                     Dim lens = NewBatch(one, "L-1", 120)
+                     Dim several = NewProduct("RSA FILM", 0, "RSA-333", 1)
+                     NewBatch(several, "F-1", 20)
+                     Dim second = NewBatch(several, "F-2", 25)
+                     Type(screen, 0, "Barcode", "RSA-222")
+                     Assert.Equal("RSA LENS", screen.PGrid.Rows(0).Cells("Product").Value)
+                     Assert.Equal("L-1", screen.PGrid.Rows(0).Cells("BatchNO").Value)
+                     Assert.Equal(lens, CInt(screen.PGrid.Rows(0).Cells("BatchNO").Tag))
+                     Desk.Answer(Of MASTER_BATCH)(Sub(f)
+                                                      f.DGV.ClearSelection()
+                                                      f.DGV.Rows(1).Selected = True
+                                                      f.BTNOK.PerformClick()
+                                                  End Sub)
+                     Type(screen, 1, "Barcode", "RSA-333")
+                     Assert.Equal("F-2", screen.PGrid.Rows(1).Cells("BatchNO").Value)
+                     Assert.Equal(second, CInt(screen.PGrid.Rows(1).Cells("BatchNO").Tag))
+                     Assert.Equal("145", Ctl(screen, "LInvoicevalue").Text)
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub With_batch_or_product_barcodes_a_batch_number_adds_its_batch_and_an_unknown_code_makes_a_new_product()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     Main.GENERAL_OPTIONS_1("BARCODESEARCH") = "BATCH/PRODUCT"
+                     Try
+                         NewBatch(NewProduct("RSA TORCH", 0, "", 1), "T-77", 60)
+                         Type(screen, 0, "Barcode", "T-77")
+                         Assert.Equal("RSA TORCH", screen.PGrid.Rows(0).Cells("Product").Value)
+                         Assert.Equal("T-77", screen.PGrid.Rows(0).Cells("BatchNO").Value)
+                         Desk.Answer(Of SEARCHDIALOG)(Sub(f)
+                                                          Assert.Equal("RSA-NEW-9", f.SEARCHTXT.Text)
+                                                          f.SEARCHTXT.Text = "RSA KETTLE"
+                                                          Desk.Key(f.SEARCHTXT, Keys.Enter)
+                                                      End Sub)
+                         Desk.Answer(Of MASTER_EDITOR)(Sub(f)
+                                                           f.Controls.Find("TSalesRate", True).Single.Text = "30"
+                                                           f.BTNSave.PerformClick()
+                                                       End Sub)
+                         Type(screen, 1, "Barcode", "RSA-NEW-9")
+                         Assert.Equal("RSA KETTLE", screen.PGrid.Rows(1).Cells("Product").Value)
+                         Assert.Equal("90", Ctl(screen, "LInvoicevalue").Text)
+                     Finally
+                         Main.GENERAL_OPTIONS_1("BARCODESEARCH") = "BARCODE"
+                     End Try
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_product_picked_from_the_lookup_takes_the_unit_and_the_tax_picked_for_it()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     Dim glass = NewProduct("RSA GLASS", 10, tax:="")
+                     Assert.True(Cmd_Execute("Insert Into Master_Unit (Name) Values ('BOXRSA')"))
+                     Assert.True(Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, Type, SalesRate, PurchaseRate, MRPRate) Values (@id, (Select ID From Master_Unit Where Name='BOXRSA'), 12, 'BOX', 110, 90, 120)", "@id", glass))
+                     NewAccount("RSA VAT 5", 50)
+                     Type(screen, 0, "Product", "glass", "RSA GLASS")
+                     Assert.Equal(glass, CInt(screen.PGrid.Rows(0).Cells("Product").Tag))
+                     Assert.Equal("NOS", screen.PGrid.Rows(0).Cells("Unit").Value)
+                     Type(screen, 0, "Unit", "BOXRSA")
+                     Assert.Equal("BOXRSA", screen.PGrid.Rows(0).Cells("Unit").Value)
+                     Assert.Equal(110.0, Val(screen.PGrid.Rows(0).Cells("SalesRate").Value))
+                     Assert.Equal(12.0, Val(screen.PGrid.Rows(0).Cells("UnitQty").Value))
+                     screen.PGrid.CurrentCell = screen.PGrid.Rows(0).Cells("TAX")
+                     screen.CGrid.CurrentCell = screen.CGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(1).Value = "RSA VAT 5").Cells(1)
+                     Desk.Key(screen.CGrid, Keys.Enter)
+                     Assert.Equal("RSA VAT 5", screen.PGrid.Rows(0).Cells("TAX").Value)
+                     Assert.Equal(5.5, Val(screen.PGrid.Rows(0).Cells("TAXAmount").Value))
+                     Assert.Equal("116", Ctl(screen, "LInvoicevalue").Text)
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_weighed_line_is_charged_by_weight_and_scale_and_a_zzz_line_takes_the_name_typed()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     Dim rice = NewProduct("RSA RICE", 10, "RSA-444")
+                     Assert.True(Cmd_Execute("Update Master_Product Set Weightscale=1 Where ID=@id", "@id", rice))
+                     NewProduct("zzz", 5)
+                     Type(screen, 0, "Barcode", "RSA-444")
+                     Type(screen, 0, "Weightscale", "1.5")
+                     Type(screen, 0, "Weight", "2")
+                     Assert.Equal(30.0, Val(screen.PGrid.Rows(0).Cells("NetAmount").Value))
+                     Type(screen, 1, "Product", "zzz", "zzz")
+                     AnswerInput("RSA HAND MADE BOWL")
+                     Type(screen, 1, "Product", "zzz")
+                     Assert.Equal("RSA HAND MADE BOWL", screen.PGrid.Rows(1).Cells("Remarks2").Value)
+                     Assert.Equal("35", Ctl(screen, "LInvoicevalue").Text)
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_row_is_deleted_from_the_grid_menu_and_the_delete_key_asks_first()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     NewProduct("RSA CUP", 12, "RSA-555")
+                     NewProduct("RSA PLATE", 30, "RSA-556")
+                     Type(screen, 0, "Barcode", "RSA-555")
+                     Type(screen, 1, "Barcode", "RSA-556")
+                     Desk.Reply(DialogResult.No)
+                     Dim asked As New DataGridViewRowCancelEventArgs(screen.PGrid.Rows(0))
+                     Desk.Raise(screen.PGrid, "OnUserDeletingRow", asked)
+                     Assert.True(asked.Cancel)
+                     Assert.Equal({"Confirm To Delete This Row?"}, Desk.Messages)
+                     screen.PGrid.CurrentCell = screen.PGrid.Rows(0).Cells("Product")
+                     screen.CMSDelete.PerformClick()
+                     Assert.Equal(2, screen.PGrid.RowCount)
+                     Assert.Equal("RSA PLATE", screen.PGrid.Rows(0).Cells("Product").Value)
+                     Assert.Equal("30", Ctl(screen, "LInvoicevalue").Text)
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_grid_menu_edits_the_rows_product_or_batch_and_prints_its_barcode_labels()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     NewBatch(NewProduct("RSA PEN", 0, "RSA-666", 1), "P-9", 8)
+                     Type(screen, 0, "Barcode", "RSA-666")
+                     screen.PGrid.CurrentCell = screen.PGrid.Rows(0).Cells("Product")
+                     Dim edited As New List(Of String)
+                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
+                                                       edited.Add(f.Text & ":" & f.Value("Name"))
+                                                       f.BTNCancel.PerformClick()
+                                                   End Sub)
+                     screen.EditProduct.PerformClick()
+                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
+                                                       edited.Add(f.Text & ":" & f.Value("BatchNo"))
+                                                       f.BTNCancel.PerformClick()
+                                                   End Sub)
+                     screen.EditBatch.PerformClick()
+                     Assert.Equal({"PRODUCT:RSA PEN", "BATCH:P-9"}, edited)
+                     Dim labels As String = ""
+                     Desk.Answer(Of BARCODE_PRINT)(Sub(f)
+                                                       labels = f.TITLELabel.Text & ":" & String.Join(",", f.LGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "x" & r.Cells(3).Value))
+                                                       f.BTNCancel.PerformClick()
+                                                   End Sub)
+                     screen.BTNBarcodePrint.PerformClick()
+                     Assert.Equal("SALES_SMARTRETAIL:RSA PENx1", labels)
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_bill_is_held_with_ctrl_and_a_number_or_a_hold_label_and_recalled_with_its_label()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     Dim user As String = Main.Username.Tag.ToString
+                     Cmd_Execute("Delete From Hold_Body Where Username=@u", "@u", CInt(user))
+                     Cmd_Execute("Delete From Hold_Header Where Username=@u", "@u", CInt(user))
+                     NewProduct("RSA JUG", 40, "RSA-777")
+                     NewProduct("RSA BOWL", 15, "RSA-778")
+                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Type(screen, 0, "Barcode", "RSA-777")
+                     CtrlKey(screen, Keys.D1)
+                     Assert.Equal(1, screen.PGrid.RowCount)
+                     Assert.Equal(vno, Ctl(screen, "TInvoice").Text)
+                     Assert.Equal(40.0, SingleDouble("Select InvoiceValue From Hold_Header Where VNo='" & user & "hold1'"))
+                     Assert.Equal(Color.Black, Ctl(screen, "hold1").ForeColor)
+                     Type(screen, 0, "Barcode", "RSA-778")
+                     Desk.Click(Ctl(screen, "hold11"))
+                     Assert.Equal(1, SingleInteger("Select Count(*) From Hold_Body Where VNo='" & user & "hold11'"))
+                     ' A screen opened now shows which slots hold bills.
+                     Dim other = Open()
+                     Assert.Equal(Color.Black, Ctl(other, "hold11").ForeColor)
+                     Assert.StartsWith(user.ToUpper & "HOLD11 ; Items=", C_String(Ctl(other, "hold11").Tag))
+                     Done(other)
+                     Desk.Click(Ctl(screen, "hold1"))
+                     Assert.Equal("RSA JUG", screen.PGrid.Rows(0).Cells("Product").Value)
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Hold_Header Where VNo='" & user & "hold1'"))
+                     Ctl(screen, "TCashreceipt").Text = "40"
+                     CtrlKey(screen, Keys.S)
+                     Assert.Equal(40.0, SingleDouble("Select InvoiceValue From Sales_Header Where VNo='" & vno & "'"))
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F7_puts_a_customer_on_the_bill_and_a_new_name_makes_the_account()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     Dim customer = NewAccount("RSA ANITHA", 3)
+                     Assert.True(Cmd_Execute("Insert Into Sales_Header (VNo, Account, InvoiceValue) Values ('RSA-OLD-1', @a, 250)", "@a", customer))
+                     AnswerSearch("RSA ANITHA")
+                     Desk.Key(screen, Keys.F7)
+                     Assert.Equal("RSA ANITHA", Ctl(screen, "TAccount").Text)
+                     Assert.Equal(customer, CInt(Ctl(screen, "TAccount").Tag))
+                     Assert.Equal("CREDIT", Ctl(screen, "LTERM").Text)
+                     Assert.Equal("250.00", Ctl(screen, "LBalance").Text)
+                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
+                                                      f.SEARCHTXT.Text = "RSA NEW CUSTOMER"
+                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
+                                                  End Sub)
+                     Desk.Answer(Of MASTER_EDITOR)(Sub(f) f.BTNSave.PerformClick())
+                     Desk.Click(Ctl(screen, "LAccount"))
+                     Assert.Equal("RSA NEW CUSTOMER", Ctl(screen, "TAccount").Text)
+                     Assert.Equal(3, SingleInteger("Select AccountType From Master_Account Where Name='RSA NEW CUSTOMER'"))
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    ''' <summary>Answers the billing details dialog with a salesman, an attender and a customer name.</summary>
+    Private Shared Sub AnswerBilling(ByVal salesman As String, ByVal attender As String, ByVal name As String)
+        Desk.Answer(Of Billingdialog)(Sub(f)
+                                          f.SManID.Text = salesman
+                                          Desk.Raise(f.SManID, "OnLeave", EventArgs.Empty)
+                                          f.AManID.Text = attender
+                                          Desk.Raise(f.AManID, "OnLeave", EventArgs.Empty)
+                                          f.CName.Text = name
+                                          f.BTNOK.PerformClick()
+                                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Billing_details_come_from_ctrl_x_or_when_attenders_must_be_entered_from_the_save()
+        Desk.Run(Sub()
+                     LogIn()
+                     Main.GENERAL_OPTIONS_1("Sales_Attendar_Must_Enter") = "1"
+                     Dim screen = Open()
+                     Main.GENERAL_OPTIONS_1("Sales_Attendar_Must_Enter") = "0"
+                     Dim salesman = NewAccount("RSA-SM1", 6)
+                     Dim attender = NewAccount("RSA-AT1", 6)
+                     NewProduct("RSA VASE", 75, "RSA-888")
+                     AnswerBilling("RSA-SM1", "RSA-AT1", "MEERA")
+                     CtrlKey(screen, Keys.X)
+                     Assert.Equal(salesman, CInt(Ctl(screen, "LSalesman").Tag))
+                     Type(screen, 0, "Barcode", "RSA-888")
+                     Ctl(screen, "TCashreceipt").Text = "75"
+                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     CtrlKey(screen, Keys.S)
+                     Dim bill As DataRow = Header(vno)
+                     Assert.Equal({salesman, attender}, {CInt(bill("Salesman")), CInt(bill("Doctor"))})
+                     Assert.Equal("MEERA", bill("Remarks2"))
+                     ' A bill saved with no salesman asks for them.
+                     AnswerBilling("RSA-SM1", "RSA-AT1", "RAVI")
+                     Type(screen, 0, "Barcode", "RSA-888")
+                     Ctl(screen, "TCashreceipt").Text = "75"
+                     vno = Ctl(screen, "TInvoice").Text
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal("RAVI", Header(vno)("Remarks2"))
+                     Assert.Equal(attender, CInt(Header(vno)("Doctor")))
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Billingdialog_refuses_ok_without_both_codes_and_cancel_leaves_the_details_as_they_were()
+        Desk.Run(Sub()
+                     LogIn()
+                     Main.GENERAL_OPTIONS_1("Sales_Attendar_Must_Enter") = "1"
+                     Dim screen = Open()
+                     Main.GENERAL_OPTIONS_1("Sales_Attendar_Must_Enter") = "0"
+                     NewAccount("RSA-SM2", 6)
+                     Dim refused As Boolean
+                     Desk.Answer(Of Billingdialog)(Sub(f)
+                                                       f.SManID.Text = "RSA-SM2"
+                                                       Desk.Raise(f.SManID, "OnLeave", EventArgs.Empty)
+                                                       f.BTNOK.PerformClick()
+                                                       refused = f.Visible And f.DialogResult = DialogResult.None
+                                                       f.BTNCancel.PerformClick()
+                                                   End Sub)
+                     CtrlKey(screen, Keys.X)
+                     Assert.True(refused)
+                     Assert.Empty(Desk.Messages)
+                     Assert.Equal(0, CInt(Ctl(screen, "LSalesman").Tag))
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F3_turns_the_term_and_ctrl_e_or_its_label_the_tax_type_both_saved_with_the_bill()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     Dim customer = NewAccount("RSA GOPAL", 3)
+                     NewProduct("RSA DESK", 100, "RSA-901")
+                     Desk.Key(screen, Keys.F3)
+                     Assert.Equal("CREDITCARD", Ctl(screen, "LTERM").Text)
+                     Desk.Key(screen, Keys.F3)
+                     Assert.Equal("CASH", Ctl(screen, "LTERM").Text)
+                     CtrlKey(screen, Keys.E)
+                     Assert.Equal("INTER STATE TAX", Ctl(screen, "LTaxType").Text)
+                     Desk.Click(Ctl(screen, "Label30"))
+                     Assert.Equal("STATE TAX", Ctl(screen, "LTaxType").Text)
+                     CtrlKey(screen, Keys.E)
+                     AnswerSearch("RSA GOPAL")
+                     Desk.Key(screen, Keys.F7)
+                     Desk.Key(screen, Keys.F3)
+                     Assert.Equal("CREDITCARD", Ctl(screen, "LTERM").Text)
+                     Type(screen, 0, "Barcode", "RSA-901")
+                     ' Paid 30 in cash; the card pays the rest.
+                     Ctl(screen, "TCashreceipt").Text = "30"
+                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Desk.Key(screen, Keys.End)
+                     Dim bill As DataRow = Header(vno)
+                     Assert.Equal({"CREDITCARD", "INTER STATE TAX"}, {bill("TERM"), bill("TaxType")})
+                     Assert.Equal({30D, 70D, 100D}, {CDec(bill("CashReceipt")), CDec(bill("BankReceipt")), CDec(bill("InvoiceValue"))})
+                     Assert.Equal(SingleInteger("Select ID From Master_Account Where Name='CREDITCARD'"), CInt(bill("BankAccount")))
+                     Assert.Equal(customer, CInt(bill("Account")))
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F6_the_price_list_F5_the_additional_percent_and_F9_or_label4_the_invoice_discount_price_the_bill()
+        Desk.Run(Sub()
+                     LogIn()
+                     Main.GENERAL_OPTIONS_1("SUPERDISCOUNT") = "10"
+                     Try
+                         Dim screen = Open()
+                         NewProduct("RSA LAMP", 100, "RSA-902", rate1:=90)
+                         Desk.Key(screen, Keys.F6)
+                         Assert.Equal("PRICE1", Ctl(screen, "TPricelist").Text)
+                         AnswerInput("10")
+                         Desk.Key(screen, Keys.F5)
+                         Assert.Equal("10", Ctl(screen, "LAdditional").Text)
+                         Type(screen, 0, "Barcode", "RSA-902")
+                         Assert.Equal(99.0, Val(screen.PGrid.Rows(0).Cells("SalesRate").Value))
+                         AnswerInput("5%")
+                         Desk.Key(screen, Keys.F9)
+                         Assert.Equal("4.95", Ctl(screen, "LDiscount_II").Text)
+                         Assert.Equal("94", Ctl(screen, "LInvoicevalue").Text)
+                         AnswerInput("9.9")
+                         Desk.Click(screen.Label4)
+                         Assert.Equal("89", Ctl(screen, "LInvoicevalue").Text)
+                         ' More than SUPERDISCOUNT is refused.
+                         AnswerInput("20%")
+                         Desk.Key(screen, Keys.F9)
+                         Assert.Equal("89", Ctl(screen, "LInvoicevalue").Text)
+                         Done(screen)
+                     Finally
+                         Main.GENERAL_OPTIONS_1("SUPERDISCOUNT") = "0"
+                     End Try
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub With_multi_user_billing_a_cashiers_bill_is_theirs_and_ctrl_u_bills_as_the_next_user()
+        Desk.Run(Sub()
+                     Cmd_Execute("Insert Into Master_User (Name, Password, UserType) Values ('RSACASHIER', 'C1', 'CASHIER')")
+                     Cmd_Execute("Update General_Options Set Value1='1' Where Description='MULTIUSER_BILLING'")
+                     Dim cashier As Integer = SingleInteger("Select ID From Master_User Where Name='RSACASHIER'")
+                     Try
+                         LogIn()
+                         Main.PLogin.Visible = True
+                         Main.TUser.Text = "RSACASHIER" : Main.TPassword.Text = "C1"
+                         Main.BTNLogin.PerformClick()
+                         Dim screen = Open()
+                         NewProduct("RSA CLOCK", 20, "RSA-903")
+                         Type(screen, 0, "Barcode", "RSA-903")
+                         Ctl(screen, "TCashreceipt").Text = "20"
+                         Dim vno As String = Ctl(screen, "TInvoice").Text
+                         CtrlKey(screen, Keys.S)
+                         Assert.Equal(cashier, CInt(Header(vno)("Username")))
+                         Assert.Equal("RSACASHIER", Main.Username.Text)
+                         CtrlKey(screen, Keys.U)
+                         Assert.Equal("ADMIN", Main.Username.Text)
+                         Type(screen, 0, "Barcode", "RSA-903")
+                         Ctl(screen, "TCashreceipt").Text = "20"
+                         vno = Ctl(screen, "TInvoice").Text
+                         CtrlKey(screen, Keys.S)
+                         Assert.Equal(1, CInt(Header(vno)("Username")))
+                         Done(screen)
+                     Finally
+                         Cmd_Execute("Update General_Options Set Value1='0' Where Description='MULTIUSER_BILLING'")
+                         Main.PLogin.Visible = True
+                         LogIn()
+                     End Try
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_cash_bill_is_saved_only_when_paid_in_full_and_ctrl_p_and_F12_print_it()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     NewAccount("RSA GST 5", 50)
+                     Dim kettle = NewProduct("RSA INCL KETTLE", 100, "RSA-904", tax:="RSA GST 5")
+                     Assert.True(Cmd_Execute("Update Master_Product Set InclRate=1 Where ID=@id", "@id", kettle))
+                     Type(screen, 0, "Barcode", "RSA-904")
+                     ' 100 with its 5% tax in it.
+                     Assert.Equal("4.76", Ctl(screen, "LTax").Text)
+                     Assert.Equal("100", Ctl(screen, "LInvoicevalue").Text)
+                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     CtrlKey(screen, Keys.S)
+                     Ctl(screen, "TCashreceipt").Text = "90"
+                     Assert.Equal("10.00", Ctl(screen, "LBalances").Text)
+                     CtrlKey(screen, Keys.S)
+                     Assert.Equal("Cashbill Not Allow Less Than 100", Ctl(screen, "LStatus").Text)
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
+                     Ctl(screen, "TCashreceipt").Text = "120"
+                     Assert.Equal("20.00", Ctl(screen, "LRefund").Text)
+                     Assert.True(Printed(Sub() CtrlKey(screen, Keys.P), "No: " & vno))
+                     Dim bill As DataRow = Header(vno)
+                     Assert.Equal({100D, 120D, 20D, 4.76D}, {CDec(bill("InvoiceValue")), CDec(bill("CashReceipt")), CDec(bill("CashRefund")), CDec(bill("Tax"))})
+                     Assert.Equal(kettle, SingleInteger("Select Product From Sales_Body Where VNo='" & vno & "'"))
+                     Assert.Equal(1, screen.PGrid.RowCount)
+                     Assert.NotEqual(vno, Ctl(screen, "TInvoice").Text)
+                     Assert.True(Printed(Sub() Desk.Key(screen, Keys.F12), "No: " & vno))
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_saved_bill_is_found_loaded_updated_reprinted_and_deleted()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     Assert.True(Cmd_Execute("Insert Into Master_Company (Name) Values ('RSA MAKERS')"))
+                     Dim bat = NewProduct("RSA BAT", 500, "RSA-905")
+                     Assert.True(Cmd_Execute("Update Master_Product Set Company=(Select ID From Master_Company Where Name='RSA MAKERS') Where ID=@id", "@id", bat))
+                     Type(screen, 0, "Barcode", "RSA-905")
+                     Ctl(screen, "TCashreceipt").Text = "500"
+                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     CtrlKey(screen, Keys.S)
+                     AnswerSearch(vno)
+                     CtrlKey(screen, Keys.H)
+                     Assert.Equal(vno, Ctl(screen, "TInvoice").Text)
+                     Assert.Equal("RSA BAT", screen.PGrid.Rows(0).Cells("Product").Value)
+                     Assert.Equal("RSA MAKERS", screen.PGrid.Rows(0).Cells("Company").Value)
+                     Assert.Equal("500", Ctl(screen, "TCashreceipt").Text)
+                     Assert.True(screen.BTNReprint.Visible)
+                     Assert.True(Printed(Sub() CtrlKey(screen, Keys.R), "No: " & vno, "(DUPLICATE)"))
+                     Type(screen, 0, "Quantity", "2")
+                     Ctl(screen, "TCashreceipt").Text = "1000"
+                     CtrlKey(screen, Keys.S)
+                     Assert.Equal(1000D, CDec(Header(vno)("InvoiceValue")))
+                     Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
+                     AnswerSearch(vno)
+                     Desk.Click(screen.BTNSearch)
+                     Desk.Answer(Of PASSWORDFORM)(Sub(f)
+                                                      f.TextBox1.Text = "WRONG"
+                                                      f.BTNOK.PerformClick()
+                                                  End Sub)
+                     CtrlKey(screen, Keys.D)
+                     Assert.Equal({"Wrong Password! Can't Delete It"}, Desk.Messages)
+                     Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
+                     AnswerSearch(vno)
+                     Desk.Click(screen.BTNSearch)
+                     Desk.Answer(Of PASSWORDFORM)(Sub(f)
+                                                      f.TextBox1.Text = "ADMIN"
+                                                      f.BTNOK.PerformClick()
+                                                  End Sub)
+                     Desk.Reply(DialogResult.Yes)
+                     Desk.Click(screen.BTNDELETE)
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
+                     Assert.Equal(1, screen.PGrid.RowCount)
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_template_menu_saves_the_grids_layout_for_the_voucher_type()
+        Desk.Run(Sub()
+                     Dim screen = Open(True)
+                     screen.BTNSaveTemplate.PerformClick()
+                     Assert.Equal({"Template Saved"}, Desk.Messages)
+                     Assert.Equal(screen.PGrid.ColumnCount, SingleInteger("Select Count(*) From GridAdjustment Where GridName='SALESRETURN_SMARTRETAIL'"))
+                     Assert.Equal(14, SingleInteger("Select Count(*) From GridAdjustment Where GridName='SALESRETURN_SMARTRETAIL' And Visiblity=1"))
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_customers_sales_return_is_set_against_the_bills_picked()
+        Desk.Run(Sub()
+                     LogIn()
+                     Main.GENERAL_OPTIONS_1("NO_NEED_SALES_CASHRECEIPT") = "1"
+                     Dim screen = Open(True)
+                     Main.GENERAL_OPTIONS_1("NO_NEED_SALES_CASHRECEIPT") = "0"
+                     Dim customer = NewAccount("RSA RETURNER", 3)
+                     Assert.True(Cmd_Execute("Insert Into Sales_Header (VNo, Account, InvoiceValue, CashReceipt, Date) Values ('RSA-BILL-7', @a, 300, 0, '01/05/2025')", "@a", customer))
+                     NewProduct("RSA MUG", 60, "RSA-906")
+                     AnswerSearch("RSA RETURNER")
+                     Desk.Key(screen, Keys.F7)
+                     Type(screen, 0, "Barcode", "RSA-906")
+                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Desk.Answer(Of MASTER_RETURNADJUSTMENTS)(Sub(f)
+                                                                  Dim bill = f.PGrid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("VNo").Value = "RSA-BILL-7")
+                                                                  bill.Cells("Amount").Value = "60"
+                                                                  f.BTNOK.PerformClick()
+                                                              End Sub)
+                     CtrlKey(screen, Keys.S)
+                     Assert.StartsWith("RR-", vno)
+                     Assert.Equal(60D, CDec(Header(vno, "SalesReturn")("InvoiceValue")))
+                     Dim adjusted As DataRow = Get_Datatable("Select * From ReturnBillAdjustment_Body Where VNo=@v", "@v", vno).Rows.Cast(Of DataRow).Single
+                     Assert.Equal({"RSA-BILL-7", "SALESRETURN", "CREDIT"}, {adjusted("TowardsVNo"), adjusted("Type"), adjusted("Mode")})
+                     Assert.Equal({60D, CDec(customer)}, {CDec(adjusted("Amount")), CDec(adjusted("Account"))})
+                     Done(screen)
+                     ' Other tests search the returns and find none.
+                     For Each table As String In {"ReturnBillAdjustment_Body", "SalesReturn_Body", "SalesReturn_Header"}
+                         Cmd_Execute("Delete From " & table & " Where VNo=@v", "@v", vno)
+                     Next
+                 End Sub)
+    End Sub
+
+End Class

@@ -48,6 +48,8 @@ Partial Class MAINFORM
         Me.AgencyBankClearMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RetailSmartagentMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RetailSmartagentReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ProductionMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -203,6 +205,17 @@ Partial Class MAINFORM
         Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SupermartMenu})
         Me.SalesMenu.Name = "SalesMenu"
         Me.SalesMenu.Text = "&Sales"
+        Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RetailSmartagentMenu, Me.RetailSmartagentReturnMenu})
+        '
+        'RetailSmartagentMenu
+        '
+        Me.RetailSmartagentMenu.Name = "RetailSmartagentMenu"
+        Me.RetailSmartagentMenu.Text = "Smart &retail bill"
+        '
+        'RetailSmartagentReturnMenu
+        '
+        Me.RetailSmartagentReturnMenu.Name = "RetailSmartagentReturnMenu"
+        Me.RetailSmartagentReturnMenu.Text = "Smart retail bill r&eturn"
         '
         'SupermartMenu
         '
@@ -336,6 +349,8 @@ Partial Class MAINFORM
     Friend WithEvents AgencyBankClearMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SupermartMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RetailSmartagentMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RetailSmartagentReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ProductionMenu As System.Windows.Forms.ToolStripMenuItem

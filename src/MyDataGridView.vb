@@ -6,6 +6,42 @@
 Public Class MyDataGridView
     Inherits System.Windows.Forms.DataGridView
 
+    ' Mono ends the edit of a cell of the new row (AllowUserToAddRows) while the row is still the
+    ' new row, whose cells then read as empty; it makes the row a real one and then moves the
+    ' current cell to the new row below. CellEndEdit of such an edit is raised between the two, on
+    ' the real row with the current cell still on it, as .NET raises it.
+    Private Pending_End_Edit As DataGridViewCellEventArgs
+
+    ' Mono parses what is typed into a cell with the converter of the type of the value the cell
+    ' holds, so a cell holding the number 1 refuses "1.5"; .NET takes the text. Under Mono the
+    ' value goes into the edit as text.
+    Private Shared ReadOnly On_Mono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+
+    Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
+        If On_Mono AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
+            Dim cell As DataGridViewCell = Rows(e.RowIndex).Cells(e.ColumnIndex)
+            If cell.Value IsNot Nothing AndAlso Not IsDBNull(cell.Value) AndAlso Not TypeOf cell.Value Is String Then cell.Value = cell.Value.ToString
+        End If
+        MyBase.OnCellBeginEdit(e)
+    End Sub
+
+    Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
+        If On_Mono AndAlso AllowUserToAddRows AndAlso e.RowIndex = NewRowIndex Then Pending_End_Edit = e : Exit Sub
+        MyBase.OnCellEndEdit(e)
+    End Sub
+
+    Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+        If Pending_End_Edit IsNot Nothing Then
+            Dim edit As DataGridViewCellEventArgs = Pending_End_Edit
+            Pending_End_Edit = Nothing
+            Dim toNewRow As Boolean = rowIndex = NewRowIndex
+            MyBase.OnCellEndEdit(edit)
+            ' The handler may have added rows; the move still goes to the new row.
+            If toNewRow Then rowIndex = NewRowIndex
+        End If
+        Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+    End Function
+
     ''' <summary>
     ''' Mono's grid binds itself again whenever its form's binding context changes, bound or not, and
     ''' loses its current cell; the form makes that context when a grid beside it first gets a
@@ -14,23 +50,6 @@ Public Class MyDataGridView
     ''' </summary>
     Protected Overrides Sub OnBindingContextChanged(ByVal e As System.EventArgs)
         If DataSource IsNot Nothing Then MyBase.OnBindingContextChanged(e)
-    End Sub
-
-    ''' <summary>
-    ''' .NET makes a line typed into the entry row a real row as soon as typing starts, so the
-    ''' screens' CellEndEdit handlers read what was typed. Mono keeps it the entry row (its cells
-    ''' read empty, and the current cell then jumps to the next entry row) until after CellEndEdit;
-    ''' here it is made a real row first, as Mono's EndEdit does afterwards.
-    ''' </summary>
-    Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
-        Const Hidden As System.Reflection.BindingFlags = System.Reflection.BindingFlags.Instance Or System.Reflection.BindingFlags.NonPublic
-        Dim editing As System.Reflection.FieldInfo = GetType(DataGridView).GetField("new_row_editing", Hidden)
-        If editing IsNot Nothing AndAlso e.RowIndex = NewRowIndex AndAlso CBool(editing.GetValue(Me)) Then
-            editing.SetValue(Me, False)
-            GetType(DataGridView).GetField("editing_row", Hidden).SetValue(Me, Nothing)
-            GetType(DataGridView).GetMethod("PrepareEditingRow", Hidden).Invoke(Me, {True, False})
-        End If
-        MyBase.OnCellEndEdit(e)
     End Sub
 
     ''' <summary>

@@ -10,7 +10,7 @@ Imports cynetra
 Public Class PrintTests
 
     ''' <summary>Runs print and gives the PDF file of the job it sent, once the printer has written it.</summary>
-    Private Shared Function Printed(ByVal print As Action) As String
+    Friend Shared Function Printed(ByVal print As Action) As String
         Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim before As String() = If(Directory.Exists(folder), Directory.GetFiles(folder), New String() {})
         print()
@@ -23,7 +23,7 @@ Public Class PrintTests
         Throw New TimeoutException("The printer wrote no file.")
     End Function
 
-    Private Shared Function Text(ByVal pdf As String) As String
+    Friend Shared Function Text(ByVal pdf As String) As String
         Return Run("gs", "-q -dNOPAUSE -dBATCH -sDEVICE=txtwrite -sOutputFile=- """ & pdf & """")
     End Function
 

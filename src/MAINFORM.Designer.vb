@@ -35,6 +35,7 @@ Partial Class MAINFORM
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PhysicalstockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PrintLayoutMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PLogin = New System.Windows.Forms.Panel()
@@ -113,8 +114,14 @@ Partial Class MAINFORM
         '
         'StockMenu
         '
+        Me.StockMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PhysicalstockMenu})
         Me.StockMenu.Name = "StockMenu"
         Me.StockMenu.Text = "S&tock"
+        '
+        'PhysicalstockMenu
+        '
+        Me.PhysicalstockMenu.Name = "PhysicalstockMenu"
+        Me.PhysicalstockMenu.Text = "&Physical stock"
         '
         'PrintLayoutMenu
         '
@@ -214,6 +221,7 @@ Partial Class MAINFORM
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PhysicalstockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PrintLayoutMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PLogin As System.Windows.Forms.Panel

@@ -79,6 +79,16 @@ Public Class MAINFORM
         layout.Show()
     End Sub
 
+    ''' <summary>The stock count: Master_Physicalstock on PhysicalStock_Header/_Body, with no contra account.</summary>
+    Private Sub PhysicalstockMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PhysicalstockMenu.Click
+        Dim screen As New Master_Physicalstock
+        screen.TABLE = "PHYSICALSTOCK"
+        screen.Salestype.Text = "PHYSICALSTOCK"
+        screen.Salestype.Tag = "Null"
+        screen.Text = "PHYSICAL STOCK"
+        Open(screen)
+    End Sub
+
     Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click
         Close()
     End Sub

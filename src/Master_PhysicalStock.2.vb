@@ -103,7 +103,7 @@ Partial Public Class Master_Physicalstock
     ''' depends on PGridSearch. Nothing happens unless Grid_Search_By is "Body" and the lookup grid
     ''' has rows.
     ''' </summary>
-    Private Sub CGrid_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub CGrid_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         If e.KeyCode = Keys.Enter Then
             C_E_i_t = 0
             If Grid_Search_By = "Body" Then

@@ -82,13 +82,13 @@ Partial Public Class Master_Physicalstock
                 If MAINFORM.GENERAL_OPTIONS_1("MEDICAL") = 1 Or MAINFORM.GENERAL_OPTIONS_1("PACKQTY") = 1 Then
                     ' A zero package is stored as 1, so the pack multiplier is never zero.
                     If Val(DT.Rows(n).Item("Package")) = 0 Then DT.Rows(n).Item("Package") = 1
-                    PGrid.CurrentRow.Cells("UnitQty").Tag = Val(DT.Rows(n).Item("Package"))
+                    PGrid.Rows(n).Cells("UnitQty").Tag = Val(DT.Rows(n).Item("Package"))
                 End If
                 PGrid.Rows(n).Cells("Unit").Tag = DT.Rows(n).Item("Unit") : PGrid.Rows(n).Cells("Unit").Value = SingleString("Select (Select Name From Master_Unit Where ID=P.Unit) From  Master_Pricelist P Where ID='" & SqlLiteral(DT.Rows(n).Item("Unit")) & "'") : PGrid.Rows(n).Cells("FreeProduct").Value = DT.Rows(n).Item("FreeProductName") : PGrid.Rows(n).Cells("FreeProduct").Tag = DT.Rows(n).Item("FreeProduct")
                 PGrid.Rows(n).Cells("weightscale").Value = DT.Rows(n).Item("weightscale")
                 PGrid.Rows(n).Cells("weight").Value = DT.Rows(n).Item("weight")
                 PGrid.Rows(n).Cells("FreeProductQty").Value = Math.Round(CDec(DT.Rows(n).Item("FreeProductQty")), 2) : PGrid.Rows(n).Cells("NetAmount").Value = Math.Round(CDec(DT.Rows(n).Item("NetAmount")), 2)
-                Try : PGrid.Rows(n).Cells("BComment3").Value = DT.Rows(n).Item("BComment3") : Catch ex As Exception : End Try
+                Try : PGrid.Rows(n).Cells("BComment3").Value = DT.Rows(n).Item("Comment3") : Catch ex As Exception : End Try
                 ' Totals are recalculated after each row, so they are complete only after the last
                 ' one.
                 Summations("View")

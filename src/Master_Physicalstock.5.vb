@@ -257,7 +257,7 @@ Partial Public Class Master_Physicalstock
             End If
         End If
     End Sub
-    Private Sub PGrid_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs)
+    Private Sub PGrid_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles PGrid.CellBeginEdit
         Clear_Un_Releted_GridValue(e.RowIndex, e.ColumnIndex, "B")
     End Sub
 End Class

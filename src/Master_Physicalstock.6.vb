@@ -6,12 +6,14 @@ Partial Public Class Master_Physicalstock
     Private WithEvents TDate As System.Windows.Forms.Label
     Public WithEvents Salestype As System.Windows.Forms.Label
 
-    Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
         C_E_i_t = 1
         Dim ENTERTF As Boolean = False
         HeaderIn = False
         Grid_Search_By = "Body"
         Clear_Un_Releted_GridValue(e.RowIndex, e.ColumnIndex, "E")
+        ' The lookup grid is filled again for the text just typed, which CellEnter did not see.
+        PGrid_CellENTER(sender, e)
         Select Case PGrid.Columns(e.ColumnIndex).Name
             Case "BENEFIT"
                 PGrid.CurrentRow.Cells("BENEFIT").Tag = CGrid.CurrentRow.Cells("ID").Value
@@ -72,7 +74,7 @@ Partial Public Class Master_Physicalstock
         Call Summations("")
         Call Check_Error_Grid(PGrid.CurrentCell.RowIndex)
     End Sub
-    Private Sub PGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub PGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles PGrid.KeyDown
         HeaderIn = False
         Grid_Search_By = "Body"
         TAB_Enter_By = True
@@ -92,7 +94,7 @@ Partial Public Class Master_Physicalstock
             End Try
         End If
     End Sub
-    Private Sub PGrid_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs)
+    Private Sub PGrid_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles PGrid.RowsRemoved
         HeaderIn = False
         Grid_Search_By = "Body"
         Call Summations("")
@@ -100,7 +102,7 @@ Partial Public Class Master_Physicalstock
             PGrid.Rows(I).HeaderCell.Value = (I + 1).ToString
         Next
     End Sub
-    Private Sub PGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs)
+    Private Sub PGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles PGrid.RowsAdded
         HeaderIn = False
         If DataView = True Then
             For I As Integer = 0 To PGrid.Rows.Count - 1
@@ -111,7 +113,7 @@ Partial Public Class Master_Physicalstock
             If PGrid.Rows.Count > 1 Then PGrid.Rows(PGrid.NewRowIndex).HeaderCell.Value = (PGrid.NewRowIndex + 1).ToString
         End If
     End Sub
-    Private Sub CGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs)
+    Private Sub CGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles CGrid.RowsAdded
         For I As Integer = 0 To CGrid.Rows.Count - 1
             CGrid.Rows(I).HeaderCell.Value = (I + 1).ToString
         Next
@@ -188,7 +190,7 @@ Partial Public Class Master_Physicalstock
             CGrid.DefaultCellStyle.Font = BodyF
         End If
     End Sub
-    Private Sub NewSales_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal End_Of_Sales As Boolean = True, Optional ByVal ManualVNo As Boolean = False)
+    Private Sub NewSales_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal End_Of_Sales As Boolean = True, Optional ByVal ManualVNo As Boolean = False) Handles BTNNew.Click
         BTNDELETE.Visible = False : BTNReprint.Visible = False
         Mode = "NEW"
         TDate.Text = Format(Now, "dddd,  dd , MMMM,  yyyy") : DateValue = Now

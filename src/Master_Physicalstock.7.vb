@@ -42,7 +42,7 @@ Partial Public Class Master_Physicalstock
         If Not CntAcc = 1 Then Payauto = SingleInteger("select isnull(Duedays,0)  from Master_Account  Where ID='" & TAccount.Tag & "'", False)
         If SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & SqlText(TInvoice.Text) & "'", False) = 0 Then
             SaveHeader = Cmd_Execute("INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,NetAmount,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,RefVNo,Salesman,Message,Remarks6)" & _
-                                           "VALUES ('" & SqlText(TInvoice.Text) & "' ," & TAccount.Tag & " ," & Salestype.Tag & ",'STANDARD','" & InvDate & "' ,'" & InvTime & "' ,'" & QuantityLBL.Text & "','" & 0 & "','" & PGrid.RowCount - 1 & "','" & 0 & "','" & 0 & "','0','" & 0 & "','" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashReceipt & "','" & ActualRoundedValue & "','" & RoundedOffValue & "','',Null,'" & Val(0) & "','" & Val(0) & "','" & Val(BTN_Local_CompanyID.Tag) & "','',Null,N'','')")
+                                           "VALUES ('" & SqlText(TInvoice.Text) & "' ," & TAccount.Tag & " ," & Salestype.Tag & ",'STANDARD','" & InvDate & "' ,'" & InvTime & "' ,'" & QuantityLBL.Text & "','" & 0 & "','" & PGrid.RowCount - 1 & "','" & 0 & "','" & 0 & "','0','" & Val(InvoiceValueLBL.Text) & "','" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashReceipt & "','" & ActualRoundedValue & "','" & RoundedOffValue & "','',Null,'" & Val(0) & "','" & Val(0) & "','" & Val(BTN_Local_CompanyID.Tag) & "','',Null,N'','')")
             If SaveHeader = False Then
                 MsgBox(TInvoice.Text & " storing failed, please check the error")
                 Return False
@@ -109,7 +109,7 @@ Partial Public Class Master_Physicalstock
                     MsgBox(TInvoice.Text & " failed, please check the error") : Return False
                 End If
                 Try
-                    If Val(PGrid.Rows(i).Cells("BatchNO").Tag) = 1 Then Cmd_Execute("Update Master_Batchlist Set SPLInclRate='" & Val(PGrid.Rows(i).Cells("splInclrate").Value) & "' Where ID='" & Val(PGrid.Rows(i).Cells("BatchNO").Tag) & "'")
+                    If Val(PGrid.Rows(i).Tag) = 1 Then Cmd_Execute("Update Master_Batchlist Set SPLInclRate='" & Val(PGrid.Rows(i).Cells("splInclrate").Value) & "' Where ID='" & Val(PGrid.Rows(i).Cells("BatchNO").Tag) & "'")
                 Catch ex As Exception
                 End Try
 

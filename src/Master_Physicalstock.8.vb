@@ -27,7 +27,7 @@ Partial Public Class Master_Physicalstock
 
 #Region "Template"
 
-    Private Sub SaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
         Dim B As Boolean = False
         Dim Width As Integer = 0
         For n As Integer = 0 To PGrid.Columns.Count - 1
@@ -145,7 +145,7 @@ Partial Public Class Master_Physicalstock
 
 #Region "Grid Enter-Leave and Keydowns"
 
-    Private Sub PGrid_CellENTER(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub PGrid_CellENTER(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEnter
         PGrid.CurrentCell.Style.SelectionBackColor = Drawing.Color.Goldenrod
         If PGrid.Rows.Count > OLDCellRIndex Then
             PGrid.Rows(OLDCellRIndex).Cells(OLDCellCIndex).Style.SelectionBackColor = PGrid.CurrentRow.DefaultCellStyle.SelectionBackColor
@@ -155,6 +155,7 @@ Partial Public Class Master_Physicalstock
         HeaderIn = False
         Grid_Search_By = "Body"
         Dim colN As String = PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name
+        PGridSearch = colN
         If colN = "BENEFIT" Then
             CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") MP.ID, MP.Name,MP.Description1, MP.Description2,MP.Description3  From Master_Benefit MP  Where Mp.NAME Like '%" & SqlText(PGrid.CurrentRow.Cells(colN).Value) & "%' Order By MP.Name")
             If Not CGrid.DataSource Is Nothing Then
@@ -184,7 +185,7 @@ Partial Public Class Master_Physicalstock
                                             & "WHERE SB.Product ='" & Val(PGrid.CurrentRow.Cells("Product").Tag) & "' " _
                                             & "Order By (Select Date From " & TABLE & "_Header Where VNo=SB.VNo ) Desc")
         ElseIf colN = "Unit" Then
-            CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") ID,(Select Name From Master_Unit Where ID=P.Unit) As Name,Qty,DiscountRate,Purchaserate ,MRPRate,Salesrate " _
+            CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") ID,(Select Name From Master_Unit Where ID=P.Unit) As Name,Qty,DiscountRate,Purchaserate ,MRPRate,Salesrate,IsNull(Freeproduct,0) As FP,IsNull(Freeproductqty,0) As FPQty " _
             & " From  Master_Pricelist P Where ProductName ='" & SqlText(PGrid.CurrentRow.Cells("Product").Tag) & "' And (Select Name From Master_Unit Where ID=P.Unit) LIKE '%" & SqlText(PGrid.CurrentRow.Cells(colN).Value) & "%' Order By Name ")
             If Not CGrid.DataSource Is Nothing Then
                 CGrid.Columns("ID").Visible = False

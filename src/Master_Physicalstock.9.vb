@@ -10,7 +10,7 @@ Partial Public Class Master_Physicalstock
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub BTNSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal Search As String = "")
+    Private Sub BTNSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal Search As String = "") Handles BTNSearch.Click
         ' Search runs only when the grid holds exactly one row; any other count, including zero,
         ' stops with a prompt to cancel or save first.
         If PGrid.RowCount <> 1 Then MsgBox("Please Cancel/Save Records...") : Exit Sub
@@ -32,7 +32,7 @@ Partial Public Class Master_Physicalstock
         End Using
     End Sub
 
-    Private Sub PGrid_MouseEnter(sender As System.Object, e As System.EventArgs)
+    Private Sub PGrid_MouseEnter(sender As System.Object, e As System.EventArgs) Handles PGrid.MouseEnter
         HeaderIn = False
         MAINFORM.Current_Grid_Form = "INVENTORY"
         MAINFORM.InventoryFNO = Me.Tag
@@ -57,7 +57,7 @@ Partial Public Class Master_Physicalstock
         End Using
     End Sub
 
-    Private Sub PGrid_UserDeletingRow(sender As Object, e As System.Windows.Forms.DataGridViewRowCancelEventArgs)
+    Private Sub PGrid_UserDeletingRow(sender As Object, e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles PGrid.UserDeletingRow
         If MsgBox("Confirm To Delete This Row?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then
             e.Cancel = True
         End If
@@ -86,7 +86,7 @@ Partial Public Class Master_Physicalstock
         End Select
     End Sub
 
-    Private Sub TDate_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub TDate_Click(sender As System.Object, e As System.EventArgs) Handles TDate.Click
         If MAINFORM.Usertype.Text <> "ADMIN" Then
             ' Non-admin users cannot change the date when this option is 1.
             If MAINFORM.GENERAL_OPTIONS_1("SET_DISABLE_USERDATE_CHANGE_ONLY_CASHIER") = 1 Then Exit Sub
@@ -100,7 +100,7 @@ Partial Public Class Master_Physicalstock
         End Using
     End Sub
 
-    Private Sub TAccount_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub TAccount_Click(sender As System.Object, e As System.EventArgs) Handles TAccount.Click
         Using SEARCH As New SEARCHDIALOG
             SEARCH.Tag = "ACCOUNT"
             SEARCH.TITLELabel.Text = "SUPPLIER"

@@ -1444,3 +1444,24 @@ INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('VATTYPE', 'GROSS', '', '', '');
 INSERT INTO General_Options (Description, Value1, Value2, Value3, Value4) VALUES ('WEIGHTSCALE', '0', '', '', '');
 GO
+
+-- Master_Physicalstock (stock count, voucher type PHYSICALSTOCK): its number series, its grid
+-- layout, and the layout of the batch picker (MASTER_BATCH) it opens.
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('PHYSICALSTOCK', 'PS');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Barcode', 90, 'BARCODE', 'True', 0);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Product', 200, 'PRODUCT', 'True', 1);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'BatchNO', 80, 'BATCH', 'True', 2);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Unit', 60, 'UNIT', 'True', 3);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Quantity', 60, 'QTY', 'True', 4);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Weightscale', 60, 'WEIGHT SCALE', 'True', 5);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Weight', 60, 'WEIGHT', 'True', 6);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'BALANCEQTY', 60, 'BALANCE', 'True', 7);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'PurchaseRate', 70, 'P.RATE', 'True', 8);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'SalesRate', 70, 'RATE', 'True', 9);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'MRPRate', 70, 'MRP', 'True', 10);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'TAX', 70, 'TAX', 'True', 11);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'NetAmount', 80, 'NETAMOUNT', 'True', 12);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('MASTERBATCH_PURCHASE', 'BatchNo', 100, 'BATCH', 'True', 0);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('MASTERBATCH_PURCHASE', 'PurchaseRate', 80, 'P.RATE', 'True', 1);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('MASTERBATCH_PURCHASE', 'Stock', 70, 'STOCK', 'True', 2);
+GO

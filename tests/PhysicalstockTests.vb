@@ -1,0 +1,286 @@
+Imports cynetra
+
+''' <summary>The stock count screen (Master_Physicalstock), opened from the Stock menu and used as a user does.</summary>
+Public Class PhysicalstockTests
+
+    Private Shared Function Open() As Master_Physicalstock
+        LogIn()
+        Main.PhysicalstockMenu.PerformClick()
+        Return DirectCast(Main.ActiveMdiChild, Master_Physicalstock)
+    End Function
+
+    ''' <summary>A control the screen keeps private, found by its name.</summary>
+    Friend Shared Function Part(ByVal screen As Form, ByVal name As String) As Control
+        Return screen.Controls.Find(name, True).Single
+    End Function
+
+    ''' <summary>A product (ShortName and Barcode = its name) in one base unit at purchase rate 40, sales rate 50.</summary>
+    Friend Shared Function NewProduct(ByVal name As String, Optional ByVal batch As Integer = 0, Optional ByVal weighed As Integer = 0) As Integer
+        Assert.True(Cmd_Execute("Insert Into Master_Product (Name, ShortName, Barcode, PurchaseRate, SalesRate, MRP, Batch, Weightscale, Quantity, Tax) Values (@name, @name, @name, 40, 50, 55, @batch, @weighed, 7, (Select Min(ID) From Master_Account Where AccountType=50 And TaxRate=0))", "@name", name, "@batch", batch, "@weighed", weighed))
+        Dim id As Integer = SingleInteger("Select ID From Master_Product Where Name='" & name & "'")
+        Assert.True(Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, Type, PurchaseRate, SalesRate, MRPRate) Values (@id, (Select Min(ID) From Master_Unit), 1, 'BASE', 40, 50, 55)", "@id", id))
+        Assert.True(Cmd_Execute("Update Master_Product Set DefaultUnit=(Select Max(ID) From Master_Pricelist Where ProductName=@id) Where ID=@id", "@id", id))
+        Return id
+    End Function
+
+    Friend Shared Function NewBatch(ByVal product As Integer, ByVal number As String, ByVal rate As Decimal) As Integer
+        Assert.True(Cmd_Execute("Insert Into Master_BatchList (Product, BatchNo, PurchaseRate, SalesRate, MRP, Quantity) Values (@product, @number, @rate, 50, 55, 2)", "@product", product, "@number", number, "@rate", rate))
+        Return SingleInteger("Select ID From Master_BatchList Where BatchNo='" & number & "'")
+    End Function
+
+    ''' <summary>Types text into a cell of the item grid and ends the edit, as the user's Enter does.</summary>
+    Friend Shared Sub Type(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As String, ByVal text As String)
+        If row = grid.NewRowIndex Then grid.Rows.Add()
+        grid.CurrentCell = grid.Rows(row).Cells(column)
+        grid.CurrentCell.Value = text
+        Desk.Raise(grid, "OnCellEndEdit", New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, row))
+    End Sub
+
+    Private Shared Function Cell(ByVal screen As Master_Physicalstock, ByVal row As Integer, ByVal column As String) As Decimal
+        Return CDec(Val(screen.PGrid.Rows(row).Cells(column).Value & ""))
+    End Function
+
+    ''' <summary>Picks the voucher vno through the search (Ctrl+H / the Search label) into the screen.</summary>
+    Friend Shared Sub Load(ByVal screen As Form, ByVal search As Control, ByVal vno As String)
+        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
+                                         f.SEARCHTXT.Text = vno
+                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
+                                     End Sub)
+        Desk.Click(search)
+    End Sub
+
+    <Fact>
+    Public Sub Opens_a_new_count_New_clears_it_and_closing_waits_for_an_empty_grid()
+        Desk.Run(Sub()
+                     Dim screen As Master_Physicalstock = Open()
+                     NewProduct("PS FLOUR")
+                     Assert.Equal(InvoiceID("PHYSICALSTOCK", "PHYSICALSTOCK_Header"), Part(screen, "TInvoice").Text)
+                     Assert.StartsWith("PS-", Part(screen, "TInvoice").Text)
+                     Assert.Equal("CASH", Part(screen, "TAccount").Text)
+                     Assert.Equal(13, screen.PGrid.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Visible))
+                     Type(screen.PGrid, 0, "Product", "PS FLOUR")
+                     screen.Close()
+                     Assert.Equal({"Please data not cleared in PHYSICAL STOCK"}, Desk.Messages)
+                     Assert.False(screen.IsDisposed)
+                     Desk.Click(screen.BTNNew)
+                     Assert.Equal(1, screen.PGrid.RowCount)
+                     screen.Close()
+                     Assert.True(screen.IsDisposed)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Saves_the_count_with_the_supplier_and_date_picked_and_refuses_an_empty_or_wrong_grid()
+        Desk.Run(Sub()
+                     Dim screen As Master_Physicalstock = Open()
+                     NewProduct("PS OIL")
+                     ' F1: a name on file is taken; a new name is made a supplier in the account editor.
+                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
+                                                      f.SEARCHTXT.Text = "CREDITCASHIER"
+                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
+                                                  End Sub)
+                     Desk.Key(screen, Keys.F1)
+                     Assert.Equal("CREDITCASHIER", Part(screen, "TAccount").Text)
+                     Assert.StartsWith("CREDIT CASHIER", Part(screen, "LAcccountinformation").Text)
+                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
+                                                      f.SEARCHTXT.Text = "PS NEW SUPPLIER"
+                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
+                                                  End Sub)
+                     Desk.Answer(Of MASTER_EDITOR)(Sub(f) f.BTNSave.PerformClick())
+                     Desk.Key(screen, Keys.F1)
+                     Dim supplier As Integer = SingleInteger("Select ID From Master_Account Where Name='PS NEW SUPPLIER' And AccountType=4")
+                     Assert.Equal(supplier, CInt(Part(screen, "TAccount").Tag))
+                     ' F9: the date.
+                     Desk.Answer(Of DATESEARCH)(Sub(f)
+                                                    f.MCalender.SetDate(#3/5/2024#)
+                                                    GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MCalender, {New DateRangeEventArgs(#3/5/2024#, #3/5/2024#)})
+                                                End Sub)
+                     Desk.Key(screen, Keys.F9)
+                     Assert.Equal(Format(#3/5/2024#, "dddd,  dd , MMMM,  yyyy"), Part(screen, "TDate").Text)
+
+                     Desk.Click(screen.BTNSave)
+                     Type(screen.PGrid, 0, "Product", "PS OIL")
+                     Type(screen.PGrid, 0, "Quantity", "0")
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal({"No Rows Found", "Error In 1 Row."}, Desk.Messages)
+                     Type(screen.PGrid, 0, "Quantity", "2.5")
+                     Dim vno As String = Part(screen, "TInvoice").Text
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal(2, Desk.Messages.Count)
+                     Dim head As DataRow = Get_Datatable("Select Account, Date, Quantity, NetAmount, InvoiceValue From PhysicalStock_Header Where VNo=@vno", "@vno", vno).Rows(0)
+                     Assert.Equal({CObj(supplier), #3/5/2024#, 2.5D, 100D, 100D}, head.ItemArray)
+                     Dim line As DataRow = Get_Datatable("Select Product, Quantity, PurchaseRate, NetAmount From PhysicalStock_Body Where VNo=@vno", "@vno", vno).Rows(0)
+                     Assert.Equal({CObj(SingleInteger("Select ID From Master_Product Where Name='PS OIL'")), 2.5D, 40D, 100D}, line.ItemArray)
+                     ' The screen is ready for the next count.
+                     Assert.Equal(1, screen.PGrid.RowCount)
+                     Assert.NotEqual(vno, Part(screen, "TInvoice").Text)
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Items_take_their_unit_tax_and_weight_and_a_row_is_deleted_after_asking()
+        Desk.Run(Sub()
+                     Dim screen As Master_Physicalstock = Open()
+                     Dim rice As Integer = NewProduct("PS RICE")
+                     NewProduct("PS CHEESE", weighed:=1)
+                     Assert.True(Cmd_Execute("Insert Into Master_Unit (Name) Values ('PSBOX')"))
+                     Assert.True(Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, PurchaseRate, SalesRate, MRPRate, DiscountRate) Values (@id, (Select ID From Master_Unit Where Name='PSBOX'), 12, 400, 480, 500, 0)", "@id", rice))
+                     Assert.True(Cmd_Execute("Insert Into Master_Account (Name, AccountType, IsGroup, TaxRate) Values ('PS VAT 5', 50, 'False', 5)"))
+                     Type(screen.PGrid, 0, "Product", "PS RICE")
+                     Type(screen.PGrid, 0, "Unit", "PSBOX")
+                     Assert.Equal("PSBOX", screen.PGrid.Rows(0).Cells("Unit").Value)
+                     Assert.Equal({12D, 400D, 400D}, {Cell(screen, 0, "UnitQty"), Cell(screen, 0, "PurchaseRate"), Cell(screen, 0, "NetAmount")})
+                     Type(screen.PGrid, 0, "TAX", "PS VAT")
+                     Assert.Equal("PS VAT 5", screen.PGrid.Rows(0).Cells("TAX").Value)
+                     Assert.Equal({20D, 420D}, {Cell(screen, 0, "TAXAmount"), Cell(screen, 0, "NetAmount")})
+
+                     Main.GENERAL_OPTIONS_1("WEIGHTSCALE") = "1"
+                     Try
+                         Type(screen.PGrid, 1, "Product", "PS CHEESE")
+                         Type(screen.PGrid, 1, "Weightscale", "2*1.5")
+                     Finally
+                         Main.GENERAL_OPTIONS_1("WEIGHTSCALE") = "0"
+                     End Try
+                     Assert.Equal({3D, 120D}, {Cell(screen, 1, "Weight"), Cell(screen, 1, "NetAmount")})
+                     Assert.Equal(540.0, Val(Part(screen, "InvoiceValueLBL").Text))
+                     ' A tax picked in the lookup list with Enter.
+                     screen.PGrid.Rows(1).Cells("TAX").Value = ""
+                     screen.PGrid.CurrentCell = screen.PGrid.Rows(1).Cells("TAX")
+                     screen.CGrid.CurrentCell = screen.CGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Name").Value = "PS VAT 5").Cells("Name")
+                     Desk.Key(screen.CGrid, Keys.Enter)
+                     Assert.Equal("PS VAT 5", screen.PGrid.Rows(1).Cells("TAX").Value)
+
+                     ' The Delete key asks first; the context menu's DELETE takes the row out.
+                     Desk.Reply(DialogResult.No)
+                     Dim asked As New DataGridViewRowCancelEventArgs(screen.PGrid.Rows(1))
+                     Desk.Raise(screen.PGrid, "OnUserDeletingRow", asked)
+                     Assert.True(asked.Cancel)
+                     screen.CMSDelete.PerformClick()
+                     Assert.Equal(2, screen.PGrid.RowCount)
+                     Assert.Equal(420.0, Val(Part(screen, "InvoiceValueLBL").Text))
+                     Desk.Click(screen.BTNCancel)
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Items_by_batch_and_barcode_are_saved_with_their_batches()
+        Desk.Run(Sub()
+                     Dim screen As Master_Physicalstock = Open()
+                     Dim tea As Integer = NewProduct("PS TEA", batch:=1)
+                     Dim first As Integer = NewBatch(tea, "PST-1", 30)
+                     Dim second As Integer = NewBatch(tea, "PST-2", 32)
+                     NewProduct("PS SALT")
+                     ' Both batches picked in the batch dialog: a row each.
+                     Desk.Answer(Of MASTER_BATCH)(Sub(f)
+                                                      f.DGV.Rows(0).Selected = True
+                                                      f.DGV.Rows(1).Selected = True
+                                                      f.BTNOK.PerformClick()
+                                                  End Sub)
+                     Type(screen.PGrid, 0, "Product", "PS TEA")
+                     Assert.Equal({"PST-1", "PST-2"}, {screen.PGrid.Rows(0).Cells("BatchNO").Value, screen.PGrid.Rows(1).Cells("BatchNO").Value})
+                     Assert.Equal({30D, 32D}, {Cell(screen, 0, "NetAmount"), Cell(screen, 1, "NetAmount")})
+                     Type(screen.PGrid, 2, "Barcode", "PS SALT")
+                     Assert.Equal("PS SALT", screen.PGrid.Rows(2).Cells("Product").Value)
+                     Dim vno As String = Part(screen, "TInvoice").Text
+                     Desk.Click(screen.BTNSave)
+                     Assert.Empty(Desk.Messages)
+                     Dim lines As DataTable = Get_Datatable("Select Product, BatchNo, NetAmount From PhysicalStock_Body Where VNo=@vno Order By ID", "@vno", vno)
+                     Assert.Equal({CObj(tea), first, 30D}, lines.Rows(0).ItemArray)
+                     Assert.Equal({CObj(tea), second, 32D}, lines.Rows(1).ItemArray)
+                     Assert.Equal(3, lines.Rows.Count)
+                     ' Each batch keeps its inclusive rate.
+                     Assert.Equal(32D, SingleDecimal("Select SPLInclRate From Master_BatchList Where ID=" & second))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_row_menu_edits_the_product_or_batch_and_prints_barcode_labels()
+        Desk.Run(Sub()
+                     Dim screen As Master_Physicalstock = Open()
+                     Dim jam As Integer = NewProduct("PS JAM", batch:=1)
+                     NewBatch(jam, "PSJ-1", 30)
+                     Desk.Answer(Of MASTER_BATCH)(Sub(f) f.BTNOK.PerformClick())
+                     Type(screen.PGrid, 0, "Product", "PS JAM")
+                     Type(screen.PGrid, 0, "Quantity", "4")
+                     Dim edited As String = ""
+                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
+                                                       edited = f.PFields.Controls("TName").Text
+                                                       f.BTNCancel.PerformClick()
+                                                   End Sub)
+                     screen.EditProduct.PerformClick()
+                     Assert.Equal("PS JAM", edited)
+                     ' A batch edited is read into its row again, quantity kept.
+                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
+                                                       f.PFields.Controls("TPurchaseRate").Text = "35"
+                                                       f.BTNSave.PerformClick()
+                                                   End Sub)
+                     screen.EditBatch.PerformClick()
+                     Assert.Equal({35D, 4D, 140D}, {Cell(screen, 0, "PurchaseRate"), Cell(screen, 0, "Quantity"), Cell(screen, 0, "NetAmount")})
+                     Dim labels As Integer = 0
+                     Desk.Answer(Of BARCODE_PRINT)(Sub(f)
+                                                       labels = f.LGrid.Rows.Count
+                                                       f.DialogResult = DialogResult.Cancel
+                                                   End Sub)
+                     screen.BTNBarcodePrint.PerformClick()
+                     Assert.Equal(1, labels)
+                     Desk.Click(screen.BTNCancel)
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_saved_count_prints_loads_again_for_editing_reprints_and_is_deleted_with_an_admin_password()
+        Desk.Run(Sub()
+                     Dim screen As Master_Physicalstock = Open()
+                     NewProduct("PS SOAP")
+                     Type(screen.PGrid, 0, "Product", "PS SOAP")
+                     Dim vno As String = Part(screen, "TInvoice").Text
+                     Dim printed As String = PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(Part(screen, "BTNPrint"))))
+                     Assert.Contains("No: " & vno, printed)
+
+                     Load(screen, screen.BTNSearch, vno)
+                     Assert.Equal(vno, Part(screen, "TInvoice").Text)
+                     Assert.Equal("PS SOAP", screen.PGrid.Rows(0).Cells("Product").Value)
+                     Assert.True(screen.BTNDELETE.Visible)
+                     Type(screen.PGrid, 0, "Quantity", "3")
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal(120D, SingleDecimal("Select NetAmount From PhysicalStock_Header Where VNo='" & vno & "'"))
+                     Assert.Equal(3D, SingleDecimal("Select Quantity From PhysicalStock_Body Where VNo='" & vno & "'"))
+
+                     Load(screen, screen.BTNSearch, vno)
+                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(screen.BTNReprint))))
+                     Desk.Answer(Of PASSWORDFORM)(Sub(f)
+                                                      f.TextBox1.Text = "WRONG"
+                                                      f.BTNOK.PerformClick()
+                                                  End Sub)
+                     Desk.Click(screen.BTNDELETE)
+                     Assert.Equal(1, SingleInteger("Select Count(*) From PhysicalStock_Header Where VNo='" & vno & "'"))
+                     Load(screen, screen.BTNSearch, vno)
+                     Desk.Answer(Of PASSWORDFORM)(Sub(f)
+                                                      f.TextBox1.Text = "ADMIN"
+                                                      f.BTNOK.PerformClick()
+                                                  End Sub)
+                     Desk.Reply(DialogResult.Yes)
+                     Desk.Click(screen.BTNDELETE)
+                     Assert.Equal({"Wrong Password! Can't Delete It", "Confirm To Delete This " & vno & " Voucher?", "Deleted Successfully"}, Desk.Messages)
+                     Assert.Equal(0, SingleInteger("Select Count(*) From PhysicalStock_Header Where VNo='" & vno & "'") + SingleInteger("Select Count(*) From PhysicalStock_Body Where VNo='" & vno & "'"))
+                     Assert.Equal(1, screen.PGrid.RowCount)
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_template_saves_the_grid_layout()
+        Desk.Run(Sub()
+                     Dim screen As Master_Physicalstock = Open()
+                     screen.BTNSaveTemplate.PerformClick()
+                     Assert.Equal({"Template Saved"}, Desk.Messages)
+                     Assert.Equal(screen.PGrid.ColumnCount, SingleInteger("Select Count(*) From GridAdjustment Where GridName='PHYSICALSTOCK'"))
+                     screen.Close()
+                 End Sub)
+    End Sub
+
+End Class

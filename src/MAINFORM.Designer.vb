@@ -34,6 +34,8 @@ Partial Class MAINFORM
         Me.ClearingMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PurchaseSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PurchaseReturnSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PhysicalstockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PrintLayoutMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -109,8 +111,19 @@ Partial Class MAINFORM
         '
         'PurchaseMenu
         '
+        Me.PurchaseMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PurchaseSupermartMenu, Me.PurchaseReturnSupermartMenu})
         Me.PurchaseMenu.Name = "PurchaseMenu"
         Me.PurchaseMenu.Text = "&Purchase"
+        '
+        'PurchaseSupermartMenu
+        '
+        Me.PurchaseSupermartMenu.Name = "PurchaseSupermartMenu"
+        Me.PurchaseSupermartMenu.Text = "Supermarket &purchase (GRN)"
+        '
+        'PurchaseReturnSupermartMenu
+        '
+        Me.PurchaseReturnSupermartMenu.Name = "PurchaseReturnSupermartMenu"
+        Me.PurchaseReturnSupermartMenu.Text = "Supermarket purchase &return"
         '
         'StockMenu
         '
@@ -220,6 +233,8 @@ Partial Class MAINFORM
     Friend WithEvents ClearingMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PurchaseSupermartMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PurchaseReturnSupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PhysicalstockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PrintLayoutMenu As System.Windows.Forms.ToolStripMenuItem

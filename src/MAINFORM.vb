@@ -89,6 +89,23 @@ Public Class MAINFORM
         Open(screen)
     End Sub
 
+    ''' <summary>
+    ''' The supermarket purchase (GRN, numbers PI-n) and purchase return (PR-n): Master_Purchase_SUPERMART
+    ''' on the table of the same name, with the account of that name as contra.
+    ''' </summary>
+    Private Sub PurchaseSupermartMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PurchaseSupermartMenu.Click, PurchaseReturnSupermartMenu.Click
+        Dim Kind As String = If(sender Is PurchaseSupermartMenu, "PURCHASE", "PURCHASERETURN")
+        Dim screen As New Master_Purchase_SUPERMART
+        screen.TABLE = Kind
+        screen.Salestype.Text = Kind
+        For Each account As DataRow In Get_Datatable("Select ID From Master_Account Where Name = @name", "@name", Kind).Rows
+            screen.Salestype.Tag = account("ID")
+        Next
+        screen.TInvoice.Tag = If(Kind = "PURCHASE", "PI", "PR")
+        screen.Text = If(Kind = "PURCHASE", "PURCHASE", "PURCHASE RETURN")
+        Open(screen)
+    End Sub
+
     Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click
         Close()
     End Sub

@@ -176,7 +176,7 @@ Partial Public Class Master_Purchase_SUPERMART
                 PGrid.Rows(RowCount).Cells("FreeProductQty").Value = Decimal.Round(DT.Rows(RowCount).Item("FreeProductQty"), 2)
                 PGrid.Rows(RowCount).Cells("NetAmount").Value = Decimal.Round(DT.Rows(RowCount).Item("NetAmount"), 2)
                 Try
-                    PGrid.Rows(RowCount).Cells("BComment3").Value = DT.Rows(RowCount).Item("BComment3")
+                    PGrid.Rows(RowCount).Cells("BComment3").Value = DT.Rows(RowCount).Item("Comment3")
                 Catch ex As Exception
                 End Try
                 Try

@@ -156,7 +156,7 @@ Partial Public Class Master_Purchase_SUPERMART
                     INCLDISC = (DISCOUNTPMA1 / 100) * GROSS_AMT
                     PGrid.Rows(RN).Cells("Deductionamount1").Value = INCLDISC
                 End If
-                If MAINFORM.GENERAL_OPTIONS_2.Item("PURDISCOUNT2TYPE") = "AUTO" Then
+                If MAINFORM.GENERAL_OPTIONS_2.Item("PURDISCOUNT3TYPE") = "AUTO" Then
                     Dim DISCOUNTPMA2 As Decimal = Val(PGrid.Rows(RN).Cells("Deductionrate2").Value)
                     INCLDISC = (DISCOUNTPMA2 / 100) * GROSS_AMT
                     PGrid.Rows(RN).Cells("Deductionamount2").Value = INCLDISC

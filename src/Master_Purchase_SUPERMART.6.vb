@@ -112,7 +112,7 @@ Partial Public Class Master_Purchase_SUPERMART
                     Return False
                 End If
                 Try
-                    If Val(PGrid.Rows(i).Cells("BatchNO").Tag) = 1 Then
+                    If Val(PGrid.Rows(i).Tag) = 1 Then
                         Cmd_Execute("Update Master_Batchlist Set SPLInclRate='" & Val(PGrid.Rows(i).Cells("splInclrate").Value) & "' Where ID='" & Val(PGrid.Rows(i).Cells("BatchNO").Tag) & "'")
                         Cmd_Execute("Update Master_PRODUCT Set PInclRate='" & Val(PGrid.Rows(i).Cells(Inclrate.Name).Value) & "' Where ID='" & Val(PGrid.Rows(i).Cells(Product.Name).Tag) & "'")
                     End If

@@ -56,7 +56,7 @@ Partial Public Class Master_Purchase_SUPERMART
         End If
 
     End Sub
-    Private Sub SaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
         Dim Flag As Boolean = False
         Dim Tempw As Integer = 0
         For I As Integer = 0 To PGrid.Columns.Count - 1
@@ -141,7 +141,7 @@ Partial Public Class Master_Purchase_SUPERMART
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub PGrid_CellENTER(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub PGrid_CellENTER(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEnter
         PGrid.CurrentCell.Style.SelectionBackColor = Color.Goldenrod
         If PGrid.Rows.Count > OLDCellRIndex Then
             PGrid.Rows(OLDCellRIndex).Cells(OLDCellCIndex).Style.SelectionBackColor = PGrid.CurrentRow.DefaultCellStyle.SelectionBackColor
@@ -152,6 +152,7 @@ Partial Public Class Master_Purchase_SUPERMART
 
         HeaderIn = False
         Grid_Search_By = "Body"
+        PGridSearch = PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name
         Select Case PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name
             Case "BENEFIT"
                 CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") MP.ID, MP.Name,MP.Description1, MP.Description2,MP.Description3  From Master_Benefit MP " & " Where Mp.NAME Like '%" & Replace(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value & "", "'", "''") & "%' Order By MP.Name")
@@ -166,7 +167,7 @@ Partial Public Class Master_Purchase_SUPERMART
                 If CGrid.DataSource Is Nothing = False Then
                     CGrid.Columns.Item("ID").Visible = False
                     CGrid.Columns.Item("SN").FillWeight = 20
-                    CGrid.Columns.Item("Name").FillWeight = 80
+                    CGrid.Columns.Item("NAME").FillWeight = 80
                 End If
             Case "FreeProduct"
                 CGrid.DataSource = Nothing
@@ -185,7 +186,7 @@ Partial Public Class Master_Purchase_SUPERMART
                 End If
 
             Case "Quantity"
-                CGrid.DataSource = Get_Datatable("SELECT Top(10) VNo,(Select convert(nvarchar(20),Date,103) as Date From PURCHASE_Header Where VNo=SB.VNo ) As Date,convert(decimal(15,2),Quantity) as Qty,CONVERT(DECIMAL(15,2),PurchaseRate) as Rate FROM PURCHASE_Body SB WHERE SB.Product ='" & Val(PGrid.CurrentRow.Cells("Product").Tag) & "' Order By (Select Date From " & TABLE & "_Header Where VNo=SB.VNo ) Desc")
+                CGrid.DataSource = Get_Datatable("SELECT Top(10) VNo,(Select convert(nvarchar(20),Date,103) as Date From PURCHASE_Header Where VNo=SB.VNo ) As Date,convert(decimal(15,2),Quantity) as Qty,CONVERT(DECIMAL(15,2),PurchaseRate) as Rate FROM PURCHASE_Body SB WHERE SB.Product ='" & Val(PGrid.CurrentRow.Cells("Product").Tag) & "' Order By (Select Date From PURCHASE_Header Where VNo=SB.VNo ) Desc")
 
             Case "Unit"
                 CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") ID,(Select Name From Master_Unit Where ID=P.Unit) As Name,Qty,DiscountRate,Purchaserate ,MRPRate,Salesrate,Freeproductqty as FPQty,Freeproduct as FP " & " From  Master_Pricelist P" & " Where ProductName ='" & Replace(PGrid.CurrentRow.Cells("Product").Tag & "", "'", "''") & "' " & " Order By Name ")

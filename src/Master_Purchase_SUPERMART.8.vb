@@ -44,7 +44,7 @@ Partial Public Class Master_Purchase_SUPERMART
         MAINFORM.PurchaseFNO = Me.Tag
         TAB_Enter_By = False
     End Sub
-    Private Sub BTNNetcharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTNNetcharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNNetcharges.Click
         Dim frm As New MASTER_NETCHARGES
         frm.TVNo.Text = TInvoice.Text
         frm.Tag = Salestype.Text
@@ -52,7 +52,7 @@ Partial Public Class Master_Purchase_SUPERMART
         If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
             NetchargeLBL.AccessibleDescription = ""
             For p As Integer = 0 To frm.DGV.RowCount - 2
-                NetchargeLBL.AccessibleDescription &= frm.DGV.Rows(p).Cells("type").Value & "`" & frm.DGV.Rows(p).Cells("Account").Tag & "`" & frm.DGV.Rows(p).Cells("Amount").Value & "`" & frm.DGV.Rows(p).Cells("Remarks1").Value & "`" & frm.DGV.Rows(p).Cells("Remarks2").Value & "`" & frm.DGV.Rows(p).Cells("Remarks3").Value & "`" & frm.DGV.Rows(p).Cells("Remarks4").Value & "`" & frm.DGV.Rows(p).Cells("Remarks5").Value & "`" & frm.DGV.Rows(p).Cells("Remarks5").Value & "`" & "~"
+                NetchargeLBL.AccessibleDescription &= frm.DGV.Rows(p).Cells("type").Value & "`" & frm.DGV.Rows(p).Cells("Account").Tag & "`" & frm.DGV.Rows(p).Cells("Amount").Value & "`" & frm.DGV.Rows(p).Cells("Remarks1").Value & "`" & frm.DGV.Rows(p).Cells("Remarks2").Value & "`" & frm.DGV.Rows(p).Cells("Remarks3").Value & "`" & frm.DGV.Rows(p).Cells("Remarks4").Value & "`" & frm.DGV.Rows(p).Cells("Remarks5").Value & "`" & frm.DGV.Rows(p).Cells("Remarks6").Value & "~"
             Next
             NetchargeLBL.Text = Val(frm.NetchargeLBL.Text)
             Summations("")
@@ -165,7 +165,7 @@ Partial Public Class Master_Purchase_SUPERMART
             End If
         End Using
     End Sub
-    Private Sub PGrid_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PGrid_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PGrid.MouseEnter
         HeaderIn = False
         MAINFORM.Current_Grid_Form = "PURCHASE"
         MAINFORM.SalesFNO = Me.Tag
@@ -184,7 +184,7 @@ Partial Public Class Master_Purchase_SUPERMART
             End If
         End Using
     End Sub
-    Private Sub PGrid_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs)
+    Private Sub PGrid_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles PGrid.UserDeletingRow
         If MsgBox("Confirm To Delete This Row?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then e.Cancel = True : Exit Sub
     End Sub
     Private Sub Master_Purchase_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
@@ -207,7 +207,7 @@ Partial Public Class Master_Purchase_SUPERMART
             Grid_Row_BatchAdd_Only(PGrid.CurrentRow.Cells("BatchNo").Tag, "Grid", Quantity)
         End If
     End Sub
-    Private Sub BTN_Estimate_Netamount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTN_Estimate_Netamount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Estimateamount.Click, Label8.Click
         Dim A As String = InputBox("Enter Estimate Amount", "Netamount", EstNetamountLBL.Text)
         If A.Replace(" ", "") = "" Then Exit Sub
         EstNetamountLBL.Text = Val(A)
@@ -215,7 +215,7 @@ Partial Public Class Master_Purchase_SUPERMART
         CommodityCode.Text = B
 
     End Sub
-    Private Sub TDate_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TDate.Click
         If MAINFORM.Usertype.Text <> "ADMIN" Then If MAINFORM.GENERAL_OPTIONS_1("SET_DISABLE_USERDATE_CHANGE_ONLY_CASHIER") = 1 Then Exit Sub
         Using frm As New DATESEARCH
             If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
@@ -224,7 +224,7 @@ Partial Public Class Master_Purchase_SUPERMART
             End If
         End Using
     End Sub
-    Private Sub TAccount_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TAccount_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TAccount.Click
         Using frm As New SEARCHDIALOG
             frm.Tag = "ACCOUNT"
             frm.TITLELabel.Text = "SUPPLIER"
@@ -246,13 +246,13 @@ Partial Public Class Master_Purchase_SUPERMART
     End Sub
     Public Sub Balanceinfo()
         Try
-            If General_Class.SingleInteger("Select AccountType from Master_Account Where Name='" & TAccount.Tag & "'", False) <> 1 Then
+            If General_Class.SingleInteger("Select AccountType from Master_Account Where ID='" & TAccount.Tag & "'", False) <> 1 Then
                 LBalance.Text = General_Class.SingleDecimal("select Convert(Decimal(15,2),ISNULL (Debit,0)-ISNULL (Credit,0)) from S_B_AccountLedger Where Account='" & TAccount.Tag & "'")
             End If
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub Message_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Message_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label27.Click
         Dim A As String = TMessage.Text
         Dim B As String = InputBox("Enter Message:", "Message", A)
         TMessage.Text = B

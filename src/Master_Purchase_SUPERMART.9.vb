@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Partial Public Class Master_Purchase_SUPERMART
     Inherits System.Windows.Forms.Form
 
-    Private Sub BTNGrnvoucher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTNGrnvoucher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label21.Click
         Dim NewVNo As String = InputBox("ENTER VNO:", "PURCHASE VNO", Me.RefVNO.Text)
         Me.RefVNO.Text = NewVNo
         Using DAD As New DATESEARCH
@@ -19,7 +19,7 @@ Partial Public Class Master_Purchase_SUPERMART
             End If
         End Using
     End Sub
-    Private Sub IToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub IToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNInsert.Click
         Try
             ' With no current row, nothing is inserted.
             Me.PGrid.Rows.Insert(Me.PGrid.CurrentRow.Index, 1)
@@ -30,7 +30,7 @@ Partial Public Class Master_Purchase_SUPERMART
     Sub Purchase_Return(ByVal VNO As String, ByVal AMOUNT As Decimal)
         If TABLE.ToLower = "purchasereturn" Then
             ' Accounts of type 1 get no return adjustment.
-            If SingleInteger("Select AccountType from Master_Account Where Name='" & Replace(CStr(Me.TAccount.Tag), "'", "''") & "'", False) = 1 Then
+            If SingleInteger("Select AccountType from Master_Account Where ID='" & Replace(CStr(Me.TAccount.Tag), "'", "''") & "'", False) = 1 Then
                 Exit Sub
             End If
             ' Old adjustment rows for this voucher are deleted first, so saving again replaces
@@ -66,7 +66,7 @@ Partial Public Class Master_Purchase_SUPERMART
         NewSales_Click(sender, e, True, False)
     End Sub
 
-    Private Sub BTNSearch_ClickRelay(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTNSearch_ClickRelay(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNSearch.Click
         BTNSearch_Click(sender, e, "")
     End Sub
 End Class

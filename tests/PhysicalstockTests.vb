@@ -49,6 +49,54 @@ Public Class PhysicalstockTests
         Desk.Click(search)
     End Sub
 
+    Friend Shared Sub PickDate(ByVal day As Date)
+        Desk.Answer(Of DATESEARCH)(Sub(f)
+                                       f.MCalender.SetDate(day)
+                                       GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MCalender, {New DateRangeEventArgs(day, day)})
+                                   End Sub)
+    End Sub
+
+    ''' <summary>The Delete key on the current row asks first (answered No here); the row menu's DELETE takes it out.</summary>
+    Friend Shared Sub Delete_Row(ByVal grid As DataGridView, ByVal delete As ToolStripItem)
+        Desk.Reply(DialogResult.No)
+        Dim asked As New DataGridViewRowCancelEventArgs(grid.CurrentRow)
+        Desk.Raise(grid, "OnUserDeletingRow", asked)
+        Assert.True(asked.Cancel)
+        delete.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' The row menu of a purchase or stock screen on a row of a product with batches: Edit Product
+    ''' opens the product, Edit Batch edits the batch and reads it into the row again with its
+    ''' quantity, Barcode Print opens the labels of the grid.
+    ''' </summary>
+    Friend Shared Sub Row_Menu(ByVal grid As DataGridView, ByVal editProduct As ToolStripItem, ByVal editBatch As ToolStripItem, ByVal barcodePrint As ToolStripItem, ByVal name As String)
+        NewBatch(NewProduct(name, batch:=1), name & "-B1", 30)
+        Desk.Answer(Of MASTER_BATCH)(Sub(f) f.BTNOK.PerformClick())
+        Type(grid, 0, "Product", name)
+        Type(grid, 0, "Quantity", "4")
+        Dim edited As String = ""
+        Desk.Answer(Of MASTER_EDITOR)(Sub(f)
+                                          edited = f.PFields.Controls("TName").Text
+                                          f.BTNCancel.PerformClick()
+                                      End Sub)
+        editProduct.PerformClick()
+        Assert.Equal(name, edited)
+        Desk.Answer(Of MASTER_EDITOR)(Sub(f)
+                                          f.PFields.Controls("TPurchaseRate").Text = "35"
+                                          f.BTNSave.PerformClick()
+                                      End Sub)
+        editBatch.PerformClick()
+        Assert.Equal({35.0, 4.0, 140.0}, {Val(grid.Rows(0).Cells("PurchaseRate").Value & ""), Val(grid.Rows(0).Cells("Quantity").Value & ""), Val(grid.Rows(0).Cells("NetAmount").Value & "")})
+        Dim labels As Integer = 0
+        Desk.Answer(Of BARCODE_PRINT)(Sub(f)
+                                          labels = f.LGrid.Rows.Count
+                                          f.DialogResult = DialogResult.Cancel
+                                      End Sub)
+        barcodePrint.PerformClick()
+        Assert.Equal(1, labels)
+    End Sub
+
     <Fact>
     Public Sub Opens_a_new_count_New_clears_it_and_closing_waits_for_an_empty_grid()
         Desk.Run(Sub()
@@ -91,10 +139,7 @@ Public Class PhysicalstockTests
                      Dim supplier As Integer = SingleInteger("Select ID From Master_Account Where Name='PS NEW SUPPLIER' And AccountType=4")
                      Assert.Equal(supplier, CInt(Part(screen, "TAccount").Tag))
                      ' F9: the date.
-                     Desk.Answer(Of DATESEARCH)(Sub(f)
-                                                    f.MCalender.SetDate(#3/5/2024#)
-                                                    GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MCalender, {New DateRangeEventArgs(#3/5/2024#, #3/5/2024#)})
-                                                End Sub)
+                     PickDate(#3/5/2024#)
                      Desk.Key(screen, Keys.F9)
                      Assert.Equal(Format(#3/5/2024#, "dddd,  dd , MMMM,  yyyy"), Part(screen, "TDate").Text)
 
@@ -151,12 +196,7 @@ Public Class PhysicalstockTests
                      Desk.Key(screen.CGrid, Keys.Enter)
                      Assert.Equal("PS VAT 5", screen.PGrid.Rows(1).Cells("TAX").Value)
 
-                     ' The Delete key asks first; the context menu's DELETE takes the row out.
-                     Desk.Reply(DialogResult.No)
-                     Dim asked As New DataGridViewRowCancelEventArgs(screen.PGrid.Rows(1))
-                     Desk.Raise(screen.PGrid, "OnUserDeletingRow", asked)
-                     Assert.True(asked.Cancel)
-                     screen.CMSDelete.PerformClick()
+                     Delete_Row(screen.PGrid, screen.CMSDelete)
                      Assert.Equal(2, screen.PGrid.RowCount)
                      Assert.Equal(420.0, Val(Part(screen, "InvoiceValueLBL").Text))
                      Desk.Click(screen.BTNCancel)
@@ -200,32 +240,7 @@ Public Class PhysicalstockTests
     Public Sub The_row_menu_edits_the_product_or_batch_and_prints_barcode_labels()
         Desk.Run(Sub()
                      Dim screen As Master_Physicalstock = Open()
-                     Dim jam As Integer = NewProduct("PS JAM", batch:=1)
-                     NewBatch(jam, "PSJ-1", 30)
-                     Desk.Answer(Of MASTER_BATCH)(Sub(f) f.BTNOK.PerformClick())
-                     Type(screen.PGrid, 0, "Product", "PS JAM")
-                     Type(screen.PGrid, 0, "Quantity", "4")
-                     Dim edited As String = ""
-                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
-                                                       edited = f.PFields.Controls("TName").Text
-                                                       f.BTNCancel.PerformClick()
-                                                   End Sub)
-                     screen.EditProduct.PerformClick()
-                     Assert.Equal("PS JAM", edited)
-                     ' A batch edited is read into its row again, quantity kept.
-                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
-                                                       f.PFields.Controls("TPurchaseRate").Text = "35"
-                                                       f.BTNSave.PerformClick()
-                                                   End Sub)
-                     screen.EditBatch.PerformClick()
-                     Assert.Equal({35D, 4D, 140D}, {Cell(screen, 0, "PurchaseRate"), Cell(screen, 0, "Quantity"), Cell(screen, 0, "NetAmount")})
-                     Dim labels As Integer = 0
-                     Desk.Answer(Of BARCODE_PRINT)(Sub(f)
-                                                       labels = f.LGrid.Rows.Count
-                                                       f.DialogResult = DialogResult.Cancel
-                                                   End Sub)
-                     screen.BTNBarcodePrint.PerformClick()
-                     Assert.Equal(1, labels)
+                     Row_Menu(screen.PGrid, screen.EditProduct, screen.EditBatch, screen.BTNBarcodePrint, "PS JAM")
                      Desk.Click(screen.BTNCancel)
                      screen.Close()
                  End Sub)

@@ -1465,3 +1465,42 @@ INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Displa
 INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('MASTERBATCH_PURCHASE', 'PurchaseRate', 80, 'P.RATE', 'True', 1);
 INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('MASTERBATCH_PURCHASE', 'Stock', 70, 'STOCK', 'True', 2);
 GO
+
+-- Master_Purchase_SUPERMART (supermarket purchase and purchase return, voucher types PURCHASE and
+-- PURCHASERETURN): their number series, the accounts of those names as contra, their grid layouts
+-- (SM_ + type).
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('PURCHASE', 'PI');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('PURCHASERETURN', 'PR');
+INSERT INTO Master_Account (Name, FullName, IsGroup, Root) VALUES ('PURCHASE', 'PURCHASE', 'False', 'expense');
+INSERT INTO Master_Account (Name, FullName, IsGroup, Root) VALUES ('PURCHASERETURN', 'PURCHASE RETURN', 'False', 'expense');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES
+    ('SM_PURCHASE', 'Product', 200, 'PRODUCT', 'True', 0),
+    ('SM_PURCHASE', 'BatchNO', 80, 'BATCH', 'True', 1),
+    ('SM_PURCHASE', 'Unit', 60, 'UNIT', 'True', 2),
+    ('SM_PURCHASE', 'Quantity', 60, 'QTY', 'True', 3),
+    ('SM_PURCHASE', 'Weightscale', 60, 'WEIGHT SCALE', 'True', 4),
+    ('SM_PURCHASE', 'PurchaseRate', 70, 'P.RATE', 'True', 5),
+    ('SM_PURCHASE', 'SalesRate', 70, 'RATE', 'True', 6),
+    ('SM_PURCHASE', 'MRPRate', 70, 'MRP', 'True', 7),
+    ('SM_PURCHASE', 'DiscountRate', 50, 'DISC%', 'True', 8),
+    ('SM_PURCHASE', 'DiscountAmount', 60, 'DISC', 'True', 9),
+    ('SM_PURCHASE', 'TAX', 70, 'TAX', 'True', 10),
+    ('SM_PURCHASE', 'TAXAmount', 60, 'TAX AMT', 'True', 11),
+    ('SM_PURCHASE', 'Inclrate', 70, 'INCL.RATE', 'True', 12),
+    ('SM_PURCHASE', 'NetAmount', 80, 'NETAMOUNT', 'True', 13);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES
+    ('SM_PURCHASERETURN', 'Product', 200, 'PRODUCT', 'True', 0),
+    ('SM_PURCHASERETURN', 'BatchNO', 80, 'BATCH', 'True', 1),
+    ('SM_PURCHASERETURN', 'Unit', 60, 'UNIT', 'True', 2),
+    ('SM_PURCHASERETURN', 'Quantity', 60, 'QTY', 'True', 3),
+    ('SM_PURCHASERETURN', 'Weightscale', 60, 'WEIGHT SCALE', 'True', 4),
+    ('SM_PURCHASERETURN', 'PurchaseRate', 70, 'P.RATE', 'True', 5),
+    ('SM_PURCHASERETURN', 'SalesRate', 70, 'RATE', 'True', 6),
+    ('SM_PURCHASERETURN', 'MRPRate', 70, 'MRP', 'True', 7),
+    ('SM_PURCHASERETURN', 'DiscountRate', 50, 'DISC%', 'True', 8),
+    ('SM_PURCHASERETURN', 'DiscountAmount', 60, 'DISC', 'True', 9),
+    ('SM_PURCHASERETURN', 'TAX', 70, 'TAX', 'True', 10),
+    ('SM_PURCHASERETURN', 'TAXAmount', 60, 'TAX AMT', 'True', 11),
+    ('SM_PURCHASERETURN', 'Inclrate', 70, 'INCL.RATE', 'True', 12),
+    ('SM_PURCHASERETURN', 'NetAmount', 80, 'NETAMOUNT', 'True', 13);
+GO

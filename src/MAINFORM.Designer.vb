@@ -51,8 +51,11 @@ Partial Class MAINFORM
         Me.RetailSmartagentMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.RetailSmartagentReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PurchaseSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PurchaseReturnSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ProductionMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PhysicalstockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PrintLayoutMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PLogin = New System.Windows.Forms.Panel()
@@ -224,12 +227,23 @@ Partial Class MAINFORM
         '
         'PurchaseMenu
         '
+        Me.PurchaseMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PurchaseSupermartMenu, Me.PurchaseReturnSupermartMenu})
         Me.PurchaseMenu.Name = "PurchaseMenu"
         Me.PurchaseMenu.Text = "&Purchase"
         '
+        'PurchaseSupermartMenu
+        '
+        Me.PurchaseSupermartMenu.Name = "PurchaseSupermartMenu"
+        Me.PurchaseSupermartMenu.Text = "Supermarket &purchase (GRN)"
+        '
+        'PurchaseReturnSupermartMenu
+        '
+        Me.PurchaseReturnSupermartMenu.Name = "PurchaseReturnSupermartMenu"
+        Me.PurchaseReturnSupermartMenu.Text = "Supermarket purchase &return"
+        '
         'StockMenu
         '
-        Me.StockMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ProductionMenu})
+        Me.StockMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ProductionMenu, Me.PhysicalstockMenu})
         Me.StockMenu.Name = "StockMenu"
         Me.StockMenu.Text = "S&tock"
         '
@@ -237,6 +251,11 @@ Partial Class MAINFORM
         '
         Me.ProductionMenu.Name = "ProductionMenu"
         Me.ProductionMenu.Text = "P&roduction"
+        '
+        'PhysicalstockMenu
+        '
+        Me.PhysicalstockMenu.Name = "PhysicalstockMenu"
+        Me.PhysicalstockMenu.Text = "&Physical stock"
         '
         'PrintLayoutMenu
         '
@@ -352,8 +371,11 @@ Partial Class MAINFORM
     Friend WithEvents RetailSmartagentMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RetailSmartagentReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PurchaseSupermartMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PurchaseReturnSupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ProductionMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PhysicalstockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PrintLayoutMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PLogin As System.Windows.Forms.Panel

@@ -1573,3 +1573,63 @@ INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Displa
 INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('SALESRETURN_SMARTRETAIL', 'NetAmount', 80, 'Amount', 'True', 13);
 UPDATE Master_Account SET PRICELIST = 'STANDARD' WHERE PRICELIST IS NULL;
 GO
+
+-- Master_Physicalstock (stock count, voucher type PHYSICALSTOCK): its number series, its grid
+-- layout, and the layout of the batch picker (MASTER_BATCH) it opens.
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('PHYSICALSTOCK', 'PS');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Barcode', 90, 'BARCODE', 'True', 0);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Product', 200, 'PRODUCT', 'True', 1);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'BatchNO', 80, 'BATCH', 'True', 2);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Unit', 60, 'UNIT', 'True', 3);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Quantity', 60, 'QTY', 'True', 4);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Weightscale', 60, 'WEIGHT SCALE', 'True', 5);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'Weight', 60, 'WEIGHT', 'True', 6);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'BALANCEQTY', 60, 'BALANCE', 'True', 7);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'PurchaseRate', 70, 'P.RATE', 'True', 8);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'SalesRate', 70, 'RATE', 'True', 9);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'MRPRate', 70, 'MRP', 'True', 10);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'TAX', 70, 'TAX', 'True', 11);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('PHYSICALSTOCK', 'NetAmount', 80, 'NETAMOUNT', 'True', 12);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('MASTERBATCH_PURCHASE', 'BatchNo', 100, 'BATCH', 'True', 0);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('MASTERBATCH_PURCHASE', 'PurchaseRate', 80, 'P.RATE', 'True', 1);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES ('MASTERBATCH_PURCHASE', 'Stock', 70, 'STOCK', 'True', 2);
+GO
+
+-- Master_Purchase_SUPERMART (supermarket purchase and purchase return, voucher types PURCHASE and
+-- PURCHASERETURN): their number series, the accounts of those names as contra, their grid layouts
+-- (SM_ + type).
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('PURCHASE', 'PI');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('PURCHASERETURN', 'PR');
+INSERT INTO Master_Account (Name, FullName, IsGroup, Root) VALUES ('PURCHASE', 'PURCHASE', 'False', 'expense');
+INSERT INTO Master_Account (Name, FullName, IsGroup, Root) VALUES ('PURCHASERETURN', 'PURCHASE RETURN', 'False', 'expense');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES
+    ('SM_PURCHASE', 'Product', 200, 'PRODUCT', 'True', 0),
+    ('SM_PURCHASE', 'BatchNO', 80, 'BATCH', 'True', 1),
+    ('SM_PURCHASE', 'Unit', 60, 'UNIT', 'True', 2),
+    ('SM_PURCHASE', 'Quantity', 60, 'QTY', 'True', 3),
+    ('SM_PURCHASE', 'Weightscale', 60, 'WEIGHT SCALE', 'True', 4),
+    ('SM_PURCHASE', 'PurchaseRate', 70, 'P.RATE', 'True', 5),
+    ('SM_PURCHASE', 'SalesRate', 70, 'RATE', 'True', 6),
+    ('SM_PURCHASE', 'MRPRate', 70, 'MRP', 'True', 7),
+    ('SM_PURCHASE', 'DiscountRate', 50, 'DISC%', 'True', 8),
+    ('SM_PURCHASE', 'DiscountAmount', 60, 'DISC', 'True', 9),
+    ('SM_PURCHASE', 'TAX', 70, 'TAX', 'True', 10),
+    ('SM_PURCHASE', 'TAXAmount', 60, 'TAX AMT', 'True', 11),
+    ('SM_PURCHASE', 'Inclrate', 70, 'INCL.RATE', 'True', 12),
+    ('SM_PURCHASE', 'NetAmount', 80, 'NETAMOUNT', 'True', 13);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES
+    ('SM_PURCHASERETURN', 'Product', 200, 'PRODUCT', 'True', 0),
+    ('SM_PURCHASERETURN', 'BatchNO', 80, 'BATCH', 'True', 1),
+    ('SM_PURCHASERETURN', 'Unit', 60, 'UNIT', 'True', 2),
+    ('SM_PURCHASERETURN', 'Quantity', 60, 'QTY', 'True', 3),
+    ('SM_PURCHASERETURN', 'Weightscale', 60, 'WEIGHT SCALE', 'True', 4),
+    ('SM_PURCHASERETURN', 'PurchaseRate', 70, 'P.RATE', 'True', 5),
+    ('SM_PURCHASERETURN', 'SalesRate', 70, 'RATE', 'True', 6),
+    ('SM_PURCHASERETURN', 'MRPRate', 70, 'MRP', 'True', 7),
+    ('SM_PURCHASERETURN', 'DiscountRate', 50, 'DISC%', 'True', 8),
+    ('SM_PURCHASERETURN', 'DiscountAmount', 60, 'DISC', 'True', 9),
+    ('SM_PURCHASERETURN', 'TAX', 70, 'TAX', 'True', 10),
+    ('SM_PURCHASERETURN', 'TAXAmount', 60, 'TAX AMT', 'True', 11),
+    ('SM_PURCHASERETURN', 'Inclrate', 70, 'INCL.RATE', 'True', 12),
+    ('SM_PURCHASERETURN', 'NetAmount', 80, 'NETAMOUNT', 'True', 13);
+GO

@@ -144,6 +144,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         OLDCellRIndex = PGrid.CurrentCell.RowIndex
         HeaderIn = False
         Grid_Search_By = "Body"
+        If PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name <> "Quantity" Then PGridSearch = PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name
         Select Case PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name
             Case "BENEFIT"
                 CGrid.DataSource = General_Class.Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1("TOPSEARCH") & ") MP.ID, MP.Name,MP.Description1, MP.Description2,MP.Description3  From Master_Benefit MP  Where Mp.NAME Like '%" & EscapeSql(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' Order By MP.Name")
@@ -207,7 +208,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             Case "Unit"
                 ' Looks up by the product cell's Tag, not its typed text, so units appear only
                 ' after a product has been picked.
-                CGrid.DataSource = General_Class.Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1("TOPSEARCH") & ") ID,(Select Name From Master_Unit Where ID=P.Unit) As Name,Qty,DiscountRate,Purchaserate ,MRPRate,Salesrate  From  Master_Pricelist P Where ProductName ='" & EscapeSql(PGrid.CurrentRow.Cells("Product").Tag) & "' Order By Name ")
+                CGrid.DataSource = General_Class.Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1("TOPSEARCH") & ") ID,(Select Name From Master_Unit Where ID=P.Unit) As Name,Qty,IsNull(DiscountRate,0) As DiscountRate,IsNull(Salesrate,0) As Salesrate,IsNull(MRPRate,0) As MRPRate,IsNull(Freeproduct,0) As Freeproduct,IsNull(Freeproductqty,0) As Freeproductqty,IsNull(Purchaserate,0) As Purchaserate,IsNull(Salesrate1,0) As Salesrate1,IsNull(Salesrate2,0) As Salesrate2  From  Master_Pricelist P Where ProductName ='" & EscapeSql(PGrid.CurrentRow.Cells("Product").Tag) & "' Order By Name ")
                 If Not CGrid.DataSource Is Nothing Then
                     CGrid.Columns("ID").Visible = False
                     Try

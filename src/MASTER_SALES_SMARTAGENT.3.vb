@@ -12,7 +12,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     ''' exception ends the handler silently, so a lookup that fails partway leaves the invoice row
     ''' partly filled.
     ''' </summary>
-    Private Sub CGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub CGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 C_E_i_t = 0

@@ -83,7 +83,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
 
                 If PGrid.Rows(I).Tag = 0 Then
                     PGrid.Rows(I).Cells("BatchNO").Value = "BASE"
-                    PGrid.Rows(I).Cells(Barcode.Name).Tag = DT.Rows(I)("BarCode")
+                    PGrid.Rows(I).Cells(Barcode.Name).Value = DT.Rows(I)("BarCode")
                 End If
 
                 PGrid.Rows(I).Cells("Product").Tag = DT.Rows(I)("PRODUCT")

@@ -18,7 +18,6 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             PGrid.Rows.Item(RN).Cells("DiscountRate").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("DiscountRate").Value)), 5)
 
             PGrid.Rows.Item(RN).Cells("Inclrate").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("Inclrate").Value)), 2)
-            PGrid.Rows.Item(RN).Cells("splInclrate").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("splInclrate").Value)), 2)
             PGrid.Rows.Item(RN).Cells("GROSS").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("GROSS").Value)), 2)
 
             PGrid.Rows.Item(RN).Cells("deductionamount1").Value = Decimal.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("deductionamount1").Value)), 4)

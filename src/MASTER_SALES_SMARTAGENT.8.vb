@@ -15,6 +15,8 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         HeaderIn = False
         Grid_Search_By = "Body"
         Clear_Un_Releted_GridValue(e.RowIndex, e.ColumnIndex, "E")
+        ' The lookup grid is filled again for the text just typed, which CellEnter did not see.
+        PGrid_CellENTER(sender, e)
         Select Case PGrid.Columns(e.ColumnIndex).Name
             Case "BENEFIT"
                 PGrid.CurrentRow.Cells("BENEFIT").Tag = CGrid.CurrentRow.Cells("ID").Value
@@ -252,7 +254,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             End If
         End If
     End Sub
-    Private Sub CGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs)
+    Private Sub CGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles CGrid.RowsAdded
         For i As Integer = 0 To CGrid.Rows.Count - 1
             CGrid.Rows(i).HeaderCell.Value = (i + 1).ToString
         Next

@@ -50,6 +50,8 @@ Partial Class MAINFORM
         Me.SupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.RetailSmartagentMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.RetailSmartagentReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SmartagentMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SmartagentReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseReturnSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -219,6 +221,17 @@ Partial Class MAINFORM
         '
         Me.RetailSmartagentReturnMenu.Name = "RetailSmartagentReturnMenu"
         Me.RetailSmartagentReturnMenu.Text = "Smart retail bill r&eturn"
+        Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SmartagentMenu, Me.SmartagentReturnMenu})
+        '
+        'SmartagentMenu
+        '
+        Me.SmartagentMenu.Name = "SmartagentMenu"
+        Me.SmartagentMenu.Text = "Smart &agent bill"
+        '
+        'SmartagentReturnMenu
+        '
+        Me.SmartagentReturnMenu.Name = "SmartagentReturnMenu"
+        Me.SmartagentReturnMenu.Text = "Smart agent bill re&turn"
         '
         'SupermartMenu
         '
@@ -370,6 +383,8 @@ Partial Class MAINFORM
     Friend WithEvents SupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RetailSmartagentMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RetailSmartagentReturnMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SmartagentMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SmartagentReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseSupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseReturnSupermartMenu As System.Windows.Forms.ToolStripMenuItem

@@ -158,6 +158,21 @@ Public Class MAINFORM
         Open(screen)
     End Sub
 
+    ''' <summary>
+    ''' The smart-agent bill, for sales (TABLE SALES, numbers SA-n) or sales returns (SALESRETURN,
+    ''' SAR-n): its voucher type names its number series, grid layout and print layout; the Tag is
+    ''' the bills' counter account (Contra), 1 as the update of a saved bill writes it.
+    ''' </summary>
+    Private Sub SmartagentMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SmartagentMenu.Click, SmartagentReturnMenu.Click
+        Dim screen As New MASTER_SALES_SMARTAGENT
+        screen.TABLE = If(sender Is SmartagentReturnMenu, "SALESRETURN", "SALES")
+        screen.Salestype.Text = screen.TABLE & "_SMARTAGENT"
+        screen.Salestype.Tag = 1
+        screen.TInvoice.Tag = If(screen.TABLE = "SALES", "SA", "SAR")
+        screen.Text = If(screen.TABLE = "SALES", "SALES", "SALES RETURN")
+        Open(screen)
+    End Sub
+
     ''' <summary>The stock count: Master_Physicalstock on PhysicalStock_Header/_Body, with no contra account.</summary>
     Private Sub PhysicalstockMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PhysicalstockMenu.Click
         Dim screen As New Master_Physicalstock

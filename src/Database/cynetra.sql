@@ -1633,3 +1633,47 @@ INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Displa
     ('SM_PURCHASERETURN', 'Inclrate', 70, 'INCL.RATE', 'True', 12),
     ('SM_PURCHASERETURN', 'NetAmount', 80, 'NETAMOUNT', 'True', 13);
 GO
+
+-- MASTER_SALES_SMARTAGENT (menu Sales > Smart agent bill / return): the number series of its two
+-- voucher types (SALES_SMARTAGENT, SALESRETURN_SMARTAGENT) and the grid columns each shows.
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_SMARTAGENT', 'SA');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALESRETURN_SMARTAGENT', 'SAR');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES
+    ('SALES_SMARTAGENT', 'Barcode', 90, 'Barcode', 'True', 0),
+    ('SALES_SMARTAGENT', 'Groupname', 80, 'Group', 'True', 1),
+    ('SALES_SMARTAGENT', 'Product', 200, 'Product', 'True', 2),
+    ('SALES_SMARTAGENT', 'BatchNO', 70, 'Batch', 'True', 3),
+    ('SALES_SMARTAGENT', 'Unit', 60, 'Unit', 'True', 4),
+    ('SALES_SMARTAGENT', 'Quantity', 60, 'Qty', 'True', 5),
+    ('SALES_SMARTAGENT', 'SalesRate', 70, 'Rate', 'True', 6),
+    ('SALES_SMARTAGENT', 'Inclrate', 70, 'Incl.Rate', 'True', 7),
+    ('SALES_SMARTAGENT', 'MRPRate', 60, 'MRP', 'True', 8),
+    ('SALES_SMARTAGENT', 'DiscountRate', 50, 'Disc %', 'True', 9),
+    ('SALES_SMARTAGENT', 'FreeProduct', 90, 'Free', 'True', 10),
+    ('SALES_SMARTAGENT', 'FreeProductQty', 50, 'Free Qty', 'True', 11),
+    ('SALES_SMARTAGENT', 'Weightscale', 60, 'Scale', 'True', 12),
+    ('SALES_SMARTAGENT', 'Weight', 60, 'Weight', 'True', 13),
+    ('SALES_SMARTAGENT', 'TAX', 70, 'Tax', 'True', 14),
+    ('SALES_SMARTAGENT', 'TAXAmount', 60, 'Tax Amt', 'True', 15),
+    ('SALES_SMARTAGENT', 'Salesman', 80, 'Salesman', 'True', 16),
+    ('SALES_SMARTAGENT', 'NetAmount', 80, 'Amount', 'True', 17);
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at) VALUES
+    ('SALESRETURN_SMARTAGENT', 'Barcode', 90, 'Barcode', 'True', 0),
+    ('SALESRETURN_SMARTAGENT', 'Groupname', 80, 'Group', 'True', 1),
+    ('SALESRETURN_SMARTAGENT', 'Product', 200, 'Product', 'True', 2),
+    ('SALESRETURN_SMARTAGENT', 'BatchNO', 70, 'Batch', 'True', 3),
+    ('SALESRETURN_SMARTAGENT', 'Unit', 60, 'Unit', 'True', 4),
+    ('SALESRETURN_SMARTAGENT', 'Quantity', 60, 'Qty', 'True', 5),
+    ('SALESRETURN_SMARTAGENT', 'SalesRate', 70, 'Rate', 'True', 6),
+    ('SALESRETURN_SMARTAGENT', 'Inclrate', 70, 'Incl.Rate', 'True', 7),
+    ('SALESRETURN_SMARTAGENT', 'MRPRate', 60, 'MRP', 'True', 8),
+    ('SALESRETURN_SMARTAGENT', 'DiscountRate', 50, 'Disc %', 'True', 9),
+    ('SALESRETURN_SMARTAGENT', 'FreeProduct', 90, 'Free', 'True', 10),
+    ('SALESRETURN_SMARTAGENT', 'FreeProductQty', 50, 'Free Qty', 'True', 11),
+    ('SALESRETURN_SMARTAGENT', 'Weightscale', 60, 'Scale', 'True', 12),
+    ('SALESRETURN_SMARTAGENT', 'Weight', 60, 'Weight', 'True', 13),
+    ('SALESRETURN_SMARTAGENT', 'TAX', 70, 'Tax', 'True', 14),
+    ('SALESRETURN_SMARTAGENT', 'TAXAmount', 60, 'Tax Amt', 'True', 15),
+    ('SALESRETURN_SMARTAGENT', 'Salesman', 80, 'Salesman', 'True', 16),
+    ('SALESRETURN_SMARTAGENT', 'NetAmount', 80, 'Amount', 'True', 17);
+GO

@@ -1,7 +1,7 @@
 ''' <summary>
-''' The item rows of the purchase and stock screens' grids (Master_Physicalstock and
-''' Master_Purchase_SUPERMART PGrid): a row filled from a product or from one of its batches, as
-''' their Grid_Row_BatchAdd_Only and item entry need it.
+''' The item rows of the purchase and stock screens' grids (Master_Physicalstock,
+''' Master_Purchase_SUPERMART and Master_Purchase PGrid): a row filled from a product or from one
+''' of its batches, as their Grid_Row_BatchAdd_Only and item entry need it.
 ''' </summary>
 Friend Module Voucher_Rows
 
@@ -41,7 +41,7 @@ Friend Module Voucher_Rows
         Row.Cells("Company").Value = R("Parent")
         Row.Cells("BALANCEQTY").Value = R("Balance")
         For Each Column As String In {"Package", "BatchNO", "Barcode", "BExpiryDate", "BDescription", "BMFRDate", "BWeight", "Unit"}
-            Row.Cells(Column).Value = R(Column)
+            If Row.DataGridView.Columns.Contains(Column) Then Row.Cells(Column).Value = R(Column)
         Next
         Row.Cells("BatchNO").Tag = R("BatchID")
         Row.Cells("Weightscale").Tag = CInt(R("Weightscale"))

@@ -53,6 +53,8 @@ Partial Class MAINFORM
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseReturnSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PurchaseVoucherMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.PurchaseReturnVoucherMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.StockMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ProductionMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PhysicalstockMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -227,7 +229,7 @@ Partial Class MAINFORM
         '
         'PurchaseMenu
         '
-        Me.PurchaseMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PurchaseSupermartMenu, Me.PurchaseReturnSupermartMenu})
+        Me.PurchaseMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PurchaseSupermartMenu, Me.PurchaseReturnSupermartMenu, Me.PurchaseVoucherMenu, Me.PurchaseReturnVoucherMenu})
         Me.PurchaseMenu.Name = "PurchaseMenu"
         Me.PurchaseMenu.Text = "&Purchase"
         '
@@ -240,6 +242,16 @@ Partial Class MAINFORM
         '
         Me.PurchaseReturnSupermartMenu.Name = "PurchaseReturnSupermartMenu"
         Me.PurchaseReturnSupermartMenu.Text = "Supermarket purchase &return"
+        '
+        'PurchaseVoucherMenu
+        '
+        Me.PurchaseVoucherMenu.Name = "PurchaseVoucherMenu"
+        Me.PurchaseVoucherMenu.Text = "Purchase &voucher"
+        '
+        'PurchaseReturnVoucherMenu
+        '
+        Me.PurchaseReturnVoucherMenu.Name = "PurchaseReturnVoucherMenu"
+        Me.PurchaseReturnVoucherMenu.Text = "Purchase return v&oucher"
         '
         'StockMenu
         '
@@ -373,6 +385,8 @@ Partial Class MAINFORM
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseSupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseReturnSupermartMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PurchaseVoucherMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PurchaseReturnVoucherMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StockMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ProductionMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PhysicalstockMenu As System.Windows.Forms.ToolStripMenuItem

@@ -185,6 +185,21 @@ Public Class MAINFORM
         Open(screen)
     End Sub
 
+    ''' <summary>
+    ''' The purchase voucher and purchase return voucher: Master_Purchase on the table of the same
+    ''' name, numbered in the series of that voucher type (PI-n, PR-n), with the account of that
+    ''' name as contra.
+    ''' </summary>
+    Private Sub PurchaseVoucherMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PurchaseVoucherMenu.Click, PurchaseReturnVoucherMenu.Click
+        Dim Kind As String = If(sender Is PurchaseVoucherMenu, "PURCHASE", "PURCHASERETURN")
+        Dim screen As New Master_Purchase
+        screen.TABLE = Kind
+        screen.SalesType.Text = Kind
+        screen.SalesType.Tag = Get_Datatable("Select Min(ID) From Master_Account Where Name = @name", "@name", Kind).Rows(0)(0)
+        screen.Text = If(Kind = "PURCHASE", "PURCHASE VOUCHER", "PURCHASE RETURN VOUCHER")
+        Open(screen)
+    End Sub
+
     Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click
         Close()
     End Sub

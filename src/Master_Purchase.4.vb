@@ -101,10 +101,11 @@ Partial Public Class Master_Purchase
                 PGrid.Rows(I).Cells("Quantity").Value = Math.Round(CDec(DT.Rows(I)("Quantity")), 3)
                 PGrid.Rows(I).Cells("Pricelist").Value = DT.Rows(I)("BPricelist")
                 If TableName.ToLower.Contains("salesorder") Or TableName.ToLower.Contains("deliverynote") Then
-                    Dim TQty As Decimal = SingleInteger("Select Quantity From Sales_OrderReceipt Where VNo='" & VNoText & "' And Product='" & DT.Rows(I)("PRODUCT") & "' And BatchNo='" & PGrid.Rows(I).Cells("BatchNO").Tag & "' ", False)
+                    Dim TQty As Decimal = SingleDecimal("Select Quantity From Sales_OrderReceipt Where VNo='" & VNoText & "' And Product='" & DT.Rows(I)("PRODUCT") & "' And BatchNo='" & PGrid.Rows(I).Cells("BatchNO").Tag & "' ")
                     PGrid.Rows(I).Cells("Quantity").Value = TQty
                     PGrid.Rows(I).Cells("OrderDeliveryVNo").Value = VNo
                     TInvoice.Text = InvoiceID(SalesType.Text, TABLE & "_Header", "", "", 0, "", "")
+                    Mode = "NEW"
                 End If
                 Try
 

@@ -121,6 +121,8 @@ Partial Public Class Master_Purchase
                     If MAINFORM.GENERAL_OPTIONS_1("MEDICAL") = 1 Or MAINFORM.GENERAL_OPTIONS_1("PACKQTY") = 1 Then
                         If Val(PGrid.Rows(i).Cells("Package").Value) = 0 Then
                             perunit = 1
+                        Else
+                            perunit = Val(PGrid.Rows(i).Cells("Package").Value)
                         End If
                     End If
                 Catch ex As Exception

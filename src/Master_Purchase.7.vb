@@ -23,6 +23,7 @@ Partial Public Class Master_Purchase
         OLDCellRIndex = PGrid.CurrentCell.RowIndex
         HeaderIn = False : Grid_Search_By = "Body"
         Dim C As String = PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name
+        PGridSearch = C
         If C = "BENEFIT" Then
             ' Benefit lookup matches the typed text anywhere in the name; the row count comes from
             ' the TOPSEARCH general option.
@@ -149,7 +150,7 @@ Partial Public Class Master_Purchase
             ' RowCount - 2 skips the grid's new-row placeholder. Fields are joined by "`" and each
             ' record ends with "~".
             For M As Integer = 0 To P.DGV.RowCount - 2
-                NetchargeLBL.AccessibleDescription &= P.DGV.Rows(M).Cells("type").Value & "`" & P.DGV.Rows(M).Cells("Account").Tag & "`" & P.DGV.Rows(M).Cells("Amount").Value & "`" & P.DGV.Rows(M).Cells("Remarks1").Value & "`" & P.DGV.Rows(M).Cells("Remarks2").Value & "`" & P.DGV.Rows(M).Cells("Remarks3").Value & "`" & P.DGV.Rows(M).Cells("Remarks4").Value & "`" & P.DGV.Rows(M).Cells("Remarks5").Value & "`" & P.DGV.Rows(M).Cells("Remarks5").Value & "~"
+                NetchargeLBL.AccessibleDescription &= P.DGV.Rows(M).Cells("type").Value & "`" & P.DGV.Rows(M).Cells("Account").Tag & "`" & P.DGV.Rows(M).Cells("Amount").Value & "`" & P.DGV.Rows(M).Cells("Remarks1").Value & "`" & P.DGV.Rows(M).Cells("Remarks2").Value & "`" & P.DGV.Rows(M).Cells("Remarks3").Value & "`" & P.DGV.Rows(M).Cells("Remarks4").Value & "`" & P.DGV.Rows(M).Cells("Remarks5").Value & "`" & P.DGV.Rows(M).Cells("Remarks6").Value & "~"
             Next
             ' Val gives 0 for empty or non-numeric text.
             NetchargeLBL.Text = Val(P.NetchargeLBL.Text)
@@ -310,7 +311,7 @@ Partial Public Class Master_Purchase
         Master_Sales_Load(sender, e)
     End Sub
 
-    Private Sub BTNSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs, Optional ByVal Search As String = "")
+    Private Sub BTNSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs, Optional ByVal Search As String = "") Handles BTNSearch.Click
 
         ' Searching is allowed only while the grid holds just its new-row placeholder, so unsaved
         ' lines are not lost.

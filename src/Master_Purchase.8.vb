@@ -14,7 +14,7 @@ Partial Public Class Master_Purchase
         If Str.ToLower.Contains("order") Then
             sforms.Tag = "salesorder" : sforms.Table_Name = "salesorder" : sforms.AccessibleName = TAccount.Tag
         ElseIf Str.ToLower.Contains("delivery") Then
-            sforms.Tag = "salesdeliverynote" : sforms.Table_Name = "salesdeliverynote" : sforms.AccessibleName = TAccount.Tag
+            sforms.Tag = "deliverynote" : sforms.Table_Name = "deliverynote" : sforms.AccessibleName = TAccount.Tag
         End If
         If sforms.ShowDialog = Windows.Forms.DialogResult.OK Then
             VIEWRowAdd(sforms.Table_Name, sforms.SEARCHTXT.Text, sforms.Tag) : PGrid.Focus()

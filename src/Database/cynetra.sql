@@ -1633,3 +1633,14 @@ INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Displa
     ('SM_PURCHASERETURN', 'Inclrate', 70, 'INCL.RATE', 'True', 12),
     ('SM_PURCHASERETURN', 'NetAmount', 80, 'NETAMOUNT', 'True', 13);
 GO
+
+-- Master_Purchase (purchase voucher and purchase return voucher, voucher types PURCHASE and
+-- PURCHASERETURN, whose series and contra accounts are above): their grid layouts.
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at)
+SELECT T.GridName, F.Field, F.Width, F.LabelName, 'True', F.Display_at
+FROM (VALUES ('PURCHASE'), ('PURCHASERETURN')) AS T (GridName)
+CROSS JOIN (VALUES ('Barcode', 90, 'BARCODE', 0), ('Product', 200, 'PRODUCT', 1), ('BatchNO', 80, 'BATCH', 2),
+    ('Unit', 60, 'UNIT', 3), ('Quantity', 60, 'QTY', 4), ('FreeProduct', 120, 'FREE', 5), ('FreeProductQty', 50, 'F.QTY', 6),
+    ('PurchaseRate', 70, 'P.RATE', 7), ('SalesRate', 70, 'RATE', 8), ('MRPRate', 70, 'MRP', 9), ('DiscountRate', 50, 'DISC%', 10),
+    ('DiscountAmount', 60, 'DISC', 11), ('TAX', 70, 'TAX', 12), ('TAXAmount', 60, 'TAX AMT', 13), ('NetAmount', 80, 'NETAMOUNT', 14)) AS F (Field, Width, LabelName, Display_at);
+GO

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The item rows of the purchase and stock screens' grids (Master_Physicalstock and
-''' Master_Purchase_SUPERMART PGrid): a row filled from a product or from one of its batches, as
-''' their Grid_Row_BatchAdd_Only and item entry need it.
+''' Master_Purchase_SUPERMART PGrid) and of the retail bill's (MASTER_SALES_RETAIL): a row filled
+''' from a product or from one of its batches, as their batch picks and item entry need it.
 ''' </summary>
 Friend Module Voucher_Rows
 
@@ -41,7 +41,8 @@ Friend Module Voucher_Rows
         Row.Cells("Company").Value = R("Parent")
         Row.Cells("BALANCEQTY").Value = R("Balance")
         For Each Column As String In {"Package", "BatchNO", "Barcode", "BExpiryDate", "BDescription", "BMFRDate", "BWeight", "Unit"}
-            Row.Cells(Column).Value = R(Column)
+            ' A grid without the column (the retail bill's has no expiry or MFR date) goes without.
+            If Row.DataGridView.Columns.Contains(Column) Then Row.Cells(Column).Value = R(Column)
         Next
         Row.Cells("BatchNO").Tag = R("BatchID")
         Row.Cells("Weightscale").Tag = CInt(R("Weightscale"))

@@ -4,7 +4,7 @@ Partial Public Class MASTER_SALES_RETAIL
     Public WithEvents CGrid As MyDataGridView
     Private WithEvents TPricelist As Label
 
-    Private Sub CGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub CGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 C_E_i_t = 0

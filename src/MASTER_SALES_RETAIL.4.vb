@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Partial Public Class MASTER_SALES_RETAIL
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents TInvoice As System.Windows.Forms.Label
+    Friend WithEvents TInvoice As System.Windows.Forms.Label
 
     Sub Grid_Row_Product_Only(ByVal I As Integer, Optional ByVal Indexfrom As String = "", Optional ByVal ProductID As String = "")
         Try

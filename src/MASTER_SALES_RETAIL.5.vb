@@ -173,7 +173,7 @@ Partial Public Class MASTER_SALES_RETAIL
                     Catch ex As Exception
                     End Try
                     Try
-                        If IsDBNull(DT.Rows(I).Item("BatchID")) = True Then
+                        If Not IsDBNull(DT.Rows(I).Item("BatchID")) Then
                             PGrid.Rows(I).Cells("BSize").Value = DT.Rows(I).Item("BSize")
                             PGrid.Rows(I).Cells("Company").Tag = SingleString("Select Companyname From Master_BatchList where ID='" & SqlText(DT.Rows(I).Item("BatchID")) & "'")
                             PGrid.Rows(I).Cells("Company").Value = SingleString("Select Name From Master_Company where ID='" & Val(PGrid.Rows(I).Cells("Company").Tag) & "'")

@@ -13,7 +13,6 @@ Partial Public Class MASTER_SALES_RETAIL
             PGrid.Rows.Item(RN).Cells("DiscountAmount").Value = Math.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("DiscountAmount").Value)), 3)
             PGrid.Rows.Item(RN).Cells("DiscountRate").Value = Math.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("DiscountRate").Value)), 3)
             PGrid.Rows.Item(RN).Cells("Inclrate").Value = Math.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("Inclrate").Value)), 2)
-            PGrid.Rows.Item(RN).Cells("splInclrate").Value = Math.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("splInclrate").Value)), 2)
             PGrid.Rows.Item(RN).Cells("GROSS").Value = Math.Round(CDec(Val(PGrid.Rows.Item(RN).Cells("GROSS").Value)), 2)
 
 

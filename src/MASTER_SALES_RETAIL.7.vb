@@ -89,8 +89,9 @@ Partial Public Class MASTER_SALES_RETAIL
                 Else
                     ' In amount mode the percentage is rebuilt from the typed amount and the
                     ' current net, then the amount is recomputed. A zero net amount makes this
-                    ' division meaningless, and any failure here is swallowed.
-                    Me.LDiscount_II.Tag = ((Val(Me.LDiscount_II.Text) / Val(LNetAmount)) * 100)
+                    ' division meaningless, and any failure here is swallowed. A saved bill's
+                    ' percentage (View) is the one VIEWRowAdd read.
+                    If actionFrom.ToLower <> "view" Then Me.LDiscount_II.Tag = ((Val(Me.LDiscount_II.Text) / Val(LNetAmount)) * 100)
                     CheckLDiscount_II = Val(Me.LDiscount_II.Tag)
                     Me.LDiscount_II.Text = (System.Math.Round(LNetAmount * CDec(CheckLDiscount_II / 100), 2))
                 End If

@@ -17,6 +17,8 @@ Partial Public Class MASTER_SALES_RETAIL
         Grid_Search_By = "Body"
         ''+------------------------------------------------------------------------------------------------------------------------------
         Clear_Un_Releted_GridValue(e.RowIndex, e.ColumnIndex, "E")
+        ' The lookup grid is filled again for the text just typed, which CellEnter did not see.
+        PGrid_CellENTER(sender, e)
         ''------------------------------------------------------------------------------------------------------------------------------
         Column_Name = PGrid.Columns.Item(e.ColumnIndex).Name
         If Column_Name = "BENEFIT" Then
@@ -287,7 +289,7 @@ Partial Public Class MASTER_SALES_RETAIL
             End If
         End If
     End Sub
-    Private Sub CGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs)
+    Private Sub CGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles CGrid.RowsAdded
         Dim i As Integer
         For i = 0 To CGrid.Rows.Count - 1
             CGrid.Rows(i).HeaderCell.Value = (i + 1).ToString()

@@ -52,6 +52,8 @@ Partial Class MAINFORM
         Me.RetailSmartagentReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SmartagentMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SmartagentReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RetailMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RetailViewMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseReturnSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -232,6 +234,17 @@ Partial Class MAINFORM
         '
         Me.SmartagentReturnMenu.Name = "SmartagentReturnMenu"
         Me.SmartagentReturnMenu.Text = "Smart agent bill re&turn"
+        Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RetailMenu, Me.RetailViewMenu})
+        '
+        'RetailMenu
+        '
+        Me.RetailMenu.Name = "RetailMenu"
+        Me.RetailMenu.Text = "Retail &bill"
+        '
+        'RetailViewMenu
+        '
+        Me.RetailViewMenu.Name = "RetailViewMenu"
+        Me.RetailViewMenu.Text = "Retail bill, &saved..."
         '
         'SupermartMenu
         '
@@ -385,6 +398,8 @@ Partial Class MAINFORM
     Friend WithEvents RetailSmartagentReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SmartagentMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SmartagentReturnMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RetailMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RetailViewMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseSupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseReturnSupermartMenu As System.Windows.Forms.ToolStripMenuItem

@@ -173,6 +173,29 @@ Public Class MAINFORM
         Open(screen)
     End Sub
 
+    ''' <summary>
+    ''' The retail bill (TABLE SALES, voucher type SALES_RETAIL numbering RT-n), which enters and
+    ''' totals a bill's lines; "saved..." first picks a sales bill, which it opens (AccessibleName VIEW,
+    ''' AccessibleDescription its number).
+    ''' </summary>
+    Private Sub RetailMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RetailMenu.Click, RetailViewMenu.Click
+        Dim screen As New MASTER_SALES_RETAIL
+        screen.TABLE = "SALES"
+        screen.Salestype.Text = "SALES_RETAIL"
+        screen.TInvoice.Tag = "RT"
+        screen.Text = "SALES"
+        If sender Is RetailViewMenu Then
+            Using search As New SEARCHDIALOG
+                search.Table_Name = screen.TABLE & "_HEADER"
+                search.Tag = "INVOICE"
+                If search.ShowDialog <> DialogResult.OK Then screen.Dispose() : Exit Sub
+                screen.AccessibleName = "VIEW"
+                screen.AccessibleDescription = search.SEARCHTXT.Text
+            End Using
+        End If
+        Open(screen)
+    End Sub
+
     ''' <summary>The stock count: Master_Physicalstock on PhysicalStock_Header/_Body, with no contra account.</summary>
     Private Sub PhysicalstockMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PhysicalstockMenu.Click
         Dim screen As New Master_Physicalstock

@@ -1677,3 +1677,8 @@ INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Displa
     ('SALESRETURN_SMARTAGENT', 'Salesman', 80, 'Salesman', 'True', 16),
     ('SALESRETURN_SMARTAGENT', 'NetAmount', 80, 'Amount', 'True', 17);
 GO
+
+-- MASTER_SALES_RETAIL (menu Sales > Retail bill): the number series of its voucher type
+-- SALES_RETAIL. It reads no grid layout (the designer's columns show).
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_RETAIL', 'RT');
+GO

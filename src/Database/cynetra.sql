@@ -1688,3 +1688,8 @@ CROSS JOIN (VALUES ('Barcode', 90, 'BARCODE', 0), ('Product', 200, 'PRODUCT', 1)
     ('PurchaseRate', 70, 'P.RATE', 7), ('SalesRate', 70, 'RATE', 8), ('MRPRate', 70, 'MRP', 9), ('DiscountRate', 50, 'DISC%', 10),
     ('DiscountAmount', 60, 'DISC', 11), ('TAX', 70, 'TAX', 12), ('TAXAmount', 60, 'TAX AMT', 13), ('NetAmount', 80, 'NETAMOUNT', 14)) AS F (Field, Width, LabelName, Display_at);
 GO
+
+-- MASTER_SALES_RETAIL (menu Sales > Retail bill): the number series of its voucher type
+-- SALES_RETAIL. It reads no grid layout (the designer's columns show).
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_RETAIL', 'RT');
+GO

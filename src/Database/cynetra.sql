@@ -1363,10 +1363,13 @@ CREATE VIEW S_B_AccountLedger AS
 SELECT Account, SUM(Debit) AS Debit, SUM(Credit) AS Credit FROM AccountLedger GROUP BY Account
 GO
 
--- The quantity of each sales order line not yet billed.
+-- The quantity of each sales order or delivery note line not yet billed.
 CREATE VIEW Orderreport AS
 SELECT ob.ID, ob.VNo, ISNULL(ob.Quantity, 0) - ISNULL((SELECT SUM(sb.Quantity) FROM Sales_Body sb WHERE sb.OrderNo = ob.VNo AND sb.Product = ob.Product), 0) AS Quantity
 FROM SalesOrder_Body ob
+UNION ALL
+SELECT db.ID, db.VNo, ISNULL(db.Quantity, 0) - ISNULL((SELECT SUM(sb.Quantity) FROM Sales_Body sb WHERE sb.DeliveryNo = db.VNo AND sb.Product = db.Product), 0)
+FROM DeliveryNote_Body db
 GO
 
 -- The quantities of products on sales orders and delivery notes, by voucher, product and batch.

@@ -76,9 +76,9 @@ Partial Public Class Master_Sales
             If PGrid.Rows(I).Cells("OrderDeliveryVNo").Value IsNot Nothing Then VARLIORDNO$ = PGrid.Rows(I).Cells("OrderDeliveryVNo").Value.ToString.ToLower
             If SalesType.Text.ToString.ToLower.Split("_")(0) = "sales" Then
                If VARLIORDNO$.Contains("so") Then
-                  SOMRSFV$ = " '" & SqlLiteral(VARLIORDNO$) & "','',',"
+                  SOMRSFV$ = " '" & SqlLiteral(VARLIORDNO$) & "','','',"
                ElseIf VARLIORDNO$.Contains("mr") Then
-                  SOMRSFV$ = " '','" & SqlLiteral(VARLIORDNO$) & "',',"
+                  SOMRSFV$ = " '','" & SqlLiteral(VARLIORDNO$) & "','',"
                ElseIf VARLIORDNO$.Contains("dn") Then
                   SOMRSFV$ = " '','','" & SqlLiteral(VARLIORDNO$) & "',"
                End If

@@ -17,7 +17,7 @@ Partial Public Class Master_Sales
             Dim OrderFilter As Boolean = OrderNo <> ""
             If OrderFilter = True Then FilterCondition = " And SB.ID In (Select ID From Orderreport Where VNo='" & SafeVNo & "')"
 
-            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,SB.ID,SH.PointsCustomer, SB.Product ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo='" & SafeVNo & "' " & FilterCondition & " Order By sb.ID")
+            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,SB.ID,SH.PointsCustomer, SB.Product ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman As HSalesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo='" & SafeVNo & "' " & FilterCondition & " Order By sb.ID")
             If DT.Rows.Count = 0 Then
                 ViewData = True
                 Exit Sub
@@ -30,7 +30,7 @@ Partial Public Class Master_Sales
                 Grid_Row_Clear(I)
                 TDate.Value = DT.Rows(I).Item("Date")
                 TAccount.Tag = DT.Rows(I).Item("Account")
-                TSalesman.Tag = DT.Rows(I).Item("Salesman")
+                TSalesman.Tag = DT.Rows(I).Item("HSalesman")
                 TPatient.Tag = DT.Rows(I).Item("Patient")
                 TDoctor.Tag = DT.Rows(I).Item("Doctor")
 
@@ -40,7 +40,7 @@ Partial Public Class Master_Sales
                 NetchargeLBL.Text = SingleDouble("Select IsNull(Netcharges,0) From  " & TABLE & "_Header Where VNO='" & Replace(TInvoice.Text, "'", "''") & "'")
 
                 TAccount.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I).Item("Account") & "'")
-                TSalesman.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I).Item("Salesman") & "'")
+                TSalesman.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I).Item("HSalesman") & "'")
                 TDoctor.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I).Item("Doctor") & "'")
                 TPatient.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I).Item("Patient") & "'")
 

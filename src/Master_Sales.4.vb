@@ -219,7 +219,7 @@ Partial Public Class Master_Sales
                         SUmPromotion += Val(PGrid.Rows(ij).Cells("FreeProductQty").Value)
                     End If
 
-                    DiscountMRP += Totalqty * Val(PGrid.Rows(ij).Cells("Mrprate").Value)
+                    DiscountMRP += Val(PGrid.Rows(ij).Cells("Quantity").Value) * Val(PGrid.Rows(ij).Cells("Mrprate").Value)
                     Discount += Val(PGrid.Rows(ij).Cells("DiscountAmount").Value)
                     Taxrate += Val(PGrid.Rows(ij).Cells("TaxAmount").Value)
                     ' Grosstotal sums line net amounts, while i sums line gross, and Taxrate sums

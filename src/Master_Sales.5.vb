@@ -11,7 +11,7 @@ Partial Public Class Master_Sales
         If IsDBNull(TPatient.Tag) Then TPatient.Tag = 0
         If IsDBNull(TDoctor.Tag) Then TDoctor.Tag = 0
         TPricelist.Text = TPricelist.Text.ToUpper
-        If Not (TPricelist.Text.ToLower.Contains("standard") = False Or TPricelist.Text.ToLower.Contains("price1") = False Or TPricelist.Text.ToLower.Contains("price2") = False Or TPricelist.Text.ToLower.Contains("price3") = False) Then
+        If (TPricelist.Text.ToLower.Contains("standard") = False And TPricelist.Text.ToLower.Contains("price1") = False And TPricelist.Text.ToLower.Contains("price2") = False And TPricelist.Text.ToLower.Contains("price3") = False) Then
             TPricelist.Text = "STANDARD"
         End If
 

@@ -85,10 +85,11 @@ Partial Public Class Master_Sales
                             LastbilltimeLBL.Text = "Rs." & SALESTOTAL.LRoundedNetamount.Text & ";Time:" & Format(Now, "hh:mm tt")
                         End If
                     Else
-                        If ButtonAction = "PRINT" Then
-                            General_Class.Set_PrintInfo(SalesType.Text, TInvoice.Text, False)
-                        End If
                         LastbilltimeLBL.Text = "Rs." & NetAmountLBL.Text & ";Time:" & Format(Now, "hh:mm tt")
+                    End If
+                    ' The bill is printed after the cash dialog as well, once.
+                    If ButtonAction = "PRINT" Then
+                        General_Class.Set_PrintInfo(SalesType.Text, TInvoice.Text, False)
                     End If
                     General_Class.Send_sms(SalesType.Text, Me.Action, TInvoice.Text)
                 Catch ex As Exception

@@ -13,7 +13,7 @@ Imports iTextSharp.text.xml
 Partial Public Class Master_Sales
     Inherits System.Windows.Forms.Form
 
-    Private Sub CMSDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CMSDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CMSDelete.Click
         Try
             PGrid.Rows.RemoveAt(PGrid.CurrentRow.Index)
 
@@ -34,7 +34,7 @@ Partial Public Class Master_Sales
     End Function
 
 
-    Private Sub PGrid_CellENTER(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub PGrid_CellENTER(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEnter
 
         PGrid.CurrentCell.Style.SelectionBackColor = System.Drawing.Color.Goldenrod
         If PGrid.Rows.Count > OLDCellRIndex Then PGrid.Rows(OLDCellRIndex).Cells(OLDCellCIndex).Style.SelectionBackColor = PGrid.CurrentRow.DefaultCellStyle.SelectionBackColor
@@ -229,7 +229,7 @@ Partial Public Class Master_Sales
     '#########################################################################################################'
 
 
-    Private Sub BTN_TEMP_SETTINGS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTN_TEMP_SETTINGS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_TEMP_SETTINGS.Click
         If TEMP_SETTINGS.ShowDialog = Windows.Forms.DialogResult.OK Then
             Load_Tempsettings()
         End If

@@ -60,7 +60,7 @@ Partial Public Class Master_Sales
         End Using
     End Sub
   
-    Private Sub EditProduct_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditProduct.Click
+    Private Sub EditProduct_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditProduct.Click, EditBatch.Click
         Dim Name As String
         Try
             ' Also exits when there is no current row, because CurrentRow.Index then throws.
@@ -78,12 +78,12 @@ Partial Public Class Master_Sales
         End If
     End Sub
  
-    Private Sub PGrid_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PGrid_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles PGrid.MouseEnter
         HeaderIn = False
         MAINFORM.Current_Grid_Form = "SALES"
         MAINFORM.SalesFNO = Me.Tag
     End Sub
-    Private Sub BTNOrder_Click(ByVal sender As Object, ByVal e As System.EventArgs, Optional ByVal Str As String = "")
+    Private Sub BTNOrder_Click(ByVal sender As Object, ByVal e As System.EventArgs, Optional ByVal Str As String = "") Handles BTNOrder.Click, BTNDelivery.Click
         Dim SEARCH As New SEARCHDIALOG : If Str = "" Then Str = sender.name
         ' A DBNull account tag counts as 0, meaning no customer, and nothing is searched.
         If IsDBNull(TAccount.Tag) Then TAccount.Tag = 0
@@ -95,7 +95,7 @@ Partial Public Class Master_Sales
         End If
         If SEARCH.ShowDialog = Windows.Forms.DialogResult.OK Then VIEWRowAdd(SEARCH.Table_Name, SEARCH.SEARCHTXT.Text, SEARCH.Tag) : PGrid.Focus()
     End Sub
-    Private Sub BTNNetcharges_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTNNetcharges_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNNetcharges.Click
         Dim DIALOG As New MASTER_NETCHARGES : DIALOG.TVNo.Text = TInvoice.Text : DIALOG.Tag = SalesType.Text : DIALOG.NetchargeLBL.AccessibleDescription = Load_Netcharges()
         If DIALOG.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Charges are encoded as rows ending in "~", with fields split by "`" in the order
@@ -196,7 +196,7 @@ Partial Public Class Master_Sales
     End Sub
  
   
-    Private Sub PGrid_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs)
+    Private Sub PGrid_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles PGrid.UserDeletingRow
         ' Yes lets the deletion go ahead; any other answer cancels it.
         If MsgBox("Confirm To Delete This Row?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then Exit Sub
         e.Cancel = True
@@ -204,7 +204,7 @@ Partial Public Class Master_Sales
     End Sub
   
    
-    Private Sub BTNSetreprint_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BTNSetreprint_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNSetreprint.Click
         ' Reprint needs a saved header row for this invoice number.
         If SingleInteger("Select count(*) from " & TABLE & "_Header where vno='" & Sql_Text(TInvoice.Text) & "'", False) = 0 Then MsgBox("Bill No Not Available For Reprint?") : Exit Sub
         Set_Print_Dialog_Info(SalesType.Text, TInvoice.Text)
@@ -215,7 +215,7 @@ Partial Public Class Master_Sales
     End Sub
 
 
-    Private Sub BTN_Multiprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTN_Multiprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Multiprint.Click
         Set_Print_Dialog_Multiprint_Info(SalesType.Text, "SALES")
     End Sub
 End Class

@@ -54,6 +54,8 @@ Partial Class MAINFORM
         Me.SmartagentReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.RetailMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.RetailViewMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SalesBillMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SalesBillReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseReturnSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -247,6 +249,17 @@ Partial Class MAINFORM
         '
         Me.RetailViewMenu.Name = "RetailViewMenu"
         Me.RetailViewMenu.Text = "Retail bill, &saved..."
+        Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SalesBillMenu, Me.SalesBillReturnMenu})
+        '
+        'SalesBillMenu
+        '
+        Me.SalesBillMenu.Name = "SalesBillMenu"
+        Me.SalesBillMenu.Text = "&General sales bill"
+        '
+        'SalesBillReturnMenu
+        '
+        Me.SalesBillReturnMenu.Name = "SalesBillReturnMenu"
+        Me.SalesBillReturnMenu.Text = "General sales bill retur&n"
         '
         'SupermartMenu
         '
@@ -412,6 +425,8 @@ Partial Class MAINFORM
     Friend WithEvents SmartagentReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RetailMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RetailViewMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SalesBillMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SalesBillReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseSupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseReturnSupermartMenu As System.Windows.Forms.ToolStripMenuItem

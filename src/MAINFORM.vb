@@ -238,6 +238,21 @@ Public Class MAINFORM
         Open(screen)
     End Sub
 
+    ''' <summary>
+    ''' The general sales bill (Master_Sales) for sales (TABLE SALES, voucher type SALES_BILL, numbers
+    ''' SB-n, which takes in sales orders and delivery notes) or sales returns (SALESRETURN,
+    ''' SALESRETURN_BILL, SR-n): the voucher type names its number series, grid and header layout and
+    ''' print layout; the Tag is the bills' counter account (Contra), the account of the table's name.
+    ''' </summary>
+    Private Sub SalesBillMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalesBillMenu.Click, SalesBillReturnMenu.Click
+        Dim screen As New Master_Sales
+        screen.TABLE = If(sender Is SalesBillReturnMenu, "SALESRETURN", "SALES")
+        screen.SalesType.Text = screen.TABLE & "_BILL"
+        screen.SalesType.Tag = Get_Datatable("Select Min(ID) From Master_Account Where Name = @name", "@name", screen.TABLE).Rows(0)(0)
+        screen.Text = If(screen.TABLE = "SALES", "SALES", "SALES RETURN")
+        Open(screen)
+    End Sub
+
     Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click
         Close()
     End Sub

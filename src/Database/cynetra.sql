@@ -1696,3 +1696,23 @@ GO
 -- SALES_RETAIL. It reads no grid layout (the designer's columns show).
 INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_RETAIL', 'RT');
 GO
+
+-- Master_Sales (menu Sales > General sales bill / return, voucher types SALES_BILL and
+-- SALESRETURN_BILL): their number series, the account SALESRETURN as the returns' contra (SALES,
+-- the bills', is above), a salesman for the bill's salesman, the grid columns each shows, and
+-- their header layout, which hides the pharmacy's doctor and patient.
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_BILL', 'SB');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALESRETURN_BILL', 'SR');
+INSERT INTO Master_Account (Name, FullName, IsGroup, Root) VALUES ('SALESRETURN', 'SALES RETURN', 'False', 'income');
+INSERT INTO Master_Account (Name, FullName, AccountType, IsGroup, Root) VALUES ('COUNTER', 'COUNTER SALES', 6, 'False', 'salesman');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at)
+SELECT T.GridName, F.Field, F.Width, F.LabelName, 'True', F.Display_at
+FROM (VALUES ('SALES_BILL'), ('SALESRETURN_BILL')) AS T (GridName)
+CROSS JOIN (VALUES ('Product', 200, 'PRODUCT', 0), ('BatchNO', 80, 'BATCH', 1), ('Unit', 60, 'UNIT', 2), ('Quantity', 60, 'QTY', 3),
+    ('SalesRate', 70, 'RATE', 4), ('MRPRate', 70, 'MRP', 5), ('DiscountRate', 50, 'DISC%', 6), ('DiscountAmount', 60, 'DISC', 7),
+    ('TAX', 70, 'TAX', 8), ('TAXAmount', 60, 'TAX AMT', 9), ('NetAmount', 80, 'NETAMOUNT', 10), ('Salesman', 80, 'SALESMAN', 11), ('OrderDeliveryVNo', 80, 'ORDER NO', 12)) AS F (Field, Width, LabelName, Display_at);
+INSERT INTO HeaderAdjustment (HeaderName, Field, Width, Visiblity, LabelName, LabelWidth)
+SELECT T.HeaderName, F.Field, F.Width, 'False', F.LabelName, F.LabelWidth
+FROM (VALUES ('SALES_BILL'), ('SALESRETURN_BILL')) AS T (HeaderName)
+CROSS JOIN (VALUES ('TDoctor', 185, 'Doctor', 63), ('TPatient', 200, 'Patient', 74)) AS F (Field, Width, LabelName, LabelWidth);
+GO

@@ -2,7 +2,7 @@ Partial Public Class MASTER_INVENTORY
     Inherits Form
 
 #Region "Grid control settings"
-    Private Sub PGrid_CellENTER(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub PGrid_CellENTER(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles PGrid.CellEnter
         PGrid.CurrentCell.Style.SelectionBackColor = Color.Goldenrod
         If PGrid.Rows.Count > OLDCellRIndex Then PGrid.Rows(OLDCellRIndex).Cells(OLDCellCIndex).Style.SelectionBackColor = PGrid.CurrentRow.DefaultCellStyle.SelectionBackColor
         OLDCellCIndex = PGrid.CurrentCell.ColumnIndex
@@ -148,7 +148,7 @@ Partial Public Class MASTER_INVENTORY
 
     End Sub
 
-    Private Sub BTN_TEMP_SETTINGS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTN_TEMP_SETTINGS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_TEMP_SETTINGS.Click
         If TEMP_SETTINGS.ShowDialog = Windows.Forms.DialogResult.OK Then Load_Tempsettings()
     End Sub
 End Class

@@ -66,13 +66,13 @@ Partial Public Class MASTER_INVENTORY
         Goto_Info("EditProduct", PGrid.CurrentCell.Value, 0)
     End Sub
 
-    Private Sub PGrid_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PGrid_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PGrid.MouseEnter
         HeaderIn = False
         ' This records which grid the main form should send its commands to.
         MAINFORM.Current_Grid_Form = "INVENTORY"
         MAINFORM.InventoryFNO = Me.Tag
     End Sub
-    Private Sub BTNOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal Str As String = "")
+    Private Sub BTNOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal Str As String = "") Handles BTNOrder.Click, BTNDelivery.Click
         Dim p As New SEARCHDIALOG
 
         ' Callers without an explicit string use the button name, which must contain "order" or
@@ -96,7 +96,7 @@ Partial Public Class MASTER_INVENTORY
             PGrid.Focus()
         End If
     End Sub
-    Private Sub BTNNetcharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTNNetcharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNNetcharges.Click
         Dim p As New MASTER_NETCHARGES
         p.TVNo.Text = TInvoice.Text
 
@@ -249,18 +249,18 @@ Partial Public Class MASTER_INVENTORY
         dontchangeDATE = False
         Set_accFOCUS("TDate", False)
     End Sub
-    Private Sub PGrid_UserDeletingRow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs)
+    Private Sub PGrid_UserDeletingRow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles PGrid.UserDeletingRow
         If MsgBox("Confirm To Delete This Row?", vbYesNo) = MsgBoxResult.No Then e.Cancel = True
     End Sub
 
-    Private Sub BTNSetreprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTNSetreprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSetreprint.Click
         ' Reprint goes ahead only when a header row exists for this invoice number.
         If SingleInteger("Select count(*) from " & TABLE & "_Header where vno='" & SqlText(TInvoice.Text) & "'", False) = 0 Then MsgBox("Bill No Not Available For Reprint?") : Exit Sub
         Set_Print_Dialog_Info(SalesType.Text, TInvoice.Text)
     End Sub
 
 
-    Private Sub BTN_Multiprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTN_Multiprint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Multiprint.Click
         Set_Print_Dialog_Multiprint_Info(SalesType.Text, "SALES")
     End Sub
 

@@ -181,7 +181,7 @@ Partial Public Class MASTER_INVENTORY
     ''' <summary>
     ''' Keeps the value the cell held before editing so that the "E" pass can restore it.
     ''' </summary>
-    Private Sub PGrid_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs)
+    Private Sub PGrid_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles PGrid.CellBeginEdit
         Clear_Un_Releted_GridValue(e.RowIndex, e.ColumnIndex, "B")
     End Sub
 End Class

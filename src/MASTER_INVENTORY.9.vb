@@ -209,7 +209,7 @@ Partial Public Class MASTER_INVENTORY
 
     End Sub
 
-    Private Sub TInvoice_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TInvoice_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TInvoice.Leave
         TInvoice.Enabled = False
     End Sub
     Sub ViewDataInfo()

@@ -63,7 +63,7 @@ Partial Public Class MASTER_INVENTORY
 
     End Sub
     Private Sub EditProduct_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditProduct.Click
-        Goto_Info("EditProduct", PGrid.CurrentCell.Value, 0)
+        Goto_Info("EditProduct", PGrid.CurrentRow.Cells("Product").Value, 0)
     End Sub
 
     Private Sub PGrid_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PGrid.MouseEnter
@@ -109,10 +109,10 @@ Partial Public Class MASTER_INVENTORY
             Dim ROWE As Integer
             ' RowCount - 2 skips the grid's empty new-row line.
             For ROWE = 0 To p.DGV.RowCount - 2
-                ' Rows are joined with "~" and fields with "`", which is the format
-                ' Save_Netcharges splits. The account is taken from the cell's Tag, not its
-                ' displayed value.
-                NetchargeLBL.AccessibleDescription = NetchargeLBL.AccessibleDescription & p.DGV.Rows(ROWE).Cells("Account").Tag & "`" & p.DGV.Rows(ROWE).Cells("Amount").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks1").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks2").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks3").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks4").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks5").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks5").Value & "~"
+                ' Rows are joined with "~" and fields with "`" (type, account, amount, Remarks1 to
+                ' Remarks6), which is the format Save_Netcharges splits. The account is taken from
+                ' the cell's Tag, not its displayed value.
+                NetchargeLBL.AccessibleDescription = NetchargeLBL.AccessibleDescription & p.DGV.Rows(ROWE).Cells("type").Value & "`" & p.DGV.Rows(ROWE).Cells("Account").Tag & "`" & p.DGV.Rows(ROWE).Cells("Amount").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks1").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks2").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks3").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks4").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks5").Value & "`" & p.DGV.Rows(ROWE).Cells("Remarks6").Value & "~"
             Next
             NetchargeLBL.Text = Val(p.NetchargeLBL.Text)
             Summations("")
@@ -143,14 +143,14 @@ Partial Public Class MASTER_INVENTORY
                 Dim spliter1() As String
                 Dim I As Integer
                 Dim txtvalue As String
-                ' Each charge line is split into fields on "`". Field 0 is the account, field 1 is
-                ' "add" or "less" (case-insensitive), and field 2 is the amount. Fields from index
-                ' 3 onward are appended in order.
+                ' Each charge line is split into fields on "`". Field 0 is "add" or "less"
+                ' (case-insensitive), field 1 is the account, and field 2 is the amount. Fields from
+                ' index 3 onward are appended in order.
                 spliter = NetchargeLBL.AccessibleDescription.Split("~")
                 For I = 0 To spliter.Length - 2
                     txtvalue = " Values ('" & SqlText(TInvoice.Text) & "','" & SqlText(Convert.ToString(SalesType.Tag)) & "'"
                     spliter1 = spliter(I).Split("`")
-                    txtvalue = txtvalue & ",'" & SqlText(spliter1(0)) & "'"
+                    txtvalue = txtvalue & ",'" & SqlText(spliter1(1)) & "','" & SqlText(spliter1(0)) & "'"
                     ' Field 2 goes in the first of the two amount values and '0' in the second, or
                     ' the other way round. Which way depends on the table and on acttype. For
                     ' sales with acttype 1, "add" fills the first value. For any other table with
@@ -158,7 +158,7 @@ Partial Public Class MASTER_INVENTORY
                     ' case.
                     If TABLE.ToLower = "sales" Then
                         If acttype = 1 Then
-                            If spliter1(1).ToLower = "add" Then
+                            If spliter1(0).ToLower = "add" Then
                                 txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
                                 txtvalue = txtvalue & ",'0'"
                             Else
@@ -166,7 +166,7 @@ Partial Public Class MASTER_INVENTORY
                                 txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
                             End If
                         Else
-                            If spliter1(1).ToLower = "less" Then
+                            If spliter1(0).ToLower = "less" Then
                                 txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
                                 txtvalue = txtvalue & ",'0'"
                             Else
@@ -177,7 +177,7 @@ Partial Public Class MASTER_INVENTORY
 
                     Else
                         If acttype = 1 Then
-                            If spliter1(1).ToLower = "less" Then
+                            If spliter1(0).ToLower = "less" Then
                                 txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
                                 txtvalue = txtvalue & ",'0'"
                             Else
@@ -185,7 +185,7 @@ Partial Public Class MASTER_INVENTORY
                                 txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
                             End If
                         Else
-                            If spliter1(1).ToLower = "add" Then
+                            If spliter1(0).ToLower = "add" Then
                                 txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
                                 txtvalue = txtvalue & ",'0'"
                             Else
@@ -195,6 +195,7 @@ Partial Public Class MASTER_INVENTORY
                         End If
 
                     End If
+                    txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
                     Dim Counter As Integer
                     For Counter = 3 To spliter1.Length - 1
                         txtvalue = txtvalue & ",'" & SqlText(spliter1(Counter)) & "'"
@@ -217,7 +218,7 @@ Partial Public Class MASTER_INVENTORY
         Dim STR As String = ""
         Try
             Dim DT As New DataTable
-            DT = Get_Datatable("Select Account,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6 From Netcharges_Body Where Vno='" & SqlText(TInvoice.Text) & "'")
+            DT = Get_Datatable("Select Type,Account,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6 From Netcharges_Body Where Vno='" & SqlText(TInvoice.Text) & "'")
             Dim ROWE As Integer
             Dim x As Integer
             For ROWE = 0 To DT.Rows.Count - 1

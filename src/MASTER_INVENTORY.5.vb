@@ -103,7 +103,6 @@ Partial Public Class MASTER_INVENTORY
                     PGrid.Rows(I).Cells("SalesRate").Value = Math.Round(CDec(Val(PL.Rows(0)("SalesRate"))), 2)
                 End If
 
-                PGrid.Rows(I).Cells("SalesRate").Value = Math.Round(CDec(Val(PL.Rows(0)("SalesRate"))), 2)
                 PGrid.Rows(I).Cells("MRPRate").Value = Math.Round(CDec(Val(PL.Rows(0)("MRPRate"))), 2)
                 PGrid.Rows(I).Cells("PurchaseRate").Value = Math.Round(CDec(Val(PL.Rows(0)("PurchaseRate"))), 2)
                 PGrid.Rows(I).Cells("DiscountRate").Value = Math.Round(CDec(Val(PL.Rows(0)("DiscountRate"))), 2)
@@ -140,7 +139,7 @@ Partial Public Class MASTER_INVENTORY
             Try
                 If MAINFORM.GENERAL_OPTIONS_1("TEXTILES") = 1 Then
                     PGrid.Rows(I).Cells("Salesman").Tag = General_Class.SingleInteger("Select Min(ID) from Master_Account Where AccountType=6", False)
-                    PGrid.Rows(I).Cells("Salesman").Value = General_Class.SingleInteger("Select Name from Master_Account Where ID=" & Val(PGrid.Rows(I).Cells("Salesman").Tag), False)
+                    PGrid.Rows(I).Cells("Salesman").Value = General_Class.SingleString("Select Name from Master_Account Where ID=" & Val(PGrid.Rows(I).Cells("Salesman").Tag))
                 End If
             Catch ex As Exception
             End Try

@@ -209,7 +209,7 @@ Partial Public Class MASTER_INVENTORY
                         FreeQty += Val(PGrid.Rows(i).Cells("FreeProductQty").Value)
                     End If
 
-                    MRPRate += (TQty * Val(PGrid.Rows(i).Cells("Mrprate").Value))
+                    MRPRate += (Val(PGrid.Rows(i).Cells("Quantity").Value) * Val(PGrid.Rows(i).Cells("Mrprate").Value))
                     AMT += Val(PGrid.Rows(i).Cells("DiscountAmount").Value)
                     TaxA += Val(PGrid.Rows(i).Cells("TaxAmount").Value)
                     NETAMOUNT += Val(PGrid.Rows(i).Cells("NetAmount").Value)

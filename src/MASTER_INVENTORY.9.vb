@@ -223,7 +223,7 @@ Partial Public Class MASTER_INVENTORY
                 Try
                     Dim part() As String = TInvoice.Text.Split("-")
                     If part(0) <> "" And Val(part(1)) <> 0 And Val(part(1)) - CInt(Val(part(1))) = 0 Then
-                        Dim MaxNumber As Integer = SingleInteger("select MAX(CONVERT(BIGINT,DBO.REMOVECHAR(VNO))) from SALES_HEADER WHERE VNO LIKE '" & part(0).Replace("'", "''") & "%'")
+                        Dim MaxNumber As Integer = SingleInteger("select MAX(CONVERT(BIGINT,DBO.REMOVECHAR(VNO))) from " & TABLE & "_HEADER WHERE VNO LIKE '" & part(0).Replace("'", "''") & "%'")
                         If Val(part(1)) < MaxNumber Then
                             If MsgBox("Blank Voucher, Do You Need " & TInvoice.Text & "?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then ViewData = False
                         End If

@@ -54,6 +54,8 @@ Partial Class MAINFORM
         Me.SmartagentReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.RetailMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.RetailViewMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InventoryMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InventoryReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseReturnSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -247,6 +249,17 @@ Partial Class MAINFORM
         '
         Me.RetailViewMenu.Name = "RetailViewMenu"
         Me.RetailViewMenu.Text = "Retail bill, &saved..."
+        Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.InventoryMenu, Me.InventoryReturnMenu})
+        '
+        'InventoryMenu
+        '
+        Me.InventoryMenu.Name = "InventoryMenu"
+        Me.InventoryMenu.Text = "&Inventory sales voucher"
+        '
+        'InventoryReturnMenu
+        '
+        Me.InventoryReturnMenu.Name = "InventoryReturnMenu"
+        Me.InventoryReturnMenu.Text = "Inventory sales retur&n voucher"
         '
         'SupermartMenu
         '
@@ -412,6 +425,8 @@ Partial Class MAINFORM
     Friend WithEvents SmartagentReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RetailMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RetailViewMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InventoryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InventoryReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseSupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseReturnSupermartMenu As System.Windows.Forms.ToolStripMenuItem

@@ -238,6 +238,24 @@ Public Class MAINFORM
         Open(screen)
     End Sub
 
+    ''' <summary>
+    ''' The inventory sales voucher and its return (MASTER_INVENTORY) on the tables SALES and
+    ''' SALESRETURN, numbered in the series of their voucher types (IS-n, ISR-n), against the account
+    ''' of the table's name; BTN_Type.Tag (sales or salesreturn) makes the bill a debit or a credit
+    ''' of the party.
+    ''' </summary>
+    Private Sub InventoryMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InventoryMenu.Click, InventoryReturnMenu.Click
+        Dim Kind As String = If(sender Is InventoryMenu, "SALES", "SALESRETURN")
+        Dim screen As New MASTER_INVENTORY
+        screen.TABLE = Kind
+        screen.SalesType.Text = Kind & "_INVENTORY"
+        screen.SalesType.Tag = Get_Datatable("Select Min(ID) From Master_Account Where Name = @name", "@name", Kind).Rows(0)(0)
+        screen.BTN_Type.Text = Kind
+        screen.BTN_Type.Tag = Kind.ToLower
+        screen.Text = If(Kind = "SALES", "SALES", "SALES RETURN")
+        Open(screen)
+    End Sub
+
     Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click
         Close()
     End Sub

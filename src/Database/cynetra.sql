@@ -1363,10 +1363,13 @@ CREATE VIEW S_B_AccountLedger AS
 SELECT Account, SUM(Debit) AS Debit, SUM(Credit) AS Credit FROM AccountLedger GROUP BY Account
 GO
 
--- The quantity of each sales order line not yet billed.
+-- The quantity of each sales order and delivery note line not yet billed.
 CREATE VIEW Orderreport AS
 SELECT ob.ID, ob.VNo, ISNULL(ob.Quantity, 0) - ISNULL((SELECT SUM(sb.Quantity) FROM Sales_Body sb WHERE sb.OrderNo = ob.VNo AND sb.Product = ob.Product), 0) AS Quantity
 FROM SalesOrder_Body ob
+UNION ALL
+SELECT db.ID, db.VNo, ISNULL(db.Quantity, 0) - ISNULL((SELECT SUM(sb.Quantity) FROM Sales_Body sb WHERE sb.DeliveryNo = db.VNo AND sb.Product = db.Product), 0)
+FROM DeliveryNote_Body db
 GO
 
 -- The quantities of products on sales orders and delivery notes, by voucher, product and batch.
@@ -1692,4 +1695,25 @@ GO
 -- MASTER_SALES_RETAIL (menu Sales > Retail bill): the number series of its voucher type
 -- SALES_RETAIL. It reads no grid layout (the designer's columns show).
 INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_RETAIL', 'RT');
+GO
+
+-- MASTER_INVENTORY (menu Sales > Inventory sales voucher / return voucher, voucher types
+-- SALES_INVENTORY and SALESRETURN_INVENTORY on the tables SALES and SALESRETURN): their number
+-- series, the account SALESRETURN the returns are made against (SALES is above), their grid
+-- layouts, and a header layout that hides the doctor and the patient (a header lookup that shows
+-- must be filled before a voucher saves).
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_INVENTORY', 'IS');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALESRETURN_INVENTORY', 'ISR');
+INSERT INTO Master_Account (Name, FullName, IsGroup, Root) VALUES ('SALESRETURN', 'SALES RETURN', 'False', 'income');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at)
+SELECT T.GridName, F.Field, F.Width, F.LabelName, 'True', F.Display_at
+FROM (VALUES ('SALES_INVENTORY'), ('SALESRETURN_INVENTORY')) AS T (GridName)
+CROSS JOIN (VALUES ('Product', 200, 'PRODUCT', 0), ('BatchNO', 80, 'BATCH', 1), ('Unit', 60, 'UNIT', 2), ('Quantity', 60, 'QTY', 3),
+    ('SalesRate', 70, 'RATE', 4), ('Inclrate', 70, 'INCL.RATE', 5), ('MRPRate', 70, 'MRP', 6), ('DiscountRate', 50, 'DISC%', 7),
+    ('FreeProduct', 100, 'FREE', 8), ('FreeProductQty', 50, 'F.QTY', 9), ('TAX', 70, 'TAX', 10), ('TAXAmount', 60, 'TAX AMT', 11),
+    ('Salesman', 90, 'SALESMAN', 12), ('NetAmount', 80, 'NETAMOUNT', 13)) AS F (Field, Width, LabelName, Display_at);
+INSERT INTO HeaderAdjustment (HeaderName, Field, Width, Visiblity, LabelName, LabelWidth)
+SELECT T.HeaderName, F.Field, F.Width, 'False', F.LabelName, F.LabelWidth
+FROM (VALUES ('SALES_INVENTORY'), ('SALESRETURN_INVENTORY')) AS T (HeaderName)
+CROSS JOIN (VALUES ('TDoctor', 185, 'Doctor', 63), ('TPatient', 200, 'Patient', 74)) AS F (Field, Width, LabelName, LabelWidth);
 GO

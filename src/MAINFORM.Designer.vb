@@ -56,6 +56,8 @@ Partial Class MAINFORM
         Me.RetailViewMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesBillMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.SalesBillReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InventoryMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InventoryReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseReturnSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -260,6 +262,17 @@ Partial Class MAINFORM
         '
         Me.SalesBillReturnMenu.Name = "SalesBillReturnMenu"
         Me.SalesBillReturnMenu.Text = "General sales bill retur&n"
+        Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.InventoryMenu, Me.InventoryReturnMenu})
+        '
+        'InventoryMenu
+        '
+        Me.InventoryMenu.Name = "InventoryMenu"
+        Me.InventoryMenu.Text = "&Inventory sales voucher"
+        '
+        'InventoryReturnMenu
+        '
+        Me.InventoryReturnMenu.Name = "InventoryReturnMenu"
+        Me.InventoryReturnMenu.Text = "Inventory sales retur&n voucher"
         '
         'SupermartMenu
         '
@@ -427,6 +440,8 @@ Partial Class MAINFORM
     Friend WithEvents RetailViewMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesBillMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SalesBillReturnMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InventoryMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InventoryReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseSupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseReturnSupermartMenu As System.Windows.Forms.ToolStripMenuItem

@@ -1716,3 +1716,23 @@ SELECT T.HeaderName, F.Field, F.Width, 'False', F.LabelName, F.LabelWidth
 FROM (VALUES ('SALES_BILL'), ('SALESRETURN_BILL')) AS T (HeaderName)
 CROSS JOIN (VALUES ('TDoctor', 185, 'Doctor', 63), ('TPatient', 200, 'Patient', 74)) AS F (Field, Width, LabelName, LabelWidth);
 GO
+
+-- MASTER_INVENTORY (menu Sales > Inventory sales voucher / return voucher, voucher types
+-- SALES_INVENTORY and SALESRETURN_INVENTORY on the tables SALES and SALESRETURN): their number
+-- series (their returns are made against the account SALESRETURN above), their grid
+-- layouts, and a header layout that hides the doctor and the patient (a header lookup that shows
+-- must be filled before a voucher saves).
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_INVENTORY', 'IS');
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALESRETURN_INVENTORY', 'ISR');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at)
+SELECT T.GridName, F.Field, F.Width, F.LabelName, 'True', F.Display_at
+FROM (VALUES ('SALES_INVENTORY'), ('SALESRETURN_INVENTORY')) AS T (GridName)
+CROSS JOIN (VALUES ('Product', 200, 'PRODUCT', 0), ('BatchNO', 80, 'BATCH', 1), ('Unit', 60, 'UNIT', 2), ('Quantity', 60, 'QTY', 3),
+    ('SalesRate', 70, 'RATE', 4), ('Inclrate', 70, 'INCL.RATE', 5), ('MRPRate', 70, 'MRP', 6), ('DiscountRate', 50, 'DISC%', 7),
+    ('FreeProduct', 100, 'FREE', 8), ('FreeProductQty', 50, 'F.QTY', 9), ('TAX', 70, 'TAX', 10), ('TAXAmount', 60, 'TAX AMT', 11),
+    ('Salesman', 90, 'SALESMAN', 12), ('NetAmount', 80, 'NETAMOUNT', 13)) AS F (Field, Width, LabelName, Display_at);
+INSERT INTO HeaderAdjustment (HeaderName, Field, Width, Visiblity, LabelName, LabelWidth)
+SELECT T.HeaderName, F.Field, F.Width, 'False', F.LabelName, F.LabelWidth
+FROM (VALUES ('SALES_INVENTORY'), ('SALESRETURN_INVENTORY')) AS T (HeaderName)
+CROSS JOIN (VALUES ('TDoctor', 185, 'Doctor', 63), ('TPatient', 200, 'Patient', 74)) AS F (Field, Width, LabelName, LabelWidth);
+GO

@@ -39,7 +39,7 @@ Public Class DialogTests
                          Assert.Equal(0, CInt(dialog.SEARCHTXT.Tag))
                      End Using
                      Desk.Answer(Of SEARCHDIALOG)(Sub(f) Desk.Key(f.SEARCHTXT, Keys.Enter))
-                     Using dialog As New SEARCHDIALOG With {.Tag = "INVOICE", .Table_Name = "SALESRETURN_HEADER"}
+                     Using dialog As New SEARCHDIALOG With {.Tag = "INVOICE", .Table_Name = "SALESRETURN_HEADER", .AccessibleDescription = " AND VNo = 'NO SUCH VOUCHER'"}
                          Assert.Equal(DialogResult.Cancel, dialog.ShowDialog())
                      End Using
                      Desk.Answer(Of SEARCHDIALOG)(Sub(f) Desk.Key(f.SEARCHTXT, Keys.Escape))

@@ -164,7 +164,11 @@ Public Class PurchaseSupermartTests
                      ' A row inserted above the cheese, filled from the lookup list with Enter.
                      screen.PGrid.CurrentCell = screen.PGrid.Rows(2).Cells("Product")
                      screen.BTNInsert.PerformClick()
+                     ' The list holds the first TOPSEARCH products by short name, whatever other
+                     ' tests have made.
+                     Main.GENERAL_OPTIONS_1("TOPSEARCH") = "100000"
                      screen.PGrid.CurrentCell = screen.PGrid.Rows(2).Cells("Product")
+                     Main.GENERAL_OPTIONS_1("TOPSEARCH") = "50"
                      screen.CGrid.CurrentCell = screen.CGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("SN").Value = "SM SALT").Cells("Name")
                      Desk.Key(screen.CGrid, Keys.Enter)
                      Assert.Equal({"SM SALT", "SM CHEESE"}, {screen.PGrid.Rows(2).Cells("Product").Value, screen.PGrid.Rows(3).Cells("Product").Value})

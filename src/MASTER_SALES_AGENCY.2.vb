@@ -39,7 +39,7 @@ Partial Public Class MASTER_SALES_AGENCY
     ''' Only Enter acts, and only when the lookup was opened from the grid body. Any exception is
     ''' swallowed, so cells written before a failure keep their new values.
     ''' </summary>
-    Private Sub CGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub CGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
                 C_E_i_t = 0

@@ -186,7 +186,7 @@ Partial Public Class MASTER_SALES_AGENCY
         End If
     End Sub
 
-    Private Sub CGrid_RowsAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs)
+    Private Sub CGrid_RowsAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles CGrid.RowsAdded
         ' Every add renumbers all rows, so the headers always run 1..n.
         For I As Integer = 0 To CGrid.Rows.Count - 1
             CGrid.Rows(I).HeaderCell.Value = (I + 1).ToString

@@ -185,7 +185,7 @@ Partial Public Class MASTER_SALES_AGENCY
         TAB_Enter_By = False
     End Sub
 
-    Private Sub Creditaccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Creditaccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LAccount.Click
         Using dummy = New SEARCHDIALOG()
             dummy.Tag = "ACCOUNT"
             dummy.TITLELabel.Text = "CREDIT CUSTOMER"
@@ -216,7 +216,7 @@ Partial Public Class MASTER_SALES_AGENCY
         TAccount.AccessibleDescription += SingleString("Select DISCOUNT from Master_Account Where ID='" & SqlText(TAccount.Tag) & "'")
     End Sub
 
-    Private Sub BTNNetcharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTNNetcharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNNetcharges.Click
         Dim dummy As New MASTER_NETCHARGES()
         dummy.TVNo.Text = TInvoice.Text
         dummy.Tag = Salestype.Text
@@ -313,11 +313,11 @@ Partial Public Class MASTER_SALES_AGENCY
         End Try
     End Function
 
-    Private Sub BTN_Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BTN_Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Refresh.Click
         Master_Sales_Load(sender, e)
     End Sub
 
-    Private Sub BTNSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal Search As String = "")
+    Private Sub BTNSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal Search As String = "") Handles BTNSearch.Click
         ' A count of 1 means the grid holds only the blank new-entry row. Any entered lines must
         ' be saved or cancelled before another invoice is loaded.
         If PGrid.RowCount <> 1 Then

@@ -156,7 +156,7 @@ Partial Public Class MASTER_SALES_AGENCY
 
 
                 Try
-                    If IsDBNull(DT.Rows(I)("BatchID")) = True Then
+                    If IsDBNull(DT.Rows(I)("BatchID")) = False Then
 
 
                         PGrid.Rows(I).Cells("BSize").Value = DT.Rows(I)("BSize")

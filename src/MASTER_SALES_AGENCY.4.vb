@@ -27,7 +27,6 @@ Partial Public Class MASTER_SALES_AGENCY
             PGrid.Rows(RN).Cells("DiscountAmount").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("DiscountAmount").Value)), 3)
             PGrid.Rows(RN).Cells("DiscountRate").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("DiscountRate").Value)), 3)
             PGrid.Rows(RN).Cells("Inclrate").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("Inclrate").Value)), 2)
-            PGrid.Rows(RN).Cells("splInclrate").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("splInclrate").Value)), 2)
             PGrid.Rows(RN).Cells("GROSS").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("GROSS").Value)), 2)
             PGrid.Rows(RN).Cells("deductionamount1").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("deductionamount1").Value)), 4)
             PGrid.Rows(RN).Cells("deductionrate1").Value = Decimal.Round(CDec(Val(PGrid.Rows(RN).Cells("deductionrate1").Value)), 4)
@@ -348,7 +347,7 @@ Partial Public Class MASTER_SALES_AGENCY
             UnitqtyLBL.Text = NOUNIT
             LQty.Text = totalsellableqty
             LFreeQty.Text = TotalFreeQty
-            LMrpValue.Text = TotalQtycost
+            LGross.Text = TotalQty
 
             ' Math.Round without a mode rounds midpoints to even.
             LDiscount.Text = Math.Round(TotalDisc, 2)

@@ -313,7 +313,7 @@ Partial Public Class MASTER_SALES_AGENCY
         Next
         ' A grid holding only the placeholder row counts as empty.
         If PGrid.RowCount - 1 = 0 Or PGrid.RowCount = 0 Then
-            Call MsgBox(MsgBox("No Rows Found"))
+            Call MsgBox("No Rows Found")
             Return False
         End If
         Return True

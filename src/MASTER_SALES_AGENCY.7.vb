@@ -124,7 +124,7 @@ Partial Public Class MASTER_SALES_AGENCY
             End If
             If BTNDELETE.Visible = True Then
                 If e.KeyCode = Keys.D Then
-                    BTNSave_Click(sender, e, "")
+                    BTNDELETE_Click(sender, e)
                 End If
             End If
             If BTNReprint.Visible = True Then

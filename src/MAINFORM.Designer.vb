@@ -58,6 +58,7 @@ Partial Class MAINFORM
         Me.SalesBillReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.InventoryMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.InventoryReturnMenu = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AgencyMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.PurchaseReturnSupermartMenu = New System.Windows.Forms.ToolStripMenuItem()
@@ -273,6 +274,12 @@ Partial Class MAINFORM
         '
         Me.InventoryReturnMenu.Name = "InventoryReturnMenu"
         Me.InventoryReturnMenu.Text = "Inventory sales retur&n voucher"
+        Me.SalesMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AgencyMenu})
+        '
+        'AgencyMenu
+        '
+        Me.AgencyMenu.Name = "AgencyMenu"
+        Me.AgencyMenu.Text = "&Agency sales bill"
         '
         'SupermartMenu
         '
@@ -442,6 +449,7 @@ Partial Class MAINFORM
     Friend WithEvents SalesBillReturnMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents InventoryMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents InventoryReturnMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AgencyMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseSupermartMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PurchaseReturnSupermartMenu As System.Windows.Forms.ToolStripMenuItem

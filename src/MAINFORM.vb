@@ -271,6 +271,20 @@ Public Class MAINFORM
         Open(screen)
     End Sub
 
+    ''' <summary>
+    ''' The agency sales bill (MASTER_SALES_AGENCY) on the table SALES, numbered in the series of its
+    ''' voucher type SALES_AGENCY (AG-n), which also names its grid and print layout; the Tag is the
+    ''' bills' counter account (Contra), 1 as the update of a saved bill writes it.
+    ''' </summary>
+    Private Sub AgencyMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AgencyMenu.Click
+        Dim screen As New MASTER_SALES_AGENCY
+        screen.TABLE = "SALES"
+        screen.Salestype.Text = "SALES_AGENCY"
+        screen.Salestype.Tag = 1
+        screen.Text = "AGENCY SALES"
+        Open(screen)
+    End Sub
+
     Private Sub ExitMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitMenu.Click
         Close()
     End Sub

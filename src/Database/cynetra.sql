@@ -1736,3 +1736,12 @@ SELECT T.HeaderName, F.Field, F.Width, 'False', F.LabelName, F.LabelWidth
 FROM (VALUES ('SALES_INVENTORY'), ('SALESRETURN_INVENTORY')) AS T (HeaderName)
 CROSS JOIN (VALUES ('TDoctor', 185, 'Doctor', 63), ('TPatient', 200, 'Patient', 74)) AS F (Field, Width, LabelName, LabelWidth);
 GO
+
+-- MASTER_SALES_AGENCY (menu Sales > Agency sales bill, voucher type SALES_AGENCY on the table
+-- SALES): its number series, and the grid columns of the inventory sales voucher above, which it
+-- shares. Its bills go against the cash account or a credit customer, with the first
+-- agent/discount account (type 16, DISCOUNT above).
+INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_AGENCY', 'AG');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at)
+SELECT 'SALES_AGENCY', Field, Width, LabelName, Visiblity, Display_at FROM GridAdjustment WHERE GridName = 'SALES_INVENTORY';
+GO

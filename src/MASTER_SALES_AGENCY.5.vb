@@ -186,7 +186,7 @@ Partial Public Class MASTER_SALES_AGENCY
         End If
     End Sub
 
-    Private Sub CGrid_RowsAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs)
+    Private Sub CGrid_RowsAdded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles CGrid.RowsAdded
         ' Every add renumbers all rows, so the headers always run 1..n.
         For I As Integer = 0 To CGrid.Rows.Count - 1
             CGrid.Rows(I).HeaderCell.Value = (I + 1).ToString
@@ -313,7 +313,7 @@ Partial Public Class MASTER_SALES_AGENCY
         Next
         ' A grid holding only the placeholder row counts as empty.
         If PGrid.RowCount - 1 = 0 Or PGrid.RowCount = 0 Then
-            Call MsgBox(MsgBox("No Rows Found"))
+            Call MsgBox("No Rows Found")
             Return False
         End If
         Return True

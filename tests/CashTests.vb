@@ -6,15 +6,6 @@ Imports cynetra
 ''' </summary>
 Public Class CashTests
 
-    Private Shared Function Id(ByVal name As String) As Integer
-        Return SingleInteger("Select ID From Master_Account Where Name = '" & name & "'")
-    End Function
-
-    Private Shared Function Party(ByVal name As String, Optional ByVal phone As String = Nothing) As Integer
-        Assert.True(Cmd_Execute("Insert Into Master_Account (Name, FullName, Phone1, AccountType, IsGroup, Root) Values (@name, @name, @phone, 3, 'False', 'customer')", "@name", name, "@phone", phone))
-        Return Id(name)
-    End Function
-
     ''' <summary>What an account's ledger balance (debit less credit) comes to.</summary>
     Private Shared Function Balance(ByVal account As Integer) As Decimal
         Return SingleDecimal("Select Debit - Credit From S_B_AccountLedger Where Account = " & account)
@@ -25,31 +16,14 @@ Public Class CashTests
         Return DirectCast(Main.ActiveMdiChild, MASTER_CASH)
     End Function
 
-    ''' <summary>Types into a cell of the grid and leaves it.</summary>
-    Private Shared Sub Type(ByVal screen As MASTER_CASH, ByVal row As Integer, ByVal column As String, ByVal text As String)
-        screen.PGrid.CurrentCell = screen.PGrid.Rows(row).Cells(column)
-        screen.PGrid.BeginEdit(True)
-        screen.PGrid.EditingControl.Text = text
-        screen.PGrid.EndEdit()
-    End Sub
-
     ''' <summary>Types a new line, column and text by turns; gives its row.</summary>
     Private Shared Function Line(ByVal screen As MASTER_CASH, ByVal ParamArray cells As String()) As Integer
         Dim row As Integer = screen.PGrid.NewRowIndex
         For i As Integer = 0 To cells.Length - 1 Step 2
-            Type(screen, row, cells(i), cells(i + 1))
+            Type(screen.PGrid, row, cells(i), cells(i + 1))
         Next
         Return row
     End Function
-
-    ''' <summary>Searches (SEARCHDIALOG) with a typed text and Enter, after the given action opens it.</summary>
-    Private Shared Sub Search(ByVal text As String, ByVal open As Action)
-        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                         f.SEARCHTXT.Text = text
-                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                     End Sub)
-        open()
-    End Sub
 
     ''' <summary>Types a new line and saves; gives the number the voucher was shown with.</summary>
     Private Shared Function Saved(ByVal screen As MASTER_CASH, ByVal ParamArray cells As String()) As String
@@ -63,7 +37,7 @@ Public Class CashTests
     Public Sub Each_Cash_and_bank_entry_opens_its_voucher_kind_with_its_series_accounts_and_columns()
         Desk.Run(Sub()
                      LogIn()
-                     Dim cash As Integer = Id("CASH"), bank As Integer = Id("CREDITCARD")
+                     Dim cash As Integer = AccountID("CASH"), bank As Integer = AccountID("CREDITCARD")
                      For Each kind As String() In {({"CASHRECEIPT", "CR", "CASH", "CONTRA"}), ({"BANKRECEIPT", "BR", "CREDITCARD", "CONTRA"}), ({"CASHPAYMENT", "CP", "CASH", "ACCOUNT"}),
                                                   ({"BANKPAYMENT", "BP", "CREDITCARD", "ACCOUNT"}), ({"CREDITNOTE", "CN", "DISCOUNT", "CONTRA"}), ({"DEBITNOTE", "DN", "DISCOUNT", "ACCOUNT"}),
                                                   ({"JOURNALENTRY", "JE", "JOURNAL", "TYPE"}), ({"CREDITBALANCE", "CB", "OPENINGBALANCE", "CONTRA"}), ({"DEBITBALANCE", "DB", "OPENINGBALANCE", "ACCOUNT"})}
@@ -85,10 +59,10 @@ Public Class CashTests
     Public Sub A_cash_receipt_takes_typed_parties_shows_their_balances_and_totals_saves_and_texts_them()
         Desk.Run(Sub()
                      LogIn()
-                     Dim payer As Integer = Party("RECEIPTPARTY", "9000000001")
-                     Dim other As Integer = Party("RECEIPTOTHER")
+                     Dim payer As Integer = NewCustomer("RECEIPTPARTY", "9000000001")
+                     Dim other As Integer = NewCustomer("RECEIPTOTHER")
                      ' A sales bill of 500 with 100 paid on it, as the sales screens and INVOICE_BILL save it.
-                     Assert.True(Cmd_Execute("Insert Into Sales_Header (VNo, Account, Date, InvoiceValue, CashAccount, CashReceipt) Values ('CT-1', @party, '01/02/2025', 500, @cash, 100)", "@party", payer, "@cash", Id("CASH")))
+                     Assert.True(Cmd_Execute("Insert Into Sales_Header (VNo, Account, Date, InvoiceValue, CashAccount, CashReceipt) Values ('CT-1', @party, '01/02/2025', 500, @cash, 100)", "@party", payer, "@cash", AccountID("CASH")))
                      Dim screen As MASTER_CASH = Open("CASHRECEIPT")
                      Dim vno As String = screen.TVNo.Text
                      Dim row As Integer = Line(screen, "CONTRA", "receiptpa", "AMOUNT", "200")
@@ -102,9 +76,9 @@ Public Class CashTests
 
                      Assert.Equal({"Voucher No:" & vno & " Stored"}, Desk.Messages)
                      Dim head As DataRow = Get_Datatable("Select * From Cash_Header Where VNo = @vno", "@vno", vno).Rows(0)
-                     Assert.Equal({"CASHRECEIPT", Id("CASH"), Id("CASH"), 250D}, {head("Type"), head("Account"), head("Contra"), head("NetAmount")})
+                     Assert.Equal({"CASHRECEIPT", AccountID("CASH"), AccountID("CASH"), 250D}, {head("Type"), head("Account"), head("Contra"), head("NetAmount")})
                      Dim lines As DataTable = Get_Datatable("Select Account, Contra, AccountType, Amount From Cash_Body Where VNo = @vno Order By ID", "@vno", vno)
-                     Assert.Equal({Id("CASH"), payer, "+", 200D}, lines.Rows(0).ItemArray)
+                     Assert.Equal({AccountID("CASH"), payer, "+", 200D}, lines.Rows(0).ItemArray)
                      Assert.Equal(other, lines.Rows(1)("Contra"))
                      ' The receipt credits the parties and debits the cash.
                      Assert.Equal(200D, Balance(payer))
@@ -121,13 +95,13 @@ Public Class CashTests
     Public Sub A_payment_line_takes_the_account_picked_in_the_lookup_grid_and_a_journal_line_its_type()
         Desk.Run(Sub()
                      LogIn()
-                     Dim payee As Integer = Party("PAYEEPARTY")
+                     Dim payee As Integer = NewCustomer("PAYEEPARTY")
                      Dim screen As MASTER_CASH = Open("CASHPAYMENT")
                      Dim row As Integer = screen.PGrid.NewRowIndex
                      screen.PGrid.CurrentCell = screen.PGrid.Rows(row).Cells("ACCOUNT")
                      screen.CGrid.CurrentCell = screen.CGrid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("Name").Value = "PAYEEPARTY").Cells("Name")
                      Desk.Key(screen.CGrid, Keys.Enter)
-                     Type(screen, row, "AMOUNT", "120")
+                     Type(screen.PGrid, row, "AMOUNT", "120")
                      Assert.Equal("PAYEEPARTY", screen.PGrid.Rows(row).Cells("ACCOUNT").Value)
                      Assert.Equal("CASH", screen.PGrid.Rows(row).Cells("CONTRA").Value)
                      Assert.Equal("120.Dr", screen.PGrid.Rows(row).Cells("Balanceamt").Value)
@@ -137,7 +111,7 @@ Public Class CashTests
                      screen.Close()
 
                      ' A journal line typed CREDIT credits its account and debits its contra.
-                     Dim giver As Integer = Party("JOURNALFROM"), taker As Integer = Party("JOURNALTO")
+                     Dim giver As Integer = NewCustomer("JOURNALFROM"), taker As Integer = NewCustomer("JOURNALTO")
                      screen = Open("JOURNALENTRY")
                      Dim vno As String = Saved(screen, "TYPE", "CREDIT", "ACCOUNT", "JOURNALFROM", "CONTRA", "JOURNALTO", "AMOUNT", "75")
                      Assert.Equal("-", SingleString("Select AccountType From Cash_Body Where VNo = '" & vno & "'"))
@@ -156,18 +130,18 @@ Public Class CashTests
                      Assert.Equal("CASH", screen.TAccount.Text)
                      screen.Close()
 
-                     Dim bank As Integer = Party("HEADERBANK")
+                     Dim bank As Integer = NewCustomer("HEADERBANK")
                      Assert.True(Cmd_Execute("Update Master_Account Set AccountType = 5, Root = 'bank' Where ID = " & bank))
                      screen = Open("BANKRECEIPT")
-                     Search("headerba", Sub() Desk.Click(screen.TAccount))
+                     AnswerSearch("headerba", Sub() Desk.Click(screen.TAccount))
                      Assert.Equal({"HEADERBANK", bank}, {screen.TAccount.Text, screen.TAccount.Tag})
-                     Search("creditcard", Sub() Desk.CtrlKey(screen, Keys.M))
+                     AnswerSearch("creditcard", Sub() Desk.CtrlKey(screen, Keys.M))
                      Assert.Equal("CREDITCARD", screen.TAccount.Text)
                      screen.Close()
 
                      ' A note's header may also be one of the business's own accounts.
                      screen = Open("CREDITNOTE")
-                     Search("CASH", Sub() Desk.Click(screen.TAccount))
+                     AnswerSearch("CASH", Sub() Desk.Click(screen.TAccount))
                      Assert.Equal("CASH", screen.TAccount.Text)
                      screen.Close()
                      Assert.Empty(Desk.Messages)
@@ -178,7 +152,7 @@ Public Class CashTests
     Public Sub The_date_is_picked_in_the_calendar_and_saved_unless_a_cashier_may_not_change_it()
         Desk.Run(Sub()
                      LogIn()
-                     Party("DATEPARTY")
+                     NewCustomer("DATEPARTY")
                      Dim screen As MASTER_CASH = Open("CREDITNOTE")
                      Desk.Answer(Of DATESEARCH)(Sub(f)
                                                     f.MCalender.SelectionStart = New Date(2025, 3, 9)
@@ -206,10 +180,10 @@ Public Class CashTests
     Public Sub A_saved_voucher_is_loaded_by_search_or_Ctrl_H_to_read_with_its_balances_and_only_of_its_kind()
         Desk.Run(Sub()
                      LogIn()
-                     Party("LOADEDPARTY")
+                     NewCustomer("LOADEDPARTY")
                      Dim screen As MASTER_CASH = Open("BANKRECEIPT")
                      Dim vno As String = Saved(screen, "CONTRA", "LOADEDPARTY", "AMOUNT", "80", "CHEQUENO", "CHQ-7")
-                     Search(vno, Sub() Desk.Click(screen.BTNSearch))
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                      Assert.Equal({vno, "READ MODE", "80"}, {screen.TVNo.Text, screen.lstatus.Text, screen.LNetAmount.Text})
                      Assert.True(screen.PGrid.ReadOnly)
                      Assert.True(screen.BTNEdit.Visible And screen.BTNDELETE.Visible And Not screen.BTNSave.Visible)
@@ -218,13 +192,13 @@ Public Class CashTests
                      ' The balance before the receipt, and after it.
                      Assert.Equal({"0.Dr", "80.Cr"}, {row.Cells("OPENINGBALANCEAMT").Value, row.Cells("Balanceamt").Value})
                      Desk.Click(screen.BTNNew)
-                     Search(vno, Sub() Desk.CtrlKey(screen, Keys.H))
+                     AnswerSearch(vno, Sub() Desk.CtrlKey(screen, Keys.H))
                      Assert.Equal(vno, screen.TVNo.Text)
                      screen.Close()
                      ' Another kind's screen does not open it.
                      screen = Open("BANKPAYMENT")
                      Dim own As String = screen.TVNo.Text
-                     Search(vno, Sub() Desk.Click(screen.BTNSearch))
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                      Assert.Equal(own, screen.TVNo.Text)
                      screen.Close()
                      Assert.Equal({"Voucher No:" & vno & " Stored", "Invalid VNo"}, Desk.Messages)
@@ -235,14 +209,14 @@ Public Class CashTests
     Public Sub An_edited_voucher_is_saved_over_the_old_one_with_its_user_and_company()
         Desk.Run(Sub()
                      LogIn()
-                     Party("EDITEDPARTY")
-                     Dim payee As Integer = Party("EDITEDPAYEE")
+                     NewCustomer("EDITEDPARTY")
+                     Dim payee As Integer = NewCustomer("EDITEDPAYEE")
                      Dim screen As MASTER_CASH = Open("CASHPAYMENT")
                      Dim vno As String = Saved(screen, "ACCOUNT", "EDITEDPARTY", "AMOUNT", "40")
-                     Search(vno, Sub() Desk.Click(screen.BTNSearch))
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                      Desk.Click(screen.BTNEdit)
                      Assert.Equal("WRITE MODE", screen.lstatus.Text)
-                     Type(screen, 0, "AMOUNT", "60")
+                     Type(screen.PGrid, 0, "AMOUNT", "60")
                      ' The balance before the line stays what it was before the voucher.
                      Assert.Equal({"0.Dr", "60.Dr"}, {screen.PGrid.Rows(0).Cells("OPENINGBALANCEAMT").Value, screen.PGrid.Rows(0).Cells("Balanceamt").Value})
                      Line(screen, "ACCOUNT", "EDITEDPAYEE", "AMOUNT", "15")
@@ -266,11 +240,11 @@ Public Class CashTests
     Public Sub A_voucher_is_deleted_with_an_admin_password_and_kept_on_a_wrong_one()
         Desk.Run(Sub()
                      LogIn()
-                     Party("DELETEDPARTY")
+                     NewCustomer("DELETEDPARTY")
                      Dim screen As MASTER_CASH = Open("CREDITNOTE")
                      Dim vno As String = Saved(screen, "CONTRA", "DELETEDPARTY", "AMOUNT", "30")
                      For Each password As String In {"WRONG", "admin"}
-                         Search(vno, Sub() Desk.Click(screen.BTNSearch))
+                         AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                          Desk.Answer(Of PASSWORDFORM)(Sub(f)
                                                           f.TextBox1.Text = password
                                                           f.DialogResult = DialogResult.OK
@@ -289,20 +263,20 @@ Public Class CashTests
     Public Sub Print_saves_and_prints_the_number_saved_under_and_reprint_prints_the_loaded_voucher()
         Desk.Run(Sub()
                      LogIn()
-                     Party("PRINTEDPARTY")
+                     NewCustomer("PRINTEDPARTY")
                      Dim screen As MASTER_CASH = Open("CASHRECEIPT")
                      ' Another terminal takes the number shown meanwhile: the save takes the next.
                      Dim taken As String = screen.TVNo.Text
                      Assert.True(Cmd_Execute("Insert Into Cash_Header (VNo, Date, Type, NetAmount) Values (@vno, '01/02/2025', 'CASHRECEIPT', 1)", "@vno", taken))
                      Line(screen, "CONTRA", "PRINTEDPARTY", "AMOUNT", "45")
-                     Dim page As String = PrintTests.Text(PrintTests.Printed(Sub() Desk.CtrlKey(screen, Keys.P)))
-                     Dim vno As String = SingleString("Select VNo From Cash_Body Where Contra = " & Id("PRINTEDPARTY"))
+                     Dim page As String = Text(Printed(Sub() Desk.CtrlKey(screen, Keys.P)))
+                     Dim vno As String = SingleString("Select VNo From Cash_Body Where Contra = " & AccountID("PRINTEDPARTY"))
                      Assert.NotEqual(taken, vno)
                      Assert.Contains("No: " & vno, page)
                      Assert.Contains("PRINTEDPARTY", page)
                      Assert.Equal(1D, SingleDecimal("Select NetAmount From Cash_Header Where VNo = '" & taken & "'"))
-                     Search(vno, Sub() Desk.Click(screen.BTNSearch))
-                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(screen.BTNReprint))))
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
+                     Assert.Contains("No: " & vno, Text(Printed(Sub() Desk.Click(screen.BTNReprint))))
                      screen.Close()
                  End Sub)
     End Sub
@@ -329,7 +303,7 @@ Public Class CashTests
     Public Sub A_save_is_refused_without_lines_with_a_faulty_line_a_missing_account_or_a_second_voucher_of_the_day()
         Desk.Run(Sub()
                      LogIn()
-                     Party("REFUSEDPARTY")
+                     NewCustomer("REFUSEDPARTY")
                      Dim screen As MASTER_CASH = Open("CASHRECEIPT")
                      Dim vno As String = screen.TVNo.Text
                      Desk.Click(screen.BTNSave)
@@ -339,10 +313,10 @@ Public Class CashTests
                      Dim journal As String = Saved(screen, "ACCOUNT", "REFUSEDPARTY", "AMOUNT", "5")
                      screen.Close()
                      ' A header account that is no account (a new name typed in the search).
-                     Assert.True(Cmd_Execute("Update Master_Account Set AccountType = 5, Root = 'bank' Where ID = " & Party("REFUSEDBANK")))
+                     Assert.True(Cmd_Execute("Update Master_Account Set AccountType = 5, Root = 'bank' Where ID = " & NewCustomer("REFUSEDBANK")))
                      screen = Open("BANKPAYMENT")
                      Dim note As String = screen.TVNo.Text
-                     Search("NO SUCH ACCOUNT", Sub() Desk.Click(screen.TAccount))
+                     AnswerSearch("NO SUCH ACCOUNT", Sub() Desk.Click(screen.TAccount))
                      Assert.Equal(0, CInt(screen.TAccount.Tag))
                      Saved(screen, "ACCOUNT", "REFUSEDPARTY", "AMOUNT", "5")
                      screen.Close()
@@ -353,8 +327,8 @@ Public Class CashTests
                      Main.GENERAL_OPTIONS_1("ONEDAY_CASH") = "1"
                      Try
                          screen = Open("DEBITBALANCE")
-                         Assert.True(Cmd_Execute("Insert Into Cash_Header (VNo, Date, Type, Account, NetAmount) Values ('DB-900', @today, 'DEBITBALANCE', @opening, 1)", "@today", Today, "@opening", Id("OPENINGBALANCE")))
-                         Assert.True(Cmd_Execute("Insert Into Cash_Body (VNo, Type, Account, Contra, AccountType, Amount, NetAmount) Values ('DB-900', 'DEBITBALANCE', @cash, @opening, '+', 1, 1)", "@cash", Id("CASH"), "@opening", Id("OPENINGBALANCE")))
+                         Assert.True(Cmd_Execute("Insert Into Cash_Header (VNo, Date, Type, Account, NetAmount) Values ('DB-900', @today, 'DEBITBALANCE', @opening, 1)", "@today", Today, "@opening", AccountID("OPENINGBALANCE")))
+                         Assert.True(Cmd_Execute("Insert Into Cash_Body (VNo, Type, Account, Contra, AccountType, Amount, NetAmount) Values ('DB-900', 'DEBITBALANCE', @cash, @opening, '+', 1, 1)", "@cash", AccountID("CASH"), "@opening", AccountID("OPENINGBALANCE")))
                          Saved(screen, "ACCOUNT", "REFUSEDPARTY", "AMOUNT", "5")
                          screen.Close()
                          ' The day's voucher is what the screen opens with.
@@ -366,7 +340,7 @@ Public Class CashTests
                      End Try
                      Assert.Equal({"Edit VNo :DB-900"}, Desk.Messages)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Header Where VNo In ('" & vno & "', '" & journal & "', '" & note & "')"))
-                     Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Body Where Account = " & Id("REFUSEDPARTY") & " Or Contra = " & Id("REFUSEDPARTY")))
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Body Where Account = " & AccountID("REFUSEDPARTY") & " Or Contra = " & AccountID("REFUSEDPARTY")))
                  End Sub)
     End Sub
 

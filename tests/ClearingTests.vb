@@ -10,7 +10,7 @@ Public Class ClearingTests
     ''' <summary>A party account; its bills are kept under its ID.</summary>
     Private Shared Function Party(ByVal name As String, Optional ByVal type As Integer = 3, Optional ByVal parent As String = "", Optional ByVal route As Integer = 0) As Integer
         Assert.True(Cmd_Execute("Insert Into Master_Account (Name, FullName, AccountType, IsGroup, Parent, LineSNo) Values (@name, @name, @type, 'False', @parent, @route)", "@name", name, "@type", type, "@parent", parent, "@route", route))
-        Return SingleInteger("Select ID From Master_Account Where Name='" & name & "'")
+        Return AccountID(name)
     End Function
 
     ''' <summary>A bill's header as the billing screens save it: SALES (Debit) or PURCHASE (Credit).</summary>
@@ -19,43 +19,15 @@ Public Class ClearingTests
     End Sub
 
     Private Shared Function Cash() As Integer
-        Return SingleInteger("Select ID From Master_Account Where Name='CASH'")
+        Return AccountID("CASH")
     End Function
-
-    ''' <summary>Clicks the menu entry and gives the screen it opened.</summary>
-    Private Shared Function Open(Of T As Form)(ByVal menu As ToolStripMenuItem) As T
-        menu.PerformClick()
-        Return DirectCast(Main.ActiveMdiChild, T)
-    End Function
-
-    ''' <summary>Answers the next account or voucher search with the first row found for text.</summary>
-    Private Shared Sub Pick(ByVal text As String)
-        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                         f.SEARCHTXT.Text = text
-                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                     End Sub)
-    End Sub
-
-    ''' <summary>Answers the next InputBox with text.</summary>
-    Private Shared Sub Type(ByVal text As String)
-        Desk.Answer(Of Form)(Sub(f)
-                                 f.Controls.OfType(Of TextBox).Single.Text = text
-                                 f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                             End Sub)
-    End Sub
-
-    ''' <summary>Types a bill number into the barcode box and presses Enter.</summary>
-    Private Shared Sub Scan(ByVal box As TextBox, ByVal vno As String)
-        box.Text = vno
-        Desk.Key(box, Keys.Enter)
-    End Sub
 
     ''' <summary>Picks the party and spreads amount over its bills (bulk amount), then saves.</summary>
     Private Shared Sub Settle(ByVal screen As MASTER_CASHCLEAR, ByVal party As String, ByVal amount As String)
-        Pick(party)
+        AnswerSearch(party)
         Desk.Click(screen.TAccount)
-        Type(amount)
-        Type("")
+        AnswerInput(amount)
+        AnswerInput("")
         Desk.Click(screen.BTN_Bulkamount)
         Desk.Click(screen.BTNSave)
     End Sub
@@ -70,7 +42,7 @@ Public Class ClearingTests
     Private Shared Function AgencyVoucher(ByVal name As String, ByVal vno As String) As MASTER_AGENCYCASHCLEAR
         Bill("SALES", vno, Party(name), 100)
         Dim screen = Open(Of MASTER_AGENCYCASHCLEAR)(Main.AgencyCashClearMenu)
-        Pick(name)
+        AnswerSearch(name)
         Desk.Click(screen.TAccount)
         Allocate(screen.PGrid, 0, "100")
         Return screen
@@ -78,7 +50,7 @@ Public Class ClearingTests
 
     ''' <summary>A button (label) of a clearing screen, by the name all of them give it.</summary>
     Private Shared Sub Press(ByVal screen As Form, ByVal name As String)
-        Desk.Click(screen.Controls.Find(name, True).Single)
+        Desk.Click(Part(screen, name))
     End Sub
 
     ''' <summary>
@@ -87,13 +59,9 @@ Public Class ClearingTests
     ''' </summary>
     Private Shared Sub Deletes(ByVal screen As Form, ByVal vno As String)
         For Each password As String In {"GUESS", "admin"}
-            Pick(vno)
+            AnswerSearch(vno)
             Press(screen, "BTNSearch")
-            Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                             f.TextBox1.Text = password
-                                             f.BTNOK.PerformClick()
-                                         End Sub)
-            Desk.Reply(DialogResult.Yes)
+            AnswerPassword(password, True)
             Press(screen, "BTNDELETE")
             If password = "GUESS" Then
                 Assert.Contains("Wrong Password! Can't Delete It", Desk.Messages)
@@ -110,11 +78,11 @@ Public Class ClearingTests
     ''' reopened it; the grid layout saved keeps every column, the hidden ones as hidden.
     ''' </summary>
     Private Shared Sub Prints(ByVal screen As Form, ByVal vno As String, ByVal grid As String)
-        Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Press(screen, "BTNPrint"))))
+        Assert.Contains("No: " & vno, Text(Printed(Sub() Press(screen, "BTNPrint"))))
         Assert.Equal(1, SingleInteger("Select Count(*) From Cash_Header Where VNo='" & vno & "'"))
-        Pick(vno)
+        AnswerSearch(vno)
         Press(screen, "BTNSearch")
-        Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Press(screen, "BTNReprint"))))
+        Assert.Contains("No: " & vno, Text(Printed(Sub() Press(screen, "BTNReprint"))))
         Press(screen, "BTNSaveTemplate")
         Assert.Contains("Template Saved", Desk.Messages)
         Assert.Equal(11, SingleInteger("Select Count(*) From GridAdjustment Where GridName='" & grid & "'"))
@@ -152,7 +120,7 @@ Public Class ClearingTests
 
                      ' The party and its branch, less the bill paid at the counter; the purchase
                      ' bill (Credit) has the party on the Contra side.
-                     Pick("CC SHOP")
+                     AnswerSearch("CC SHOP")
                      Desk.Click(screen.TAccount)
                      Assert.Equal(shop, CInt(screen.TAccount.Tag))
                      Assert.Equal({"CCP-1:0:400", "CCS-1:0:500", "CCS-2:0:200"}, Rows(screen.PGrid))
@@ -161,7 +129,7 @@ Public Class ClearingTests
                      Assert.Equal("1100", screen.LBalance.Text)
 
                      ' F9 finds a bill by the start of its description.
-                     Type("cc shop b")
+                     AnswerInput("cc shop b")
                      Desk.Key(screen, Keys.F9)
                      Assert.Equal(2, screen.PGrid.CurrentCell.RowIndex)
 
@@ -228,14 +196,14 @@ Public Class ClearingTests
                      Bill("PURCHASE", "CVP-1", trader, 300)
                      Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
                      Dim vno As String = screen.TVNo.Text
-                     Pick("CV TRADER")
+                     AnswerSearch("CV TRADER")
                      Desk.Click(screen.TAccount)
                      ' Nothing allocated: nothing is saved.
                      Desk.Click(screen.BTNSave)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Cash_Header Where VNo='" & vno & "'"))
                      ' A bulk amount fills the bills in their order.
-                     Type("600")
-                     Type("ON ACCOUNT")
+                     AnswerInput("600")
+                     AnswerInput("ON ACCOUNT")
                      Desk.Click(screen.BTN_Bulkamount)
                      Assert.Equal({"CVP-1:300:0", "CVS-1:300:200"}, Rows(screen.PGrid))
                      Assert.Equal("600", screen.LNetAmount.Text)
@@ -247,7 +215,7 @@ Public Class ClearingTests
                      Assert.Equal(2, SingleInteger("Select Count(*) From Cash_Body Where VNo='" & vno & "' And Comment1='ON ACCOUNT'"))
                      Assert.NotEqual(vno, screen.TVNo.Text)
                      ' The purchase bill is cleared; 200 of the sales bill is still open.
-                     Pick("CV TRADER")
+                     AnswerSearch("CV TRADER")
                      Desk.Click(screen.TAccount)
                      Assert.Equal({"CVS-1:0:200"}, Rows(screen.PGrid))
                      Assert.Equal(300, Val(screen.PGrid.Rows(0).Cells("PAID").Value))
@@ -263,22 +231,19 @@ Public Class ClearingTests
                      Bill("SALES", "CRS-1", shop, 1000, 100)
                      Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
                      Dim first As String = screen.TVNo.Text
-                     Pick("CR SHOP")
+                     AnswerSearch("CR SHOP")
                      Desk.Click(screen.TAccount)
-                     Desk.Answer(Of DATESEARCH)(Sub(f)
-                                                    f.MCalender.SetDate(#3/5/2025#)
-                                                    GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MCalender, {New DateRangeEventArgs(#3/5/2025#, #3/5/2025#)})
-                                                End Sub)
+                     PickDate(#3/5/2025#)
                      Desk.Click(screen.TDate)
                      Assert.Equal("05/03/2025", screen.TDate.Text)
-                     Type("400")
-                     Type("")
+                     AnswerInput("400")
+                     AnswerInput("")
                      Desk.Click(screen.BTN_Bulkamount)
                      Desk.Click(screen.BTNSave)
                      Dim other As String = screen.TVNo.Text
                      Settle(screen, "CR SHOP", "200")
 
-                     Pick(first)
+                     AnswerSearch(first)
                      Desk.Click(screen.BTNSearch)
                      Assert.Equal(first, screen.TVNo.Text)
                      Assert.Equal("05/03/2025", screen.TDate.Text)
@@ -292,7 +257,7 @@ Public Class ClearingTests
                      Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
                      Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
                      Try
-                         Pick(first)
+                         AnswerSearch(first)
                          Desk.Click(screen.BTNSearch)
                          Desk.Click(screen.BTNSave)
                      Finally
@@ -327,10 +292,10 @@ Public Class ClearingTests
                      screen.BTNData.PerformClick()
                      Assert.DoesNotContain("Unanswered SEARCHDIALOG", Desk.Messages)
 
-                     Pick(vno)
+                     AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
                      Assert.Equal({"Cad-1:50:50"}, Rows(screen.PGrid))
-                     Pick("CA SHOP")
+                     AnswerSearch("CA SHOP")
                      screen.BTNData.PerformClick()
                      Assert.Equal({"Cad-1:50:50", "CAD-2:0:200", "CAD-3:0:300"}, Rows(screen.PGrid))
                      screen.Close()
@@ -375,7 +340,7 @@ Public Class ClearingTests
                      Bill("SALES", "BCS-2", shop, 200)
                      Dim screen = Open(Of MASTER_BILLCLEAR)(Main.BillClearMenu)
                      Dim shown As String = screen.TVNo.Text
-                     Pick("BC SHOP")
+                     AnswerSearch("BC SHOP")
                      Desk.Click(screen.TAccount)
                      Allocate(screen.PGrid, 1, "150")
                      ' 450 and the 100 paid at the counter come to more than the bill.
@@ -410,7 +375,7 @@ Public Class ClearingTests
                      Bill("SALES", "AGZ-1", zeta, 200, 0, #1/20/2025#)
                      Bill("SALES", "AGA-1", alpha, 300)
                      Dim screen = Open(Of MASTER_AGENCYCLEAR)(Main.AgencyClearMenu)
-                     Pick("AG ROUTE")
+                     AnswerSearch("AG ROUTE")
                      Desk.Click(screen.TAccount)
                      Assert.Equal({"AGZ-2:0:100", "AGZ-1:0:200", "AGA-1:0:300"}, Rows(screen.PGrid))
 
@@ -420,10 +385,10 @@ Public Class ClearingTests
                      Scan(screen.TBatchNo, "AGZ-1")
                      Desk.Click(screen.BTNSave)
                      Assert.Equal({"AGA-1:" & alpha & ":" & Cash() & ":300:Debit", "AGZ-1:" & zeta & ":" & Cash() & ":200:Debit"}, Lines(vno))
-                     Pick(vno)
+                     AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
                      Assert.Equal({"AGZ-1:200:0", "AGA-1:300:0"}, Rows(screen.PGrid))
-                     Pick("AG ZETA")
+                     AnswerSearch("AG ZETA")
                      screen.BTNData.PerformClick()
                      Assert.Equal({"AGZ-1:200:0", "AGA-1:300:0", "AGZ-2:0:100"}, Rows(screen.PGrid))
                      screen.Close()
@@ -449,15 +414,15 @@ Public Class ClearingTests
                      Assert.Empty(Desk.Messages)
 
                      ' F5 picks the party; its branches' bills come in route order.
-                     Pick("AC ROUTE")
+                     AnswerSearch("AC ROUTE")
                      Desk.Key(screen, Keys.F5)
                      Assert.Equal({"ACP-1:0:200", "ACS-1:0:300", "ACN-1:0:400"}, Rows(screen.PGrid))
                      Assert.Equal({south, Cash()}, {CInt(screen.PGrid.Rows(0).Cells("Contra").Tag), CInt(screen.PGrid.Rows(0).Cells("Account").Tag)})
-                     Type("250")
-                     Type("ROUND")
+                     AnswerInput("250")
+                     AnswerInput("ROUND")
                      Desk.Click(screen.BTN_Bulkamount)
                      Assert.Equal({"ACP-1:200:0", "ACS-1:50:250", "ACN-1:0:400"}, Rows(screen.PGrid))
-                     Type("ac north")
+                     AnswerInput("ac north")
                      Desk.Key(screen, Keys.F9)
                      Assert.Equal(2, screen.PGrid.CurrentCell.RowIndex)
 
@@ -495,7 +460,7 @@ Public Class ClearingTests
                      Desk.Click(screen.Accountxt)
                      Assert.Equal(bank, CInt(screen.Accountxt.Tag))
                      Assert.StartsWith("AC BANK", screen.Accountxt.Text)
-                     Pick("AC PAYER")
+                     AnswerSearch("AC PAYER")
                      Desk.Click(screen.TAccount)
                      Allocate(screen.PGrid, 0, "120")
                      Dim vno As String = screen.TVNo.Text
@@ -519,27 +484,24 @@ Public Class ClearingTests
                      Bill("SALES", "adt-2", two, 70)
                      Dim screen = Open(Of MASTER_AGENCYCASHCLEAR)(Main.AgencyCashClearMenu)
                      Dim vno As String = screen.TVNo.Text
-                     Pick("AD ONE")
+                     AnswerSearch("AD ONE")
                      Desk.Click(screen.TAccount)
                      Allocate(screen.PGrid, 0, "60")
                      Desk.Click(screen.BTNSave)
 
-                     Pick(vno)
+                     AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
                      Assert.Equal({vno, "AD ONE", "CASHCASH"}, {screen.TVNo.Text, screen.TAccount.Text, screen.Accountxt.Text})
                      Assert.Equal({"ADO-1:60:40"}, Rows(screen.PGrid))
                      Assert.Equal(0, Val(screen.PGrid.Rows(0).Cells("PAID").Value))
                      ' Add Data twice: the second time every bill is listed already.
                      For n As Integer = 1 To 2
-                         Pick("AD TWO")
+                         AnswerSearch("AD TWO")
                          screen.BTNData.PerformClick()
                      Next
                      Assert.Equal({"ADO-1:60:40", "ADT-1:0:50", "adt-2:0:70"}, Rows(screen.PGrid))
                      Allocate(screen.PGrid, 1, "50")
-                     Desk.Answer(Of DATESEARCH)(Sub(f)
-                                                    f.MCalender.SetDate(#3/6/2025#)
-                                                    GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MCalender, {New DateRangeEventArgs(#3/6/2025#, #3/6/2025#)})
-                                                End Sub)
+                     PickDate(#3/6/2025#)
                      Desk.Click(screen.TDate)
                      Assert.Equal("06/03/2025", screen.TDate.Text)
                      Desk.Click(screen.BTNSave)

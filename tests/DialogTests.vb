@@ -29,10 +29,7 @@ Public Class DialogTests
     Public Sub SEARCHDIALOG_gives_a_new_name_with_ID_0_and_no_pick_for_an_empty_or_cancelled_search()
         Desk.Run(Sub()
                      LogIn()
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = "NOBODY BY THIS NAME"
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
+                     AnswerSearch("NOBODY BY THIS NAME")
                      Using dialog As New SEARCHDIALOG With {.Tag = "ACCOUNT"}
                          Assert.Equal(DialogResult.OK, dialog.ShowDialog())
                          Assert.Equal("NOBODY BY THIS NAME", dialog.SEARCHTXT.Text)
@@ -73,10 +70,7 @@ Public Class DialogTests
     Public Sub PASSWORDFORM_does_not_keep_the_last_password()
         Desk.Run(Sub()
                      Dim seen As String = Nothing
-                     Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                      f.TextBox1.Text = "ADMIN"
-                                                      f.BTNOK.PerformClick()
-                                                  End Sub)
+                     AnswerPassword("ADMIN")
                      Assert.Equal(DialogResult.OK, Global.cynetra.My.MyProject.Forms.PASSWORDFORM.ShowDialog())
                      Assert.Equal("ADMIN", Global.cynetra.My.MyProject.Forms.PASSWORDFORM.TextBox1.Text)
                      Desk.Answer(Of PASSWORDFORM)(Sub(f)
@@ -91,10 +85,7 @@ Public Class DialogTests
     <Fact>
     Public Sub DATESEARCH_gives_the_date_clicked()
         Desk.Run(Sub()
-                     Desk.Answer(Of DATESEARCH)(Sub(f)
-                                                    f.MCalender.SetDate(#3/5/2024#)
-                                                    GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MCalender, {New DateRangeEventArgs(#3/5/2024#, #3/5/2024#)})
-                                                End Sub)
+                     PickDate(#3/5/2024#)
                      Using dialog As New DATESEARCH
                          Assert.Equal(DialogResult.OK, dialog.ShowDialog())
                          Assert.Equal(#3/5/2024#, dialog.MCalender.SelectionStart.Date)

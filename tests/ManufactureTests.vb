@@ -9,9 +9,7 @@ Imports cynetra
 Public Class ManufactureTests
 
     Private Shared Function Open() As Master_Manufacture_II
-        LogIn()
-        Main.ProductionMenu.PerformClick()
-        Return DirectCast(Main.ActiveMdiChild, Master_Manufacture_II)
+        Return Screens.Open(Of Master_Manufacture_II)(Main.ProductionMenu)
     End Function
 
     ''' <summary>Clears the lines (the screen's New has no code yet) and closes the screen.</summary>
@@ -33,15 +31,6 @@ Public Class ManufactureTests
         Return id
     End Function
 
-    ''' <summary>Types text into a grid cell and ends the edit, as the user does with Enter.</summary>
-    Private Shared Sub Type(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As String, ByVal text As String)
-        grid.CurrentCell = grid.Rows(row).Cells(column)
-        grid.BeginEdit(True)
-        grid.EditingControl.Text = text
-        grid.NotifyCurrentCellDirty(True)
-        grid.EndEdit()
-    End Sub
-
     ''' <summary>Saves voucher name/1: flour (no batch) and a sugar batch used, a bread batch made.</summary>
     Private Shared Sub SavedVoucher(ByVal name As String)
         Dim vno As String = name & "/1"
@@ -55,21 +44,12 @@ Public Class ManufactureTests
         Cmd_Execute("Insert Into Production_Body" & body, "@vno", vno, "@p", bread, "@q", 10, "@rate", 4.5D)
     End Sub
 
-    ''' <summary>Search (BTNSearch) picks the voucher listed for the typed text.</summary>
-    Private Shared Sub Search(ByVal M As Master_Manufacture_II, ByVal typed As String)
-        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                         f.SEARCHTXT.Text = typed
-                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                     End Sub)
-        M.BTNSearch.PerformClick()
-    End Sub
-
     <Fact>
     Public Sub Search_loads_a_saved_voucher_into_both_grids_with_its_totals_read_only()
         Desk.Run(Sub()
                      SavedVoucher("ZMA")
                      Dim M As Master_Manufacture_II = Open()
-                     Search(M, "ZMA")
+                     AnswerSearch("ZMA", Sub() M.BTNSearch.PerformClick())
                      Assert.Equal("ZMA/1", M.TInvoice.Text)
                      Assert.Equal("05/03/2024", M.TDate.Text)
                      Assert.Equal(3, M.RGrid.RowCount)
@@ -140,10 +120,7 @@ Public Class ManufactureTests
                          Assert.Equal(5.0, Val(M.PGrid.Rows(1).Cells("PQuantity").Value))
                          Assert.Equal(30D, M.PGrid.Rows(1).Cells("PNetAmount").Value)
                          ' Anything else is searched by name; a new name is made a product.
-                         Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                          f.SEARCHTXT.Text = "ZMC LOAF"
-                                                          Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                      End Sub)
+                         AnswerSearch("ZMC LOAF")
                          Desk.Answer(Of MASTER_EDITOR)(Sub(f)
                                                            f.PFields.Controls("TPurchaseRate").Text = "7"
                                                            f.BTNSave.PerformClick()
@@ -165,10 +142,7 @@ Public Class ManufactureTests
                      Product("ZMD SUGAR", "", 5, "ZMD-SU")
                      Cmd_Execute("Insert Into Master_Account (Name) Values ('ZMD WATER')")
                      Dim M As Master_Manufacture_II = Open()
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = "ZMD SUGAR"
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
+                     AnswerSearch("ZMD SUGAR")
                      Desk.Answer(Of MASTER_BATCH)(Sub(f)
                                                       f.DGV.CurrentCell = f.DGV.Rows(0).Cells("BatchNo")
                                                       f.BTNOK.PerformClick()
@@ -180,10 +154,7 @@ Public Class ManufactureTests
                      Assert.Equal(20D, M.RGrid.Rows(0).Cells("RNetAmount").Value)
                      Assert.Equal("", M.RGrid.Rows(0).ErrorText)
                      ' A new name (here also an account's) is made a product without batches.
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = "ZMD WATER"
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
+                     AnswerSearch("ZMD WATER")
                      Desk.Answer(Of MASTER_EDITOR)(Sub(f)
                                                        f.PFields.Controls("TPurchaseRate").Text = "1.5"
                                                        f.BTNSave.PerformClick()
@@ -206,7 +177,7 @@ Public Class ManufactureTests
                      M.RGrid.Rows(0).Selected = True
                      Desk.Key(M.RGrid, Keys.Delete)
                      Assert.Equal(1, M.RGrid.RowCount)
-                     Search(M, "ZME")
+                     AnswerSearch("ZME", Sub() M.BTNSearch.PerformClick())
                      For Each grid As DataGridView In {M.RGrid, M.PGrid}
                          Dim count As Integer = grid.RowCount
                          grid.ClearSelection()

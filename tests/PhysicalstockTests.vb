@@ -4,98 +4,8 @@ Imports cynetra
 Public Class PhysicalstockTests
 
     Private Shared Function Open() As Master_Physicalstock
-        LogIn()
-        Main.PhysicalstockMenu.PerformClick()
-        Return DirectCast(Main.ActiveMdiChild, Master_Physicalstock)
+        Return Screens.Open(Of Master_Physicalstock)(Main.PhysicalstockMenu)
     End Function
-
-    ''' <summary>A control the screen keeps private, found by its name.</summary>
-    Friend Shared Function Part(ByVal screen As Form, ByVal name As String) As Control
-        Return screen.Controls.Find(name, True).Single
-    End Function
-
-    ''' <summary>A product (ShortName and Barcode = its name) in one base unit at purchase rate 40, sales rate 50.</summary>
-    Friend Shared Function NewProduct(ByVal name As String, Optional ByVal batch As Integer = 0, Optional ByVal weighed As Integer = 0) As Integer
-        Assert.True(Cmd_Execute("Insert Into Master_Product (Name, ShortName, Barcode, PurchaseRate, SalesRate, MRP, Batch, Weightscale, Quantity, Tax) Values (@name, @name, @name, 40, 50, 55, @batch, @weighed, 7, (Select Min(ID) From Master_Account Where AccountType=50 And TaxRate=0))", "@name", name, "@batch", batch, "@weighed", weighed))
-        Dim id As Integer = SingleInteger("Select ID From Master_Product Where Name='" & name & "'")
-        Assert.True(Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, Type, PurchaseRate, SalesRate, MRPRate) Values (@id, (Select Min(ID) From Master_Unit), 1, 'BASE', 40, 50, 55)", "@id", id))
-        Assert.True(Cmd_Execute("Update Master_Product Set DefaultUnit=(Select Max(ID) From Master_Pricelist Where ProductName=@id) Where ID=@id", "@id", id))
-        Return id
-    End Function
-
-    Friend Shared Function NewBatch(ByVal product As Integer, ByVal number As String, ByVal rate As Decimal) As Integer
-        Assert.True(Cmd_Execute("Insert Into Master_BatchList (Product, BatchNo, PurchaseRate, SalesRate, MRP, Quantity) Values (@product, @number, @rate, 50, 55, 2)", "@product", product, "@number", number, "@rate", rate))
-        Return SingleInteger("Select ID From Master_BatchList Where BatchNo='" & number & "'")
-    End Function
-
-    ''' <summary>Types text into a cell of the item grid and ends the edit, as the user's Enter does.</summary>
-    Friend Shared Sub Type(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As String, ByVal text As String)
-        If row = grid.NewRowIndex Then grid.Rows.Add()
-        grid.CurrentCell = grid.Rows(row).Cells(column)
-        grid.CurrentCell.Value = text
-        Desk.Raise(grid, "OnCellEndEdit", New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, row))
-    End Sub
-
-    Private Shared Function Cell(ByVal screen As Master_Physicalstock, ByVal row As Integer, ByVal column As String) As Decimal
-        Return CDec(Val(screen.PGrid.Rows(row).Cells(column).Value & ""))
-    End Function
-
-    ''' <summary>Picks the voucher vno through the search (Ctrl+H / the Search label) into the screen.</summary>
-    Friend Shared Sub Load(ByVal screen As Form, ByVal search As Control, ByVal vno As String)
-        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                         f.SEARCHTXT.Text = vno
-                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                     End Sub)
-        Desk.Click(search)
-    End Sub
-
-    Friend Shared Sub PickDate(ByVal day As Date)
-        Desk.Answer(Of DATESEARCH)(Sub(f)
-                                       f.MCalender.SetDate(day)
-                                       GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.MCalender, {New DateRangeEventArgs(day, day)})
-                                   End Sub)
-    End Sub
-
-    ''' <summary>The Delete key on the current row asks first (answered No here); the row menu's DELETE takes it out.</summary>
-    Friend Shared Sub Delete_Row(ByVal grid As DataGridView, ByVal delete As ToolStripItem)
-        Desk.Reply(DialogResult.No)
-        Dim asked As New DataGridViewRowCancelEventArgs(grid.CurrentRow)
-        Desk.Raise(grid, "OnUserDeletingRow", asked)
-        Assert.True(asked.Cancel)
-        delete.PerformClick()
-    End Sub
-
-    ''' <summary>
-    ''' The row menu of a purchase or stock screen on a row of a product with batches: Edit Product
-    ''' opens the product, Edit Batch edits the batch and reads it into the row again with its
-    ''' quantity, Barcode Print opens the labels of the grid.
-    ''' </summary>
-    Friend Shared Sub Row_Menu(ByVal grid As DataGridView, ByVal editProduct As ToolStripItem, ByVal editBatch As ToolStripItem, ByVal barcodePrint As ToolStripItem, ByVal name As String)
-        NewBatch(NewProduct(name, batch:=1), name & "-B1", 30)
-        Desk.Answer(Of MASTER_BATCH)(Sub(f) f.BTNOK.PerformClick())
-        Type(grid, 0, "Product", name)
-        Type(grid, 0, "Quantity", "4")
-        Dim edited As String = ""
-        Desk.Answer(Of MASTER_EDITOR)(Sub(f)
-                                          edited = f.PFields.Controls("TName").Text
-                                          f.BTNCancel.PerformClick()
-                                      End Sub)
-        editProduct.PerformClick()
-        Assert.Equal(name, edited)
-        Desk.Answer(Of MASTER_EDITOR)(Sub(f)
-                                          f.PFields.Controls("TPurchaseRate").Text = "35"
-                                          f.BTNSave.PerformClick()
-                                      End Sub)
-        editBatch.PerformClick()
-        Assert.Equal({35.0, 4.0, 140.0}, {Val(grid.Rows(0).Cells("PurchaseRate").Value & ""), Val(grid.Rows(0).Cells("Quantity").Value & ""), Val(grid.Rows(0).Cells("NetAmount").Value & "")})
-        Dim labels As Integer = 0
-        Desk.Answer(Of BARCODE_PRINT)(Sub(f)
-                                          labels = f.LGrid.Rows.Count
-                                          f.DialogResult = DialogResult.Cancel
-                                      End Sub)
-        barcodePrint.PerformClick()
-        Assert.Equal(1, labels)
-    End Sub
 
     <Fact>
     Public Sub Opens_a_new_count_New_clears_it_and_closing_waits_for_an_empty_grid()
@@ -106,7 +16,7 @@ Public Class PhysicalstockTests
                      Assert.StartsWith("PS-", Part(screen, "TInvoice").Text)
                      Assert.Equal("CASH", Part(screen, "TAccount").Text)
                      Assert.Equal(13, screen.PGrid.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Visible))
-                     Type(screen.PGrid, 0, "Product", "PS FLOUR")
+                     Fill(screen.PGrid, 0, "Product", "PS FLOUR")
                      screen.Close()
                      Assert.Equal({"Please data not cleared in PHYSICAL STOCK"}, Desk.Messages)
                      Assert.False(screen.IsDisposed)
@@ -123,17 +33,11 @@ Public Class PhysicalstockTests
                      Dim screen As Master_Physicalstock = Open()
                      NewProduct("PS OIL")
                      ' F1: a name on file is taken; a new name is made a supplier in the account editor.
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = "CREDITCASHIER"
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
+                     AnswerSearch("CREDITCASHIER")
                      Desk.Key(screen, Keys.F1)
                      Assert.Equal("CREDITCASHIER", Part(screen, "TAccount").Text)
                      Assert.StartsWith("CREDIT CASHIER", Part(screen, "LAcccountinformation").Text)
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = "PS NEW SUPPLIER"
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
+                     AnswerSearch("PS NEW SUPPLIER")
                      Desk.Answer(Of MASTER_EDITOR)(Sub(f) f.BTNSave.PerformClick())
                      Desk.Key(screen, Keys.F1)
                      Dim supplier As Integer = SingleInteger("Select ID From Master_Account Where Name='PS NEW SUPPLIER' And AccountType=4")
@@ -144,11 +48,11 @@ Public Class PhysicalstockTests
                      Assert.Equal(Format(#3/5/2024#, "dddd,  dd , MMMM,  yyyy"), Part(screen, "TDate").Text)
 
                      Desk.Click(screen.BTNSave)
-                     Type(screen.PGrid, 0, "Product", "PS OIL")
-                     Type(screen.PGrid, 0, "Quantity", "0")
+                     Fill(screen.PGrid, 0, "Product", "PS OIL")
+                     Fill(screen.PGrid, 0, "Quantity", "0")
                      Desk.Click(screen.BTNSave)
                      Assert.Equal({"No Rows Found", "Error In 1 Row."}, Desk.Messages)
-                     Type(screen.PGrid, 0, "Quantity", "2.5")
+                     Fill(screen.PGrid, 0, "Quantity", "2.5")
                      Dim vno As String = Part(screen, "TInvoice").Text
                      Desk.Click(screen.BTNSave)
                      Assert.Equal(2, Desk.Messages.Count)
@@ -172,22 +76,22 @@ Public Class PhysicalstockTests
                      Assert.True(Cmd_Execute("Insert Into Master_Unit (Name) Values ('PSBOX')"))
                      Assert.True(Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, PurchaseRate, SalesRate, MRPRate, DiscountRate) Values (@id, (Select ID From Master_Unit Where Name='PSBOX'), 12, 400, 480, 500, 0)", "@id", rice))
                      Assert.True(Cmd_Execute("Insert Into Master_Account (Name, AccountType, IsGroup, TaxRate) Values ('PS VAT 5', 50, 'False', 5)"))
-                     Type(screen.PGrid, 0, "Product", "PS RICE")
-                     Type(screen.PGrid, 0, "Unit", "PSBOX")
+                     Fill(screen.PGrid, 0, "Product", "PS RICE")
+                     Fill(screen.PGrid, 0, "Unit", "PSBOX")
                      Assert.Equal("PSBOX", screen.PGrid.Rows(0).Cells("Unit").Value)
-                     Assert.Equal({12D, 400D, 400D}, {Cell(screen, 0, "UnitQty"), Cell(screen, 0, "PurchaseRate"), Cell(screen, 0, "NetAmount")})
-                     Type(screen.PGrid, 0, "TAX", "PS VAT")
+                     Assert.Equal({12D, 400D, 400D}, {Cell(screen.PGrid, 0, "UnitQty"), Cell(screen.PGrid, 0, "PurchaseRate"), Cell(screen.PGrid, 0, "NetAmount")})
+                     Fill(screen.PGrid, 0, "TAX", "PS VAT")
                      Assert.Equal("PS VAT 5", screen.PGrid.Rows(0).Cells("TAX").Value)
-                     Assert.Equal({20D, 420D}, {Cell(screen, 0, "TAXAmount"), Cell(screen, 0, "NetAmount")})
+                     Assert.Equal({20D, 420D}, {Cell(screen.PGrid, 0, "TAXAmount"), Cell(screen.PGrid, 0, "NetAmount")})
 
                      Main.GENERAL_OPTIONS_1("WEIGHTSCALE") = "1"
                      Try
-                         Type(screen.PGrid, 1, "Product", "PS CHEESE")
-                         Type(screen.PGrid, 1, "Weightscale", "2*1.5")
+                         Fill(screen.PGrid, 1, "Product", "PS CHEESE")
+                         Fill(screen.PGrid, 1, "Weightscale", "2*1.5")
                      Finally
                          Main.GENERAL_OPTIONS_1("WEIGHTSCALE") = "0"
                      End Try
-                     Assert.Equal({3D, 120D}, {Cell(screen, 1, "Weight"), Cell(screen, 1, "NetAmount")})
+                     Assert.Equal({3D, 120D}, {Cell(screen.PGrid, 1, "Weight"), Cell(screen.PGrid, 1, "NetAmount")})
                      Assert.Equal(540.0, Val(Part(screen, "InvoiceValueLBL").Text))
                      ' A tax picked in the lookup list with Enter.
                      screen.PGrid.Rows(1).Cells("TAX").Value = ""
@@ -218,10 +122,10 @@ Public Class PhysicalstockTests
                                                       f.DGV.Rows(1).Selected = True
                                                       f.BTNOK.PerformClick()
                                                   End Sub)
-                     Type(screen.PGrid, 0, "Product", "PS TEA")
+                     Fill(screen.PGrid, 0, "Product", "PS TEA")
                      Assert.Equal({"PST-1", "PST-2"}, {screen.PGrid.Rows(0).Cells("BatchNO").Value, screen.PGrid.Rows(1).Cells("BatchNO").Value})
-                     Assert.Equal({30D, 32D}, {Cell(screen, 0, "NetAmount"), Cell(screen, 1, "NetAmount")})
-                     Type(screen.PGrid, 2, "Barcode", "PS SALT")
+                     Assert.Equal({30D, 32D}, {Cell(screen.PGrid, 0, "NetAmount"), Cell(screen.PGrid, 1, "NetAmount")})
+                     Fill(screen.PGrid, 2, "Barcode", "PS SALT")
                      Assert.Equal("PS SALT", screen.PGrid.Rows(2).Cells("Product").Value)
                      Dim vno As String = Part(screen, "TInvoice").Text
                      Desk.Click(screen.BTNSave)
@@ -251,34 +155,27 @@ Public Class PhysicalstockTests
         Desk.Run(Sub()
                      Dim screen As Master_Physicalstock = Open()
                      NewProduct("PS SOAP")
-                     Type(screen.PGrid, 0, "Product", "PS SOAP")
+                     Fill(screen.PGrid, 0, "Product", "PS SOAP")
                      Dim vno As String = Part(screen, "TInvoice").Text
-                     Dim printed As String = PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(Part(screen, "BTNPrint"))))
-                     Assert.Contains("No: " & vno, printed)
+                     Dim page As String = Text(Printed(Sub() Desk.Click(Part(screen, "BTNPrint"))))
+                     Assert.Contains("No: " & vno, page)
 
-                     Load(screen, screen.BTNSearch, vno)
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                      Assert.Equal(vno, Part(screen, "TInvoice").Text)
                      Assert.Equal("PS SOAP", screen.PGrid.Rows(0).Cells("Product").Value)
                      Assert.True(screen.BTNDELETE.Visible)
-                     Type(screen.PGrid, 0, "Quantity", "3")
+                     Fill(screen.PGrid, 0, "Quantity", "3")
                      Desk.Click(screen.BTNSave)
                      Assert.Equal(120D, SingleDecimal("Select NetAmount From PhysicalStock_Header Where VNo='" & vno & "'"))
                      Assert.Equal(3D, SingleDecimal("Select Quantity From PhysicalStock_Body Where VNo='" & vno & "'"))
 
-                     Load(screen, screen.BTNSearch, vno)
-                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(screen.BTNReprint))))
-                     Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                      f.TextBox1.Text = "WRONG"
-                                                      f.BTNOK.PerformClick()
-                                                  End Sub)
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
+                     Assert.Contains("No: " & vno, Text(Printed(Sub() Desk.Click(screen.BTNReprint))))
+                     AnswerPassword("WRONG")
                      Desk.Click(screen.BTNDELETE)
                      Assert.Equal(1, SingleInteger("Select Count(*) From PhysicalStock_Header Where VNo='" & vno & "'"))
-                     Load(screen, screen.BTNSearch, vno)
-                     Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                      f.TextBox1.Text = "ADMIN"
-                                                      f.BTNOK.PerformClick()
-                                                  End Sub)
-                     Desk.Reply(DialogResult.Yes)
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
+                     AnswerPassword("ADMIN", True)
                      Desk.Click(screen.BTNDELETE)
                      Assert.Equal({"Wrong Password! Can't Delete It", "Confirm To Delete This " & vno & " Voucher?", "Deleted Successfully"}, Desk.Messages)
                      Assert.Equal(0, SingleInteger("Select Count(*) From PhysicalStock_Header Where VNo='" & vno & "'") + SingleInteger("Select Count(*) From PhysicalStock_Body Where VNo='" & vno & "'"))

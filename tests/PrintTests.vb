@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Text.RegularExpressions
-Imports System.Threading
 Imports cynetra
 
 ''' <summary>
@@ -8,32 +7,6 @@ Imports cynetra
 ''' PDF file it became, with ghostscript.
 ''' </summary>
 Public Class PrintTests
-
-    ''' <summary>Runs print and gives the PDF file of the job it sent, once the printer has written it.</summary>
-    Friend Shared Function Printed(ByVal print As Action) As String
-        Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
-        Dim before As String() = If(Directory.Exists(folder), Directory.GetFiles(folder), New String() {})
-        print()
-        Dim deadline As Date = Now.AddSeconds(60)
-        Do
-            Dim made As String() = If(Directory.Exists(folder), Directory.GetFiles(folder).Except(before).ToArray, New String() {})
-            If made.Length > 0 AndAlso Run("lpstat", "-o") = "" Then Return made.Single
-            Thread.Sleep(250)
-        Loop Until Now > deadline
-        Throw New TimeoutException("The printer wrote no file.")
-    End Function
-
-    Friend Shared Function Text(ByVal pdf As String) As String
-        Return Run("gs", "-q -dNOPAUSE -dBATCH -sDEVICE=txtwrite -sOutputFile=- """ & pdf & """")
-    End Function
-
-    Private Shared Function Run(ByVal command As String, ByVal arguments As String) As String
-        Using p As Process = Process.Start(New ProcessStartInfo(command, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Dim output As String = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-            Return output.Trim
-        End Using
-    End Function
 
     Private Shared Function Count(ByVal text As String, ByVal word As String) As Integer
         Return Regex.Matches(text, Regex.Escape(word)).Count

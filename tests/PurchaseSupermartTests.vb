@@ -1,5 +1,4 @@
 Imports cynetra
-Imports P = cynetra.Tests.PhysicalstockTests
 
 ''' <summary>
 ''' The supermarket purchase (GRN) and purchase return screen (Master_Purchase_SUPERMART), opened
@@ -8,38 +7,19 @@ Imports P = cynetra.Tests.PhysicalstockTests
 Public Class PurchaseSupermartTests
 
     Private Shared Function Open(Optional ByVal menu As ToolStripMenuItem = Nothing) As Master_Purchase_SUPERMART
-        LogIn()
-        If menu Is Nothing Then menu = Main.PurchaseSupermartMenu
-        menu.PerformClick()
-        Return DirectCast(Main.ActiveMdiChild, Master_Purchase_SUPERMART)
-    End Function
-
-    ''' <summary>Answers the next input box with text.</summary>
-    Private Shared Sub Input(ByVal text As String)
-        Desk.Answer(Of Form)(Sub(f)
-                                 f.Controls.OfType(Of TextBox).Single.Text = text
-                                 f.DialogResult = DialogResult.OK
-                             End Sub)
-    End Sub
-
-    Private Shared Function Cell(ByVal screen As Master_Purchase_SUPERMART, ByVal row As Integer, ByVal column As String) As Decimal
-        Return CDec(Val(screen.PGrid.Rows(row).Cells(column).Value & ""))
-    End Function
-
-    Private Shared Function Header(ByVal table As String, ByVal vno As String, ByVal columns As String) As Object()
-        Return Get_Datatable("Select " & columns & " From " & table & "_Header Where VNo=@vno", "@vno", vno).Rows(0).ItemArray
+        Return Screens.Open(Of Master_Purchase_SUPERMART)(If(menu, Main.PurchaseSupermartMenu))
     End Function
 
     <Fact>
     Public Sub Opens_a_new_GRN_New_clears_it_and_closing_waits_for_an_empty_grid()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase_SUPERMART = Open()
-                     P.NewProduct("SM FLOUR")
+                     NewProduct("SM FLOUR")
                      Assert.Equal(InvoiceID("PURCHASE", "PURCHASE_Header", "", "", 0, "", "PI"), screen.TInvoice.Text)
                      Assert.StartsWith("PI-", screen.TInvoice.Text)
-                     Assert.Equal("CASH", P.Part(screen, "TAccount").Text)
+                     Assert.Equal("CASH", Part(screen, "TAccount").Text)
                      Assert.Equal(14, screen.PGrid.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Visible))
-                     P.Type(screen.PGrid, 0, "Product", "SM FLOUR")
+                     Fill(screen.PGrid, 0, "Product", "SM FLOUR")
                      screen.Close()
                      Assert.Equal({"Please data not cleared in PURCHASE"}, Desk.Messages)
                      Desk.Click(screen.BTNNew)
@@ -53,32 +33,29 @@ Public Class PurchaseSupermartTests
     Public Sub The_header_keys_set_supplier_date_GRN_reference_estimate_and_remarks_and_the_GRN_saves_them()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase_SUPERMART = Open()
-                     P.NewProduct("SM OIL")
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = "SM SUPPLIER"
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
+                     NewProduct("SM OIL")
+                     AnswerSearch("SM SUPPLIER")
                      Desk.Answer(Of MASTER_EDITOR)(Sub(f) f.BTNSave.PerformClick())
                      Desk.Key(screen, Keys.F1)
                      Dim supplier As Integer = SingleInteger("Select ID From Master_Account Where Name='SM SUPPLIER' And AccountType=4")
-                     Assert.Equal(supplier, CInt(P.Part(screen, "TAccount").Tag))
-                     P.PickDate(#4/2/2024#)
+                     Assert.Equal(supplier, CInt(Part(screen, "TAccount").Tag))
+                     PickDate(#4/2/2024#)
                      Desk.Key(screen, Keys.F9)
-                     Input("G-77")
-                     P.PickDate(#3/30/2024#)
+                     AnswerInput("G-77")
+                     PickDate(#3/30/2024#)
                      Desk.Key(screen, Keys.F3)
-                     Input("80")
-                     Input("CC-9")
+                     AnswerInput("80")
+                     AnswerInput("CC-9")
                      Desk.Key(screen, Keys.F4)
-                     Input("FIRST LOT")
+                     AnswerInput("FIRST LOT")
                      Desk.Key(screen, Keys.F6)
-                     P.Type(screen.PGrid, 0, "Product", "SM OIL")
-                     P.Type(screen.PGrid, 0, "Quantity", "2")
+                     Fill(screen.PGrid, 0, "Product", "SM OIL")
+                     Fill(screen.PGrid, 0, "Quantity", "2")
                      Dim vno As String = screen.TInvoice.Text
                      Desk.Click(screen.BTNSave)
                      Assert.Empty(Desk.Messages)
                      Assert.Equal({CObj(supplier), #4/2/2024#, "G-77", "30/03/2024", 80D, "CC-9", "FIRST LOT", 80D, 80D},
-                                  Header("PURCHASE", vno, "Account, Date, RefVNo, RefDate, ESTIMATEVALUE, Remarks5, Message, NetAmount, InvoiceValue"))
+                                  Header(vno, "Account, Date, RefVNo, RefDate, ESTIMATEVALUE, Remarks5, Message, NetAmount, InvoiceValue", "PURCHASE"))
                      Assert.Equal({CObj(SingleInteger("Select ID From Master_Product Where Name='SM OIL'")), 2D, 40D, 80D},
                                   Get_Datatable("Select Product, Quantity, PurchaseRate, NetAmount From PURCHASE_Body Where VNo=@vno", "@vno", vno).Rows(0).ItemArray)
                      screen.Close()
@@ -89,21 +66,21 @@ Public Class PurchaseSupermartTests
     Public Sub Saving_a_GRN_asks_for_its_reference_and_estimate_and_a_mismatched_estimate_is_saved_only_when_confirmed()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase_SUPERMART = Open()
-                     P.NewProduct("SM RICE")
+                     NewProduct("SM RICE")
                      Desk.Click(screen.BTNSave)
-                     P.Type(screen.PGrid, 0, "Product", "SM RICE")
+                     Fill(screen.PGrid, 0, "Product", "SM RICE")
                      Dim vno As String = screen.TInvoice.Text
-                     Input("G-78")
-                     P.PickDate(#3/31/2024#)
-                     Input("45")
-                     Input("")
+                     AnswerInput("G-78")
+                     PickDate(#3/31/2024#)
+                     AnswerInput("45")
+                     AnswerInput("")
                      Desk.Reply(DialogResult.No)
                      Desk.Click(screen.BTNSave)
                      Assert.Equal({"No Rows Found", "Estimate Amount Mis-Matched!Continue..."}, Desk.Messages)
                      Assert.Equal(0, SingleInteger("Select Count(*) From PURCHASE_Header Where VNo='" & vno & "'"))
                      Desk.Reply(DialogResult.Yes)
                      Desk.Click(screen.BTNSave)
-                     Assert.Equal({CObj("G-78"), 45D, 40D}, Header("PURCHASE", vno, "RefVNo, ESTIMATEVALUE, NetAmount"))
+                     Assert.Equal({CObj("G-78"), 45D, 40D}, Header(vno, "RefVNo, ESTIMATEVALUE, NetAmount", "PURCHASE"))
                      screen.Close()
                  End Sub)
     End Sub
@@ -112,21 +89,14 @@ Public Class PurchaseSupermartTests
     Public Sub Net_charges_are_added_to_the_bill_and_saved_with_it()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase_SUPERMART = Open(Main.PurchaseReturnSupermartMenu)
-                     P.NewProduct("SM SUGAR")
-                     P.Type(screen.PGrid, 0, "Product", "SM SUGAR")
-                     Desk.Answer(Of MASTER_NETCHARGES)(Sub(f)
-                                                           Dim i As Integer = f.DGV.Rows.Add()
-                                                           f.DGV.Rows(i).Cells("type").Value = "Add"
-                                                           f.DGV.Rows(i).Cells("Account").Value = "CASH"
-                                                           f.DGV.Rows(i).Cells("Amount").Value = "15"
-                                                           f.DGV.Rows(i).Cells("Remarks6").Value = "FREIGHT"
-                                                           f.BTNOK.PerformClick()
-                                                       End Sub)
+                     NewProduct("SM SUGAR")
+                     Fill(screen.PGrid, 0, "Product", "SM SUGAR")
+                     AnswerCharges("Remarks6", "FREIGHT")
                      Desk.Key(screen, Keys.F7)
-                     Assert.Equal(55.0, Val(P.Part(screen, "NetAmountLBL").Text))
+                     Assert.Equal(55.0, Val(Part(screen, "NetAmountLBL").Text))
                      Dim vno As String = screen.TInvoice.Text
                      Desk.Click(screen.BTNSave)
-                     Assert.Equal({CObj(15D), 55D}, Header("PURCHASERETURN", vno, "Netcharges, NetAmount"))
+                     Assert.Equal({CObj(15D), 55D}, Header(vno, "Netcharges, NetAmount", "PURCHASERETURN"))
                      Assert.Equal({CObj("Add"), 0D, 15D, 15D, "FREIGHT"}, Get_Datatable("Select Type, Debit, Credit, Amount, Remarks6 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows(0).ItemArray)
                      screen.Close()
                  End Sub)
@@ -136,11 +106,11 @@ Public Class PurchaseSupermartTests
     Public Sub Items_take_a_new_batch_a_unit_a_tax_and_a_weight_scale_rows_are_inserted_and_deleted_and_all_are_saved()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase_SUPERMART = Open(Main.PurchaseReturnSupermartMenu)
-                     Dim tea As Integer = P.NewProduct("SM TEA", batch:=1)
-                     P.NewBatch(tea, "SMT-OLD", 30)
-                     Dim rice As Integer = P.NewProduct("SM BASMATI")
-                     P.NewProduct("SM CHEESE", weighed:=1)
-                     P.NewProduct("SM SALT")
+                     Dim tea As Integer = NewProduct("SM TEA", batch:=1)
+                     NewBatch(tea, "SMT-OLD", 30)
+                     Dim rice As Integer = NewProduct("SM BASMATI")
+                     NewProduct("SM CHEESE", weighed:=1)
+                     NewProduct("SM SALT")
                      Assert.True(Cmd_Execute("Insert Into Master_Unit (Name) Values ('SMBOX')"))
                      Assert.True(Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, PurchaseRate, SalesRate, MRPRate, DiscountRate) Values (@id, (Select ID From Master_Unit Where Name='SMBOX'), 12, 400, 480, 500, 0)", "@id", rice))
                      Assert.True(Cmd_Execute("Insert Into Master_Account (Name, AccountType, IsGroup, TaxRate) Values ('SM VAT 5', 50, 'False', 5)"))
@@ -151,16 +121,16 @@ Public Class PurchaseSupermartTests
                                                       f.DGV.CurrentRow.Cells("BQty").Value = "5"
                                                       f.BTNOK.PerformClick()
                                                   End Sub)
-                     P.Type(screen.PGrid, 0, "Product", "SM TEA")
+                     Fill(screen.PGrid, 0, "Product", "SM TEA")
                      Dim batch As Integer = SingleInteger("Select ID From Master_BatchList Where BatchNo='SMT-NEW' And Product=" & tea)
-                     Assert.Equal({"SMT-NEW", "5", "200"}, {screen.PGrid.Rows(0).Cells("BatchNO").Value, CStr(Cell(screen, 0, "Quantity")), CStr(Cell(screen, 0, "NetAmount"))})
-                     P.Type(screen.PGrid, 1, "Product", "SM BASMATI")
-                     P.Type(screen.PGrid, 1, "Unit", "smb")
-                     P.Type(screen.PGrid, 1, "TAX", "SM VAT")
-                     Assert.Equal({12D, 400D, 20D, 420D}, {Cell(screen, 1, "UnitQty"), Cell(screen, 1, "PurchaseRate"), Cell(screen, 1, "TAXAmount"), Cell(screen, 1, "NetAmount")})
-                     P.Type(screen.PGrid, 2, "Product", "SM CHEESE")
-                     P.Type(screen.PGrid, 2, "Weightscale", "2+3")
-                     Assert.Equal(200D, Cell(screen, 2, "NetAmount"))
+                     Assert.Equal({"SMT-NEW", "5", "200"}, {screen.PGrid.Rows(0).Cells("BatchNO").Value, CStr(Cell(screen.PGrid, 0, "Quantity")), CStr(Cell(screen.PGrid, 0, "NetAmount"))})
+                     Fill(screen.PGrid, 1, "Product", "SM BASMATI")
+                     Fill(screen.PGrid, 1, "Unit", "smb")
+                     Fill(screen.PGrid, 1, "TAX", "SM VAT")
+                     Assert.Equal({12D, 400D, 20D, 420D}, {Cell(screen.PGrid, 1, "UnitQty"), Cell(screen.PGrid, 1, "PurchaseRate"), Cell(screen.PGrid, 1, "TAXAmount"), Cell(screen.PGrid, 1, "NetAmount")})
+                     Fill(screen.PGrid, 2, "Product", "SM CHEESE")
+                     Fill(screen.PGrid, 2, "Weightscale", "2+3")
+                     Assert.Equal(200D, Cell(screen.PGrid, 2, "NetAmount"))
                      ' A row inserted above the cheese, filled from the lookup list with Enter.
                      screen.PGrid.CurrentCell = screen.PGrid.Rows(2).Cells("Product")
                      screen.BTNInsert.PerformClick()
@@ -172,9 +142,9 @@ Public Class PurchaseSupermartTests
                      screen.CGrid.CurrentCell = screen.CGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("SN").Value = "SM SALT").Cells("Name")
                      Desk.Key(screen.CGrid, Keys.Enter)
                      Assert.Equal({"SM SALT", "SM CHEESE"}, {screen.PGrid.Rows(2).Cells("Product").Value, screen.PGrid.Rows(3).Cells("Product").Value})
-                     Assert.Equal(860.0, Val(P.Part(screen, "NetAmountLBL").Text))
-                     P.Delete_Row(screen.PGrid, screen.CMSDelete)
-                     Assert.Equal(820.0, Val(P.Part(screen, "NetAmountLBL").Text))
+                     Assert.Equal(860.0, Val(Part(screen, "NetAmountLBL").Text))
+                     Delete_Row(screen.PGrid, screen.CMSDelete)
+                     Assert.Equal(820.0, Val(Part(screen, "NetAmountLBL").Text))
 
                      Dim vno As String = screen.TInvoice.Text
                      Desk.Click(screen.BTNSave)
@@ -193,7 +163,7 @@ Public Class PurchaseSupermartTests
     Public Sub The_row_menu_edits_the_product_or_batch_and_prints_barcode_labels()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase_SUPERMART = Open()
-                     P.Row_Menu(screen.PGrid, screen.EditProduct, screen.EditBatch, screen.BTNBarcodePrint, "SM JAM")
+                     Row_Menu(screen.PGrid, screen.EditProduct, screen.EditBatch, screen.BTNBarcodePrint, "SM JAM")
                      Desk.Click(screen.BTNCancel)
                      screen.Close()
                  End Sub)
@@ -204,25 +174,21 @@ Public Class PurchaseSupermartTests
         Desk.Run(Sub()
                      ' A return to the cash account is set against no bills.
                      Dim screen As Master_Purchase_SUPERMART = Open(Main.PurchaseReturnSupermartMenu)
-                     P.NewProduct("SM SOAP")
-                     P.Type(screen.PGrid, 0, "Product", "SM SOAP")
+                     NewProduct("SM SOAP")
+                     Fill(screen.PGrid, 0, "Product", "SM SOAP")
                      Dim vno As String = screen.TInvoice.Text
                      Assert.StartsWith("PR-", vno)
-                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(P.Part(screen, "BTNPrint")))))
+                     Assert.Contains("No: " & vno, Text(Printed(Sub() Desk.Click(Part(screen, "BTNPrint")))))
 
-                     P.Load(screen, screen.BTNSearch, vno)
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                      Assert.Equal("SM SOAP", screen.PGrid.Rows(0).Cells("Product").Value)
-                     P.Type(screen.PGrid, 0, "Quantity", "3")
+                     Fill(screen.PGrid, 0, "Quantity", "3")
                      Desk.Click(screen.BTNSave)
-                     Assert.Equal({CObj(120D), 120D}, Header("PURCHASERETURN", vno, "NetAmount, CashReceipt"))
+                     Assert.Equal({CObj(120D), 120D}, Header(vno, "NetAmount, CashReceipt", "PURCHASERETURN"))
 
-                     P.Load(screen, screen.BTNSearch, vno)
-                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(screen.BTNReprint))))
-                     Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                      f.TextBox1.Text = "ADMIN"
-                                                      f.BTNOK.PerformClick()
-                                                  End Sub)
-                     Desk.Reply(DialogResult.Yes)
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
+                     Assert.Contains("No: " & vno, Text(Printed(Sub() Desk.Click(screen.BTNReprint))))
+                     AnswerPassword("ADMIN", True)
                      Desk.Click(screen.BTNDELETE)
                      Assert.Equal({"Confirm To Delete This " & vno & " Voucher?", "Deleted Successfully"}, Desk.Messages)
                      Assert.Equal(0, SingleInteger("Select Count(*) From PURCHASERETURN_Header Where VNo='" & vno & "'") + SingleInteger("Select Count(*) From PURCHASERETURN_Body Where VNo='" & vno & "'"))
@@ -234,16 +200,13 @@ Public Class PurchaseSupermartTests
     Public Sub A_suppliers_return_is_set_against_the_bills_picked()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase_SUPERMART = Open(Main.PurchaseReturnSupermartMenu)
-                     P.NewProduct("SM BEANS")
+                     NewProduct("SM BEANS")
                      Assert.True(Cmd_Execute("Insert Into Master_Account (Name, AccountType, IsGroup) Values ('SM RETURN SUPPLIER', 4, 'False')"))
                      Dim supplier As Integer = SingleInteger("Select ID From Master_Account Where Name='SM RETURN SUPPLIER'")
                      Assert.True(Cmd_Execute("Insert Into Purchase_Header (VNo, Account, Date, InvoiceValue, CashReceipt) Values ('SM-BILL-1', @supplier, '01/10/2024', 500, 0)", "@supplier", supplier))
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = "SM RETURN SUPPLIER"
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
+                     AnswerSearch("SM RETURN SUPPLIER")
                      Desk.Key(screen, Keys.F1)
-                     P.Type(screen.PGrid, 0, "Product", "SM BEANS")
+                     Fill(screen.PGrid, 0, "Product", "SM BEANS")
                      Dim listed As String = ""
                      Desk.Answer(Of MASTER_RETURNADJUSTMENTS)(Sub(f)
                                                                   listed = f.PGrid.Rows(0).Cells("VNo").Value

@@ -1,5 +1,4 @@
 Imports cynetra
-Imports P = cynetra.Tests.PhysicalstockTests
 
 ''' <summary>
 ''' The purchase voucher and purchase return voucher screen (Master_Purchase), opened from the
@@ -8,58 +7,25 @@ Imports P = cynetra.Tests.PhysicalstockTests
 Public Class PurchaseTests
 
     Private Shared Function Open(Optional ByVal menu As ToolStripMenuItem = Nothing) As Master_Purchase
-        LogIn()
-        If menu Is Nothing Then menu = Main.PurchaseVoucherMenu
-        menu.PerformClick()
-        Return DirectCast(Main.ActiveMdiChild, Master_Purchase)
+        Return Screens.Open(Of Master_Purchase)(If(menu, Main.PurchaseVoucherMenu))
     End Function
-
-    ''' <summary>Goes into a lookup box, types text and presses Enter.</summary>
-    Private Shared Sub Pick(ByVal box As TextBox, ByVal text As String)
-        Desk.Raise(box, "OnEnter", EventArgs.Empty)
-        box.Text = text
-        Desk.Key(box, Keys.Enter)
-    End Sub
 
     ''' <summary>A supplier (account type 4) picked as the party.</summary>
     Private Shared Function Supplier(ByVal screen As Master_Purchase, ByVal name As String) As Integer
         Assert.True(Cmd_Execute("Insert Into Master_Account (Name, FullName, Address1, City, AccountType, IsGroup) Values (@name, @full, 'MAIN ROAD', 'KOCHI', 4, 'False')", "@name", name, "@full", name & " LTD"))
         Pick(screen.TAccount, name)
-        Return SingleInteger("Select ID From Master_Account Where Name='" & name & "'")
+        Return AccountID(name)
     End Function
-
-    Private Shared Function Cell(ByVal screen As Master_Purchase, ByVal row As Integer, ByVal column As String) As Decimal
-        Return CDec(Val(screen.PGrid.Rows(row).Cells(column).Value & ""))
-    End Function
-
-    Private Shared Function Header(ByVal table As String, ByVal vno As String, ByVal columns As String) As Object()
-        Return Get_Datatable("Select " & columns & " From " & table & "_Header Where VNo=@vno", "@vno", vno).Rows(0).ItemArray
-    End Function
-
-    Private Shared Function Lines(ByVal table As String, ByVal vno As String, ByVal columns As String) As DataTable
-        Return Get_Datatable("Select " & columns & " From " & table & "_Body Where VNo=@vno Order By ID", "@vno", vno)
-    End Function
-
-    ''' <summary>Runs body with an option set, then sets it back.</summary>
-    Private Shared Sub WithOption(ByVal key As String, ByVal value As String, ByVal body As Action)
-        Dim was As Object = Main.GENERAL_OPTIONS_1(key)
-        Main.GENERAL_OPTIONS_1(key) = value
-        Try
-            body()
-        Finally
-            Main.GENERAL_OPTIONS_1(key) = was
-        End Try
-    End Sub
 
     <Fact>
     Public Sub Opens_a_purchase_and_a_return_New_clears_them_and_closing_waits_for_an_empty_grid()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open()
-                     P.NewProduct("PV FLOUR")
+                     NewProduct("PV FLOUR")
                      Assert.Equal(InvoiceID("PURCHASE", "PURCHASE_Header"), screen.TInvoice.Text)
                      Assert.StartsWith("PI-", screen.TInvoice.Text)
                      Assert.Equal(15, screen.PGrid.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Visible))
-                     P.Type(screen.PGrid, 0, "Product", "PV FLOUR")
+                     Fill(screen.PGrid, 0, "Product", "PV FLOUR")
                      screen.Close()
                      Assert.Equal({"Please data not cleared in PURCHASE VOUCHER"}, Desk.Messages)
                      screen.BTNNew.PerformClick()
@@ -96,7 +62,7 @@ Public Class PurchaseTests
     Public Sub The_header_accounts_are_looked_up_by_typing_and_Enter_and_saved_with_the_voucher()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open()
-                     P.NewProduct("PV OIL")
+                     NewProduct("PV OIL")
                      Assert.True(Cmd_Execute("Insert Into Master_Account (Name, AccountType, IsGroup) Values ('PV AGENT', 6, 'False'), ('PV AGENT TWO', 6, 'False'), ('PV DOCTOR', 7, 'False')"))
                      Dim party As Integer = Supplier(screen, "PV SUPPLIER")
                      Assert.Equal({"PV SUPPLIER", party.ToString, "PV SUPPLIER LTD", "MAIN ROAD KOCHI", "Credit Bill"}, {screen.TAccount.Text, screen.TAccount.Tag.ToString, screen.LFullName.Text, screen.LAddress.Text, screen.LCredit.Text})
@@ -110,12 +76,12 @@ Public Class PurchaseTests
                      Pick(screen.TDoctor, "doc")
                      Pick(screen.TPatient, "")
                      Pick(screen.TTowardsvno, "PV-REF")
-                     P.Type(screen.PGrid, 0, "Product", "PV OIL")
+                     Fill(screen.PGrid, 0, "Product", "PV OIL")
                      Dim vno As String = screen.TInvoice.Text
                      screen.BTNSave.PerformClick()
                      Assert.Empty(Desk.Messages)
                      Assert.Equal({CObj(party), SingleInteger("Select ID From Master_Account Where Name='PV AGENT TWO'"), SingleInteger("Select ID From Master_Account Where Name='PV DOCTOR'"), 0, "PV-REF", "", SingleInteger("Select ID From Master_Account Where Name='PURCHASE'"), 40D},
-                                  Header("PURCHASE", vno, "Account, Salesman, Doctor, Patient, TowardsVNo, RefVNo, Contra, NetAmount"))
+                                  Header(vno, "Account, Salesman, Doctor, Patient, TowardsVNo, RefVNo, Contra, NetAmount", "PURCHASE"))
                      Assert.Equal({"", "0", ""}, {screen.TAccount.Text, screen.TAccount.Tag.ToString, screen.TTowardsvno.Text})
                      Assert.NotEqual(vno, screen.TInvoice.Text)
                      screen.Close()
@@ -126,22 +92,22 @@ Public Class PurchaseTests
     Public Sub The_quick_entry_bar_adds_lines_by_code_and_sets_their_quantity_rate_MRP_and_discount()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open()
-                     P.NewProduct("PV SUGAR")
-                     P.NewBatch(P.NewProduct("PV TEA", batch:=1), "PVT-1", 30)
+                     NewProduct("PV SUGAR")
+                     NewBatch(NewProduct("PV TEA", batch:=1), "PVT-1", 30)
                      Pick(screen.TBatchNo, "PV SUGAR")
-                     Assert.Equal({"PV SUGAR", "1"}, {screen.PGrid.Rows(0).Cells("Product").Value, CStr(Cell(screen, 0, "Quantity"))})
+                     Assert.Equal({"PV SUGAR", "1"}, {screen.PGrid.Rows(0).Cells("Product").Value, CStr(Cell(screen.PGrid, 0, "Quantity"))})
                      For Each typed As KeyValuePair(Of TextBox, String) In {New KeyValuePair(Of TextBox, String)(screen.TQuantity, "3"), New KeyValuePair(Of TextBox, String)(screen.TRate, "45"), New KeyValuePair(Of TextBox, String)(screen.TMRP, "60"), New KeyValuePair(Of TextBox, String)(screen.TDiscount, "10")}
                          Desk.Raise(typed.Key, "OnEnter", EventArgs.Empty)
                          typed.Key.Text = typed.Value
                          Desk.Key(typed.Key, Keys.Enter)
                      Next
-                     Assert.Equal({3D, 45D, 60D, 13.5D, 121.5D}, {Cell(screen, 0, "Quantity"), Cell(screen, 0, "PurchaseRate"), Cell(screen, 0, "MRPRate"), Cell(screen, 0, "DiscountAmount"), Cell(screen, 0, "NetAmount")})
+                     Assert.Equal({3D, 45D, 60D, 13.5D, 121.5D}, {Cell(screen.PGrid, 0, "Quantity"), Cell(screen.PGrid, 0, "PurchaseRate"), Cell(screen.PGrid, 0, "MRPRate"), Cell(screen.PGrid, 0, "DiscountAmount"), Cell(screen.PGrid, 0, "NetAmount")})
                      Assert.Equal("", screen.TDiscount.Text)
                      ' The same product again stays on its line; a batch number gets a line of its own.
                      Pick(screen.TBatchNo, "PV SUGAR")
                      Assert.Equal(2, screen.PGrid.RowCount)
                      Pick(screen.TBatchNo, "PVT-1")
-                     Assert.Equal({"PV TEA", "PVT-1", "30"}, {screen.PGrid.Rows(1).Cells("Product").Value, screen.PGrid.Rows(1).Cells("BatchNO").Value, CStr(Cell(screen, 1, "PurchaseRate"))})
+                     Assert.Equal({"PV TEA", "PVT-1", "30"}, {screen.PGrid.Rows(1).Cells("Product").Value, screen.PGrid.Rows(1).Cells("BatchNO").Value, CStr(Cell(screen.PGrid, 1, "PurchaseRate"))})
                      Assert.Equal(150.0, Val(screen.NetAmountLBL.Text))
                      screen.BTNCancel.PerformClick()
                      screen.Close()
@@ -152,9 +118,9 @@ Public Class PurchaseTests
     Public Sub Lines_typed_in_the_grid_take_a_product_a_new_batch_a_free_product_a_unit_and_a_tax_and_are_deleted()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open(Main.PurchaseReturnVoucherMenu)
-                     Dim tea As Integer = P.NewProduct("PV GREEN TEA", batch:=1)
-                     Dim rice As Integer = P.NewProduct("PV RICE")
-                     P.NewProduct("PV SALT")
+                     Dim tea As Integer = NewProduct("PV GREEN TEA", batch:=1)
+                     Dim rice As Integer = NewProduct("PV RICE")
+                     NewProduct("PV SALT")
                      Assert.True(Cmd_Execute("Insert Into Master_Unit (Name) Values ('PVBAG')"))
                      Assert.True(Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, PurchaseRate, SalesRate, MRPRate, DiscountRate) Values (@id, (Select ID From Master_Unit Where Name='PVBAG'), 25, 900, 1000, 1100, 0)", "@id", rice))
                      Assert.True(Cmd_Execute("Insert Into Master_Account (Name, AccountType, IsGroup, TaxRate) Values ('PV GST 5', 50, 'False', 5)"))
@@ -164,31 +130,31 @@ Public Class PurchaseTests
                                                       f.DGV.CurrentRow.Cells("BQty").Value = "6"
                                                       f.BTNOK.PerformClick()
                                                   End Sub)
-                     P.Type(screen.PGrid, 0, "Product", "PV GREEN TEA")
-                     Assert.Equal({"PVG-NEW", "6", "240"}, {screen.PGrid.Rows(0).Cells("BatchNO").Value, CStr(Cell(screen, 0, "Quantity")), CStr(Cell(screen, 0, "NetAmount"))})
-                     P.Type(screen.PGrid, 1, "Product", "PV RICE")
-                     P.Type(screen.PGrid, 1, "Unit", "pvb")
-                     P.Type(screen.PGrid, 1, "TAX", "PV GST")
-                     P.Type(screen.PGrid, 1, "FreeProduct", "PV SAL")
-                     Assert.Equal({25D, 900D, 45D, 945D}, {Cell(screen, 1, "UnitQty"), Cell(screen, 1, "PurchaseRate"), Cell(screen, 1, "TAXAmount"), Cell(screen, 1, "NetAmount")})
+                     Fill(screen.PGrid, 0, "Product", "PV GREEN TEA")
+                     Assert.Equal({"PVG-NEW", "6", "240"}, {screen.PGrid.Rows(0).Cells("BatchNO").Value, CStr(Cell(screen.PGrid, 0, "Quantity")), CStr(Cell(screen.PGrid, 0, "NetAmount"))})
+                     Fill(screen.PGrid, 1, "Product", "PV RICE")
+                     Fill(screen.PGrid, 1, "Unit", "pvb")
+                     Fill(screen.PGrid, 1, "TAX", "PV GST")
+                     Fill(screen.PGrid, 1, "FreeProduct", "PV SAL")
+                     Assert.Equal({25D, 900D, 45D, 945D}, {Cell(screen.PGrid, 1, "UnitQty"), Cell(screen.PGrid, 1, "PurchaseRate"), Cell(screen.PGrid, 1, "TAXAmount"), Cell(screen.PGrid, 1, "NetAmount")})
                      Assert.Equal("PV SALT", screen.PGrid.Rows(1).Cells("FreeProduct").Value)
                      ' A company's name lists its products: the first is taken, another is picked in the list with Enter.
                      Assert.True(Cmd_Execute("Update Master_Product Set Parent='PV MILLS' Where Name In ('PV RICE', 'PV SALT')"))
-                     P.Type(screen.PGrid, 2, "Product", "PV MILLS")
+                     Fill(screen.PGrid, 2, "Product", "PV MILLS")
                      Assert.Equal("PV RICE", screen.PGrid.Rows(2).Cells("Product").Value)
                      screen.CGrid.CurrentCell = screen.CGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("Name").Value = "PV SALT").Cells("Name")
                      Desk.Key(screen.CGrid, Keys.Enter)
                      Assert.Equal("PV SALT", screen.PGrid.Rows(2).Cells("Product").Value)
                      ' A barcode typed in its column, then the line taken out again.
-                     P.Type(screen.PGrid, 3, "Barcode", "PV SALT")
+                     Fill(screen.PGrid, 3, "Barcode", "PV SALT")
                      Assert.Equal({"PV SALT", "1265"}, {screen.PGrid.Rows(3).Cells("Product").Value, screen.NetAmountLBL.Text})
-                     P.Delete_Row(screen.PGrid, screen.CMSDelete)
+                     Delete_Row(screen.PGrid, screen.CMSDelete)
                      Assert.Equal(1225.0, Val(screen.NetAmountLBL.Text))
 
                      Supplier(screen, "PV RETURN SUPPLIER")
                      Dim vno As String = screen.TInvoice.Text
                      screen.BTNSave.PerformClick()
-                     Dim saved As DataTable = Lines("PURCHASERETURN", vno, "Product, BatchNo, Quantity, UnitQty, FreeProduct, Tax, TaxAmount, NetAmount")
+                     Dim saved As DataTable = Lines(vno, "Product, BatchNo, Quantity, UnitQty, FreeProduct, Tax, TaxAmount, NetAmount", "PURCHASERETURN")
                      Assert.Equal({CObj(tea), SingleInteger("Select ID From Master_BatchList Where BatchNo='PVG-NEW'"), 6D, 6D, DBNull.Value}, saved.Rows(0).ItemArray.Take(5))
                      Assert.Equal({CObj(rice), DBNull.Value, 1D, 25D, SingleInteger("Select ID From Master_Product Where Name='PV SALT'"), SingleInteger("Select ID From Master_Account Where Name='PV GST 5'"), 45D, 945D}, saved.Rows(1).ItemArray)
                      screen.Close()
@@ -200,19 +166,19 @@ Public Class PurchaseTests
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open()
                      Assert.True(Cmd_Execute("Insert Into Master_Product (Name, ShortName, PurchaseRate, Package) Values ('PV NO UNIT', 'PV NO UNIT', 10, '1')"))
-                     Dim box As Integer = P.NewProduct("PV BOX")
+                     Dim box As Integer = NewProduct("PV BOX")
                      Assert.True(Cmd_Execute("Update Master_Product Set Package='10' Where ID=" & box))
                      Dim vno As String = screen.TInvoice.Text
                      screen.BTNSave.PerformClick()
                      Supplier(screen, "PV CASH SUPPLIER")
                      screen.BTNSave.PerformClick()
-                     P.Type(screen.PGrid, 0, "Product", "PV NO UNIT")
+                     Fill(screen.PGrid, 0, "Product", "PV NO UNIT")
                      Assert.Equal("Error: Unit;", screen.PGrid.Rows(0).ErrorText)
                      screen.BTNSave.PerformClick()
                      Assert.Equal({"No Rows Found", "Error In 1 Row."}, Desk.Messages)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Purchase_Header Where VNo='" & vno & "'"))
-                     P.Type(screen.PGrid, 0, "Product", "PV BOX")
-                     P.Type(screen.PGrid, 0, "Quantity", "2.5")
+                     Fill(screen.PGrid, 0, "Product", "PV BOX")
+                     Fill(screen.PGrid, 0, "Quantity", "2.5")
                      Desk.Messages.Clear()
                      WithOption("PURCHASECASHDIALOG", "1",
                                 Sub()
@@ -222,12 +188,12 @@ Public Class PurchaseTests
                                                                                     f.TCash.Text = "60"
                                                                                     f.BTNOK.PerformClick()
                                                                                 End Sub)
-                                                   Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() screen.BTNPrint.PerformClick())))
+                                                   Assert.Contains("No: " & vno, Text(Printed(Sub() screen.BTNPrint.PerformClick())))
                                                End Sub)
                                 End Sub)
                      Assert.Empty(Desk.Messages)
-                     Assert.Equal({CObj(100D), 60D}, Header("PURCHASE", vno, "NetAmount, CashReceipt"))
-                     Assert.Equal({CObj(2.5D), 40D, 4D, SingleInteger("Select ID From Master_Account Where Name='TAX 0%'")}, Lines("PURCHASE", vno, "Quantity, PurchaseRate, UnitPurchaseRate, Tax").Rows(0).ItemArray)
+                     Assert.Equal({CObj(100D), 60D}, Header(vno, "NetAmount, CashReceipt", "PURCHASE"))
+                     Assert.Equal({CObj(2.5D), 40D, 4D, SingleInteger("Select ID From Master_Account Where Name='TAX 0%'")}, Lines(vno, "Quantity, PurchaseRate, UnitPurchaseRate, Tax", "PURCHASE").Rows(0).ItemArray)
                      Assert.StartsWith("Rs.100", screen.LastbilltimeLBL.Text)
                      screen.Close()
                  End Sub)
@@ -237,23 +203,15 @@ Public Class PurchaseTests
     Public Sub Net_charges_are_added_to_the_voucher_and_saved_with_their_remarks()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open()
-                     P.NewProduct("PV JAM")
+                     NewProduct("PV JAM")
                      Supplier(screen, "PV CHARGES SUPPLIER")
-                     P.Type(screen.PGrid, 0, "Product", "PV JAM")
-                     Desk.Answer(Of MASTER_NETCHARGES)(Sub(f)
-                                                           Dim i As Integer = f.DGV.Rows.Add()
-                                                           f.DGV.Rows(i).Cells("type").Value = "Add"
-                                                           f.DGV.Rows(i).Cells("Account").Value = "CASH"
-                                                           f.DGV.Rows(i).Cells("Amount").Value = "15"
-                                                           f.DGV.Rows(i).Cells("Remarks5").Value = "LORRY"
-                                                           f.DGV.Rows(i).Cells("Remarks6").Value = "FREIGHT"
-                                                           f.BTNOK.PerformClick()
-                                                       End Sub)
+                     Fill(screen.PGrid, 0, "Product", "PV JAM")
+                     AnswerCharges("Remarks5", "LORRY", "Remarks6", "FREIGHT")
                      screen.BTNNetcharges.PerformClick()
                      Assert.Equal(55.0, Val(screen.NetAmountLBL.Text))
                      Dim vno As String = screen.TInvoice.Text
                      screen.BTNSave.PerformClick()
-                     Assert.Equal({CObj(15D), 55D}, Header("PURCHASE", vno, "Netcharges, NetAmount"))
+                     Assert.Equal({CObj(15D), 55D}, Header(vno, "Netcharges, NetAmount", "PURCHASE"))
                      Assert.Equal({CObj("Add"), 15D, 0D, "LORRY", "FREIGHT"}, Get_Datatable("Select Type, Debit, Credit, Remarks5, Remarks6 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows(0).ItemArray)
                      screen.Close()
                  End Sub)
@@ -263,20 +221,17 @@ Public Class PurchaseTests
     Public Sub An_estimate_is_asked_for_on_save_a_mismatch_is_told_and_found_by_the_invalid_purchase_search()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open()
-                     P.NewProduct("PV RAISIN")
+                     NewProduct("PV RAISIN")
                      Supplier(screen, "PV ESTIMATE SUPPLIER")
-                     P.Type(screen.PGrid, 0, "Product", "PV RAISIN")
+                     Fill(screen.PGrid, 0, "Product", "PV RAISIN")
                      Dim vno As String = screen.TInvoice.Text
                      WithOption("PURCHASE_EST_NETAMOUNT", "1",
                                 Sub()
-                                    Desk.Answer(Of Form)(Sub(f)
-                                                             f.Controls.OfType(Of TextBox).Single.Text = "30"
-                                                             f.DialogResult = DialogResult.OK
-                                                         End Sub)
+                                    AnswerInput("30")
                                     screen.BTNSave.PerformClick()
                                 End Sub)
                      Assert.Equal({"Estimated Netamount Not Matched,Please Check!"}, Desk.Messages)
-                     Assert.Equal({CObj(30D), 40D}, Header("PURCHASE", vno, "ESTIMATEVALUE, NetAmount"))
+                     Assert.Equal({CObj(30D), 40D}, Header(vno, "ESTIMATEVALUE, NetAmount", "PURCHASE"))
                      Dim listed As New List(Of String)
                      Desk.Answer(Of SEARCHDIALOG)(Sub(f)
                                                       listed.AddRange(f.SGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("VNo").Value)))
@@ -295,64 +250,48 @@ Public Class PurchaseTests
     Public Sub A_sales_order_or_delivery_note_of_the_party_is_pulled_in_with_its_quantities()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open()
-                     Dim cumin As Integer = P.NewProduct("PV CUMIN", batch:=1)
-                     Dim batch As Integer = P.NewBatch(cumin, "PVC-1", 30)
+                     Dim cumin As Integer = NewProduct("PV CUMIN", batch:=1)
+                     Dim batch As Integer = NewBatch(cumin, "PVC-1", 30)
                      Dim party As Integer = Supplier(screen, "PV ORDER SUPPLIER")
                      For Each kind As String In {"SalesOrder", "DeliveryNote"}
                          Dim no As String = If(kind = "SalesOrder", "SO-77", "DN-77")
                          Assert.True(Cmd_Execute("Insert Into " & kind & "_Header (VNo, Account, Salesman, Doctor, Patient, Pricelist, TowardsVNo, Date) Values (@vno, @party, 0, 0, 0, '', '', '01/10/2024')", "@vno", no, "@party", party))
                          Assert.True(Cmd_Execute("Insert Into " & kind & "_Body (VNo, Product, BatchNo, Unit, Quantity, PurchaseRate, Inclrate) Values (@vno, @product, @batch, (Select DefaultUnit From Master_Product Where ID=@product), 2.5, 30, 0)", "@vno", no, "@product", cumin, "@batch", batch))
-                         Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                          f.SEARCHTXT.Text = no
-                                                          Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                      End Sub)
+                         AnswerSearch(no)
                          If kind = "SalesOrder" Then screen.BTNOrder.PerformClick() Else screen.BTNDelivery.PerformClick()
-                         Assert.Equal({"PV CUMIN", "PVC-1", "2.5", no}, {screen.PGrid.Rows(0).Cells("Product").Value, screen.PGrid.Rows(0).Cells("BatchNO").Value, CStr(Cell(screen, 0, "Quantity")), screen.PGrid.Rows(0).Cells("OrderDeliveryVNo").Value})
+                         Assert.Equal({"PV CUMIN", "PVC-1", "2.5", no}, {screen.PGrid.Rows(0).Cells("Product").Value, screen.PGrid.Rows(0).Cells("BatchNO").Value, CStr(Cell(screen.PGrid, 0, "Quantity")), screen.PGrid.Rows(0).Cells("OrderDeliveryVNo").Value})
                      Next
                      Dim vno As String = screen.TInvoice.Text
                      screen.BTNSave.PerformClick()
-                     Assert.Equal({CObj("dn-77"), 2.5D}, Lines("PURCHASE", vno, "DeliveryNo, Quantity").Rows(0).ItemArray)
+                     Assert.Equal({CObj("dn-77"), 2.5D}, Lines(vno, "DeliveryNo, Quantity", "PURCHASE").Rows(0).ItemArray)
                      screen.Close()
                  End Sub)
-    End Sub
-
-    ''' <summary>Picks the voucher vno in the search dialog that search opens.</summary>
-    Private Shared Sub Search(ByVal vno As String, ByVal search As Action)
-        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                         f.SEARCHTXT.Text = vno
-                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                     End Sub)
-        search()
     End Sub
 
     <Fact>
     Public Sub A_saved_voucher_loads_for_viewing_is_edited_reprinted_and_deleted_with_an_admin_password()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open()
-                     P.NewProduct("PV SOAP")
+                     NewProduct("PV SOAP")
                      Supplier(screen, "PV SOAP SUPPLIER")
-                     P.Type(screen.PGrid, 0, "Product", "PV SOAP")
+                     Fill(screen.PGrid, 0, "Product", "PV SOAP")
                      Dim vno As String = screen.TInvoice.Text
                      screen.BTNSave.PerformClick()
-                     Search(vno, Sub() screen.BTNSearch.PerformClick())
+                     AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
                      Assert.Equal({"PV SOAP", "PV SOAP SUPPLIER", vno}, {screen.PGrid.Rows(0).Cells("Product").Value, screen.TAccount.Text, screen.TInvoice.Text})
                      Assert.Equal({False, True, True}, {screen.BTNSave.Visible, screen.BTNEdit.Visible, screen.PGrid.ReadOnly})
                      screen.BTNEdit.PerformClick()
                      Assert.False(screen.PGrid.ReadOnly)
-                     P.Type(screen.PGrid, 0, "Quantity", "3")
+                     Fill(screen.PGrid, 0, "Quantity", "3")
                      screen.BTNSave.PerformClick()
-                     Assert.Equal({CObj(120D), 3D}, {Header("PURCHASE", vno, "NetAmount")(0), Lines("PURCHASE", vno, "Quantity").Rows.Cast(Of DataRow).Single()(0)})
+                     Assert.Equal({CObj(120D), 3D}, {Header(vno, "NetAmount", "PURCHASE")(0), Lines(vno, "Quantity", "PURCHASE").Rows.Cast(Of DataRow).Single()(0)})
 
-                     Search(vno, Sub() Desk.CtrlKey(screen, Keys.H))
-                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() screen.BTNReprint.PerformClick())))
+                     AnswerSearch(vno, Sub() Desk.CtrlKey(screen, Keys.H))
+                     Assert.Contains("No: " & vno, Text(Printed(Sub() screen.BTNReprint.PerformClick())))
                      For Each password As String In {"WRONG", "ADMIN"}
-                         Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                          f.TextBox1.Text = password
-                                                          f.BTNOK.PerformClick()
-                                                      End Sub)
-                         Desk.Reply(DialogResult.Yes)
+                         AnswerPassword(password, True)
                          screen.BTNDELETE.PerformClick()
-                         If password = "WRONG" Then Search(vno, Sub() screen.BTNSearch.PerformClick())
+                         If password = "WRONG" Then AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
                      Next
                      Assert.Equal({"Wrong Password! Can't Delete It", "Confirm To Delete This " & vno & " Voucher?", "Deleted Successfully"}, Desk.Messages)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Purchase_Header Where VNo='" & vno & "'") + SingleInteger("Select Count(*) From Purchase_Body Where VNo='" & vno & "'"))
@@ -396,12 +335,12 @@ Public Class PurchaseTests
                          Desk.CtrlKey(screen, picked.Key)
                      Next
                      Assert.Equal({"PV CLERK", "PV STORES"}, {screen.BTN_Local_UserID.Text, screen.BTN_Local_CompanyID.Text})
-                     P.NewProduct("PV CANDLE")
+                     NewProduct("PV CANDLE")
                      Supplier(screen, "PV CANDLE SUPPLIER")
-                     P.Type(screen.PGrid, 0, "Product", "PV CANDLE")
+                     Fill(screen.PGrid, 0, "Product", "PV CANDLE")
                      Dim vno As String = screen.TInvoice.Text
                      screen.BTNSave.PerformClick()
-                     Assert.Equal({CObj(SingleInteger("Select ID From Master_User Where Name='PV CLERK'")), SingleInteger("Select ID From Master_Company Where Name='PV STORES'")}, Header("PURCHASE", vno, "Username, Company"))
+                     Assert.Equal({CObj(SingleInteger("Select ID From Master_User Where Name='PV CLERK'")), SingleInteger("Select ID From Master_Company Where Name='PV STORES'")}, Header(vno, "Username, Company", "PURCHASE"))
                      screen.Close()
                  End Sub)
     End Sub
@@ -410,24 +349,12 @@ Public Class PurchaseTests
     Public Sub The_temp_settings_show_the_benefit_column_and_the_row_menu_edits_the_product_or_batch_and_prints_labels()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open()
-                     Dim file As String = IO.Path.Combine(Application.StartupPath, "TEMP_SETTINGS.TXT")
-                     Assert.True(Cmd_Execute("Update General_Settings Set Value1=1 Where Description='BENEFIT_SEARCH'"))
-                     Try
-                         Desk.Answer(Of TEMP_SETTINGS)(Sub(f)
-                                                           f.CHKBenefitSearch.Checked = True
-                                                           f.BTNOK.PerformClick()
-                                                       End Sub)
-                         screen.BTN_TEMP_SETTINGS.PerformClick()
-                         Assert.True(screen.BENEFIT.Visible)
-                     Finally
-                         Cmd_Execute("Update General_Settings Set Value1=0 Where Description='BENEFIT_SEARCH'")
-                         IO.File.WriteAllText(file, "BENEFIT_SEARCH,0;DIRECT_GRID_FOCUS,0;")
-                     End Try
+                     Benefit_Shown(screen.BTN_TEMP_SETTINGS, screen.BENEFIT)
                      Assert.True(Cmd_Execute("Insert Into Master_Benefit (Name) Values ('PV ORGANIC')"))
-                     P.NewBatch(P.NewProduct("PV LEAF", batch:=1), "PVL-1", 30)
+                     NewBatch(NewProduct("PV LEAF", batch:=1), "PVL-1", 30)
                      Desk.Answer(Of MASTER_BATCH)(Sub(f) f.BTNOK.PerformClick())
-                     P.Type(screen.PGrid, 0, "Product", "PV LEAF")
-                     P.Type(screen.PGrid, 0, "BENEFIT", "organic")
+                     Fill(screen.PGrid, 0, "Product", "PV LEAF")
+                     Fill(screen.PGrid, 0, "BENEFIT", "organic")
                      Assert.Equal({"PV ORGANIC", "PVL-1"}, {screen.PGrid.Rows(0).Cells("BENEFIT").Value, screen.PGrid.Rows(0).Cells("BatchNO").Value})
                      Dim edited As String = ""
                      Desk.Answer(Of MASTER_EDITOR)(Sub(f)

@@ -12,35 +12,8 @@ Imports cynetra
 Public Class RetailSmartagentTests
 
     Private Shared Function Open(Optional ByVal returns As Boolean = False) As MASTER_SALES_RETAIL_SMARTAGENT
-        LogIn()
-        If returns Then Main.RetailSmartagentReturnMenu.PerformClick() Else Main.RetailSmartagentMenu.PerformClick()
-        Return DirectCast(Main.ActiveMdiChild, MASTER_SALES_RETAIL_SMARTAGENT)
+        Return Screens.Open(Of MASTER_SALES_RETAIL_SMARTAGENT)(If(returns, Main.RetailSmartagentReturnMenu, Main.RetailSmartagentMenu))
     End Function
-
-    ''' <summary>Cancels what the screen holds, as its close guard asks, and closes it.</summary>
-    Private Shared Sub Done(ByVal screen As MASTER_SALES_RETAIL_SMARTAGENT)
-        Desk.Click(screen.BTNCancel)
-        screen.Close()
-        Assert.True(screen.IsDisposed)
-    End Sub
-
-    ''' <summary>The text of a control of the screen (most are private to it).</summary>
-    Private Shared Function Ctl(ByVal screen As Form, ByVal name As String) As Control
-        Return screen.Controls.Find(name, True).Single
-    End Function
-
-    ''' <summary>
-    ''' Types text into a grid cell as a user does: the cell is entered (its lookup list shows), the
-    ''' row named pick is chosen in that list, and the cell is edited and left.
-    ''' </summary>
-    Private Shared Sub Type(ByVal screen As MASTER_SALES_RETAIL_SMARTAGENT, ByVal row As Integer, ByVal column As String, ByVal text As String, Optional ByVal pick As String = Nothing)
-        screen.PGrid.CurrentCell = screen.PGrid.Rows(row).Cells(column)
-        If pick IsNot Nothing Then screen.CGrid.CurrentCell = screen.CGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) C_String(r.Cells(1).Value) = pick).Cells(1)
-        screen.PGrid.BeginEdit(True)
-        screen.PGrid.EditingControl.Text = text
-        screen.PGrid.NotifyCurrentCellDirty(True)
-        screen.PGrid.EndEdit()
-    End Sub
 
     ''' <summary>Presses a key with Ctrl held down, as My.Computer.Keyboard sees the keyboard under Mono.</summary>
     Private Shared Sub CtrlKey(ByVal target As Control, ByVal key As Keys)
@@ -52,22 +25,6 @@ Public Class RetailSmartagentTests
         Finally
             state(Keys.ControlKey) = 0
         End Try
-    End Sub
-
-    ''' <summary>The next InputBox is answered with text.</summary>
-    Private Shared Sub AnswerInput(ByVal text As String)
-        Desk.Answer(Of Form)(Sub(f)
-                                 f.Controls.OfType(Of TextBox).First.Text = text
-                                 DirectCast(f.AcceptButton, Button).PerformClick()
-                             End Sub)
-    End Sub
-
-    ''' <summary>The next search dialog picks the row named name.</summary>
-    Private Shared Sub AnswerSearch(ByVal name As String)
-        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                         f.SEARCHTXT.Text = name
-                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                     End Sub)
     End Sub
 
     ''' <summary>A product sold in NOS at rate (PRICE1: rate1), with its barcode, batch flag and tax.</summary>
@@ -84,15 +41,6 @@ Public Class RetailSmartagentTests
         Return SingleInteger("Select Max(ID) From Master_BatchList Where BatchNo='" & number & "'")
     End Function
 
-    Private Shared Function NewAccount(ByVal name As String, ByVal type As Integer) As Integer
-        Assert.True(Cmd_Execute("Insert Into Master_Account (Name, FullName, AccountType, IsGroup, PRICELIST, TaxRate) Values (@n, @n, @t, 'False', 'STANDARD', 5)", "@n", name, "@t", type))
-        Return SingleInteger("Select ID From Master_Account Where Name='" & name & "'")
-    End Function
-
-    Private Shared Function Header(ByVal vno As String, Optional ByVal table As String = "Sales") As DataRow
-        Return Get_Datatable("Select * From " & table & "_Header Where VNo=@v", "@v", vno).Rows.Cast(Of DataRow).Single
-    End Function
-
     ''' <summary>Whether action printed a page with all the texts on it: the stand-in printer's PDF file of it, in ~/PDF.</summary>
     Private Shared Function Printed(ByVal action As Action, ByVal ParamArray texts As String()) As Boolean
         Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
@@ -102,10 +50,8 @@ Public Class RetailSmartagentTests
         Dim deadline As Date = Now.AddSeconds(60)
         Do
             For Each pdf As String In files().Except(before)
-                Using gs As Process = Process.Start(New ProcessStartInfo("gs", "-q -dNOPAUSE -dBATCH -sDEVICE=txtwrite -sOutputFile=- """ & pdf & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                    Dim page As String = gs.StandardOutput.ReadToEnd()
-                    If texts.All(Function(t) page.Contains(t)) Then Return True
-                End Using
+                Dim page As String = Text(pdf)
+                If texts.All(Function(t) page.Contains(t)) Then Return True
             Next
             Thread.Sleep(250)
         Loop Until Now > deadline
@@ -116,21 +62,21 @@ Public Class RetailSmartagentTests
     Public Sub A_bill_opens_numbered_in_its_series_and_new_clears_it()
         Desk.Run(Sub()
                      Dim returns = Open(True)
-                     Assert.StartsWith("RR-", Ctl(returns, "TInvoice").Text)
+                     Assert.StartsWith("RR-", Part(returns, "TInvoice").Text)
                      Done(returns)
                      Dim screen = Open()
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Dim vno As String = Part(screen, "TInvoice").Text
                      Assert.StartsWith("RB-", vno)
-                     Assert.Equal("CASH", Ctl(screen, "TAccount").Text)
-                     Assert.Equal("CASH", Ctl(screen, "LTERM").Text)
-                     Assert.Equal(Format(Now, "dddd,  dd , MMMM,  yyyy"), Ctl(screen, "TDate").Text)
+                     Assert.Equal("CASH", Part(screen, "TAccount").Text)
+                     Assert.Equal("CASH", Part(screen, "LTERM").Text)
+                     Assert.Equal(Format(Now, "dddd,  dd , MMMM,  yyyy"), Part(screen, "TDate").Text)
                      NewProduct("RSA TEAPOT", 45, "RSA-111")
-                     Type(screen, 0, "Barcode", "RSA-111")
+                     Type(screen.PGrid, 0, "Barcode", "RSA-111")
                      Assert.Equal("RSA TEAPOT", screen.PGrid.Rows(0).Cells("Product").Value)
-                     Assert.Equal("45", Ctl(screen, "LInvoicevalue").Text)
+                     Assert.Equal("45", Part(screen, "LInvoicevalue").Text)
                      Desk.Click(screen.BTNNew)
                      Assert.Equal(1, screen.PGrid.RowCount)
-                     Assert.Equal(vno, Ctl(screen, "TInvoice").Text)
+                     Assert.Equal(vno, Part(screen, "TInvoice").Text)
                      Done(screen)
                  End Sub)
     End Sub
@@ -144,7 +90,7 @@ Public Class RetailSmartagentTests
                      Dim several = NewProduct("RSA FILM", 0, "RSA-333", 1)
                      NewBatch(several, "F-1", 20)
                      Dim second = NewBatch(several, "F-2", 25)
-                     Type(screen, 0, "Barcode", "RSA-222")
+                     Type(screen.PGrid, 0, "Barcode", "RSA-222")
                      Assert.Equal("RSA LENS", screen.PGrid.Rows(0).Cells("Product").Value)
                      Assert.Equal("L-1", screen.PGrid.Rows(0).Cells("BatchNO").Value)
                      Assert.Equal(lens, CInt(screen.PGrid.Rows(0).Cells("BatchNO").Tag))
@@ -153,10 +99,10 @@ Public Class RetailSmartagentTests
                                                       f.DGV.Rows(1).Selected = True
                                                       f.BTNOK.PerformClick()
                                                   End Sub)
-                     Type(screen, 1, "Barcode", "RSA-333")
+                     Type(screen.PGrid, 1, "Barcode", "RSA-333")
                      Assert.Equal("F-2", screen.PGrid.Rows(1).Cells("BatchNO").Value)
                      Assert.Equal(second, CInt(screen.PGrid.Rows(1).Cells("BatchNO").Tag))
-                     Assert.Equal("145", Ctl(screen, "LInvoicevalue").Text)
+                     Assert.Equal("145", Part(screen, "LInvoicevalue").Text)
                      Done(screen)
                  End Sub)
     End Sub
@@ -168,7 +114,7 @@ Public Class RetailSmartagentTests
                      Main.GENERAL_OPTIONS_1("BARCODESEARCH") = "BATCH/PRODUCT"
                      Try
                          NewBatch(NewProduct("RSA TORCH", 0, "", 1), "T-77", 60)
-                         Type(screen, 0, "Barcode", "T-77")
+                         Type(screen.PGrid, 0, "Barcode", "T-77")
                          Assert.Equal("RSA TORCH", screen.PGrid.Rows(0).Cells("Product").Value)
                          Assert.Equal("T-77", screen.PGrid.Rows(0).Cells("BatchNO").Value)
                          Desk.Answer(Of SEARCHDIALOG)(Sub(f)
@@ -177,12 +123,12 @@ Public Class RetailSmartagentTests
                                                           Desk.Key(f.SEARCHTXT, Keys.Enter)
                                                       End Sub)
                          Desk.Answer(Of MASTER_EDITOR)(Sub(f)
-                                                           f.Controls.Find("TSalesRate", True).Single.Text = "30"
+                                                           Part(f, "TSalesRate").Text = "30"
                                                            f.BTNSave.PerformClick()
                                                        End Sub)
-                         Type(screen, 1, "Barcode", "RSA-NEW-9")
+                         Type(screen.PGrid, 1, "Barcode", "RSA-NEW-9")
                          Assert.Equal("RSA KETTLE", screen.PGrid.Rows(1).Cells("Product").Value)
-                         Assert.Equal("90", Ctl(screen, "LInvoicevalue").Text)
+                         Assert.Equal("90", Part(screen, "LInvoicevalue").Text)
                      Finally
                          Main.GENERAL_OPTIONS_1("BARCODESEARCH") = "BARCODE"
                      End Try
@@ -197,11 +143,11 @@ Public Class RetailSmartagentTests
                      Dim glass = NewProduct("RSA GLASS", 10, tax:="")
                      Assert.True(Cmd_Execute("Insert Into Master_Unit (Name) Values ('BOXRSA')"))
                      Assert.True(Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, Type, SalesRate, PurchaseRate, MRPRate) Values (@id, (Select ID From Master_Unit Where Name='BOXRSA'), 12, 'BOX', 110, 90, 120)", "@id", glass))
-                     NewAccount("RSA VAT 5", 50)
-                     Type(screen, 0, "Product", "glass", "RSA GLASS")
+                     NewAccount("RSA VAT 5", 50, "STANDARD")
+                     Type(screen.PGrid, 0, "Product", "glass", screen.CGrid, "RSA GLASS")
                      Assert.Equal(glass, CInt(screen.PGrid.Rows(0).Cells("Product").Tag))
                      Assert.Equal("NOS", screen.PGrid.Rows(0).Cells("Unit").Value)
-                     Type(screen, 0, "Unit", "BOXRSA")
+                     Type(screen.PGrid, 0, "Unit", "BOXRSA")
                      Assert.Equal("BOXRSA", screen.PGrid.Rows(0).Cells("Unit").Value)
                      Assert.Equal(110.0, Val(screen.PGrid.Rows(0).Cells("SalesRate").Value))
                      Assert.Equal(12.0, Val(screen.PGrid.Rows(0).Cells("UnitQty").Value))
@@ -210,7 +156,7 @@ Public Class RetailSmartagentTests
                      Desk.Key(screen.CGrid, Keys.Enter)
                      Assert.Equal("RSA VAT 5", screen.PGrid.Rows(0).Cells("TAX").Value)
                      Assert.Equal(5.5, Val(screen.PGrid.Rows(0).Cells("TAXAmount").Value))
-                     Assert.Equal("116", Ctl(screen, "LInvoicevalue").Text)
+                     Assert.Equal("116", Part(screen, "LInvoicevalue").Text)
                      Done(screen)
                  End Sub)
     End Sub
@@ -222,15 +168,15 @@ Public Class RetailSmartagentTests
                      Dim rice = NewProduct("RSA RICE", 10, "RSA-444")
                      Assert.True(Cmd_Execute("Update Master_Product Set Weightscale=1 Where ID=@id", "@id", rice))
                      NewProduct("zzz", 5)
-                     Type(screen, 0, "Barcode", "RSA-444")
-                     Type(screen, 0, "Weightscale", "1.5")
-                     Type(screen, 0, "Weight", "2")
+                     Type(screen.PGrid, 0, "Barcode", "RSA-444")
+                     Type(screen.PGrid, 0, "Weightscale", "1.5")
+                     Type(screen.PGrid, 0, "Weight", "2")
                      Assert.Equal(30.0, Val(screen.PGrid.Rows(0).Cells("NetAmount").Value))
-                     Type(screen, 1, "Product", "zzz", "zzz")
+                     Type(screen.PGrid, 1, "Product", "zzz", screen.CGrid, "zzz")
                      AnswerInput("RSA HAND MADE BOWL")
-                     Type(screen, 1, "Product", "zzz")
+                     Type(screen.PGrid, 1, "Product", "zzz")
                      Assert.Equal("RSA HAND MADE BOWL", screen.PGrid.Rows(1).Cells("Remarks2").Value)
-                     Assert.Equal("35", Ctl(screen, "LInvoicevalue").Text)
+                     Assert.Equal("35", Part(screen, "LInvoicevalue").Text)
                      Done(screen)
                  End Sub)
     End Sub
@@ -241,8 +187,8 @@ Public Class RetailSmartagentTests
                      Dim screen = Open()
                      NewProduct("RSA CUP", 12, "RSA-555")
                      NewProduct("RSA PLATE", 30, "RSA-556")
-                     Type(screen, 0, "Barcode", "RSA-555")
-                     Type(screen, 1, "Barcode", "RSA-556")
+                     Type(screen.PGrid, 0, "Barcode", "RSA-555")
+                     Type(screen.PGrid, 1, "Barcode", "RSA-556")
                      Desk.Reply(DialogResult.No)
                      Dim asked As New DataGridViewRowCancelEventArgs(screen.PGrid.Rows(0))
                      Desk.Raise(screen.PGrid, "OnUserDeletingRow", asked)
@@ -252,7 +198,7 @@ Public Class RetailSmartagentTests
                      screen.CMSDelete.PerformClick()
                      Assert.Equal(2, screen.PGrid.RowCount)
                      Assert.Equal("RSA PLATE", screen.PGrid.Rows(0).Cells("Product").Value)
-                     Assert.Equal("30", Ctl(screen, "LInvoicevalue").Text)
+                     Assert.Equal("30", Part(screen, "LInvoicevalue").Text)
                      Done(screen)
                  End Sub)
     End Sub
@@ -262,27 +208,10 @@ Public Class RetailSmartagentTests
         Desk.Run(Sub()
                      Dim screen = Open()
                      NewBatch(NewProduct("RSA PEN", 0, "RSA-666", 1), "P-9", 8)
-                     Type(screen, 0, "Barcode", "RSA-666")
+                     Type(screen.PGrid, 0, "Barcode", "RSA-666")
                      screen.PGrid.CurrentCell = screen.PGrid.Rows(0).Cells("Product")
-                     Dim edited As New List(Of String)
-                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
-                                                       edited.Add(f.Text & ":" & f.Value("Name"))
-                                                       f.BTNCancel.PerformClick()
-                                                   End Sub)
-                     screen.EditProduct.PerformClick()
-                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
-                                                       edited.Add(f.Text & ":" & f.Value("BatchNo"))
-                                                       f.BTNCancel.PerformClick()
-                                                   End Sub)
-                     screen.EditBatch.PerformClick()
-                     Assert.Equal({"PRODUCT:RSA PEN", "BATCH:P-9"}, edited)
-                     Dim labels As String = ""
-                     Desk.Answer(Of BARCODE_PRINT)(Sub(f)
-                                                       labels = f.TITLELabel.Text & ":" & String.Join(",", f.LGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "x" & r.Cells(3).Value))
-                                                       f.BTNCancel.PerformClick()
-                                                   End Sub)
-                     screen.BTNBarcodePrint.PerformClick()
-                     Assert.Equal("SALES_SMARTRETAIL:RSA PENx1", labels)
+                     Assert.Equal({"PRODUCT:RSA PEN", "BATCH:P-9"}, Edited(screen.EditProduct, screen.EditBatch))
+                     Assert.Equal("SALES_SMARTRETAIL:RSA PENx1", Labels(Sub() screen.BTNBarcodePrint.PerformClick()))
                      Done(screen)
                  End Sub)
     End Sub
@@ -296,25 +225,25 @@ Public Class RetailSmartagentTests
                      Cmd_Execute("Delete From Hold_Header Where Username=@u", "@u", CInt(user))
                      NewProduct("RSA JUG", 40, "RSA-777")
                      NewProduct("RSA BOWL", 15, "RSA-778")
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
-                     Type(screen, 0, "Barcode", "RSA-777")
+                     Dim vno As String = Part(screen, "TInvoice").Text
+                     Type(screen.PGrid, 0, "Barcode", "RSA-777")
                      CtrlKey(screen, Keys.D1)
                      Assert.Equal(1, screen.PGrid.RowCount)
-                     Assert.Equal(vno, Ctl(screen, "TInvoice").Text)
+                     Assert.Equal(vno, Part(screen, "TInvoice").Text)
                      Assert.Equal(40.0, SingleDouble("Select InvoiceValue From Hold_Header Where VNo='" & user & "hold1'"))
-                     Assert.Equal(Color.Black, Ctl(screen, "hold1").ForeColor)
-                     Type(screen, 0, "Barcode", "RSA-778")
-                     Desk.Click(Ctl(screen, "hold11"))
+                     Assert.Equal(Color.Black, Part(screen, "hold1").ForeColor)
+                     Type(screen.PGrid, 0, "Barcode", "RSA-778")
+                     Desk.Click(Part(screen, "hold11"))
                      Assert.Equal(1, SingleInteger("Select Count(*) From Hold_Body Where VNo='" & user & "hold11'"))
                      ' A screen opened now shows which slots hold bills.
                      Dim other = Open()
-                     Assert.Equal(Color.Black, Ctl(other, "hold11").ForeColor)
-                     Assert.StartsWith(user.ToUpper & "HOLD11 ; Items=", C_String(Ctl(other, "hold11").Tag))
+                     Assert.Equal(Color.Black, Part(other, "hold11").ForeColor)
+                     Assert.StartsWith(user.ToUpper & "HOLD11 ; Items=", C_String(Part(other, "hold11").Tag))
                      Done(other)
-                     Desk.Click(Ctl(screen, "hold1"))
+                     Desk.Click(Part(screen, "hold1"))
                      Assert.Equal("RSA JUG", screen.PGrid.Rows(0).Cells("Product").Value)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Hold_Header Where VNo='" & user & "hold1'"))
-                     Ctl(screen, "TCashreceipt").Text = "40"
+                     Part(screen, "TCashreceipt").Text = "40"
                      CtrlKey(screen, Keys.S)
                      Assert.Equal(40.0, SingleDouble("Select InvoiceValue From Sales_Header Where VNo='" & vno & "'"))
                      Done(screen)
@@ -325,21 +254,18 @@ Public Class RetailSmartagentTests
     Public Sub F7_puts_a_customer_on_the_bill_and_a_new_name_makes_the_account()
         Desk.Run(Sub()
                      Dim screen = Open()
-                     Dim customer = NewAccount("RSA ANITHA", 3)
+                     Dim customer = NewAccount("RSA ANITHA", 3, "STANDARD")
                      Assert.True(Cmd_Execute("Insert Into Sales_Header (VNo, Account, InvoiceValue) Values ('RSA-OLD-1', @a, 250)", "@a", customer))
                      AnswerSearch("RSA ANITHA")
                      Desk.Key(screen, Keys.F7)
-                     Assert.Equal("RSA ANITHA", Ctl(screen, "TAccount").Text)
-                     Assert.Equal(customer, CInt(Ctl(screen, "TAccount").Tag))
-                     Assert.Equal("CREDIT", Ctl(screen, "LTERM").Text)
-                     Assert.Equal("250.00", Ctl(screen, "LBalance").Text)
-                     Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                                      f.SEARCHTXT.Text = "RSA NEW CUSTOMER"
-                                                      Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                                  End Sub)
+                     Assert.Equal("RSA ANITHA", Part(screen, "TAccount").Text)
+                     Assert.Equal(customer, CInt(Part(screen, "TAccount").Tag))
+                     Assert.Equal("CREDIT", Part(screen, "LTERM").Text)
+                     Assert.Equal("250.00", Part(screen, "LBalance").Text)
+                     AnswerSearch("RSA NEW CUSTOMER")
                      Desk.Answer(Of MASTER_EDITOR)(Sub(f) f.BTNSave.PerformClick())
-                     Desk.Click(Ctl(screen, "LAccount"))
-                     Assert.Equal("RSA NEW CUSTOMER", Ctl(screen, "TAccount").Text)
+                     Desk.Click(Part(screen, "LAccount"))
+                     Assert.Equal("RSA NEW CUSTOMER", Part(screen, "TAccount").Text)
                      Assert.Equal(3, SingleInteger("Select AccountType From Master_Account Where Name='RSA NEW CUSTOMER'"))
                      Done(screen)
                  End Sub)
@@ -364,27 +290,27 @@ Public Class RetailSmartagentTests
                      Main.GENERAL_OPTIONS_1("Sales_Attendar_Must_Enter") = "1"
                      Dim screen = Open()
                      Main.GENERAL_OPTIONS_1("Sales_Attendar_Must_Enter") = "0"
-                     Dim salesman = NewAccount("RSA-SM1", 6)
-                     Dim attender = NewAccount("RSA-AT1", 6)
+                     Dim salesman = NewAccount("RSA-SM1", 6, "STANDARD")
+                     Dim attender = NewAccount("RSA-AT1", 6, "STANDARD")
                      NewProduct("RSA VASE", 75, "RSA-888")
                      AnswerBilling("RSA-SM1", "RSA-AT1", "MEERA")
                      CtrlKey(screen, Keys.X)
-                     Assert.Equal(salesman, CInt(Ctl(screen, "LSalesman").Tag))
-                     Type(screen, 0, "Barcode", "RSA-888")
-                     Ctl(screen, "TCashreceipt").Text = "75"
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Assert.Equal(salesman, CInt(Part(screen, "LSalesman").Tag))
+                     Type(screen.PGrid, 0, "Barcode", "RSA-888")
+                     Part(screen, "TCashreceipt").Text = "75"
+                     Dim vno As String = Part(screen, "TInvoice").Text
                      CtrlKey(screen, Keys.S)
-                     Dim bill As DataRow = Header(vno)
+                     Dim bill As DataRow = HeaderRow(vno)
                      Assert.Equal({salesman, attender}, {CInt(bill("Salesman")), CInt(bill("Doctor"))})
                      Assert.Equal("MEERA", bill("Remarks2"))
                      ' A bill saved with no salesman asks for them.
                      AnswerBilling("RSA-SM1", "RSA-AT1", "RAVI")
-                     Type(screen, 0, "Barcode", "RSA-888")
-                     Ctl(screen, "TCashreceipt").Text = "75"
-                     vno = Ctl(screen, "TInvoice").Text
+                     Type(screen.PGrid, 0, "Barcode", "RSA-888")
+                     Part(screen, "TCashreceipt").Text = "75"
+                     vno = Part(screen, "TInvoice").Text
                      Desk.Click(screen.BTNSave)
-                     Assert.Equal("RAVI", Header(vno)("Remarks2"))
-                     Assert.Equal(attender, CInt(Header(vno)("Doctor")))
+                     Assert.Equal("RAVI", HeaderRow(vno)("Remarks2"))
+                     Assert.Equal(attender, CInt(HeaderRow(vno)("Doctor")))
                      Done(screen)
                  End Sub)
     End Sub
@@ -396,7 +322,7 @@ Public Class RetailSmartagentTests
                      Main.GENERAL_OPTIONS_1("Sales_Attendar_Must_Enter") = "1"
                      Dim screen = Open()
                      Main.GENERAL_OPTIONS_1("Sales_Attendar_Must_Enter") = "0"
-                     NewAccount("RSA-SM2", 6)
+                     NewAccount("RSA-SM2", 6, "STANDARD")
                      Dim refused As Boolean
                      Desk.Answer(Of Billingdialog)(Sub(f)
                                                        f.SManID.Text = "RSA-SM2"
@@ -408,7 +334,7 @@ Public Class RetailSmartagentTests
                      CtrlKey(screen, Keys.X)
                      Assert.True(refused)
                      Assert.Empty(Desk.Messages)
-                     Assert.Equal(0, CInt(Ctl(screen, "LSalesman").Tag))
+                     Assert.Equal(0, CInt(Part(screen, "LSalesman").Tag))
                      Done(screen)
                  End Sub)
     End Sub
@@ -417,27 +343,27 @@ Public Class RetailSmartagentTests
     Public Sub F3_turns_the_term_and_ctrl_e_or_its_label_the_tax_type_both_saved_with_the_bill()
         Desk.Run(Sub()
                      Dim screen = Open()
-                     Dim customer = NewAccount("RSA GOPAL", 3)
+                     Dim customer = NewAccount("RSA GOPAL", 3, "STANDARD")
                      NewProduct("RSA DESK", 100, "RSA-901")
                      Desk.Key(screen, Keys.F3)
-                     Assert.Equal("CREDITCARD", Ctl(screen, "LTERM").Text)
+                     Assert.Equal("CREDITCARD", Part(screen, "LTERM").Text)
                      Desk.Key(screen, Keys.F3)
-                     Assert.Equal("CASH", Ctl(screen, "LTERM").Text)
+                     Assert.Equal("CASH", Part(screen, "LTERM").Text)
                      CtrlKey(screen, Keys.E)
-                     Assert.Equal("INTER STATE TAX", Ctl(screen, "LTaxType").Text)
-                     Desk.Click(Ctl(screen, "Label30"))
-                     Assert.Equal("STATE TAX", Ctl(screen, "LTaxType").Text)
+                     Assert.Equal("INTER STATE TAX", Part(screen, "LTaxType").Text)
+                     Desk.Click(Part(screen, "Label30"))
+                     Assert.Equal("STATE TAX", Part(screen, "LTaxType").Text)
                      CtrlKey(screen, Keys.E)
                      AnswerSearch("RSA GOPAL")
                      Desk.Key(screen, Keys.F7)
                      Desk.Key(screen, Keys.F3)
-                     Assert.Equal("CREDITCARD", Ctl(screen, "LTERM").Text)
-                     Type(screen, 0, "Barcode", "RSA-901")
+                     Assert.Equal("CREDITCARD", Part(screen, "LTERM").Text)
+                     Type(screen.PGrid, 0, "Barcode", "RSA-901")
                      ' Paid 30 in cash; the card pays the rest.
-                     Ctl(screen, "TCashreceipt").Text = "30"
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Part(screen, "TCashreceipt").Text = "30"
+                     Dim vno As String = Part(screen, "TInvoice").Text
                      Desk.Key(screen, Keys.End)
-                     Dim bill As DataRow = Header(vno)
+                     Dim bill As DataRow = HeaderRow(vno)
                      Assert.Equal({"CREDITCARD", "INTER STATE TAX"}, {bill("TERM"), bill("TaxType")})
                      Assert.Equal({30D, 70D, 100D}, {CDec(bill("CashReceipt")), CDec(bill("BankReceipt")), CDec(bill("InvoiceValue"))})
                      Assert.Equal(SingleInteger("Select ID From Master_Account Where Name='CREDITCARD'"), CInt(bill("BankAccount")))
@@ -455,23 +381,23 @@ Public Class RetailSmartagentTests
                          Dim screen = Open()
                          NewProduct("RSA LAMP", 100, "RSA-902", rate1:=90)
                          Desk.Key(screen, Keys.F6)
-                         Assert.Equal("PRICE1", Ctl(screen, "TPricelist").Text)
+                         Assert.Equal("PRICE1", Part(screen, "TPricelist").Text)
                          AnswerInput("10")
                          Desk.Key(screen, Keys.F5)
-                         Assert.Equal("10", Ctl(screen, "LAdditional").Text)
-                         Type(screen, 0, "Barcode", "RSA-902")
+                         Assert.Equal("10", Part(screen, "LAdditional").Text)
+                         Type(screen.PGrid, 0, "Barcode", "RSA-902")
                          Assert.Equal(99.0, Val(screen.PGrid.Rows(0).Cells("SalesRate").Value))
                          AnswerInput("5%")
                          Desk.Key(screen, Keys.F9)
-                         Assert.Equal("4.95", Ctl(screen, "LDiscount_II").Text)
-                         Assert.Equal("94", Ctl(screen, "LInvoicevalue").Text)
+                         Assert.Equal("4.95", Part(screen, "LDiscount_II").Text)
+                         Assert.Equal("94", Part(screen, "LInvoicevalue").Text)
                          AnswerInput("9.9")
                          Desk.Click(screen.Label4)
-                         Assert.Equal("89", Ctl(screen, "LInvoicevalue").Text)
+                         Assert.Equal("89", Part(screen, "LInvoicevalue").Text)
                          ' More than SUPERDISCOUNT is refused.
                          AnswerInput("20%")
                          Desk.Key(screen, Keys.F9)
-                         Assert.Equal("89", Ctl(screen, "LInvoicevalue").Text)
+                         Assert.Equal("89", Part(screen, "LInvoicevalue").Text)
                          Done(screen)
                      Finally
                          Main.GENERAL_OPTIONS_1("SUPERDISCOUNT") = "0"
@@ -492,19 +418,19 @@ Public Class RetailSmartagentTests
                          Main.BTNLogin.PerformClick()
                          Dim screen = Open()
                          NewProduct("RSA CLOCK", 20, "RSA-903")
-                         Type(screen, 0, "Barcode", "RSA-903")
-                         Ctl(screen, "TCashreceipt").Text = "20"
-                         Dim vno As String = Ctl(screen, "TInvoice").Text
+                         Type(screen.PGrid, 0, "Barcode", "RSA-903")
+                         Part(screen, "TCashreceipt").Text = "20"
+                         Dim vno As String = Part(screen, "TInvoice").Text
                          CtrlKey(screen, Keys.S)
-                         Assert.Equal(cashier, CInt(Header(vno)("Username")))
+                         Assert.Equal(cashier, CInt(HeaderRow(vno)("Username")))
                          Assert.Equal("RSACASHIER", Main.Username.Text)
                          CtrlKey(screen, Keys.U)
                          Assert.Equal("ADMIN", Main.Username.Text)
-                         Type(screen, 0, "Barcode", "RSA-903")
-                         Ctl(screen, "TCashreceipt").Text = "20"
-                         vno = Ctl(screen, "TInvoice").Text
+                         Type(screen.PGrid, 0, "Barcode", "RSA-903")
+                         Part(screen, "TCashreceipt").Text = "20"
+                         vno = Part(screen, "TInvoice").Text
                          CtrlKey(screen, Keys.S)
-                         Assert.Equal(1, CInt(Header(vno)("Username")))
+                         Assert.Equal(1, CInt(HeaderRow(vno)("Username")))
                          Done(screen)
                      Finally
                          Cmd_Execute("Update General_Options Set Value1='0' Where Description='MULTIUSER_BILLING'")
@@ -518,28 +444,28 @@ Public Class RetailSmartagentTests
     Public Sub A_cash_bill_is_saved_only_when_paid_in_full_and_ctrl_p_and_F12_print_it()
         Desk.Run(Sub()
                      Dim screen = Open()
-                     NewAccount("RSA GST 5", 50)
+                     NewAccount("RSA GST 5", 50, "STANDARD")
                      Dim kettle = NewProduct("RSA INCL KETTLE", 100, "RSA-904", tax:="RSA GST 5")
                      Assert.True(Cmd_Execute("Update Master_Product Set InclRate=1 Where ID=@id", "@id", kettle))
-                     Type(screen, 0, "Barcode", "RSA-904")
+                     Type(screen.PGrid, 0, "Barcode", "RSA-904")
                      ' 100 with its 5% tax in it.
-                     Assert.Equal("4.76", Ctl(screen, "LTax").Text)
-                     Assert.Equal("100", Ctl(screen, "LInvoicevalue").Text)
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Assert.Equal("4.76", Part(screen, "LTax").Text)
+                     Assert.Equal("100", Part(screen, "LInvoicevalue").Text)
+                     Dim vno As String = Part(screen, "TInvoice").Text
                      CtrlKey(screen, Keys.S)
-                     Ctl(screen, "TCashreceipt").Text = "90"
-                     Assert.Equal("10.00", Ctl(screen, "LBalances").Text)
+                     Part(screen, "TCashreceipt").Text = "90"
+                     Assert.Equal("10.00", Part(screen, "LBalances").Text)
                      CtrlKey(screen, Keys.S)
-                     Assert.Equal("Cashbill Not Allow Less Than 100", Ctl(screen, "LStatus").Text)
+                     Assert.Equal("Cashbill Not Allow Less Than 100", Part(screen, "LStatus").Text)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
-                     Ctl(screen, "TCashreceipt").Text = "120"
-                     Assert.Equal("20.00", Ctl(screen, "LRefund").Text)
+                     Part(screen, "TCashreceipt").Text = "120"
+                     Assert.Equal("20.00", Part(screen, "LRefund").Text)
                      Assert.True(Printed(Sub() CtrlKey(screen, Keys.P), "No: " & vno))
-                     Dim bill As DataRow = Header(vno)
+                     Dim bill As DataRow = HeaderRow(vno)
                      Assert.Equal({100D, 120D, 20D, 4.76D}, {CDec(bill("InvoiceValue")), CDec(bill("CashReceipt")), CDec(bill("CashRefund")), CDec(bill("Tax"))})
                      Assert.Equal(kettle, SingleInteger("Select Product From Sales_Body Where VNo='" & vno & "'"))
                      Assert.Equal(1, screen.PGrid.RowCount)
-                     Assert.NotEqual(vno, Ctl(screen, "TInvoice").Text)
+                     Assert.NotEqual(vno, Part(screen, "TInvoice").Text)
                      Assert.True(Printed(Sub() Desk.Key(screen, Keys.F12), "No: " & vno))
                      Done(screen)
                  End Sub)
@@ -552,39 +478,32 @@ Public Class RetailSmartagentTests
                      Assert.True(Cmd_Execute("Insert Into Master_Company (Name) Values ('RSA MAKERS')"))
                      Dim bat = NewProduct("RSA BAT", 500, "RSA-905")
                      Assert.True(Cmd_Execute("Update Master_Product Set Company=(Select ID From Master_Company Where Name='RSA MAKERS') Where ID=@id", "@id", bat))
-                     Type(screen, 0, "Barcode", "RSA-905")
-                     Ctl(screen, "TCashreceipt").Text = "500"
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Type(screen.PGrid, 0, "Barcode", "RSA-905")
+                     Part(screen, "TCashreceipt").Text = "500"
+                     Dim vno As String = Part(screen, "TInvoice").Text
                      CtrlKey(screen, Keys.S)
                      AnswerSearch(vno)
                      CtrlKey(screen, Keys.H)
-                     Assert.Equal(vno, Ctl(screen, "TInvoice").Text)
+                     Assert.Equal(vno, Part(screen, "TInvoice").Text)
                      Assert.Equal("RSA BAT", screen.PGrid.Rows(0).Cells("Product").Value)
                      Assert.Equal("RSA MAKERS", screen.PGrid.Rows(0).Cells("Company").Value)
-                     Assert.Equal("500", Ctl(screen, "TCashreceipt").Text)
+                     Assert.Equal("500", Part(screen, "TCashreceipt").Text)
                      Assert.True(screen.BTNReprint.Visible)
                      Assert.True(Printed(Sub() CtrlKey(screen, Keys.R), "No: " & vno, "(DUPLICATE)"))
-                     Type(screen, 0, "Quantity", "2")
-                     Ctl(screen, "TCashreceipt").Text = "1000"
+                     Type(screen.PGrid, 0, "Quantity", "2")
+                     Part(screen, "TCashreceipt").Text = "1000"
                      CtrlKey(screen, Keys.S)
-                     Assert.Equal(1000D, CDec(Header(vno)("InvoiceValue")))
+                     Assert.Equal(1000D, CDec(HeaderRow(vno)("InvoiceValue")))
                      Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
                      AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
-                     Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                      f.TextBox1.Text = "WRONG"
-                                                      f.BTNOK.PerformClick()
-                                                  End Sub)
+                     AnswerPassword("WRONG")
                      CtrlKey(screen, Keys.D)
                      Assert.Equal({"Wrong Password! Can't Delete It"}, Desk.Messages)
                      Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
                      AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
-                     Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                      f.TextBox1.Text = "ADMIN"
-                                                      f.BTNOK.PerformClick()
-                                                  End Sub)
-                     Desk.Reply(DialogResult.Yes)
+                     AnswerPassword("ADMIN", True)
                      Desk.Click(screen.BTNDELETE)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
@@ -612,13 +531,13 @@ Public Class RetailSmartagentTests
                      Main.GENERAL_OPTIONS_1("NO_NEED_SALES_CASHRECEIPT") = "1"
                      Dim screen = Open(True)
                      Main.GENERAL_OPTIONS_1("NO_NEED_SALES_CASHRECEIPT") = "0"
-                     Dim customer = NewAccount("RSA RETURNER", 3)
+                     Dim customer = NewAccount("RSA RETURNER", 3, "STANDARD")
                      Assert.True(Cmd_Execute("Insert Into Sales_Header (VNo, Account, InvoiceValue, CashReceipt, Date) Values ('RSA-BILL-7', @a, 300, 0, '01/05/2025')", "@a", customer))
                      NewProduct("RSA MUG", 60, "RSA-906")
                      AnswerSearch("RSA RETURNER")
                      Desk.Key(screen, Keys.F7)
-                     Type(screen, 0, "Barcode", "RSA-906")
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Type(screen.PGrid, 0, "Barcode", "RSA-906")
+                     Dim vno As String = Part(screen, "TInvoice").Text
                      Desk.Answer(Of MASTER_RETURNADJUSTMENTS)(Sub(f)
                                                                   Dim bill = f.PGrid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("VNo").Value = "RSA-BILL-7")
                                                                   bill.Cells("Amount").Value = "60"
@@ -626,7 +545,7 @@ Public Class RetailSmartagentTests
                                                               End Sub)
                      CtrlKey(screen, Keys.S)
                      Assert.StartsWith("RR-", vno)
-                     Assert.Equal(60D, CDec(Header(vno, "SalesReturn")("InvoiceValue")))
+                     Assert.Equal(60D, CDec(HeaderRow(vno, "SalesReturn")("InvoiceValue")))
                      Dim adjusted As DataRow = Get_Datatable("Select * From ReturnBillAdjustment_Body Where VNo=@v", "@v", vno).Rows.Cast(Of DataRow).Single
                      Assert.Equal({"RSA-BILL-7", "SALESRETURN", "CREDIT"}, {adjusted("TowardsVNo"), adjusted("Type"), adjusted("Mode")})
                      Assert.Equal({60D, CDec(customer)}, {CDec(adjusted("Amount")), CDec(adjusted("Account"))})

@@ -5,46 +5,8 @@ Imports cynetra
 Public Class SalesSmartagentTests
 
     Private Shared Function Open(Optional ByVal returns As Boolean = False) As MASTER_SALES_SMARTAGENT
-        LogIn()
-        If returns Then Main.SmartagentReturnMenu.PerformClick() Else Main.SmartagentMenu.PerformClick()
-        Return DirectCast(Main.ActiveMdiChild, MASTER_SALES_SMARTAGENT)
+        Return Screens.Open(Of MASTER_SALES_SMARTAGENT)(If(returns, Main.SmartagentReturnMenu, Main.SmartagentMenu))
     End Function
-
-    ''' <summary>Cancels what the screen holds, as its close guard asks, and closes it.</summary>
-    Private Shared Sub Done(ByVal screen As MASTER_SALES_SMARTAGENT)
-        Desk.Click(screen.BTNCancel)
-        screen.Close()
-        Assert.True(screen.IsDisposed)
-    End Sub
-
-    Private Shared Function Ctl(ByVal screen As Form, ByVal name As String) As Control
-        Return PhysicalstockTests.Part(screen, name)
-    End Function
-
-    ''' <summary>Types text into a grid cell as a user does: the cell is entered (its lookup list shows), edited and left.</summary>
-    Private Shared Sub Type(ByVal screen As MASTER_SALES_SMARTAGENT, ByVal row As Integer, ByVal column As String, ByVal text As String)
-        screen.PGrid.CurrentCell = screen.PGrid.Rows(row).Cells(column)
-        screen.PGrid.BeginEdit(True)
-        screen.PGrid.EditingControl.Text = text
-        screen.PGrid.NotifyCurrentCellDirty(True)
-        screen.PGrid.EndEdit()
-    End Sub
-
-    ''' <summary>The next InputBox is answered with text.</summary>
-    Private Shared Sub AnswerInput(ByVal text As String)
-        Desk.Answer(Of Form)(Sub(f)
-                                 f.Controls.OfType(Of TextBox).First.Text = text
-                                 DirectCast(f.AcceptButton, Button).PerformClick()
-                             End Sub)
-    End Sub
-
-    ''' <summary>The next search dialog picks the row named name.</summary>
-    Private Shared Sub AnswerSearch(ByVal name As String)
-        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                         f.SEARCHTXT.Text = name
-                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                     End Sub)
-    End Sub
 
     ''' <summary>A product sold in NOS at rate (PRICE1: rate1), with its barcode, batch flag, tax and group.</summary>
     Private Shared Function NewProduct(ByVal name As String, ByVal rate As Decimal, Optional ByVal barcode As String = "", Optional ByVal batch As Integer = 0, Optional ByVal tax As String = "TAX 0%", Optional ByVal rate1 As Decimal = 0, Optional ByVal group As String = "") As Integer
@@ -60,34 +22,24 @@ Public Class SalesSmartagentTests
         Return SingleInteger("Select Max(ID) From Master_BatchList Where BatchNo='" & number & "'")
     End Function
 
-    ''' <summary>An account of the type, naming no price list; a tax account (type 50) is 5%.</summary>
-    Private Shared Function NewAccount(ByVal name As String, ByVal type As Integer) As Integer
-        Assert.True(Cmd_Execute("Insert Into Master_Account (Name, FullName, AccountType, IsGroup, TaxRate) Values (@n, @n, @t, 'False', 5)", "@n", name, "@t", type))
-        Return SingleInteger("Select ID From Master_Account Where Name='" & name & "'")
-    End Function
-
-    Private Shared Function Header(ByVal vno As String, Optional ByVal table As String = "Sales") As DataRow
-        Return Get_Datatable("Select * From " & table & "_Header Where VNo=@v", "@v", vno).Rows.Cast(Of DataRow).Single
-    End Function
-
     <Fact>
     Public Sub A_bill_opens_numbered_in_its_series_and_new_clears_it()
         Desk.Run(Sub()
                      Dim returns = Open(True)
-                     Assert.StartsWith("SAR-", Ctl(returns, "TInvoice").Text)
+                     Assert.StartsWith("SAR-", Part(returns, "TInvoice").Text)
                      Done(returns)
                      Dim screen = Open()
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Dim vno As String = Part(screen, "TInvoice").Text
                      Assert.StartsWith("SA-", vno)
-                     Assert.Equal("CASH", Ctl(screen, "TAccount").Text)
-                     Assert.Equal(Format(Now, "dddd, dd,MMMM,yyyy"), Ctl(screen, "TDate").Text)
+                     Assert.Equal("CASH", Part(screen, "TAccount").Text)
+                     Assert.Equal(Format(Now, "dddd, dd,MMMM,yyyy"), Part(screen, "TDate").Text)
                      NewProduct("SA TEAPOT", 45, "SA-111")
-                     Type(screen, 0, "Barcode", "SA-111")
+                     Type(screen.PGrid, 0, "Barcode", "SA-111")
                      Assert.Equal("SA TEAPOT", screen.PGrid.Rows(0).Cells("Product").Value)
-                     Assert.Equal("45", Ctl(screen, "LInvoicevalue").Text)
+                     Assert.Equal("45", Part(screen, "LInvoicevalue").Text)
                      Desk.CtrlKey(screen, Keys.N)
                      Assert.Equal(1, screen.PGrid.RowCount)
-                     Assert.Equal(vno, Ctl(screen, "TInvoice").Text)
+                     Assert.Equal(vno, Part(screen, "TInvoice").Text)
                      Desk.CtrlKey(screen, Keys.S)
                      Assert.Equal({"No Rows Found"}, Desk.Messages)
                      Done(screen)
@@ -104,20 +56,20 @@ Public Class SalesSmartagentTests
                      Dim lens = NewProduct("SA LENS", 0, "SA-203", 1)
                      NewBatch(lens, "L-1", 100)
                      Dim second = NewBatch(lens, "L-2", 120)
-                     Type(screen, 0, "Product", "white tea")
+                     Type(screen.PGrid, 0, "Product", "white tea")
                      Assert.Equal("SA WHITE TEA", screen.PGrid.Rows(0).Cells("Product").Value)
-                     Type(screen, 1, "Groupname", "SA DRINKS")
-                     Type(screen, 1, "Product", "tea")
+                     Type(screen.PGrid, 1, "Groupname", "SA DRINKS")
+                     Type(screen.PGrid, 1, "Product", "tea")
                      Assert.Equal("SA GREEN TEA", screen.PGrid.Rows(1).Cells("Product").Value)
                      Desk.Answer(Of MASTER_BATCH)(Sub(f)
                                                       f.DGV.ClearSelection()
                                                       f.DGV.Rows(1).Selected = True
                                                       f.BTNOK.PerformClick()
                                                   End Sub)
-                     Type(screen, 2, "Barcode", "SA-203")
+                     Type(screen.PGrid, 2, "Barcode", "SA-203")
                      Assert.Equal({"SA LENS", "L-2"}, {screen.PGrid.Rows(2).Cells("Product").Value, screen.PGrid.Rows(2).Cells("BatchNO").Value})
                      Assert.Equal(second, CInt(screen.PGrid.Rows(2).Cells("BatchNO").Tag))
-                     Assert.Equal("170", Ctl(screen, "LInvoicevalue").Text)
+                     Assert.Equal("170", Part(screen, "LInvoicevalue").Text)
                      Done(screen)
                  End Sub)
     End Sub
@@ -132,21 +84,21 @@ Public Class SalesSmartagentTests
                      Assert.True(Cmd_Execute("Insert Into Master_Pricelist (ProductName, Unit, Qty, Type, SalesRate, PurchaseRate, MRPRate) Values (@id, (Select ID From Master_Unit Where Name='BOXSA'), 12, 'BOX', 110, 90, 120)", "@id", glass))
                      NewAccount("SMA VAT 5", 50)
                      Dim salesman = NewAccount("SMA RAMU", 6)
-                     Type(screen, 0, "Product", "SA GLASS")
-                     Type(screen, 0, "Unit", "BOXSA")
+                     Type(screen.PGrid, 0, "Product", "SA GLASS")
+                     Type(screen.PGrid, 0, "Unit", "BOXSA")
                      Assert.Equal({110.0, 12.0}, {Val(screen.PGrid.Rows(0).Cells("SalesRate").Value), Val(screen.PGrid.Rows(0).Cells("UnitQty").Value)})
                      ' Picked in the lookup list with Enter.
                      screen.PGrid.CurrentCell = screen.PGrid.Rows(0).Cells("Unit")
                      screen.CGrid.CurrentCell = screen.CGrid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells(1).Value = "NOS").Cells(1)
                      Desk.Key(screen.CGrid, Keys.Enter)
                      Assert.Equal({"NOS", "10"}, {screen.PGrid.Rows(0).Cells("Unit").Value, CStr(Val(screen.PGrid.Rows(0).Cells("SalesRate").Value))})
-                     Type(screen, 0, "TAX", "SMA VAT")
+                     Type(screen.PGrid, 0, "TAX", "SMA VAT")
                      Assert.Equal(0.5, Val(screen.PGrid.Rows(0).Cells("TAXAmount").Value))
-                     Type(screen, 0, "Salesman", "SMA RAMU")
-                     Type(screen, 0, "FreeProduct", "SA COASTER")
-                     Type(screen, 0, "FreeProductQty", "1")
-                     Assert.Equal("10.5", Ctl(screen, "LInvoiceamount").Text)
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Type(screen.PGrid, 0, "Salesman", "SMA RAMU")
+                     Type(screen.PGrid, 0, "FreeProduct", "SA COASTER")
+                     Type(screen.PGrid, 0, "FreeProductQty", "1")
+                     Assert.Equal("10.5", Part(screen, "LInvoiceamount").Text)
+                     Dim vno As String = Part(screen, "TInvoice").Text
                      Desk.CtrlKey(screen, Keys.S)
                      Dim line As DataRow = Get_Datatable("Select * From Sales_Body Where VNo=@v", "@v", vno).Rows(0)
                      Assert.Equal({salesman, SingleInteger("Select ID From Master_Product Where Name='SA COASTER'"), SingleInteger("Select ID From Master_Account Where Name='SMA VAT 5'")}, {CInt(line("Salesman")), CInt(line("FreeProduct")), CInt(line("Tax"))})
@@ -164,14 +116,14 @@ Public Class SalesSmartagentTests
                      NewAccount("SMA GST 5", 50)
                      Dim kettle = NewProduct("SA KETTLE", 100, "SA-302", tax:="SMA GST 5")
                      Assert.True(Cmd_Execute("Update Master_Product Set InclRate=1 Where ID=@id", "@id", kettle))
-                     Type(screen, 0, "Barcode", "SA-301")
-                     Type(screen, 0, "Weightscale", "1.5")
-                     Type(screen, 0, "Weight", "2")
+                     Type(screen.PGrid, 0, "Barcode", "SA-301")
+                     Type(screen.PGrid, 0, "Weightscale", "1.5")
+                     Type(screen.PGrid, 0, "Weight", "2")
                      Assert.Equal(30.0, Val(screen.PGrid.Rows(0).Cells("NetAmount").Value))
-                     Type(screen, 1, "Barcode", "SA-302")
+                     Type(screen.PGrid, 1, "Barcode", "SA-302")
                      ' 100 with its 5% tax in it, rounded.
-                     Assert.Equal({"4.76", "95.24"}, {Ctl(screen, "LTax").Text, CStr(screen.PGrid.Rows(1).Cells("SalesRate").Value)})
-                     Assert.Equal("130", Ctl(screen, "LInvoicevalue").Text)
+                     Assert.Equal({"4.76", "95.24"}, {Part(screen, "LTax").Text, CStr(screen.PGrid.Rows(1).Cells("SalesRate").Value)})
+                     Assert.Equal("130", Part(screen, "LInvoicevalue").Text)
                      Done(screen)
                  End Sub)
     End Sub
@@ -182,37 +134,20 @@ Public Class SalesSmartagentTests
                      Dim screen = Open()
                      NewProduct("SA CUP", 12, "SA-401")
                      NewBatch(NewProduct("SA PEN", 0, "SA-402", 1), "P-9", 8)
-                     Type(screen, 0, "Barcode", "SA-401")
-                     Type(screen, 1, "Barcode", "SA-402")
+                     Type(screen.PGrid, 0, "Barcode", "SA-401")
+                     Type(screen.PGrid, 1, "Barcode", "SA-402")
                      Desk.Reply(DialogResult.No)
                      Dim asked As New DataGridViewRowCancelEventArgs(screen.PGrid.Rows(0))
                      Desk.Raise(screen.PGrid, "OnUserDeletingRow", asked)
                      Assert.True(asked.Cancel)
                      Assert.Equal({"Confirm To Delete This Row?"}, Desk.Messages)
                      screen.PGrid.CurrentCell = screen.PGrid.Rows(1).Cells("Product")
-                     Dim edited As New List(Of String)
-                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
-                                                       edited.Add(f.Text & ":" & f.Value("Name"))
-                                                       f.BTNCancel.PerformClick()
-                                                   End Sub)
-                     screen.EditProduct.PerformClick()
-                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
-                                                       edited.Add(f.Text & ":" & f.Value("BatchNo"))
-                                                       f.BTNCancel.PerformClick()
-                                                   End Sub)
-                     screen.EditBatch.PerformClick()
-                     Assert.Equal({"PRODUCT:SA PEN", "BATCH:P-9"}, edited)
-                     Dim labels As String = ""
-                     Desk.Answer(Of BARCODE_PRINT)(Sub(f)
-                                                       labels = f.TITLELabel.Text & ":" & String.Join(",", f.LGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & "x" & r.Cells(3).Value))
-                                                       f.BTNCancel.PerformClick()
-                                                   End Sub)
-                     screen.BTNBarcodePrint.PerformClick()
-                     Assert.Equal("SALES_SMARTAGENT:SA CUPx1,SA PENx1", labels)
+                     Assert.Equal({"PRODUCT:SA PEN", "BATCH:P-9"}, Edited(screen.EditProduct, screen.EditBatch))
+                     Assert.Equal("SALES_SMARTAGENT:SA CUPx1,SA PENx1", Labels(Sub() screen.BTNBarcodePrint.PerformClick()))
                      screen.PGrid.CurrentCell = screen.PGrid.Rows(0).Cells("Product")
                      screen.CMSDelete.PerformClick()
                      Assert.Equal(2, screen.PGrid.RowCount)
-                     Assert.Equal("8", Ctl(screen, "LInvoicevalue").Text)
+                     Assert.Equal("8", Part(screen, "LInvoicevalue").Text)
                      Done(screen)
                  End Sub)
     End Sub
@@ -226,26 +161,26 @@ Public Class SalesSmartagentTests
                          Dim screen = Open()
                          NewProduct("SA LAMP", 100, "SA-501", rate1:=90)
                          Desk.Key(screen, Keys.F6)
-                         Assert.Equal("PRICE1", Ctl(screen, "TPricelist").Text)
+                         Assert.Equal("PRICE1", Part(screen, "TPricelist").Text)
                          AnswerInput("10")
                          Desk.Key(screen, Keys.F5)
-                         Assert.Equal("10", Ctl(screen, "LAdditional").Text)
-                         Type(screen, 0, "Barcode", "SA-501")
+                         Assert.Equal("10", Part(screen, "LAdditional").Text)
+                         Type(screen.PGrid, 0, "Barcode", "SA-501")
                          Assert.Equal(99.0, Val(screen.PGrid.Rows(0).Cells("SalesRate").Value))
                          AnswerInput("5%")
                          Desk.Key(screen, Keys.F9)
-                         Assert.Equal({"4.95", "94"}, {Ctl(screen, "LDiscount_II").Text, Ctl(screen, "LInvoicevalue").Text})
+                         Assert.Equal({"4.95", "94"}, {Part(screen, "LDiscount_II").Text, Part(screen, "LInvoicevalue").Text})
                          AnswerInput("9.9")
                          Desk.Click(screen.Label4)
-                         Assert.Equal("89", Ctl(screen, "LInvoicevalue").Text)
+                         Assert.Equal("89", Part(screen, "LInvoicevalue").Text)
                          ' More than SUPERDISCOUNT is refused.
                          AnswerInput("20%")
                          Desk.Key(screen, Keys.F9)
-                         Assert.Equal("89", Ctl(screen, "LInvoicevalue").Text)
+                         Assert.Equal("89", Part(screen, "LInvoicevalue").Text)
                          ' A new bill has the customer's price list and no additional % or discount.
                          Desk.CtrlKey(screen, Keys.N)
-                         Type(screen, 0, "Barcode", "SA-501")
-                         Assert.Equal({"STANDARD", "100"}, {Ctl(screen, "TPricelist").Text, Ctl(screen, "LInvoicevalue").Text})
+                         Type(screen.PGrid, 0, "Barcode", "SA-501")
+                         Assert.Equal({"STANDARD", "100"}, {Part(screen, "TPricelist").Text, Part(screen, "LInvoicevalue").Text})
                          Done(screen)
                      Finally
                          Main.GENERAL_OPTIONS_1("SUPERDISCOUNT") = "0"
@@ -261,28 +196,28 @@ Public Class SalesSmartagentTests
                      Dim salesman = NewAccount("SMA-SM1", 6)
                      NewProduct("SA DESK", 100, "SA-601")
                      Assert.True(Cmd_Execute("Insert Into Sales_Header (VNo, Account, InvoiceValue, CashReceipt) Values ('SMA-OLD-1', @a, 250, 0)", "@a", customer))
-                     PhysicalstockTests.PickDate(New Date(2025, 3, 4))
+                     PickDate(New Date(2025, 3, 4))
                      Desk.Key(screen, Keys.F2)
-                     Assert.Equal(Format(New Date(2025, 3, 4), "dddd, dd,MMMM,yyyy"), Ctl(screen, "TDate").Text)
+                     Assert.Equal(Format(New Date(2025, 3, 4), "dddd, dd,MMMM,yyyy"), Part(screen, "TDate").Text)
                      AnswerSearch("SMA GOPAL")
                      Desk.Key(screen, Keys.F7)
-                     Assert.Equal({"SMA GOPAL", "250.00", "STANDARD"}, {Ctl(screen, "TAccount").Text, Ctl(screen, "LBalance").Text, Ctl(screen, "TPricelist").Text})
+                     Assert.Equal({"SMA GOPAL", "250.00", "STANDARD"}, {Part(screen, "TAccount").Text, Part(screen, "LBalance").Text, Part(screen, "TPricelist").Text})
                      AnswerSearch("SMA-SM1")
                      Desk.Key(screen, Keys.F11)
                      AnswerInput("THANK YOU")
                      Desk.Key(screen, Keys.F1)
                      AnswerSearch("SMA GOPAL")
                      Desk.Key(screen, Keys.F4)
-                     Type(screen, 0, "Barcode", "SA-601")
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
-                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Key(screen, Keys.End))))
-                     Dim bill As DataRow = Header(vno)
+                     Type(screen.PGrid, 0, "Barcode", "SA-601")
+                     Dim vno As String = Part(screen, "TInvoice").Text
+                     Assert.Contains("No: " & vno, Text(Printed(Sub() Desk.Key(screen, Keys.End))))
+                     Dim bill As DataRow = HeaderRow(vno)
                      Assert.Equal({customer, salesman, customer}, {CInt(bill("Account")), CInt(bill("Salesman")), CInt(bill("PointsCustomer"))})
                      Assert.Equal("THANK YOU", bill("Message"))
                      Assert.Equal({100D, 0D}, {CDec(bill("InvoiceValue")), CDec(bill("CashReceipt"))})
                      Assert.Equal(New Date(2025, 3, 4), CDate(bill("Date")))
                      Assert.Equal(1, screen.PGrid.RowCount)
-                     Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() Desk.Key(screen, Keys.F12))))
+                     Assert.Contains("No: " & vno, Text(Printed(Sub() Desk.Key(screen, Keys.F12))))
                      Done(screen)
                  End Sub)
     End Sub
@@ -294,27 +229,23 @@ Public Class SalesSmartagentTests
                      NewProduct("SA BAT", 500, "SA-701")
                      AnswerInput("5")
                      Desk.Key(screen, Keys.F5)
-                     Type(screen, 0, "Barcode", "SA-701")
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Type(screen.PGrid, 0, "Barcode", "SA-701")
+                     Dim vno As String = Part(screen, "TInvoice").Text
                      Desk.CtrlKey(screen, Keys.S)
-                     Assert.Equal(525D, CDec(Header(vno)("InvoiceValue")))
+                     Assert.Equal(525D, CDec(HeaderRow(vno)("InvoiceValue")))
                      AnswerSearch(vno)
                      Desk.CtrlKey(screen, Keys.H)
-                     Assert.Equal(vno, Ctl(screen, "TInvoice").Text)
-                     Assert.Equal({"SA BAT", "SA-701", "5"}, {screen.PGrid.Rows(0).Cells("Product").Value, screen.PGrid.Rows(0).Cells("Barcode").Value, Ctl(screen, "LAdditional").Text})
-                     Assert.Contains("(DUPLICATE)", PrintTests.Text(PrintTests.Printed(Sub() Desk.CtrlKey(screen, Keys.R))))
-                     Type(screen, 0, "Quantity", "2")
+                     Assert.Equal(vno, Part(screen, "TInvoice").Text)
+                     Assert.Equal({"SA BAT", "SA-701", "5"}, {screen.PGrid.Rows(0).Cells("Product").Value, screen.PGrid.Rows(0).Cells("Barcode").Value, Part(screen, "LAdditional").Text})
+                     Assert.Contains("(DUPLICATE)", Text(Printed(Sub() Desk.CtrlKey(screen, Keys.R))))
+                     Type(screen.PGrid, 0, "Quantity", "2")
                      Desk.CtrlKey(screen, Keys.S)
-                     Assert.Equal(1050D, CDec(Header(vno)("InvoiceValue")))
+                     Assert.Equal(1050D, CDec(HeaderRow(vno)("InvoiceValue")))
                      Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
                      ' A wrong password refuses the delete; the admin's, once confirmed, deletes the bill.
                      For Each password As String In {"WRONG", "ADMIN"}
-                         PhysicalstockTests.Load(screen, screen.BTNSearch, vno)
-                         Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                          f.TextBox1.Text = password
-                                                          f.BTNOK.PerformClick()
-                                                      End Sub)
-                         Desk.Reply(DialogResult.Yes)
+                         AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
+                         AnswerPassword(password, True)
                          Desk.CtrlKey(screen, Keys.D)
                      Next
                      Assert.Equal({"Wrong Password! Can't Delete It", "Confirm To Delete This " & vno & " Voucher?", "Deleted Successfully"}, Desk.Messages)
@@ -346,15 +277,15 @@ Public Class SalesSmartagentTests
                      NewProduct("SA MUG", 60, "SA-801")
                      AnswerSearch("SMA RETURNER")
                      Desk.Key(screen, Keys.F7)
-                     Type(screen, 0, "Barcode", "SA-801")
-                     Dim vno As String = Ctl(screen, "TInvoice").Text
+                     Type(screen.PGrid, 0, "Barcode", "SA-801")
+                     Dim vno As String = Part(screen, "TInvoice").Text
                      Desk.Answer(Of MASTER_RETURNADJUSTMENTS)(Sub(f)
                                                                   f.PGrid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.Cells("VNo").Value = "SMA-BILL-7").Cells("Amount").Value = "60"
                                                                   f.BTNOK.PerformClick()
                                                               End Sub)
                      Desk.CtrlKey(screen, Keys.S)
                      Assert.StartsWith("SAR-", vno)
-                     Assert.Equal(60D, CDec(Header(vno, "SalesReturn")("InvoiceValue")))
+                     Assert.Equal(60D, CDec(HeaderRow(vno, "SalesReturn")("InvoiceValue")))
                      Dim adjusted As DataRow = Get_Datatable("Select * From ReturnBillAdjustment_Body Where VNo=@v", "@v", vno).Rows.Cast(Of DataRow).Single
                      Assert.Equal({"SMA-BILL-7", "SALESRETURN", "CREDIT"}, {adjusted("TowardsVNo"), adjusted("Type"), adjusted("Mode")})
                      Assert.Equal({60D, CDec(customer)}, {CDec(adjusted("Amount")), CDec(adjusted("Account"))})
@@ -379,16 +310,16 @@ Public Class SalesSmartagentTests
                          Main.BTNLogin.PerformClick()
                          Dim screen = Open()
                          NewProduct("SA CLOCK", 20, "SA-901")
-                         Type(screen, 0, "Barcode", "SA-901")
-                         Dim vno As String = Ctl(screen, "TInvoice").Text
+                         Type(screen.PGrid, 0, "Barcode", "SA-901")
+                         Dim vno As String = Part(screen, "TInvoice").Text
                          Desk.CtrlKey(screen, Keys.S)
-                         Assert.Equal(cashier, CInt(Header(vno)("Username")))
+                         Assert.Equal(cashier, CInt(HeaderRow(vno)("Username")))
                          Desk.CtrlKey(screen, Keys.U)
                          Assert.Equal("ADMIN", Main.Username.Text)
-                         Type(screen, 0, "Barcode", "SA-901")
-                         vno = Ctl(screen, "TInvoice").Text
+                         Type(screen.PGrid, 0, "Barcode", "SA-901")
+                         vno = Part(screen, "TInvoice").Text
                          Desk.CtrlKey(screen, Keys.S)
-                         Assert.Equal(1, CInt(Header(vno)("Username")))
+                         Assert.Equal(1, CInt(HeaderRow(vno)("Username")))
                          Done(screen)
                      Finally
                          Cmd_Execute("Update General_Options Set Value1='0' Where Description='MULTIUSER_BILLING'")

@@ -7,14 +7,7 @@ Imports cynetra
 Public Class SalesSupermartTests
 
     Private Shared Function Opened() As MASTER_SALES_SUPERMART
-        LogIn()
-        Main.SupermartMenu.PerformClick()
-        Return DirectCast(Main.ActiveMdiChild, MASTER_SALES_SUPERMART)
-    End Function
-
-    ''' <summary>A control of the screen by name (the screen keeps most of them Private).</summary>
-    Private Shared Function Part(ByVal screen As Form, ByVal name As String) As Control
-        Return screen.Controls.Find(name, True).Single
+        Return Screens.Open(Of MASTER_SALES_SUPERMART)(Main.SupermartMenu)
     End Function
 
     Private Shared Function Product(ByVal name As String, ByVal rate As Decimal, Optional ByVal inclusive As Integer = 0, Optional ByVal tax As String = "TAX 0%", Optional ByVal batched As Integer = 0) As Integer
@@ -24,11 +17,6 @@ Public Class SalesSupermartTests
         Assert.True(Cmd_Execute("Update Master_Product Set DefaultUnit=(Select Max(ID) From Master_Pricelist) Where ID=@id", "@id", id))
         Return id
     End Function
-
-    Private Shared Sub Scan(ByVal screen As MASTER_SALES_SUPERMART, ByVal code As String)
-        screen.TBatchNo.Text = code
-        Desk.Key(screen.TBatchNo, Keys.Enter)
-    End Sub
 
     Private Shared Sub Tender(ByVal screen As MASTER_SALES_SUPERMART, ByVal cash As String)
         screen.TCashreceipt.Text = cash
@@ -41,31 +29,9 @@ Public Class SalesSupermartTests
         Desk.Key(screen.TCashreceipt, Keys.Enter)
     End Sub
 
-    ''' <summary>The next search dialog picks what typing text finds.</summary>
-    Private Shared Sub Pick(ByVal text As String)
-        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                         f.SEARCHTXT.Text = text
-                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                     End Sub)
-    End Sub
-
-    ''' <summary>The next InputBox (a plain form under Mono) is answered with text.</summary>
-    Private Shared Sub Answer(ByVal text As String)
-        Desk.Answer(Of Form)(Sub(f)
-                                 f.Controls.OfType(Of TextBox).Single.Text = text
-                                 f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                             End Sub)
-    End Sub
-
     Private Shared Function Header(ByVal vno As String, ByVal column As String) As String
         Return SingleString("Select " & column & " From Sales_Header Where VNo='" & vno & "'")
     End Function
-
-    Private Shared Sub Done(ByVal screen As MASTER_SALES_SUPERMART)
-        Desk.Click(screen.BTNCancel)
-        screen.Close()
-        Assert.True(screen.IsDisposed)
-    End Sub
 
     <Fact>
     Public Sub Opens_from_the_sales_menu_as_a_new_bill_and_New_clears_it()
@@ -82,7 +48,7 @@ Public Class SalesSupermartTests
                      Assert.True(screen.Product.Visible)
                      Assert.Equal("TAX", screen.TAXAmount.HeaderText)
                      Assert.False(screen.PurchaseRate.Visible)
-                     Scan(screen, "SM OPEN SOAP")
+                     Scan(screen.TBatchNo, "SM OPEN SOAP")
                      Assert.Equal(1, screen.PGrid.RowCount)
                      Desk.Key(screen, Keys.Control Or Keys.N)
                      Assert.Equal(0, screen.PGrid.RowCount)
@@ -98,7 +64,7 @@ Public Class SalesSupermartTests
                      Dim oil As Integer = Product("SM LINE OIL", 100, batched:=1)
                      Assert.True(Cmd_Execute("Insert Into Master_BatchList (Product, BatchNo, SalesRate, MRP, Quantity) Values (@p, 'OIL-B1', 90, 95, 7), (@p, 'OIL-B2', 80, 85, 3)", "@p", oil))
                      Dim screen As MASTER_SALES_SUPERMART = Opened()
-                     Scan(screen, "SM LINE RICE")
+                     Scan(screen.TBatchNo, "SM LINE RICE")
                      Dim rice As DataGridViewRow = screen.PGrid.Rows(0)
                      Assert.Equal("SM LINE RICE", rice.Cells("Product").Value)
                      Assert.Equal("BASE", rice.Cells("BatchNO").Value)
@@ -118,7 +84,7 @@ Public Class SalesSupermartTests
                      Assert.Equal(3, Val(rice.Cells("Quantity").Value))
 
                      ' A batch number gives that batch's line at its own rate.
-                     Scan(screen, "oil-b1")
+                     Scan(screen.TBatchNo, "oil-b1")
                      Assert.Equal("OIL-B1", screen.PGrid.Rows(1).Cells("BatchNO").Value)
                      Assert.Equal(90, Val(screen.PGrid.Rows(1).Cells("SalesRate").Value))
                      ' The barcode of a product kept in batches asks for the batch.
@@ -128,17 +94,17 @@ Public Class SalesSupermartTests
                                                       f.DGV.CurrentRow.Cells("BQty").Value = "2"
                                                       f.BTNOK.PerformClick()
                                                   End Sub)
-                     Scan(screen, "SM LINE OIL")
+                     Scan(screen.TBatchNo, "SM LINE OIL")
                      Assert.Equal("OIL-B2", screen.PGrid.Rows(2).Cells("BatchNO").Value)
                      Assert.Equal(160, Val(screen.PGrid.Rows(2).Cells("NetAmount").Value))
                      ' F6 turns to the next price list, whose rate the next line takes.
                      Assert.True(Cmd_Execute("Update Master_Pricelist Set SalesRate1=38 Where ProductName=(Select ID From Master_Product Where Name='SM LINE RICE')"))
                      Desk.Key(screen, Keys.F6)
                      Assert.Equal("PRICE1", Part(screen, "TPricelist").Text)
-                     Scan(screen, "SM LINE RICE")
+                     Scan(screen.TBatchNo, "SM LINE RICE")
                      Assert.Equal(38, Val(screen.PGrid.Rows(3).Cells("SalesRate").Value))
                      ' An unknown code adds nothing.
-                     Scan(screen, "NO SUCH CODE")
+                     Scan(screen.TBatchNo, "NO SUCH CODE")
                      Assert.Equal(4, screen.PGrid.RowCount)
                      Assert.Equal("No Product Or Batch NO SUCH CODE", screen.LStatus.Text)
                      Done(screen)
@@ -150,7 +116,7 @@ Public Class SalesSupermartTests
         Desk.Run(Sub()
                      Product("SM CASH TEA", 50)
                      Dim screen As MASTER_SALES_SUPERMART = Opened()
-                     Scan(screen, "SM CASH TEA")
+                     Scan(screen.TBatchNo, "SM CASH TEA")
                      screen.TCashreceipt.Text = "30"
                      Assert.Equal("20", Part(screen, "LBalance").Text)
                      Assert.Equal("0", Part(screen, "LRefund").Text)
@@ -178,11 +144,11 @@ Public Class SalesSupermartTests
                      Assert.Equal("CREDITCARD", Part(screen, "TAccount").Text)
                      Desk.Key(screen, Keys.F3)
                      Assert.Equal("CASH", Part(screen, "TAccount").Text)
-                     Pick("SM RAVI")
+                     AnswerSearch("SM RAVI")
                      Desk.Key(screen, Keys.F7)
                      Assert.Equal("SM RAVI", Part(screen, "TAccount").Text)
                      Assert.Contains("RAVI KUMAR", Part(screen, "LAcccountinformation").Text)
-                     Scan(screen, "SM CREDIT JAM")
+                     Scan(screen.TBatchNo, "SM CREDIT JAM")
                      Dim vno As String = Part(screen, "TInvoice").Text
                      ' A credit bill is kept only from the cash box, once the cashier is in it.
                      screen.TCashreceipt.BackColor = Drawing.Color.Azure
@@ -206,8 +172,8 @@ Public Class SalesSupermartTests
                      Main.GENERAL_OPTIONS_1("POINTS") = "1"
                      Try
                          Dim screen As MASTER_SALES_SUPERMART = Opened()
-                         Scan(screen, "SM POINTS MILK")
-                         Pick("SM MEENA")
+                         Scan(screen.TBatchNo, "SM POINTS MILK")
+                         AnswerSearch("SM MEENA")
                          Desk.Key(screen, Keys.F1)
                          Assert.Equal("SM MEENA-MEENA S", Part(screen, "LPointsCustomer").Text)
                          Assert.Equal("9400000001-THRISSUR", Part(screen, "LPointscustomerdetails").Text)
@@ -222,8 +188,8 @@ Public Class SalesSupermartTests
                          Assert.Equal("5.00", SingleString("Select PointsCredit From Master_Account Where Name='SM MEENA'"))
                          ' Credit points add the points of the customer's other bills.
                          Main.GENERAL_OPTIONS_4("POINTS") = "CREDITPOINTDISCOUNT"
-                         Scan(screen, "SM POINTS MILK")
-                         Pick("SM MEENA")
+                         Scan(screen.TBatchNo, "SM POINTS MILK")
+                         AnswerSearch("SM MEENA")
                          Desk.Click(Part(screen, "LPoint1"))
                          Assert.Equal("5.2", Part(screen, "LOldpoints").Text)
                          Assert.Equal("8.2", Part(screen, "LBalancepoint").Text)
@@ -243,15 +209,15 @@ Public Class SalesSupermartTests
                      Main.GENERAL_OPTIONS_1("SUPERDISCOUNT") = "10"
                      Try
                          Dim screen As MASTER_SALES_SUPERMART = Opened()
-                         Scan(screen, "SM DISC BREAD")
+                         Scan(screen.TBatchNo, "SM DISC BREAD")
                          ' The InputBox: 10% of the net 400.
-                         Answer("10%")
+                         AnswerInput("10%")
                          screen.TQuantity.Text = "2"
                          Desk.Key(screen, Keys.F9)
                          Assert.Equal("40", Part(screen, "LDiscount_II").Text)
                          Assert.Equal("360", Part(screen, "LInvoicevalue").Text)
                          ' More than the option allows is not given.
-                         Answer("15%")
+                         AnswerInput("15%")
                          Desk.Key(screen, Keys.F9)
                          Assert.Equal("360", Part(screen, "LInvoicevalue").Text)
                          Dim vno As String = Part(screen, "TInvoice").Text
@@ -270,11 +236,8 @@ Public Class SalesSupermartTests
         Desk.Run(Sub()
                      Product("SM DATE SALT", 15)
                      Dim screen As MASTER_SALES_SUPERMART = Opened()
-                     Scan(screen, "SM DATE SALT")
-                     Desk.Answer(Of DATESEARCH)(Sub(f)
-                                                    f.MCalender.SetDate(#3/5/2024#)
-                                                    Desk.Raise(f.MCalender, "OnDateSelected", New DateRangeEventArgs(#3/5/2024#, #3/5/2024#))
-                                                End Sub)
+                     Scan(screen.TBatchNo, "SM DATE SALT")
+                     PickDate(#3/5/2024#)
                      Desk.Key(screen, Keys.F2)
                      Assert.Equal("Tuesday,  05 , March,  2024", Part(screen, "TDate").Text)
                      Dim vno As String = Part(screen, "TInvoice").Text
@@ -291,7 +254,7 @@ Public Class SalesSupermartTests
                      Product("SM HOLD FLOUR", 35)
                      Dim screen As MASTER_SALES_SUPERMART = Opened()
                      Dim vno As String = Part(screen, "TInvoice").Text
-                     Scan(screen, "SM HOLD SUGAR")
+                     Scan(screen.TBatchNo, "SM HOLD SUGAR")
                      Desk.Click(Part(screen, "hold11"))
                      Assert.Equal(0, screen.PGrid.RowCount)
                      Assert.Equal(vno, Part(screen, "TInvoice").Text)
@@ -301,7 +264,7 @@ Public Class SalesSupermartTests
                      screen = Opened()
                      Assert.Equal(Drawing.Color.Black, Part(screen, "hold11").ForeColor)
                      Assert.StartsWith("HOLD11 ; Items=1", Part(screen, "hold11").Tag.ToString)
-                     Scan(screen, "SM HOLD FLOUR")
+                     Scan(screen.TBatchNo, "SM HOLD FLOUR")
                      Desk.Click(Part(screen, "hold11"))
                      Assert.Equal("Cancel/Save Current Record and UnHold Records", screen.LStatus.Text)
                      Assert.Equal("SM HOLD FLOUR", screen.PGrid.Rows(0).Cells("Product").Value)
@@ -320,7 +283,7 @@ Public Class SalesSupermartTests
                      Dim soap As Integer = Product("SM SAVE SOAP", 30)
                      Product("SM PRINT COMB", 12)
                      Dim screen As MASTER_SALES_SUPERMART = Opened()
-                     Scan(screen, "SM SAVE SOAP")
+                     Scan(screen.TBatchNo, "SM SAVE SOAP")
                      screen.TQuantity.Text = "2"
                      Dim vno As String = Part(screen, "TInvoice").Text
                      Tender(screen, "100")
@@ -330,14 +293,14 @@ Public Class SalesSupermartTests
                      Assert.Equal("2.000", SingleString("Select Quantity From Sales_Body Where VNo='" & vno & "' And Product=" & soap))
                      Assert.Equal(vno, Part(screen, "LLastInvoice").Text)
                      Assert.Equal(0, screen.PGrid.RowCount)
-                     Dim printed As String = Part(screen, "TInvoice").Text
-                     Assert.NotEqual(vno, printed)
-                     Scan(screen, "SM PRINT COMB")
+                     Dim number As String = Part(screen, "TInvoice").Text
+                     Assert.NotEqual(vno, number)
+                     Scan(screen.TBatchNo, "SM PRINT COMB")
                      Tender(screen, "12")
-                     Dim page As String = PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(Part(screen, "BTNPrint"))))
-                     Assert.Contains("No: " & printed, page)
+                     Dim page As String = Text(Printed(Sub() Desk.Click(Part(screen, "BTNPrint"))))
+                     Assert.Contains("No: " & number, page)
                      Assert.Contains("SM PRINT COMB", page)
-                     Assert.Equal("12.00", Header(printed, "InvoiceValue"))
+                     Assert.Equal("12.00", Header(number, "InvoiceValue"))
                      Done(screen)
                  End Sub)
     End Sub
@@ -351,8 +314,8 @@ Public Class SalesSupermartTests
                      Assert.True(Cmd_Execute("Insert Into Master_BatchList (Product, BatchNo, SalesRate, Size) Values (@p, 'SH-XL', 300, (Select ID From Master_Size Where Name='SM XL'))", "@p", shirt))
                      Product("SM SEARCH GHEE", 110, inclusive:=1, tax:="SM TAX 10%")
                      Dim screen As MASTER_SALES_SUPERMART = Opened()
-                     Scan(screen, "SH-XL")
-                     Scan(screen, "SM SEARCH GHEE")
+                     Scan(screen.TBatchNo, "SH-XL")
+                     Scan(screen.TBatchNo, "SM SEARCH GHEE")
                      Assert.Equal("410", Part(screen, "LInvoicevalue").Text)
                      Desk.Key(screen, Keys.Control Or Keys.H)
                      Assert.Equal("Cancel/Save Current Records!, Can't Search", screen.LStatus.Text)
@@ -360,7 +323,7 @@ Public Class SalesSupermartTests
                      Pay(screen, "410")
                      Dim fresh As String = Part(screen, "TInvoice").Text
                      For Each typed As String In {"NO SUCH BILL", vno}
-                         Pick(typed)
+                         AnswerSearch(typed)
                          Desk.Click(screen.BTNSearch)
                          If typed <> vno Then Assert.Equal(fresh, Part(screen, "TInvoice").Text) : Assert.False(screen.BTNDELETE.Visible)
                      Next
@@ -388,17 +351,13 @@ Public Class SalesSupermartTests
         Desk.Run(Sub()
                      Product("SM DELETE EGG", 6)
                      Dim screen As MASTER_SALES_SUPERMART = Opened()
-                     Scan(screen, "SM DELETE EGG")
+                     Scan(screen.TBatchNo, "SM DELETE EGG")
                      Dim vno As String = Part(screen, "TInvoice").Text
                      Pay(screen, "6")
                      For Each password As String In {"WRONG", "ADMIN"}
-                         Pick(vno)
+                         AnswerSearch(vno)
                          Desk.Key(screen, Keys.Control Or Keys.H)
-                         Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                          f.TextBox1.Text = password
-                                                          f.BTNOK.PerformClick()
-                                                      End Sub)
-                         Desk.Reply(DialogResult.Yes)
+                         AnswerPassword(password, True)
                          Desk.Click(screen.BTNDELETE)
                      Next
                      Assert.Equal({"Wrong Password! Can't Delete It", "Confirm To Delete This " & vno & " Voucher?", "Deleted Successfully"}, Desk.Messages)
@@ -416,15 +375,15 @@ Public Class SalesSupermartTests
                      Dim screen As MASTER_SALES_SUPERMART = Opened()
                      Desk.Key(screen, Keys.F12)
                      Assert.Equal({"Bill No Not Available For Reprint?"}, Desk.Messages)
-                     Scan(screen, "SM REPRINT PEN")
+                     Scan(screen.TBatchNo, "SM REPRINT PEN")
                      Dim vno As String = Part(screen, "TInvoice").Text
                      Pay(screen, "10")
-                     Dim page As String = PrintTests.Text(PrintTests.Printed(Sub() Desk.Key(screen, Keys.F12)))
+                     Dim page As String = Text(Printed(Sub() Desk.Key(screen, Keys.F12)))
                      Assert.Contains("SUPERMART (DUPLICATE)", page)
                      Assert.Contains("No: " & vno, page)
-                     Pick(vno)
+                     AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
-                     page = PrintTests.Text(PrintTests.Printed(Sub() Desk.Click(screen.BTNReprint)))
+                     page = Text(Printed(Sub() Desk.Click(screen.BTNReprint)))
                      Assert.Contains("SUPERMART (DUPLICATE)", page)
                      Assert.Contains("SM REPRINT PEN", page)
                      Done(screen)
@@ -457,7 +416,7 @@ Public Class SalesSupermartTests
         Desk.Run(Sub()
                      Product("SM CLOSE NUT", 5)
                      Dim screen As MASTER_SALES_SUPERMART = Opened()
-                     Scan(screen, "SM CLOSE NUT")
+                     Scan(screen.TBatchNo, "SM CLOSE NUT")
                      screen.Close()
                      Assert.False(screen.IsDisposed)
                      Assert.Equal({"Please data not cleared in  "}, Desk.Messages)

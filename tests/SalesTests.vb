@@ -1,5 +1,4 @@
 Imports cynetra
-Imports P = cynetra.Tests.PhysicalstockTests
 
 ''' <summary>
 ''' The general sales bill and its return (Master_Sales), opened from MAINFORM's Sales menu and used
@@ -8,53 +7,20 @@ Imports P = cynetra.Tests.PhysicalstockTests
 Public Class SalesTests
 
     Private Shared Function Open(Optional ByVal menu As ToolStripMenuItem = Nothing) As Master_Sales
-        LogIn()
-        If menu Is Nothing Then menu = Main.SalesBillMenu
-        menu.PerformClick()
-        Return DirectCast(Main.ActiveMdiChild, Master_Sales)
+        Return Screens.Open(Of Master_Sales)(If(menu, Main.SalesBillMenu))
     End Function
-
-    ''' <summary>Goes into a box of the header or the quick entry, types text and presses Enter.</summary>
-    Private Shared Sub Pick(ByVal box As TextBox, ByVal text As String)
-        Desk.Raise(box, "OnEnter", EventArgs.Empty)
-        box.Text = text
-        Desk.Key(box, Keys.Enter)
-    End Sub
 
     ''' <summary>The party (a new customer, or CASH for none) and the seeded salesman COUNTER picked in the header.</summary>
     Private Shared Function Party(ByVal screen As Master_Sales, Optional ByVal name As String = "CASH", Optional ByVal limit As Decimal = 0) As Integer
         If name <> "CASH" Then Assert.True(Cmd_Execute("Insert Into Master_Account (Name, FullName, Address1, City, Phone1, AccountType, IsGroup, CreditLimit) Values (@name, @name, 'MAIN ROAD', 'KOCHI', '9800000001', 3, 'False', @limit)", "@name", name, "@limit", limit))
         Pick(screen.TAccount, name)
         Pick(screen.TSalesman, "COUNTER")
-        Return SingleInteger("Select ID From Master_Account Where Name='" & name & "'")
+        Return AccountID(name)
     End Function
-
-    Private Shared Function Cell(ByVal screen As Master_Sales, ByVal row As Integer, ByVal column As String) As Decimal
-        Return CDec(Val(screen.PGrid.Rows(row).Cells(column).Value & ""))
-    End Function
-
-    Private Shared Function Header(ByVal vno As String, ByVal columns As String, Optional ByVal table As String = "SALES") As Object()
-        Return Get_Datatable("Select " & columns & " From " & table & "_Header Where VNo=@vno", "@vno", vno).Rows(0).ItemArray
-    End Function
-
-    Private Shared Function Lines(ByVal vno As String, ByVal columns As String, Optional ByVal table As String = "SALES") As DataTable
-        Return Get_Datatable("Select " & columns & " From " & table & "_Body Where VNo=@vno Order By ID", "@vno", vno)
-    End Function
-
-    ''' <summary>Runs body with an option of GENERAL_OPTIONS_1 set, then sets it back.</summary>
-    Private Shared Sub WithOption(ByVal key As String, ByVal value As String, ByVal body As Action)
-        Dim was As Object = Main.GENERAL_OPTIONS_1(key)
-        Main.GENERAL_OPTIONS_1(key) = value
-        Try
-            body()
-        Finally
-            Main.GENERAL_OPTIONS_1(key) = was
-        End Try
-    End Sub
 
     ''' <summary>A bill of a new product (rate 50) for CASH, saved; gives its number.</summary>
     Private Shared Function Saved_Bill(ByVal screen As Master_Sales, ByVal product As String) As String
-        P.NewProduct(product)
+        NewProduct(product)
         Party(screen)
         Pick(screen.TBatchNo, product)
         Dim vno As String = screen.TInvoice.Text
@@ -62,38 +28,11 @@ Public Class SalesTests
         Return vno
     End Function
 
-    ''' <summary>Types text into a grid cell as a user does: the cell is entered, edited and left.</summary>
-    Private Shared Sub Type(ByVal screen As Master_Sales, ByVal row As Integer, ByVal column As String, ByVal text As String)
-        screen.PGrid.CurrentCell = screen.PGrid.Rows(row).Cells(column)
-        screen.PGrid.BeginEdit(True)
-        screen.PGrid.EditingControl.Text = text
-        screen.PGrid.NotifyCurrentCellDirty(True)
-        screen.PGrid.EndEdit()
-    End Sub
-
-    ''' <summary>Picks the bill vno in the search dialog that search opens.</summary>
-    Private Shared Sub Search(ByVal vno As String, ByVal search As Action)
-        Desk.Answer(Of SEARCHDIALOG)(Sub(f)
-                                         f.SEARCHTXT.Text = vno
-                                         Desk.Key(f.SEARCHTXT, Keys.Enter)
-                                     End Sub)
-        search()
-    End Sub
-
-    ''' <summary>The password dialog is answered with word, and the question after it with Yes.</summary>
-    Private Shared Sub Password(ByVal word As String)
-        Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                         f.TextBox1.Text = word
-                                         f.BTNOK.PerformClick()
-                                     End Sub)
-        Desk.Reply(DialogResult.Yes)
-    End Sub
-
     <Fact>
     Public Sub Opens_a_bill_and_a_return_New_clears_them_and_closing_waits_for_an_empty_grid()
         Desk.Run(Sub()
                      Dim screen As Master_Sales = Open()
-                     P.NewProduct("SV FLOUR")
+                     NewProduct("SV FLOUR")
                      Assert.Equal({InvoiceID("SALES_BILL", "SALES_Header"), "SALES", "13", "False", "True"}, {screen.TInvoice.Text, screen.Text, CStr(screen.PGrid.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Visible)), screen.PDoctor.Visible.ToString, screen.PSalesman.Visible.ToString})
                      Pick(screen.TBatchNo, "SV FLOUR")
                      screen.Close()
@@ -112,17 +51,17 @@ Public Class SalesTests
     Public Sub The_quick_entry_adds_lines_by_code_or_batch_and_sets_their_quantity_rate_MRP_and_discount()
         Desk.Run(Sub()
                      Dim screen As Master_Sales = Open()
-                     P.NewProduct("SV SUGAR")
-                     Dim tea As Integer = P.NewProduct("SV TEA", batch:=1)
-                     P.NewBatch(tea, "SVT-1", 30)
-                     P.NewBatch(tea, "SVT-2", 30)
+                     NewProduct("SV SUGAR")
+                     Dim tea As Integer = NewProduct("SV TEA", batch:=1)
+                     NewBatch(tea, "SVT-1", 30)
+                     NewBatch(tea, "SVT-2", 30)
                      Pick(screen.TBatchNo, "SV SUGAR")
                      Desk.Raise(screen.TQuantity, "OnEnter", EventArgs.Empty)
                      Assert.Equal("1", screen.TQuantity.Text)
                      For Each typed As KeyValuePair(Of TextBox, String) In {New KeyValuePair(Of TextBox, String)(screen.TQuantity, "3"), New KeyValuePair(Of TextBox, String)(screen.TRate, "45"), New KeyValuePair(Of TextBox, String)(screen.TMRP, "60"), New KeyValuePair(Of TextBox, String)(screen.TDiscount, "10")}
                          Pick(typed.Key, typed.Value)
                      Next
-                     Assert.Equal({3D, 45D, 60D, 13.5D, 121.5D}, {Cell(screen, 0, "Quantity"), Cell(screen, 0, "SalesRate"), Cell(screen, 0, "MRPRate"), Cell(screen, 0, "DiscountAmount"), Cell(screen, 0, "NetAmount")})
+                     Assert.Equal({3D, 45D, 60D, 13.5D, 121.5D}, {Cell(screen.PGrid, 0, "Quantity"), Cell(screen.PGrid, 0, "SalesRate"), Cell(screen.PGrid, 0, "MRPRate"), Cell(screen.PGrid, 0, "DiscountAmount"), Cell(screen.PGrid, 0, "NetAmount")})
                      ' A batch number gets its line; a product with two batches asks which.
                      Pick(screen.TBatchNo, "SVT-2")
                      Desk.Answer(Of MASTER_BATCH)(Sub(f)
@@ -142,7 +81,7 @@ Public Class SalesTests
     Public Sub The_header_accounts_are_looked_up_by_typing_and_Enter_checked_and_saved_with_the_bill_and_its_SMS()
         Desk.Run(Sub()
                      Dim screen As Master_Sales = Open()
-                     P.NewProduct("SV OIL")
+                     NewProduct("SV OIL")
                      Assert.True(Cmd_Execute("Insert Into Master_Account (Name, AccountType, IsGroup) Values ('SV KANNAN', 6, 'False'), ('SV KANNAN TWO', 6, 'False')"))
                      Assert.True(Cmd_Execute("Insert Into Master_Account (Name, FullName, Address1, City, Phone1, AccountType, IsGroup) Values ('SV CUSTOMER', 'SV CUSTOMER LTD', 'MAIN ROAD', 'KOCHI', '9800000002', 3, 'False')"))
                      Pick(screen.TBatchNo, "SV OIL")
@@ -176,16 +115,16 @@ Public Class SalesTests
     Public Sub Lines_are_worked_out_again_when_typed_in_the_grid_deleted_and_their_product_or_batch_edited()
         Desk.Run(Sub()
                      Dim screen As Master_Sales = Open()
-                     P.NewProduct("SV RICE")
-                     P.NewBatch(P.NewProduct("SV LEAF", batch:=1), "SVL-1", 30)
+                     NewProduct("SV RICE")
+                     NewBatch(NewProduct("SV LEAF", batch:=1), "SVL-1", 30)
                      Pick(screen.TBatchNo, "SV RICE")
                      Pick(screen.TBatchNo, "SV LEAF")
                      Assert.Equal("SVL-1", screen.PGrid.Rows(1).Cells("BatchNO").Value)
-                     Type(screen, 0, "Quantity", "4")
+                     Type(screen.PGrid, 0, "Quantity", "4")
                      Assert.Equal(250.0, Val(screen.NetAmountLBL.Text))
                      ' A net amount typed gives the rate back.
-                     Type(screen, 0, "NetAmount", "220")
-                     Assert.Equal({55D, 270D}, {Cell(screen, 0, "SalesRate"), CDec(Val(screen.NetAmountLBL.Text))})
+                     Type(screen.PGrid, 0, "NetAmount", "220")
+                     Assert.Equal({55D, 270D}, {Cell(screen.PGrid, 0, "SalesRate"), CDec(Val(screen.NetAmountLBL.Text))})
                      ' The salesman cell lists the salesmen.
                      screen.PGrid.CurrentCell = screen.PGrid.Rows(1).Cells("Salesman")
                      Assert.Contains("COUNTER", screen.CGrid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Name").Value)))
@@ -201,7 +140,7 @@ Public Class SalesTests
                                                    End Sub)
                      screen.EditBatch.PerformClick()
                      Assert.Equal({CObj("SV LEAF"), 65D}, {edited, SingleDecimal("Select SalesRate From Master_BatchList Where BatchNo='SVL-1'")})
-                     P.Delete_Row(screen.PGrid, screen.CMSDelete)
+                     Delete_Row(screen.PGrid, screen.CMSDelete)
                      Assert.Equal({1, 220}, {screen.PGrid.RowCount - 1, CInt(Val(screen.NetAmountLBL.Text))})
                      screen.BTNCancel.PerformClick()
                      screen.Close()
@@ -212,17 +151,10 @@ Public Class SalesTests
     Public Sub Net_charges_are_added_to_the_bill_and_saved()
         Desk.Run(Sub()
                      Dim screen As Master_Sales = Open()
-                     P.NewProduct("SV JAM")
+                     NewProduct("SV JAM")
                      Party(screen)
                      Pick(screen.TBatchNo, "SV JAM")
-                     Desk.Answer(Of MASTER_NETCHARGES)(Sub(f)
-                                                           Dim i As Integer = f.DGV.Rows.Add()
-                                                           f.DGV.Rows(i).Cells("type").Value = "Add"
-                                                           f.DGV.Rows(i).Cells("Account").Value = "CASH"
-                                                           f.DGV.Rows(i).Cells("Amount").Value = "15"
-                                                           f.DGV.Rows(i).Cells("Remarks1").Value = "PACKING"
-                                                           f.BTNOK.PerformClick()
-                                                       End Sub)
+                     AnswerCharges("Remarks1", "PACKING")
                      screen.BTNNetcharges.PerformClick()
                      Assert.Equal(65.0, Val(screen.NetAmountLBL.Text))
                      Dim vno As String = screen.TInvoice.Text
@@ -237,7 +169,7 @@ Public Class SalesTests
     Public Sub A_points_customer_picked_with_F1_or_Ctrl_F1_earns_points_and_their_discount_on_the_saved_bill()
         Desk.Run(Sub()
                      Dim screen As Master_Sales = Open()
-                     P.NewProduct("SV BREAD")
+                     NewProduct("SV BREAD")
                      Assert.True(Cmd_Execute("Insert Into Master_Account (Name, FullName, Phone1, City, AccountType, IsGroup) Values ('SV LOYAL', 'LOYAL', '9800000003', 'KOCHI', 3, 'False')"))
                      Dim was As Object() = {Main.GENERAL_OPTIONS_2("POINTS"), Main.GENERAL_OPTIONS_3("POINTS"), Main.GENERAL_OPTIONS_1("POINTSDISCOUNT")}
                      Main.GENERAL_OPTIONS_2("POINTS") = "100" : Main.GENERAL_OPTIONS_3("POINTS") = "1" : Main.GENERAL_OPTIONS_1("POINTSDISCOUNT") = "0.5"
@@ -257,7 +189,7 @@ Public Class SalesTests
                                         Party(screen)
                                         Pick(screen.TBatchNo, "SV BREAD")
                                         Pick(screen.TQuantity, "4")
-                                        Search("SV LOYAL", Sub() Desk.Key(screen, Keys.F1))
+                                        AnswerSearch("SV LOYAL", Sub() Desk.Key(screen, Keys.F1))
                                         Dim vno As String = screen.TInvoice.Text
                                         screen.BTNSave.PerformClick()
                                         Dim loyal As Integer = SingleInteger("Select ID From Master_Account Where Name='SV LOYAL'")
@@ -275,14 +207,14 @@ Public Class SalesTests
     Public Sub A_sales_order_or_delivery_note_of_the_party_is_pulled_in_and_billed_against_it()
         Desk.Run(Sub()
                      Dim screen As Master_Sales = Open()
-                     Dim cumin As Integer = P.NewProduct("SV CUMIN")
+                     Dim cumin As Integer = NewProduct("SV CUMIN")
                      For Each kind As String In {"SalesOrder", "DeliveryNote"}
                          Dim no As String = If(kind = "SalesOrder", "SO-716", "DN-716")
                          Dim account As Integer = Party(screen, "SV ORDER PARTY " & kind)
                          Assert.True(Cmd_Execute("Insert Into " & kind & "_Header (VNo, Account, Salesman, Pricelist, TowardsVNo, Date) Values (@vno, @party, (Select ID From Master_Account Where Name='COUNTER'), 'STANDARD', '', '01/10/2024')", "@vno", no, "@party", account))
                          Assert.True(Cmd_Execute("Insert Into " & kind & "_Body (VNo, Product, Unit, Quantity, SalesRate, Tax, Inclrate) Values (@vno, @product, (Select DefaultUnit From Master_Product Where ID=@product), 2.5, 50, (Select Tax From Master_Product Where ID=@product), 0)", "@vno", no, "@product", cumin))
-                         Search(no, Sub() If kind = "SalesOrder" Then screen.BTNOrder.PerformClick() Else screen.BTNDelivery.PerformClick())
-                         Assert.Equal({"SV CUMIN", "2.5", no, "COUNTER", "125"}, {screen.PGrid.Rows(0).Cells("Product").Value, CStr(Cell(screen, 0, "Quantity")), screen.PGrid.Rows(0).Cells("OrderDeliveryVNo").Value, screen.TSalesman.Text, screen.NetAmountLBL.Text})
+                         AnswerSearch(no, Sub() If kind = "SalesOrder" Then screen.BTNOrder.PerformClick() Else screen.BTNDelivery.PerformClick())
+                         Assert.Equal({"SV CUMIN", "2.5", no, "COUNTER", "125"}, {screen.PGrid.Rows(0).Cells("Product").Value, CStr(Cell(screen.PGrid, 0, "Quantity")), screen.PGrid.Rows(0).Cells("OrderDeliveryVNo").Value, screen.TSalesman.Text, screen.NetAmountLBL.Text})
                          Dim vno As String = screen.TInvoice.Text
                          screen.BTNSave.PerformClick()
                          Assert.Equal({CObj(If(kind = "SalesOrder", "so-716", "")), If(kind = "SalesOrder", "", "dn-716"), 2.5D}, Lines(vno, "OrderNo, DeliveryNo, Quantity").Rows(0).ItemArray)
@@ -291,7 +223,7 @@ Public Class SalesTests
                      ' A material receipt's number typed on a line is kept with it as well.
                      Party(screen)
                      Pick(screen.TBatchNo, "SV CUMIN")
-                     Type(screen, 0, "OrderDeliveryVNo", "MR-5")
+                     Type(screen.PGrid, 0, "OrderDeliveryVNo", "MR-5")
                      Dim mr As String = screen.TInvoice.Text
                      screen.BTNSave.PerformClick()
                      Assert.Equal({CObj(""), "mr-5"}, Lines(mr, "OrderNo, MaterialNo").Rows(0).ItemArray)
@@ -303,7 +235,7 @@ Public Class SalesTests
     Public Sub Saving_keeps_the_credit_limit_asks_the_prescription_and_with_the_cash_dialog_prints_once()
         Desk.Run(Sub()
                      Dim screen As Master_Sales = Open()
-                     P.NewProduct("SV SYRUP")
+                     NewProduct("SV SYRUP")
                      Party(screen, "SV CREDIT PARTY", 100)
                      Pick(screen.TBatchNo, "SV SYRUP")
                      Pick(screen.TQuantity, "3")
@@ -316,15 +248,12 @@ Public Class SalesTests
                                 Sub()
                                     WithOption("SALESCASHDIALOG", "1",
                                                Sub()
-                                                   Desk.Answer(Of Form)(Sub(f)
-                                                                            f.Controls.OfType(Of TextBox).Single.Text = "RX-9"
-                                                                            f.DialogResult = DialogResult.OK
-                                                                        End Sub)
+                                                   AnswerInput("RX-9")
                                                    Desk.Answer(Of INVOICE_BILL)(Sub(f)
                                                                                     f.TCash.Text = "100"
                                                                                     f.BTNOK.PerformClick()
                                                                                 End Sub)
-                                                   Assert.Contains("No: " & vno, PrintTests.Text(PrintTests.Printed(Sub() screen.BTNPrint.PerformClick())))
+                                                   Assert.Contains("No: " & vno, Text(Printed(Sub() screen.BTNPrint.PerformClick())))
                                                End Sub)
                                 End Sub)
                      Assert.Equal({CObj("RX-9"), 50D, 50D}, Header(vno, "Remarks1, CashReceipt, NetAmount"))
@@ -337,24 +266,24 @@ Public Class SalesTests
         Desk.Run(Sub()
                      Dim screen As Master_Sales = Open()
                      Dim vno As String = Saved_Bill(screen, "SV SOAP")
-                     Search(vno, Sub() screen.BTNSearch.PerformClick())
+                     AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
                      Assert.Equal({"SV SOAP", "CASH", "COUNTER", vno}, {screen.PGrid.Rows(0).Cells("Product").Value, screen.TAccount.Text, screen.TSalesman.Text, screen.TInvoice.Text})
                      Assert.Equal({False, True, True}, {screen.BTNSave.Visible, screen.BTNEdit.Visible, screen.PGrid.ReadOnly})
-                     Password("WRONG")
+                     AnswerPassword("WRONG", True)
                      screen.BTNEdit.PerformClick()
                      Assert.True(screen.PGrid.ReadOnly)
-                     Password("ADMIN")
+                     AnswerPassword("ADMIN", True)
                      screen.BTNEdit.PerformClick()
                      Assert.False(screen.PGrid.ReadOnly)
-                     Type(screen, 0, "Quantity", "3")
+                     Type(screen.PGrid, 0, "Quantity", "3")
                      screen.BTNSave.PerformClick()
                      Assert.Equal({CObj(150D), 3D}, {Header(vno, "NetAmount")(0), Lines(vno, "Quantity").Rows.Cast(Of DataRow).Single()(0)})
 
                      ' The number typed in the number box, and Enter.
                      screen.TInvoice.Text = vno
                      Desk.Key(screen.TInvoice, Keys.Enter)
-                     Assert.Equal({"SV SOAP", "3", "True"}, {screen.PGrid.Rows(0).Cells("Product").Value, CStr(Cell(screen, 0, "Quantity")), screen.BTNEdit.Visible.ToString})
-                     Assert.Contains("(DUPLICATE)", PrintTests.Text(PrintTests.Printed(Sub() screen.BTNReprint.PerformClick())))
+                     Assert.Equal({"SV SOAP", "3", "True"}, {screen.PGrid.Rows(0).Cells("Product").Value, CStr(Cell(screen.PGrid, 0, "Quantity")), screen.BTNEdit.Visible.ToString})
+                     Assert.Contains("(DUPLICATE)", Text(Printed(Sub() screen.BTNReprint.PerformClick())))
                      Dim dialogs As Integer = 0
                      For Each button As ToolStripItem In {screen.BTNSetreprint, screen.BTN_Multiprint}
                          Desk.Answer(Of Form)(Sub(f)
@@ -366,15 +295,15 @@ Public Class SalesTests
                      Assert.Equal(2, dialogs)
                      Desk.Messages.Clear()
                      For Each word As String In {"WRONG", "ADMIN"}
-                         Password(word)
+                         AnswerPassword(word, True)
                          screen.BTNDELETE.PerformClick()
-                         If word = "WRONG" Then Search(vno, Sub() Desk.CtrlKey(screen, Keys.H))
+                         If word = "WRONG" Then AnswerSearch(vno, Sub() Desk.CtrlKey(screen, Keys.H))
                      Next
                      Assert.Equal({"Wrong Password! Can't Delete It", "Confirm To Delete This " & vno & " Voucher?", "Deleted Successfully"}, Desk.Messages)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'") + SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
                      Assert.Equal({1, 1}, {screen.PGrid.RowCount, If(screen.BTNSave.Visible, 1, 0)})
                      ' Cancel drops a bill half made.
-                     P.NewProduct("SV SPONGE")
+                     NewProduct("SV SPONGE")
                      Pick(screen.TBatchNo, "SV SPONGE")
                      screen.BTNCancel.PerformClick()
                      Assert.Equal(1, screen.PGrid.RowCount)
@@ -398,7 +327,7 @@ Public Class SalesTests
                          Assert.True(Cmd_Execute("Insert Into Master_Account (Name, AccountType, IsGroup) Values ('SV DOCTOR', 7, 'False'), ('SV PATIENT', 8, 'False')"))
                          screen = Open(Main.SalesBillReturnMenu)
                          Assert.Equal({"CUSTOMER", "True"}, {screen.LAccount.Text, screen.PDoctor.Visible.ToString})
-                         P.NewProduct("SV PILL")
+                         NewProduct("SV PILL")
                          Party(screen)
                          Pick(screen.TBatchNo, "SV PILL")
                          screen.BTNSave.PerformClick()
@@ -437,29 +366,14 @@ Public Class SalesTests
                          screen.TDate.Value = New Date(2024, 3, 1)
                          screen.BTNNew.PerformClick()
                          Assert.Equal(Today, screen.TDate.Value.Date)
-                         Desk.Answer(Of PASSWORDFORM)(Sub(f)
-                                                          f.TextBox1.Text = word
-                                                          f.BTNOK.PerformClick()
-                                                      End Sub)
+                         AnswerPassword(word)
                          Desk.CtrlKey(screen, Keys.I)
                      Next
                      screen.TDate.Value = New Date(2024, 3, 1)
                      screen.BTNNew.PerformClick()
                      Assert.Equal({"Sorry,password failed", "Date option enabled temporary"}, Desk.Messages)
                      Assert.Equal(New Date(2024, 3, 1), screen.TDate.Value.Date)
-                     Dim file As String = IO.Path.Combine(Application.StartupPath, "TEMP_SETTINGS.TXT")
-                     Assert.True(Cmd_Execute("Update General_Settings Set Value1=1 Where Description='BENEFIT_SEARCH'"))
-                     Try
-                         Desk.Answer(Of TEMP_SETTINGS)(Sub(f)
-                                                           f.CHKBenefitSearch.Checked = True
-                                                           f.BTNOK.PerformClick()
-                                                       End Sub)
-                         screen.BTN_TEMP_SETTINGS.PerformClick()
-                         Assert.True(screen.BENEFIT.Visible)
-                     Finally
-                         Cmd_Execute("Update General_Settings Set Value1=0 Where Description='BENEFIT_SEARCH'")
-                         IO.File.WriteAllText(file, "BENEFIT_SEARCH,0;DIRECT_GRID_FOCUS,0;")
-                     End Try
+                     Benefit_Shown(screen.BTN_TEMP_SETTINGS, screen.BENEFIT)
                      screen.Close()
                  End Sub)
     End Sub

@@ -7,11 +7,6 @@ Imports cynetra
 ''' </summary>
 Public Class SmsTests
 
-    Private Shared Function Party(ByVal name As String, ByVal phone As String) As Integer
-        Assert.True(Cmd_Execute("INSERT INTO Master_Account (Name, FullName, Phone1, AccountType, IsGroup, Root) VALUES ('" & name & "', '" & name & "', " & phone & ", 3, 'False', 'customer')"))
-        Return SingleInteger("Select ID From Master_Account Where Name = '" & name & "'")
-    End Function
-
     Private Shared Sub Save_Sales(ByVal vno As String, ByVal account As Integer)
         ' The header columns that Master_Sales's SaveHeader fills (MASTER_SALES.6.vb:58).
         Assert.True(Cmd_Execute("INSERT INTO Sales_Header(VNo, Account, Contra, Date, NetAmount, RoundedPaise, InvoiceValue, Status) VALUES ('" & vno & "', " & account & ", 1, '03/05/2024', '117.6', '0.4', '118', 1)"))
@@ -23,7 +18,7 @@ Public Class SmsTests
 
     <Fact>
     Public Sub A_saved_bill_sends_its_number_and_amount_to_the_party()
-        Save_Sales("SMS-1", Party("SMSCUSTOMER", "'9876543210'"))
+        Save_Sales("SMS-1", NewCustomer("SMSCUSTOMER", "9876543210"))
         Send_sms("SALES_1", "insert", "SMS-1")
         Dim messages As String() = Sent("SMS-1")
         Assert.Equal(1, messages.Length)
@@ -33,15 +28,15 @@ Public Class SmsTests
 
     <Fact>
     Public Sub A_bill_of_a_party_without_a_number_sends_nothing()
-        Save_Sales("SMS-2", Party("SMSNOPHONE", "NULL"))
+        Save_Sales("SMS-2", NewCustomer("SMSNOPHONE"))
         Send_sms("SALES_1", "insert", "SMS-2")
         Assert.Empty(Sent("SMS-2"))
     End Sub
 
     <Fact>
     Public Sub A_bank_receipt_tells_the_party_of_its_lines_and_not_the_bank()
-        Dim bank As Integer = Party("SMSBANK", "'1111111111'")
-        Dim payer As Integer = Party("SMSPAYER", "'2222222222'")
+        Dim bank As Integer = NewCustomer("SMSBANK", "1111111111")
+        Dim payer As Integer = NewCustomer("SMSPAYER", "2222222222")
         ' The rows MASTER_CASH's save inserts (MASTER_CASH.vb:554, 586): a receipt's lines credit
         ' the party (Contra) and debit the header's bank account.
         Assert.True(Cmd_Execute("INSERT INTO Cash_Header(Date,Type,VNo,Contra,Account,AccountType,NetAmount,Remarks,Username,Company) VALUES ('03/06/2024','BANKRECEIPT','SMS-3','0','" & bank & "','','250','','1','1')"))

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports cynetra
 
@@ -7,11 +6,6 @@ Imports cynetra
 ''' screens themselves are not in the build yet).
 ''' </summary>
 Public Class VoucherDialogTests
-
-    ''' <summary>A key pressed on a control, as the keyboard raises it.</summary>
-    Private Shared Sub Press(ByVal target As Control, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {New KeyEventArgs(key)})
-    End Sub
 
     Private Shared Function NewProduct(ByVal name As String) As Integer
         Assert.True(Cmd_Execute("Insert Into Master_Product (Name, MRP, SalesRate, PurchaseRate, Batch) Values ('" & name & "', 20, 18, 15, 1)"))
@@ -39,7 +33,7 @@ Public Class VoucherDialogTests
                      Desk.Answer(Of MASTER_BATCH)(Sub(f)
                                                       listed = f.DGV.Rows.Count
                                                       f.BATCHTXT.Text = "bp-2"
-                                                      Press(f.BATCHTXT, Keys.Enter)
+                                                      Desk.Key(f.BATCHTXT, Keys.Enter)
                                                       f.DGV.CurrentRow.Cells("BQty").Value = "3"
                                                       f.BTNOK.PerformClick()
                                                   End Sub)
@@ -77,7 +71,7 @@ Public Class VoucherDialogTests
                                     S.AccessibleDescription = "NEW" : S.Tag = product : S.AccessibleName = "BATCH NEW ITEM"
                                     S.AccessibleDefaultActionDescription = barcode : S.DUPLICATEBATCH = duplicate : S.BARCODESTRING = barcode
                                     Desk.Answer(Of MASTER_BATCH)(Sub(f)
-                                                                     Press(f.BATCHTXT, Keys.Enter)
+                                                                     Desk.Key(f.BATCHTXT, Keys.Enter)
                                                                      f.DGV.CurrentRow.Cells("ExpiryDate").Value = "31/12/2030"
                                                                      f.DGV.CurrentRow.Cells("BQty").Value = "4"
                                                                      f.BTNOK.PerformClick()

@@ -48,8 +48,8 @@ Public Module General_Class
         End Try
     End Function
 
-    Public Function SingleString(ByVal sql As String) As String
-        Dim value As Object = Scalar(sql)
+    Public Function SingleString(ByVal sql As String, ByVal ParamArray values As Object()) As String
+        Dim value As Object = Scalar(sql, values)
         If value Is Nothing Then Return ""
         Return value.ToString()
     End Function

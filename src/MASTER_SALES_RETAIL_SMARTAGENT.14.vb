@@ -78,7 +78,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
 
     Private Sub BTNReprint_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BTNReprint.Click
         If BTNReprint.Visible = False Then Exit Sub
-        If Lookup("Select VNo From " & TABLE & "_Header Where VNo=@vno", "@vno", TInvoice.Text) = "" Then MsgBox("Bill No Not Available For Reprint?") : Exit Sub
+        If SingleString("Select VNo From " & TABLE & "_Header Where VNo=@vno", "@vno", TInvoice.Text) = "" Then MsgBox("Bill No Not Available For Reprint?") : Exit Sub
         Set_PrintInfo(Salestype.Text, TInvoice.Text, True)
     End Sub
 
@@ -135,7 +135,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             chgage.AccessibleDescription = " AND accounttype IN (6)"
             If chgage.ShowDialog() = DialogResult.OK AndAlso Val(chgage.SEARCHTXT.Tag) <> 0 Then
                 LSalesman.Tag = Val(chgage.SEARCHTXT.Tag)
-                LSalesman.Text = chgage.SEARCHTXT.Text & " " & Lookup("Select FullName From Master_Account Where ID=@id", "@id", CInt(LSalesman.Tag))
+                LSalesman.Text = chgage.SEARCHTXT.Text & " " & SingleString("Select FullName From Master_Account Where ID=@id", "@id", CInt(LSalesman.Tag))
             End If
         End Using
     End Sub
@@ -174,8 +174,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Public Sub Balanceinfo()
         Try
             LBalance.Text = "0.00"
-            If Val(Lookup("Select AccountType From Master_Account Where ID=@id", "@id", CInt(Val(TAccount.Tag & "")))) = 1 Then Exit Sub
-            LBalance.Text = Format(Val(Lookup("Select Sum(IsNull(Debit,0)-IsNull(Credit,0)) From S_B_AccountLedger Where Account=@id", "@id", CInt(Val(TAccount.Tag & "")))), "0.00")
+            If Val(SingleString("Select AccountType From Master_Account Where ID=@id", "@id", CInt(Val(TAccount.Tag & "")))) = 1 Then Exit Sub
+            LBalance.Text = Format(Val(SingleString("Select Sum(IsNull(Debit,0)-IsNull(Credit,0)) From S_B_AccountLedger Where Account=@id", "@id", CInt(Val(TAccount.Tag & "")))), "0.00")
         Catch ex As Exception
         End Try
     End Sub

@@ -1,13 +1,6 @@
 Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>The first value a parameterized query gives, as text; "" when it gives no row.</summary>
-    Private Function Lookup(ByVal sql As String, ByVal ParamArray values() As Object) As String
-        Dim T As DataTable = Get_Datatable(sql, values)
-        If T.Rows.Count = 0 Then Return ""
-        Return C_String(T.Rows(0)(0))
-    End Function
-
     ''' <summary>
     ''' Fills row I with product ProductID (from the grid with row 0: the current row), sold in its
     ''' default unit at that unit's rates of the bill's price list.
@@ -49,17 +42,17 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 ' The first batch goes to the current row, each further one to a row of its own.
                 If I < 0 Or I = PGrid.NewRowIndex Then I = PGrid.Rows.Add()
                 PGrid.Rows(I).Cells("Quantity").Value = If(qty = 0, 1, qty)
-                Grid_Row_Item(I, P.Rows(0), Val(Lookup("Select TOP(1) ID From Master_Pricelist Where ProductName=@product Order By Qty,Unit", "@product", R("Product"))), R, Val(C_String(R("Tax"))))
+                Grid_Row_Item(I, P.Rows(0), Val(SingleString("Select TOP(1) ID From Master_Pricelist Where ProductName=@product Order By Qty,Unit", "@product", R("Product"))), R, Val(C_String(R("Tax"))))
                 PGrid.Rows(I).Cells("BatchNO").Value = R("BatchNo")
                 PGrid.Rows(I).Cells("BatchNO").Tag = R("ID")
                 PGrid.Rows(I).Cells("BALANCEQTY").Value = R("Stock")
                 PGrid.Rows(I).Cells("FreeProduct").Tag = R("FreeProduct")
-                PGrid.Rows(I).Cells("FreeProduct").Value = Lookup("Select Name From Master_Product Where ID=@id", "@id", Val(C_String(R("FreeProduct"))))
+                PGrid.Rows(I).Cells("FreeProduct").Value = SingleString("Select Name From Master_Product Where ID=@id", "@id", Val(C_String(R("FreeProduct"))))
                 PGrid.Rows(I).Cells("FreeProductQty").Tag = R("FreeProductQty")
                 PGrid.Rows(I).Cells("CODE").Value = Get_Code(R("PurchaseRate"))
                 ' The batch's own company, size, colour, style and pattern, as a saved bill shows them.
                 PGrid.Rows(I).Cells("Company").Tag = R("Companyname")
-                PGrid.Rows(I).Cells("Company").Value = Lookup("Select Name From Master_Company Where ID=@id", "@id", Val(C_String(R("Companyname"))))
+                PGrid.Rows(I).Cells("Company").Value = SingleString("Select Name From Master_Company Where ID=@id", "@id", Val(C_String(R("Companyname"))))
                 For Each Name As String In {"BSize", "BColor", "BStyle", "BPattern", "BDescription"}
                     PGrid.Rows(I).Cells(Name).Value = R(Name)
                 Next
@@ -87,7 +80,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Row.Cells("Product").Tag = P("ID") : Row.Cells("Product").Value = P("Name")
         Row.Cells("Package").Value = P("Package")
         Row.Cells("Company").Tag = P("Company")
-        Row.Cells("Company").Value = Lookup("Select Name From Master_Company Where ID=@id", "@id", Val(C_String(P("Company"))))
+        Row.Cells("Company").Value = SingleString("Select Name From Master_Company Where ID=@id", "@id", Val(C_String(P("Company"))))
         Row.Tag = CInt(P("Batch"))
         Row.Cells("Weightscale").Tag = CInt(P("Weightscale"))
         Row.Cells("Inclrate").Tag = CInt(P("InclRate"))
@@ -95,8 +88,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Row.Cells("Weight").ReadOnly = Row.Cells("Weightscale").Tag = 0
         If Row.Cells("Weight").ReadOnly Then Row.Cells("Weight").Value = 0
         Row.Cells("Unit").Tag = Unit
-        Row.Cells("Unit").Value = Lookup("Select (Select Name From Master_Unit Where ID=P.Unit) From Master_Pricelist P Where ID=@id", "@id", Unit)
-        Row.Cells("UnitQty").Tag = Val(Lookup("Select Qty From Master_Pricelist Where ID=@id", "@id", Unit))
+        Row.Cells("Unit").Value = SingleString("Select (Select Name From Master_Unit Where ID=P.Unit) From Master_Pricelist P Where ID=@id", "@id", Unit)
+        Row.Cells("UnitQty").Tag = Val(SingleString("Select Qty From Master_Pricelist Where ID=@id", "@id", Unit))
         If Val(Row.Cells("Quantity").Value) = 0 Then Row.Cells("Quantity").Value = If(CDec(P("DefaultQty")) = 0, 1, CDec(P("DefaultQty")))
         Row.Cells("UnitQty").Value = Val(Row.Cells("Quantity").Value) * Val(Row.Cells("UnitQty").Tag)
         Dim Rate As Decimal = CDec(Rates("SalesRate"))
@@ -112,8 +105,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Row.Cells("DiscountAmount").Value = Decimal.Round(Rate * CDec(Rates("Discount")) / 100 * CDec(Val(Row.Cells("UnitQty").Value)), 2)
         Row.Cells("PRICELIST").Value = TPricelist.Text
         Row.Cells("TAX").Tag = Tax
-        Row.Cells("TAX").Value = Lookup("Select Name From Master_Account Where ID=@id", "@id", Tax)
-        Row.Cells("TAXAmount").Tag = Val(Lookup("Select TaxRate From Master_Account Where ID=@id", "@id", Tax))
+        Row.Cells("TAX").Value = SingleString("Select Name From Master_Account Where ID=@id", "@id", Tax)
+        Row.Cells("TAXAmount").Tag = Val(SingleString("Select TaxRate From Master_Account Where ID=@id", "@id", Tax))
     End Sub
 
     ''' <summary>
@@ -128,10 +121,10 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Sub Accountinfor(Optional ByVal strName As String = "")
         Try
             Dim ID As String = ""
-            If strName = "Creditcard" Then ID = Lookup("Select Min(ID) From Master_Account Where Name=N'CREDITCARD'")
-            If Val(ID) = 0 Then ID = Lookup("Select Min(ID) From Master_Account Where AccountType=1 And IsGroup=0")
+            If strName = "Creditcard" Then ID = SingleString("Select Min(ID) From Master_Account Where Name=N'CREDITCARD'")
+            If Val(ID) = 0 Then ID = SingleString("Select Min(ID) From Master_Account Where AccountType=1 And IsGroup=0")
             TAccount.Tag = Val(ID)
-            TAccount.Text = Lookup("Select Name From Master_Account Where ID=@id", "@id", CInt(Val(ID)))
+            TAccount.Text = SingleString("Select Name From Master_Account Where ID=@id", "@id", CInt(Val(ID)))
             Accountinfo()
         Catch ex As Exception
         End Try
@@ -179,7 +172,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     ''' </summary>
     Sub Sales_Return(ByVal VNO As String, ByVal AMOUNT As Double)
         If TABLE.ToLower <> "salesreturn" Then Exit Sub
-        If Val(Lookup("Select AccountType From Master_Account Where ID=@id", "@id", CInt(Val(TAccount.Tag & "")))) = 1 Then Exit Sub
+        If Val(SingleString("Select AccountType From Master_Account Where ID=@id", "@id", CInt(Val(TAccount.Tag & "")))) = 1 Then Exit Sub
         If Not Cmd_Execute("Delete From ReturnBillAdjustment_Body Where VNo=@vno", "@vno", VNO) Then Exit Sub
         Using p As New MASTER_RETURNADJUSTMENTS
             p.TVNo.Text = VNO

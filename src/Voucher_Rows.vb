@@ -73,10 +73,7 @@ Friend Module Voucher_Rows
 
     ''' <summary>The ID the query (with @code) finds for a typed or scanned code, 0 when none.</summary>
     Friend Function Found_ID(ByVal SQL As String, ByVal Code As String) As Integer
-        For Each R As DataRow In Get_Datatable(SQL, "@code", Code).Rows
-            Return CInt(R(0))
-        Next
-        Return 0
+        Return CInt(Val(SingleString(SQL, "@code", Code)))
     End Function
 
 End Module

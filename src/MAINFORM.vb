@@ -59,6 +59,9 @@ Public Class MAINFORM
         End Using
         TPassword.Clear()
         PLogin.Visible = False
+        ' The login button is the accept button only while the login shows: under Mono an MDI
+        ' parent's accept button takes every Enter pressed in its screens' boxes.
+        AcceptButton = Nothing
         MenuStrip1.Enabled = True
     End Sub
 
@@ -155,6 +158,7 @@ Public Class MAINFORM
         screen.TABLE = If(sender Is RetailSmartagentReturnMenu, "SALESRETURN", "SALES")
         screen.Salestype.Text = screen.TABLE & "_SMARTRETAIL"
         screen.Salestype.Tag = 1
+        screen.Text = If(screen.TABLE = "SALES", "SALES", "SALES RETURN")
         Open(screen)
     End Sub
 

@@ -82,6 +82,17 @@ Public NotInheritable Class Desk
     End Sub
 
     ''' <summary>
+    ''' Presses a key on a control as the message loop hands a real key press to it: the control and
+    ''' the forms around it see the WM_KEYDOWN first (PreProcessControlMessage: shortcuts, dialog
+    ''' keys, an accept button), and only a key they leave reaches the control's KeyDown.
+    ''' </summary>
+    Public Shared Sub Press(target As Control, key As Keys)
+        Dim m As Message = Message.Create(target.Handle, &H100, New IntPtr(key), IntPtr.Zero)
+        If target.PreProcessControlMessage(m) = PreProcessControlState.MessageProcessed Then Return
+        GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {m})
+    End Sub
+
+    ''' <summary>
     ''' Presses Ctrl with a key on a control. The screens ask the keyboard whether Ctrl is down
     ''' (My.Computer.Keyboard.CtrlKeyDown), which Mono answers from its X11 key-state table, so Ctrl
     ''' is marked down there while the key is pressed.

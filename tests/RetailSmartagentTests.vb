@@ -63,10 +63,12 @@ Public Class RetailSmartagentTests
         Desk.Run(Sub()
                      Dim returns = Open(True)
                      Assert.StartsWith("RR-", Part(returns, "TInvoice").Text)
+                     Assert.Equal("SALES RETURN", returns.Text)
                      Done(returns)
                      Dim screen = Open()
                      Dim vno As String = Part(screen, "TInvoice").Text
                      Assert.StartsWith("RB-", vno)
+                     Assert.Equal("SALES", screen.Text)
                      Assert.Equal("CASH", Part(screen, "TAccount").Text)
                      Assert.Equal("CASH", Part(screen, "LTERM").Text)
                      Assert.Equal(Format(Now, "dddd,  dd , MMMM,  yyyy"), Part(screen, "TDate").Text)

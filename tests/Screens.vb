@@ -61,13 +61,13 @@ Public Module Screens
     Public Sub Pick(ByVal box As TextBox, ByVal text As String)
         Desk.Raise(box, "OnEnter", EventArgs.Empty)
         box.Text = text
-        Desk.Key(box, Keys.Enter)
+        Desk.Press(box, Keys.Enter)
     End Sub
 
     ''' <summary>Types a code (a barcode, a bill number) into the box and presses Enter.</summary>
     Public Sub Scan(ByVal box As TextBox, ByVal code As String)
         box.Text = code
-        Desk.Key(box, Keys.Enter)
+        Desk.Press(box, Keys.Enter)
     End Sub
 
     ''' <summary>The next InputBox (a plain form under Mono) is answered with text.</summary>

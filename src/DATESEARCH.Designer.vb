@@ -29,6 +29,9 @@ Partial Class DATESEARCH
         '
         'MCalender
         '
+        ' Mono's calendar makes each day's cell as high as its font and draws no day whose line
+        ' is taller than that; with Microsoft Sans Serif 8.25 (DejaVu Sans there) none is drawn.
+        Me.MCalender.Font = New System.Drawing.Font("Arial", 8.25!)
         Me.MCalender.Location = New System.Drawing.Point(12, 12)
         Me.MCalender.MaxSelectionCount = 1
         Me.MCalender.Name = "MCalender"

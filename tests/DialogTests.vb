@@ -83,13 +83,33 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub DATESEARCH_gives_the_date_clicked()
+    Public Sub DATESEARCH_shows_the_days_of_the_month_and_gives_the_day_clicked()
         Desk.Run(Sub()
-                     PickDate(#3/5/2024#)
+                     Dim drawn As Integer = 0
+                     Dim day As Date = Today.AddDays(5 - Today.Day)
+                     Desk.Answer(Of DATESEARCH)(Sub(f)
+                                                    Dim calendar As MonthCalendar = f.MCalender
+                                                    Dim cell As Drawing.Point = Drawing.Point.Empty
+                                                    Using picture As New Drawing.Bitmap(calendar.Width, calendar.Height)
+                                                        calendar.DrawToBitmap(picture, New Drawing.Rectangle(Drawing.Point.Empty, calendar.Size))
+                                                        For x As Integer = 0 To calendar.Width - 1
+                                                            For y As Integer = 0 To calendar.Height - 1
+                                                                Dim hit As MonthCalendar.HitTestInfo = calendar.HitTest(x, y)
+                                                                If hit.HitArea <> MonthCalendar.HitArea.Date Then Continue For
+                                                                If picture.GetPixel(x, y).GetBrightness < 0.3 Then drawn += 1
+                                                                If hit.Time.Date = day Then cell = New Drawing.Point(x, y)
+                                                            Next
+                                                        Next
+                                                    End Using
+                                                    Desk.Raise(calendar, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, cell.X, cell.Y, 0))
+                                                    Desk.Raise(calendar, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, cell.X, cell.Y, 0))
+                                                End Sub)
                      Using dialog As New DATESEARCH
                          Assert.Equal(DialogResult.OK, dialog.ShowDialog())
-                         Assert.Equal(#3/5/2024#, dialog.MCalender.SelectionStart.Date)
+                         Assert.Equal(day, dialog.MCalender.SelectionStart.Date)
                      End Using
+                     ' The day numbers are drawn in their cells.
+                     Assert.True(drawn > 200, drawn & " dark pixels in the day cells")
                  End Sub)
     End Sub
 

@@ -210,6 +210,12 @@ Public Module General_Class
                 editor.Fixed.Add("Tax", SingleInteger("Select MIN(ID) From Master_Account Where AccountType=50 And TaxRate=0"))
             End If
             editor.Start("Name", name)
+            ' The rates shown are the base unit's, which the save below writes back to it.
+            For Each price As DataRow In Get_Datatable("Select PurchaseRate, SalesRate, MRPRate As MRP From Master_Pricelist Where ID = (Select DefaultUnit From Master_Product Where ID = @product)", "@product", id).Rows
+                For Each field As String In {"PurchaseRate", "SalesRate", "MRP"}
+                    editor.PFields.Controls("T" & field).Text = C_String(price(field))
+                Next
+            Next
             If editor.ShowDialog() <> DialogResult.OK Then Return ""
             Dim product As Integer = editor.RecordID
             If id = 0 Then

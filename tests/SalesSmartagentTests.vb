@@ -145,9 +145,21 @@ Public Class SalesSmartagentTests
                      Assert.Equal({"PRODUCT:SA PEN", "BATCH:P-9"}, Edited(screen.EditProduct, screen.EditBatch))
                      Assert.Equal("SALES_SMARTAGENT:SA CUPx1,SA PENx1", Labels(Sub() screen.BTNBarcodePrint.PerformClick()))
                      screen.PGrid.CurrentCell = screen.PGrid.Rows(0).Cells("Product")
+                     ' Edit Product on a product priced in its price list: a changed short name keeps its rates.
+                     Desk.Answer(Of MASTER_EDITOR)(Sub(f)
+                                                       f.PFields.Controls("TShortName").Text = "SA MUG"
+                                                       f.BTNSave.PerformClick()
+                                                   End Sub)
+                     screen.EditProduct.PerformClick()
+                     Dim cup As DataRow = Get_Datatable("Select P.ShortName, L.SalesRate, L.PurchaseRate, L.MRPRate From Master_Product P Join Master_Pricelist L On L.ID = P.DefaultUnit Where P.Name = 'SA CUP'").Rows(0)
+                     Assert.Equal("SA MUG", cup("ShortName"))
+                     Assert.Equal({12.0, 9.6, 12.0}, {Val(cup("SalesRate") & ""), Val(cup("PurchaseRate") & ""), Val(cup("MRPRate") & "")})
                      screen.CMSDelete.PerformClick()
                      Assert.Equal(2, screen.PGrid.RowCount)
                      Assert.Equal("8", Part(screen, "LInvoicevalue").Text)
+                     Desk.CtrlKey(screen, Keys.N)
+                     Type(screen.PGrid, 0, "Barcode", "SA-401")
+                     Assert.Equal("12", Part(screen, "LInvoicevalue").Text)
                      Done(screen)
                  End Sub)
     End Sub

@@ -349,6 +349,38 @@ Public Class SalesTests
     End Sub
 
     <Fact>
+    Public Sub A_sales_return_lowers_the_customers_balance_the_next_bill_shows()
+        Desk.Run(Sub()
+                     Dim screen As Master_Sales = Open()
+                     NewProduct("SV LENTIL")
+                     Party(screen, "SV RETURNER")
+                     Pick(screen.TBatchNo, "SV LENTIL")
+                     Pick(screen.TQuantity, "3")
+                     screen.BTNSave.PerformClick()
+                     screen.Close()
+                     Dim vno As String = ""
+                     Try
+                         screen = Open(Main.SalesBillReturnMenu)
+                         Pick(screen.TAccount, "SV RETURNER")
+                         Pick(screen.TSalesman, "COUNTER")
+                         Assert.Equal("150.00", screen.LBalance.Text)
+                         Pick(screen.TBatchNo, "SV LENTIL")
+                         vno = screen.TInvoice.Text
+                         screen.BTNSave.PerformClick()
+                         screen.Close()
+                         screen = Open()
+                         Pick(screen.TAccount, "SV RETURNER")
+                         Assert.Equal("100.00", screen.LBalance.Text)
+                         screen.Close()
+                     Finally
+                         ' Other tests look for no sales return.
+                         Cmd_Execute("Delete From SalesReturn_Body Where VNo=@vno", "@vno", vno)
+                         Cmd_Execute("Delete From SalesReturn_Header Where VNo=@vno", "@vno", vno)
+                     End Try
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub The_local_user_Ctrl_U_the_date_unlock_Ctrl_I_and_the_temp_settings()
         Desk.Run(Sub()
                      Dim screen As Master_Sales = Open()

@@ -1339,7 +1339,9 @@ GO
 -- line credits its Account and debits its Contra (the TYPE CREDIT, and the bill-clearing lines,
 -- whose Account is the cash when they pay a purchase bill). A sales bill debits its party with its
 -- value and a purchase bill credits it; the cash recorded on a bill (CashReceipt) pays against it
--- through its CashAccount, as Balancevoucher counts it paid.
+-- through its CashAccount, as Balancevoucher counts it paid. A return goes the other way round from
+-- its bill: a sales return credits its party with its value and a purchase return debits it, and
+-- the cash recorded on it (CashReceipt) is paid back through its CashAccount.
 CREATE VIEW AccountLedger AS
 SELECT Account, CASE WHEN AccountType = '+' THEN ISNULL(Amount, 0) ELSE 0 END AS Debit,
        CASE WHEN AccountType = '+' THEN 0 ELSE ISNULL(Amount, 0) END AS Credit
@@ -1356,6 +1358,14 @@ UNION ALL
 SELECT Account, ISNULL(CashReceipt, 0), ISNULL(InvoiceValue, 0) FROM Purchase_Header
 UNION ALL
 SELECT CashAccount, 0, ISNULL(CashReceipt, 0) FROM Purchase_Header WHERE CashAccount IS NOT NULL
+UNION ALL
+SELECT Account, ISNULL(CashReceipt, 0), ISNULL(InvoiceValue, 0) FROM SalesReturn_Header
+UNION ALL
+SELECT CashAccount, 0, ISNULL(CashReceipt, 0) FROM SalesReturn_Header WHERE CashAccount IS NOT NULL
+UNION ALL
+SELECT Account, ISNULL(InvoiceValue, 0), ISNULL(CashReceipt, 0) FROM PurchaseReturn_Header
+UNION ALL
+SELECT CashAccount, ISNULL(CashReceipt, 0), 0 FROM PurchaseReturn_Header WHERE CashAccount IS NOT NULL
 GO
 
 -- The balance of each account, one row an account: its debits and its credits summed.

@@ -4,6 +4,7 @@ Partial Public Class MASTER_SALES_RETAIL
     Private Sub Master_Sales_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PGrid.AllowUserToAddRows = True : FRMCLOSED = False
         DateValue = Now : TDate.Text = Format(DateValue, "dddd, dd,MMMM,yyyy")
+        Template()
         Setfont() : Clear()
         PGrid.RowTemplate.Height = MAINFORM.GENERAL_OPTIONS_1("GRID_ROW_HEIGHT")
         Goto_Edit(sender, e)
@@ -126,6 +127,30 @@ Partial Public Class MASTER_SALES_RETAIL
         Else
             MsgBox("Try Again! Failed")
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Lays the grid out as saved for the voucher type in GridAdjustment: only the saved columns
+    ''' show, with their captions, places and widths (in Fill mode also their shares of the grid).
+    ''' </summary>
+    Sub Template()
+        For Each C As DataGridViewColumn In PGrid.Columns
+            C.Visible = False
+        Next
+        For Each R As DataRow In Get_Datatable("Select Field,Width,IsNull(Visiblity,'True') As Visiblity,LabelName,Display_At From GridAdjustment Where GridName=@grid Order By Display_At", "@grid", Salestype.Text).Rows
+            ' Each row is applied alone, so a saved field that names no column is passed over.
+            Try
+                With PGrid.Columns(C_String(R("Field")))
+                    .Visible = R("Visiblity")
+                    .HeaderText = C_String(R("LabelName"))
+                    .DisplayIndex = Val(C_String(R("Display_At")))
+                    .SortMode = DataGridViewColumnSortMode.NotSortable
+                    .Width = Val(C_String(R("Width")))
+                    .FillWeight = Val(C_String(R("Width")))
+                End With
+            Catch ex As Exception
+            End Try
+        Next
     End Sub
 
     Private Sub BTNBarcodePrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNBarcodePrint.Click

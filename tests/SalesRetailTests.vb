@@ -181,16 +181,35 @@ Public Class SalesRetailTests
     End Sub
 
     <Fact>
-    Public Sub The_template_menu_saves_the_grids_layout_for_the_voucher_type()
+    Public Sub The_template_menu_saves_the_grids_layout_for_the_voucher_type_and_the_next_bill_opens_with_it()
         Desk.Run(Sub()
                      Dim screen = Open()
+                     Assert.Equal("BARCODE GROUP PRODUCT BATCH UNIT QTY RATE INCL.RATE MRP FREE F.QTY DISC% WEIGHT SCALE TAX TAX AMT NETAMOUNT SALESMAN", Layout(screen).Split("|"c)(0))
+                     screen.MRPRate.Visible = False
+                     screen.Quantity.HeaderText = "PCS"
+                     screen.Product.Width += 60
+                     Dim saved As String = Layout(screen)
                      screen.BTNSaveTemplate.PerformClick()
                      Assert.Equal({"Template Saved"}, Desk.Messages)
                      Assert.Equal(screen.PGrid.ColumnCount, SingleInteger("Select Count(*) From GridAdjustment Where GridName='SALES_RETAIL'"))
                      Assert.Equal(screen.PGrid.Columns.Cast(Of DataGridViewColumn).Count(Function(c) c.Visible), SingleInteger("Select Count(*) From GridAdjustment Where GridName='SALES_RETAIL' And Visiblity=1"))
                      Done(screen, Keys.N)
+                     screen = Open()
+                     Try
+                         Assert.Equal(saved, Layout(screen))
+                     Finally
+                         screen.MRPRate.Visible = True : screen.Quantity.HeaderText = "QTY"
+                         screen.BTNSaveTemplate.PerformClick()
+                         Done(screen, Keys.N)
+                     End Try
                  End Sub)
     End Sub
+
+    ''' <summary>The captions of the grid's shown columns in their order, then (after "|") their widths.</summary>
+    Private Shared Function Layout(ByVal screen As MASTER_SALES_RETAIL) As String
+        Dim shown = screen.PGrid.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex)
+        Return String.Join(" ", shown.Select(Function(c) c.HeaderText)) & "|" & String.Join(" ", shown.Select(Function(c) c.Width))
+    End Function
 
     <Fact>
     Public Sub A_saved_bill_picked_from_the_menu_opens_with_its_lines_batch_details_discount_and_customer()

@@ -1693,8 +1693,17 @@ CROSS JOIN (VALUES ('Barcode', 90, 'BARCODE', 0), ('Product', 200, 'PRODUCT', 1)
 GO
 
 -- MASTER_SALES_RETAIL (menu Sales > Retail bill): the number series of its voucher type
--- SALES_RETAIL. It reads no grid layout (the designer's columns show).
+-- SALES_RETAIL and the grid columns it shows. Each Display_at is the column's own place in the
+-- designer's grid, as Template saves it: Mono's grid sets a column moved onto another's place
+-- before or after that one in no set order.
 INSERT INTO Voucher_Series (Type, Prefix) VALUES ('SALES_RETAIL', 'RT');
+INSERT INTO GridAdjustment (GridName, Field, Width, LabelName, Visiblity, Display_at)
+SELECT 'SALES_RETAIL', F.Field, F.Width, F.LabelName, 'True', F.Display_at
+FROM (VALUES ('Barcode', 90, 'BARCODE', 3), ('Groupname', 80, 'GROUP', 5), ('Product', 200, 'PRODUCT', 6), ('BatchNO', 70, 'BATCH', 7),
+    ('Unit', 60, 'UNIT', 8), ('Quantity', 60, 'QTY', 9), ('SalesRate', 70, 'RATE', 16), ('Inclrate', 70, 'INCL.RATE', 17), ('MRPRate', 60, 'MRP', 18),
+    ('FreeProduct', 90, 'FREE', 20), ('FreeProductQty', 50, 'F.QTY', 21), ('DiscountRate', 50, 'DISC%', 22), ('Weight', 60, 'WEIGHT', 26),
+    ('Weightscale', 60, 'SCALE', 29), ('TAX', 70, 'TAX', 40), ('TAXAmount', 60, 'TAX AMT', 41), ('NetAmount', 80, 'NETAMOUNT', 42),
+    ('Salesman', 80, 'SALESMAN', 43)) AS F (Field, Width, LabelName, Display_at);
 GO
 
 -- Master_Sales (menu Sales > General sales bill / return, voucher types SALES_BILL and

@@ -38,7 +38,7 @@ Partial Public Class MASTER_SALES_SUPERMART
                     If Type = 1 Then
                         TCashreceipt.Text = Val(DT.Rows(I).Item("CashReceived"))
                     Else
-                        TCashreceipt.Text = Val(SingleDecimal("Select CashReceipt From Sales_Header Where VNo='" & TInvoice.Text & "'"))
+                        TCashreceipt.Text = Val(SingleDecimal("Select CashReceipt From " & TableName & "_Header Where VNo='" & TInvoice.Text & "'"))
                     End If
                     TCashreceipt.Tag = "old"
 

@@ -248,7 +248,7 @@ Public Class SalesSupermartTests
     End Sub
 
     <Fact>
-    Public Sub A_bill_put_on_hold_in_a_slot_comes_back_from_it()
+    Public Sub A_bill_put_on_hold_in_a_slot_comes_back_from_it_with_its_cash()
         Desk.Run(Sub()
                      Product("SM HOLD SUGAR", 45)
                      Product("SM HOLD FLOUR", 35)
@@ -273,6 +273,20 @@ Public Class SalesSupermartTests
                      Assert.Equal("SM HOLD SUGAR", screen.PGrid.Rows(0).Cells("Product").Value)
                      Assert.Equal("45", Part(screen, "LInvoicevalue").Text)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Hold_Header Where VNo='hold11'"))
+                     ' A credit bill held with cash received comes back with that cash and is saved with it.
+                     Desk.Click(screen.BTNCancel)
+                     NewCustomer("SM HOLD RAVI")
+                     AnswerSearch("SM HOLD RAVI")
+                     Desk.Key(screen, Keys.F7)
+                     Scan(screen.TBatchNo, "SM HOLD FLOUR")
+                     Tender(screen, "20")
+                     Desk.Click(Part(screen, "hold10"))
+                     Desk.Click(Part(screen, "hold10"))
+                     Assert.Equal("SM HOLD RAVI", Part(screen, "TAccount").Text)
+                     Assert.Equal("20", screen.TCashreceipt.Text)
+                     vno = Part(screen, "TInvoice").Text
+                     Pay(screen, screen.TCashreceipt.Text)
+                     Assert.Equal("20.00", Header(vno, "CashReceipt"))
                      Done(screen)
                  End Sub)
     End Sub

@@ -137,7 +137,7 @@ Partial Public Class MASTER_INVENTORY
             {"VNo", TInvoice.Text}, {"Account", Tag_ID(TAccount.Tag)}, {"Contra", Tag_ID(SalesType.Tag)}, {"Doctor", Tag_ID(TDoctor.Tag)}, {"Patient", Tag_ID(TPatient.Tag)},
             {"Salesman", Tag_ID(TSalesman.Tag)}, {"Pricelist", TPricelist.Text}, {"Date", TDate.Value.Date}, {"BillTime", Format(Now, "hh:mm tt")}, {"TowardsVNo", TTowardsvno.Text},
             {"Quantity", Val(QuantityLBL.Text)}, {"FreeProductQty", Val(FreeQuantityLBL.Text)}, {"TotalItems", Val(TotalItemLBL.Text)}, {"Tax", Val(TaxLBL.Text)}, {"Gross", Val(GrossLBL.Text)},
-            {"Discount", Val(DiscountLBL.Text)}, {"Discount1", Val(DiscountLBL1.Text)}, {"PointDiscount", Val(PointDiscountLBL.Text)}, {"PointsCustomer", Tag_ID(PointsIDLbl.Tag)},
+            {"Discount", Val(DiscountLBL.Text)}, {"Discount1", Val(DiscountLBL1.Text)}, {"PointDiscount", Val(PointDiscountLBL.Text)}, {"PointsCustomer", CInt(Val(PointsIDLbl.Tag & ""))},
             {"Netcharges", Val(NetchargeLBL.Text)}, {"NetAmount", Net}, {"InvoiceValue", Invoice}, {"RoundedPaise", Invoice - Net}, {"CashAccount", CashAccount}, {"CashReceipt", CashReceipt},
             {"Systemname", MAINFORM.Systemname.Text}, {"Username", CInt(Val(BTN_Local_UserID.Tag & ""))}, {"Company", CInt(Val(MAINFORM.CompanyName.Tag & ""))}, {"Status", If(Action = "insert", 1, 0)}}
         If Not Insert_Row(TABLE & "_Header", Header) Then MsgBox(TInvoice.Text & " storing failed, please check the error") : Return False

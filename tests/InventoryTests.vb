@@ -265,7 +265,7 @@ Public Class InventoryTests
     End Sub
 
     <Fact>
-    Public Sub A_saved_voucher_loads_with_its_own_header_salesman_and_is_edited_with_an_admin_password()
+    Public Sub A_saved_voucher_loads_with_its_own_header_salesman_and_is_edited_with_an_admin_password_and_a_net_charge()
         Desk.Run(Sub()
                      Dim screen As MASTER_INVENTORY = Open()
                      NewProduct("IV SOAP")
@@ -285,9 +285,12 @@ Public Class InventoryTests
                      screen.BTNEdit.PerformClick()
                      Assert.False(screen.PGrid.ReadOnly)
                      Fill(screen.PGrid, 0, "Quantity", "3")
+                     AnswerCharges("Remarks6", "FREIGHT")
+                     screen.BTNNetcharges.PerformClick()
                      screen.BTNSave.PerformClick()
                      Assert.Equal({"Confirm To Edit This " & vno & " Voucher?"}, Desk.Messages)
-                     Assert.Equal({CObj(150D), ID("Master_Account", "IV EDIT MAN")}, Header(vno, "NetAmount, Salesman"))
+                     Assert.Equal({CObj(165D), 15D, ID("Master_Account", "IV EDIT MAN")}, Header(vno, "NetAmount, Netcharges, Salesman"))
+                     Assert.Equal({CObj(15D), "FREIGHT"}, Get_Datatable("Select Amount, Remarks6 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows.Cast(Of DataRow).Single().ItemArray)
                      Assert.Equal({CObj(3D), ID("Master_Account", "IV LINEMAN")}, Lines(vno, "Quantity, Salesman").Rows.Cast(Of DataRow).Single().ItemArray)
                      screen.Close()
                  End Sub)

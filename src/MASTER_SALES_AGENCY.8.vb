@@ -32,7 +32,7 @@ Partial Public Class MASTER_SALES_AGENCY
     End Sub
 
     ''' <summary>
-    ''' Saves the bill (Home, Ctrl+S) and prints it when PRINT is "PRINT" (End), texts its party and
+    ''' Saves the bill (Home, Ctrl+S) and prints it when PRINT is "PRINT" (End, Print), texts its party and
     ''' starts a new bill.
     ''' </summary>
     Private Sub BTNSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal PRINT As String = "") Handles BTNSave.Click
@@ -41,6 +41,10 @@ Partial Public Class MASTER_SALES_AGENCY
         Send_sms(Salestype.Text, Action, TInvoice.Text)
         If PRINT = "PRINT" Then Set_PrintInfo(Salestype.Text, TInvoice.Text, False)
         BTNNew_Click(sender, e)
+    End Sub
+
+    Private Sub BTNPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNPrint.Click
+        BTNSave_Click(sender, e, "PRINT")
     End Sub
 
     ''' <summary>

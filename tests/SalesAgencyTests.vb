@@ -186,7 +186,7 @@ Public Class SalesAgencyTests
     End Sub
 
     <Fact>
-    Public Sub Home_and_ctrl_s_save_the_bill_with_its_gross_and_end_saves_and_prints_it()
+    Public Sub Home_and_ctrl_s_save_the_bill_with_its_gross_and_end_or_print_saves_and_prints_it()
         Desk.Run(Sub()
                      Dim screen = Open()
                      Dim kettle = NewProduct("AGY JUG")
@@ -209,6 +209,12 @@ Public Class SalesAgencyTests
                      vno = Part(screen, "TInvoice").Text
                      Fill(screen.PGrid, 0, "Product", "AGY JUG")
                      Dim bill As String = Text(Printed(Sub() Desk.Key(screen, Keys.End)))
+                     Assert.Contains("No: " & vno, bill)
+                     Assert.Equal(50D, CDec(Header(vno, "InvoiceValue")(0)))
+                     ' The Print button does as End does.
+                     vno = Part(screen, "TInvoice").Text
+                     Fill(screen.PGrid, 0, "Product", "AGY JUG")
+                     bill = Text(Printed(Sub() Desk.Click(screen.BTNPrint)))
                      Assert.Contains("No: " & vno, bill)
                      Assert.Equal(50D, CDec(Header(vno, "InvoiceValue")(0)))
                      Done(screen, Keys.L)

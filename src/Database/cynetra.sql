@@ -1227,6 +1227,51 @@ CREATE TABLE Master_BatchList (
 )
 GO
 
+-- The stock in hand (Master_Product.Quantity, or Master_BatchList.Quantity for a line of a batch),
+-- kept by the lines of the vouchers that move goods; the screens update a voucher by deleting its
+-- lines and saving them again. A line moves UnitQty, its quantity in the product's base unit, of
+-- its batch, or of its product when it has none, and its free goods (FreeProductQty) of the free
+-- product: a purchase or a sales return adds them, a sale or a purchase return takes them away,
+-- and a deleted line undoes what it did.
+CREATE TRIGGER dbo.Purchase_Body_Stock ON Purchase_Body AFTER INSERT, DELETE AS
+UPDATE P SET Quantity = ISNULL(P.Quantity, 0) + M.Qty FROM Master_Product P JOIN (SELECT ID, SUM(ISNULL(Qty, 0)) AS Qty FROM (
+    SELECT Product AS ID, UnitQty AS Qty FROM inserted WHERE ISNULL(BatchNo, 0) = 0 UNION ALL SELECT FreeProduct, FreeProductQty FROM inserted
+    UNION ALL SELECT Product, -UnitQty FROM deleted WHERE ISNULL(BatchNo, 0) = 0 UNION ALL SELECT FreeProduct, -FreeProductQty FROM deleted) L GROUP BY ID) M ON M.ID = P.ID
+UPDATE B SET Quantity = ISNULL(B.Quantity, 0) + M.Qty FROM Master_BatchList B JOIN (SELECT ID, SUM(ISNULL(Qty, 0)) AS Qty FROM (
+    SELECT BatchNo AS ID, UnitQty AS Qty FROM inserted UNION ALL SELECT BatchNo, -UnitQty FROM deleted) L GROUP BY ID) M ON M.ID = B.ID
+GO
+
+CREATE TRIGGER dbo.SalesReturn_Body_Stock ON SalesReturn_Body AFTER INSERT, DELETE AS
+UPDATE P SET Quantity = ISNULL(P.Quantity, 0) + M.Qty FROM Master_Product P JOIN (SELECT ID, SUM(ISNULL(Qty, 0)) AS Qty FROM (
+    SELECT Product AS ID, UnitQty AS Qty FROM inserted WHERE ISNULL(BatchNo, 0) = 0 UNION ALL SELECT FreeProduct, FreeProductQty FROM inserted
+    UNION ALL SELECT Product, -UnitQty FROM deleted WHERE ISNULL(BatchNo, 0) = 0 UNION ALL SELECT FreeProduct, -FreeProductQty FROM deleted) L GROUP BY ID) M ON M.ID = P.ID
+UPDATE B SET Quantity = ISNULL(B.Quantity, 0) + M.Qty FROM Master_BatchList B JOIN (SELECT ID, SUM(ISNULL(Qty, 0)) AS Qty FROM (
+    SELECT BatchNo AS ID, UnitQty AS Qty FROM inserted UNION ALL SELECT BatchNo, -UnitQty FROM deleted) L GROUP BY ID) M ON M.ID = B.ID
+GO
+
+CREATE TRIGGER dbo.Sales_Body_Stock ON Sales_Body AFTER INSERT, DELETE AS
+UPDATE P SET Quantity = ISNULL(P.Quantity, 0) - M.Qty FROM Master_Product P JOIN (SELECT ID, SUM(ISNULL(Qty, 0)) AS Qty FROM (
+    SELECT Product AS ID, UnitQty AS Qty FROM inserted WHERE ISNULL(BatchNo, 0) = 0 UNION ALL SELECT FreeProduct, FreeProductQty FROM inserted
+    UNION ALL SELECT Product, -UnitQty FROM deleted WHERE ISNULL(BatchNo, 0) = 0 UNION ALL SELECT FreeProduct, -FreeProductQty FROM deleted) L GROUP BY ID) M ON M.ID = P.ID
+UPDATE B SET Quantity = ISNULL(B.Quantity, 0) - M.Qty FROM Master_BatchList B JOIN (SELECT ID, SUM(ISNULL(Qty, 0)) AS Qty FROM (
+    SELECT BatchNo AS ID, UnitQty AS Qty FROM inserted UNION ALL SELECT BatchNo, -UnitQty FROM deleted) L GROUP BY ID) M ON M.ID = B.ID
+GO
+
+CREATE TRIGGER dbo.PurchaseReturn_Body_Stock ON PurchaseReturn_Body AFTER INSERT, DELETE AS
+UPDATE P SET Quantity = ISNULL(P.Quantity, 0) - M.Qty FROM Master_Product P JOIN (SELECT ID, SUM(ISNULL(Qty, 0)) AS Qty FROM (
+    SELECT Product AS ID, UnitQty AS Qty FROM inserted WHERE ISNULL(BatchNo, 0) = 0 UNION ALL SELECT FreeProduct, FreeProductQty FROM inserted
+    UNION ALL SELECT Product, -UnitQty FROM deleted WHERE ISNULL(BatchNo, 0) = 0 UNION ALL SELECT FreeProduct, -FreeProductQty FROM deleted) L GROUP BY ID) M ON M.ID = P.ID
+UPDATE B SET Quantity = ISNULL(B.Quantity, 0) - M.Qty FROM Master_BatchList B JOIN (SELECT ID, SUM(ISNULL(Qty, 0)) AS Qty FROM (
+    SELECT BatchNo AS ID, UnitQty AS Qty FROM inserted UNION ALL SELECT BatchNo, -UnitQty FROM deleted) L GROUP BY ID) M ON M.ID = B.ID
+GO
+
+-- A stock count sets the stock: a saved line of the physical stock voucher makes its UnitQty the
+-- stock of its batch, or of its product when it has none.
+CREATE TRIGGER dbo.PhysicalStock_Body_Stock ON PhysicalStock_Body AFTER INSERT AS
+UPDATE P SET Quantity = M.Qty FROM Master_Product P JOIN (SELECT Product, SUM(ISNULL(UnitQty, 0)) AS Qty FROM inserted WHERE ISNULL(BatchNo, 0) = 0 GROUP BY Product) M ON M.Product = P.ID
+UPDATE B SET Quantity = M.Qty FROM Master_BatchList B JOIN (SELECT BatchNo, SUM(ISNULL(UnitQty, 0)) AS Qty FROM inserted GROUP BY BatchNo) M ON M.BatchNo = B.ID
+GO
+
 -- Grid and header layouts of the voucher screens, saved by their template buttons.
 CREATE TABLE GridAdjustment (
     ID int IDENTITY(1,1) PRIMARY KEY,

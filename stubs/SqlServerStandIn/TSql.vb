@@ -237,7 +237,7 @@ Public NotInheritable Class TSql
 
     ''' <summary>
     ''' The batches of a T-SQL schema script (separated by GO lines) as PostgreSQL takes them.
-    ''' A CREATE FUNCTION or CREATE PROCEDURE batch holds T-SQL code, which PostgreSQL can't run:
+    ''' A CREATE FUNCTION, PROCEDURE or TRIGGER batch holds T-SQL code, which PostgreSQL can't run:
     ''' it is replaced by its PostgreSQL equivalent, the file &lt;name&gt;.sql in the folder given.
     ''' </summary>
     Public Shared Function SchemaBatches(script As String, equivalents As String) As IEnumerable(Of String)
@@ -245,7 +245,7 @@ Public NotInheritable Class TSql
         For Each batch As String In Regex.Split(script, "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
             Dim statement As String = Regex.Replace(batch, "^\s*--.*$", "", RegexOptions.Multiline).Trim()
             If statement = "" Then Continue For
-            Dim routine As Match = Regex.Match(statement, "^CREATE\s+(FUNCTION|PROCEDURE)\s+([\w\.\[\]]+)", RegexOptions.IgnoreCase)
+            Dim routine As Match = Regex.Match(statement, "^CREATE\s+(FUNCTION|PROCEDURE|TRIGGER)\s+([\w\.\[\]]+)", RegexOptions.IgnoreCase)
             If routine.Success Then
                 Dim name As String = routine.Groups(2).Value.Replace("[", "").Replace("]", "") & ".sql"
                 Dim file As String = Directory.GetFiles(equivalents).First(Function(f) String.Equals(Path.GetFileName(f), name, StringComparison.OrdinalIgnoreCase))

@@ -63,6 +63,10 @@ Public Class PhysicalstockTests
                      ' The screen is ready for the next count.
                      Assert.Equal(1, screen.PGrid.RowCount)
                      Assert.NotEqual(vno, Part(screen, "TInvoice").Text)
+                     ' The count is the stock the next count shows.
+                     Fill(screen.PGrid, 0, "Product", "PS OIL")
+                     Assert.Equal(2.5D, Cell(screen.PGrid, 0, "BALANCEQTY"))
+                     Desk.Click(screen.BTNCancel)
                      screen.Close()
                  End Sub)
     End Sub

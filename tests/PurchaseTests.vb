@@ -301,6 +301,34 @@ Public Class PurchaseTests
     End Sub
 
     <Fact>
+    Public Sub A_saved_purchase_raises_the_stock_the_next_bill_shows_a_sale_lowers_it_and_its_deletion_gives_it_back()
+        Desk.Run(Sub()
+                     Dim screen As Master_Purchase = Open()
+                     NewProduct("PV NUT")
+                     Supplier(screen, "PV NUT SUPPLIER")
+                     Fill(screen.PGrid, 0, "Product", "PV NUT")
+                     Fill(screen.PGrid, 0, "Quantity", "10")
+                     screen.BTNSave.PerformClick()
+                     screen.Close()
+                     Dim bill As MASTER_SALES_AGENCY = Screens.Open(Of MASTER_SALES_AGENCY)(Main.AgencyMenu)
+                     Fill(bill.PGrid, 0, "Product", "PV NUT")
+                     Assert.Equal(17D, Cell(bill.PGrid, 0, "BALANCEQTY"))
+                     Fill(bill.PGrid, 0, "Quantity", "4")
+                     Dim vno As String = Part(bill, "TInvoice").Text
+                     Desk.Key(bill, Keys.Home)
+                     Fill(bill.PGrid, 0, "Product", "PV NUT")
+                     Assert.Equal(13D, Cell(bill.PGrid, 0, "BALANCEQTY"))
+                     Desk.CtrlKey(bill, Keys.L)
+                     AnswerSearch(vno, Sub() Desk.Click(Part(bill, "BTNSearch")))
+                     AnswerPassword("ADMIN", True)
+                     Desk.CtrlKey(bill, Keys.D)
+                     Fill(bill.PGrid, 0, "Product", "PV NUT")
+                     Assert.Equal(17D, Cell(bill.PGrid, 0, "BALANCEQTY"))
+                     Done(bill, Keys.L)
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub The_template_saves_the_grid_and_header_layout_which_the_screen_then_opens_with()
         Desk.Run(Sub()
                      Dim screen As Master_Purchase = Open(Main.PurchaseReturnVoucherMenu)

@@ -272,6 +272,31 @@ Public Class SalesAgencyTests
     End Sub
 
     <Fact>
+    Public Sub With_negative_stock_not_allowed_a_line_beyond_the_stock_a_sale_left_is_refused()
+        Desk.Run(Sub()
+                     Dim screen = Open()
+                     NewProduct("AGY NUT")
+                     Fill(screen.PGrid, 0, "Product", "AGY NUT")
+                     Fill(screen.PGrid, 0, "Quantity", "5")
+                     Desk.Key(screen, Keys.Home)
+                     WithOption("NEGATIVESTOCK", "NOT ALLOW",
+                                Sub()
+                                    Fill(screen.PGrid, 0, "Product", "AGY NUT")
+                                    Fill(screen.PGrid, 0, "Quantity", "3")
+                                    Assert.Equal("Negative Stock", screen.PGrid.Rows(0).Cells("Quantity").ErrorText)
+                                    Dim vno As String = Part(screen, "TInvoice").Text
+                                    Desk.Key(screen, Keys.Home)
+                                    Assert.Equal({"Error In 1 Row."}, Desk.Messages)
+                                    Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
+                                    Fill(screen.PGrid, 0, "Quantity", "2")
+                                    Desk.Key(screen, Keys.Home)
+                                    Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
+                                End Sub)
+                     Done(screen, Keys.L)
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub A_loaded_bill_is_reprinted_and_F12_prints_the_last_bill_saved_as_duplicates()
         Desk.Run(Sub()
                      Dim screen = Open()

@@ -106,18 +106,19 @@ Partial Module General_Class
         Dim heads As New List(Of String) From {MAINFORM.CompanyName.Text, If(CUI_Voucher._PBillName = "", voucherType, CUI_Voucher._PBillName) & If(duplicate, " (DUPLICATE)", "")}
         heads.Add("No: " & vno & If(head.Columns.Contains("Date") AndAlso Not IsDBNull(h("Date")), "    Date: " & Format(CDate(h("Date")), "dd/MM/yyyy"), ""))
         If head.Columns.Contains("Account") Then heads.Add("To: " & C_String(Scalar("SELECT Name FROM Master_Account WHERE ID = @id", "@id", h("Account"))))
-        Dim rate As String = If(header.StartsWith("purchase", StringComparison.OrdinalIgnoreCase), "PurchaseRate", "SalesRate")
+        Dim rate As String = If(header.StartsWith("purchase", StringComparison.OrdinalIgnoreCase) OrElse header.StartsWith("physicalstock", StringComparison.OrdinalIgnoreCase), "PurchaseRate", "SalesRate")
         Dim amount As String = If(lines.Columns.Contains("NetAmount"), "NetAmount", "Amount")
         Dim rows As New List(Of String())
         For Each line As DataRowView In lines.DefaultView
             Dim name As Object = If(lines.Columns.Contains("Product"), Scalar("SELECT Name FROM Master_Product WHERE ID = @id", "@id", line("Product")), Nothing)
-            ' A cash voucher's line of its own (header) account names the party on its other side.
-            If name Is Nothing AndAlso lines.Columns.Contains("Account") Then name = Scalar("SELECT Name FROM Master_Account WHERE ID = @id", "@id", If(lines.Columns.Contains("Contra") AndAlso head.Columns.Contains("Account") AndAlso C_String(line("Account")) = C_String(h("Account")), line("Contra"), line("Account")))
+            ' A cash voucher's line of its own (header) account names the party on its other side; a line
+            ' settling a bill (bill clearing) names its side that is not the header's Contra, the cash or bank.
+            If name Is Nothing AndAlso lines.Columns.Contains("Account") Then name = Scalar("SELECT Name FROM Master_Account WHERE ID = @id", "@id", If(lines.Columns.Contains("Contra") AndAlso head.Columns.Contains("Account") AndAlso C_String(line("Account")) = C_String(h(If(lines.Columns.Contains("TowardsVNo") AndAlso C_String(line("TowardsVNo")) <> "", "Contra", "Account"))), line("Contra"), line("Account")))
             rows.Add({CStr(rows.Count + 1), C_String(name), Bill_Value(line.Row, "Quantity", "0.000"), Bill_Value(line.Row, rate, "0.00"), Bill_Value(line.Row, amount, "0.00")})
         Next
         Bill_Heads.Add(heads)
         Bill_Rows.Add(rows)
-        Bill_Totals.Add(Bill_Value(h, If(CUI_Voucher._PBaseField = "", "NetAmount", CUI_Voucher._PBaseField), "0.00"))
+        Bill_Totals.Add(Bill_Value(h, If(CUI_Voucher._PBaseField = "", If(head.Columns.Contains("InvoiceValue"), "InvoiceValue", "NetAmount"), CUI_Voucher._PBaseField), "0.00"))
     End Sub
 
     ''' <summary>A number of a row as text; "" when the row has no such column.</summary>

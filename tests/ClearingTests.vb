@@ -74,11 +74,15 @@ Public Class ClearingTests
     End Sub
 
     ''' <summary>
-    ''' Print saves the voucher vno on the screen and prints it; reprint prints it again once search
-    ''' reopened it; the grid layout saved keeps every column, the hidden ones as hidden.
+    ''' Print saves the voucher vno on the screen and prints it, its line naming the party whose bill
+    ''' it settles; reprint prints it again once search reopened it; the grid layout saved keeps every
+    ''' column, the hidden ones as hidden.
     ''' </summary>
-    Private Shared Sub Prints(ByVal screen As Form, ByVal vno As String, ByVal grid As String)
-        Assert.Contains("No: " & vno, Text(Printed(Sub() Press(screen, "BTNPrint"))))
+    Private Shared Sub Prints(ByVal screen As Form, ByVal vno As String, ByVal grid As String, ByVal party As String)
+        Dim page As String = Text(Printed(Sub() Press(screen, "BTNPrint")))
+        Assert.Contains("No: " & vno, page)
+        Assert.Matches("\n *1 +" & party & " ", page)
+        Assert.DoesNotMatch("\n *[0-9]+ +CASH ", page)
         Assert.Equal(1, SingleInteger("Select Count(*) From Cash_Header Where VNo='" & vno & "'"))
         AnswerSearch(vno)
         Press(screen, "BTNSearch")
@@ -322,11 +326,14 @@ Public Class ClearingTests
     Public Sub CASHCLEAR_prints_a_voucher_as_it_saves_it_reprints_it_and_saves_its_grid_layout()
         Desk.Run(Sub()
                      LogIn()
-                     Bill("SALES", "CPR-1", Party("CP SHOP"), 75)
+                     Dim shop As Integer = Party("CP SHOP")
+                     Bill("SALES", "CPR-1", shop, 75)
+                     Bill("PURCHASE", "CPP-1", shop, 25)
                      Dim screen = Open(Of MASTER_CASHCLEAR)(Main.CashClearMenu)
                      Dim vno As String = screen.TVNo.Text
                      Scan(screen.TBatchNo, "CPR-1")
-                     Prints(screen, vno, "CASHCLEAR")
+                     Scan(screen.TBatchNo, "CPP-1")
+                     Prints(screen, vno, "CASHCLEAR", "CP SHOP")
                      screen.Close()
                  End Sub)
     End Sub
@@ -537,7 +544,7 @@ Public Class ClearingTests
         Desk.Run(Sub()
                      LogIn()
                      Dim screen = AgencyVoucher("AP SHOP", "APR-1")
-                     Prints(screen, screen.TVNo.Text, "AGENCYCASHCLEAR")
+                     Prints(screen, screen.TVNo.Text, "AGENCYCASHCLEAR", "AP SHOP")
                      screen.Close()
                  End Sub)
     End Sub

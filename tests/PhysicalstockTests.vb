@@ -159,6 +159,8 @@ Public Class PhysicalstockTests
                      Dim vno As String = Part(screen, "TInvoice").Text
                      Dim page As String = Text(Printed(Sub() Desk.Click(Part(screen, "BTNPrint"))))
                      Assert.Contains("No: " & vno, page)
+                     ' The line's rate is the purchase rate its amount is made of.
+                     Assert.Matches("PS SOAP +1\.000 +40\.00 +40\.00", page)
 
                      AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                      Assert.Equal(vno, Part(screen, "TInvoice").Text)

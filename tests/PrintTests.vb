@@ -27,9 +27,11 @@ Public Class PrintTests
                      Assert.True(Cmd_Execute("INSERT INTO SALES_Body (VNo,Product,SalesRate,Quantity,NetAmount) VALUES ('PT-7','" & kettle & "','13.667','3','41')"))
 
                      Dim bill As String = Text(Printed(Sub() Set_PrintInfo("SALES", "PT-7", False)))
-                     For Each part As String In {"CYNETRA", "No: PT-7", "24/12/2024", "To: CASH", "TEAPOT", "2.000", "45.25", "90.50", "KETTLE", "3.000", "13.67", "41.00", "TOTAL", "131.50"}
+                     For Each part As String In {"CYNETRA", "No: PT-7", "24/12/2024", "To: CASH", "TEAPOT", "2.000", "45.25", "90.50", "KETTLE", "3.000", "13.67", "41.00"}
                          Assert.Contains(part, bill)
                      Next
+                     ' The total is what the bill is for (InvoiceValue), not the sum of its lines.
+                     Assert.Matches("TOTAL +132\.00", bill)
                      Assert.DoesNotContain("DUPLICATE", bill)
                      Assert.Contains("SALES (DUPLICATE)", Text(Printed(Sub() Set_PrintInfo("SALES", "PT-7", True))))
                  End Sub)

@@ -208,9 +208,12 @@ Public Class SalesAgencyTests
                      Assert.Equal(50D, CDec(Header(vno, "InvoiceValue")(0)))
                      vno = Part(screen, "TInvoice").Text
                      Fill(screen.PGrid, 0, "Product", "AGY JUG")
+                     AnswerCharges()
+                     Desk.Click(Part(screen, "BTNNetcharges"))
                      Dim bill As String = Text(Printed(Sub() Desk.Key(screen, Keys.End)))
                      Assert.Contains("No: " & vno, bill)
-                     Assert.Equal(50D, CDec(Header(vno, "InvoiceValue")(0)))
+                     Assert.Equal(65D, CDec(Header(vno, "InvoiceValue")(0)))
+                     Assert.Matches("TOTAL +65\.00", bill)
                      Done(screen, Keys.L)
                  End Sub)
     End Sub

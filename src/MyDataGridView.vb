@@ -39,6 +39,10 @@ Public Class MyDataGridView
             ' The handler may have added rows; the move still goes to the new row.
             If toNewRow Then rowIndex = NewRowIndex
         End If
+        ' Rows.Clear counts the rows and then lets the current cell go, which ends an edit of the new
+        ' row: Mono then makes it a row and adds a new row that Clear leaves with the index of a row
+        ' gone, and the grid's next paint throws. As in .NET nothing of such an edit stays.
+        If On_Mono AndAlso rowIndex = -1 AndAlso IsCurrentCellInEditMode AndAlso CurrentCell.RowIndex = NewRowIndex Then CancelEdit()
         Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
     End Function
 

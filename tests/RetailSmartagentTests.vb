@@ -337,6 +337,21 @@ Public Class RetailSmartagentTests
                      Assert.True(refused)
                      Assert.Empty(Desk.Messages)
                      Assert.Equal(0, CInt(Part(screen, "LSalesman").Tag))
+                     ' Saved while the new row is in edit (a click on it put it there), the details
+                     ' cancelled: the bill is saved and cleared, and the grid still paints.
+                     NewProduct("RSA BELL", 20, "RSA-889")
+                     Type(screen.PGrid, 0, "Barcode", "RSA-889")
+                     Part(screen, "TCashreceipt").Text = "20"
+                     screen.PGrid.CurrentCell = screen.PGrid.Rows(1).Cells("Barcode")
+                     screen.PGrid.BeginEdit(True)
+                     Desk.Answer(Of Billingdialog)(Sub(f) f.BTNCancel.PerformClick())
+                     Dim vno As String = Part(screen, "TInvoice").Text
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal(20D, CDec(HeaderRow(vno)("InvoiceValue")))
+                     Assert.Equal(1, screen.PGrid.RowCount)
+                     Using picture As New Bitmap(screen.PGrid.Width, screen.PGrid.Height)
+                         screen.PGrid.DrawToBitmap(picture, New Rectangle(Point.Empty, picture.Size))
+                     End Using
                      Done(screen)
                  End Sub)
     End Sub

@@ -17,7 +17,22 @@ Public Class MyDataGridView
     ' value goes into the edit as text.
     Private Shared ReadOnly On_Mono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
 
+    ' Mono begins an edit of the current cell for each message of a letter key, its key up too, and
+    ' with Ctrl or Alt down (the screens' key commands, Ctrl+U ...; a dialog the command opens may
+    ' see Ctrl let go, and pass the key's other messages, before the grid gets the key); the
+    ' untouched new row such an edit ends in becomes a row. As in .NET only a key's press without
+    ' Ctrl or Alt begins an edit.
+    Private Key_Edits As Boolean = True
+
+    Protected Overrides Function ProcessKeyMessage(ByRef m As Message) As Boolean
+        Dim edits As Boolean = Key_Edits
+        Key_Edits = Not On_Mono OrElse (m.Msg = &H100 AndAlso (ModifierKeys And (Keys.Control Or Keys.Alt)) = Keys.None)
+        ProcessKeyMessage = MyBase.ProcessKeyMessage(m)
+        Key_Edits = edits
+    End Function
+
     Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
+        If Not Key_Edits Then e.Cancel = True : Exit Sub
         If On_Mono AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
             Dim cell As DataGridViewCell = Rows(e.RowIndex).Cells(e.ColumnIndex)
             If cell.Value IsNot Nothing AndAlso Not IsDBNull(cell.Value) AndAlso Not TypeOf cell.Value Is String Then cell.Value = cell.Value.ToString

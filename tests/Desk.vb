@@ -95,17 +95,24 @@ Public NotInheritable Class Desk
     ''' <summary>
     ''' Presses Ctrl with a key on a control. The screens ask the keyboard whether Ctrl is down
     ''' (My.Computer.Keyboard.CtrlKeyDown), which Mono answers from its X11 key-state table, so Ctrl
-    ''' is marked down there while the key is pressed.
+    ''' is marked down there while the key is pressed. With pressed, the key goes the way of a real key
+    ''' press (Press), and its release (WM_KEYUP) follows, which Mono hands over once it has read Ctrl's.
     ''' </summary>
-    Public Shared Sub CtrlKey(target As Control, key As Keys)
+    Public Shared Sub CtrlKey(target As Control, key As Keys, Optional pressed As Boolean = False)
+        Ctrl(True)
+        Try
+            If pressed Then Desk.Press(target, key) Else Desk.Key(target, key Or Keys.Control)
+        Finally
+            Ctrl(False)
+        End Try
+        If pressed Then GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {Message.Create(target.Handle, &H101, New IntPtr(key), IntPtr.Zero)})
+    End Sub
+
+    ''' <summary>Marks Ctrl down or let go in Mono's X11 key-state table.</summary>
+    Public Shared Sub Ctrl(down As Boolean)
         Dim keyboard As Object = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
         Dim state As Byte() = DirectCast(keyboard.GetType().GetField("key_state_table", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(keyboard), Byte())
-        state(Keys.ControlKey) = CByte(state(Keys.ControlKey) Or &H80)
-        Try
-            Desk.Key(target, key Or Keys.Control)
-        Finally
-            state(Keys.ControlKey) = CByte(state(Keys.ControlKey) And &H7F)
-        End Try
+        state(Keys.ControlKey) = If(down, CByte(state(Keys.ControlKey) Or &H80), CByte(state(Keys.ControlKey) And &H7F))
     End Sub
 
     ''' <summary>Clicks a control (a label, a panel ...), as its Click handlers see it.</summary>

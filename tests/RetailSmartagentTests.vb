@@ -357,6 +357,35 @@ Public Class RetailSmartagentTests
     End Sub
 
     <Fact>
+    Public Sub Ctrl_u_e_and_x_pressed_in_the_new_row_leave_it_as_it_was_and_the_bill_saves()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim screen As MASTER_SALES_RETAIL_SMARTAGENT = Nothing
+                     WithOption("Sales_Attendar_Must_Enter", "1", Sub() screen = Open())
+                     ' Ctrl+X's billing details are cancelled with Ctrl let go.
+                     Desk.Answer(Of Billingdialog)(Sub(f)
+                                                       Desk.Ctrl(False)
+                                                       f.BTNCancel.PerformClick()
+                                                   End Sub)
+                     NewProduct("RSA SPOON", 10, "RSA-907")
+                     Type(screen.PGrid, 0, "Barcode", "RSA-907")
+                     For Each command As Keys In {Keys.U, Keys.E, Keys.X}
+                         Desk.CtrlKey(screen.PGrid, command, pressed:=True)
+                     Next
+                     ' Leaving the grid ends an edit.
+                     Desk.Raise(screen.PGrid, "OnLeave", EventArgs.Empty)
+                     Assert.Equal(2, screen.PGrid.RowCount)
+                     Part(screen, "TCashreceipt").Text = "10"
+                     Dim vno As String = Part(screen, "TInvoice").Text
+                     Desk.Answer(Of Billingdialog)(Sub(f) f.BTNCancel.PerformClick())
+                     CtrlKey(screen, Keys.S)
+                     Assert.Empty(Desk.Messages)
+                     Assert.Equal(1, Lines(vno, "Product").Rows.Count)
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub F3_turns_the_term_and_ctrl_e_or_its_label_the_tax_type_both_saved_with_the_bill()
         Desk.Run(Sub()
                      Dim screen = Open()

@@ -337,6 +337,50 @@ Public Class RetailSmartagentTests
                      Assert.True(refused)
                      Assert.Empty(Desk.Messages)
                      Assert.Equal(0, CInt(Part(screen, "LSalesman").Tag))
+                     ' Saved while the new row is in edit (a click on it put it there), the details
+                     ' cancelled: the bill is saved and cleared, and the grid still paints.
+                     NewProduct("RSA BELL", 20, "RSA-889")
+                     Type(screen.PGrid, 0, "Barcode", "RSA-889")
+                     Part(screen, "TCashreceipt").Text = "20"
+                     screen.PGrid.CurrentCell = screen.PGrid.Rows(1).Cells("Barcode")
+                     screen.PGrid.BeginEdit(True)
+                     Desk.Answer(Of Billingdialog)(Sub(f) f.BTNCancel.PerformClick())
+                     Dim vno As String = Part(screen, "TInvoice").Text
+                     Desk.Click(screen.BTNSave)
+                     Assert.Equal(20D, CDec(HeaderRow(vno)("InvoiceValue")))
+                     Assert.Equal(1, screen.PGrid.RowCount)
+                     Using picture As New Bitmap(screen.PGrid.Width, screen.PGrid.Height)
+                         screen.PGrid.DrawToBitmap(picture, New Rectangle(Point.Empty, picture.Size))
+                     End Using
+                     Done(screen)
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Ctrl_u_e_and_x_pressed_in_the_new_row_leave_it_as_it_was_and_the_bill_saves()
+        Desk.Run(Sub()
+                     LogIn()
+                     Dim screen As MASTER_SALES_RETAIL_SMARTAGENT = Nothing
+                     WithOption("Sales_Attendar_Must_Enter", "1", Sub() screen = Open())
+                     ' Ctrl+X's billing details are cancelled with Ctrl let go.
+                     Desk.Answer(Of Billingdialog)(Sub(f)
+                                                       Desk.Ctrl(False)
+                                                       f.BTNCancel.PerformClick()
+                                                   End Sub)
+                     NewProduct("RSA SPOON", 10, "RSA-907")
+                     Type(screen.PGrid, 0, "Barcode", "RSA-907")
+                     For Each command As Keys In {Keys.U, Keys.E, Keys.X}
+                         Desk.CtrlKey(screen.PGrid, command, pressed:=True)
+                     Next
+                     ' Leaving the grid ends an edit.
+                     Desk.Raise(screen.PGrid, "OnLeave", EventArgs.Empty)
+                     Assert.Equal(2, screen.PGrid.RowCount)
+                     Part(screen, "TCashreceipt").Text = "10"
+                     Dim vno As String = Part(screen, "TInvoice").Text
+                     Desk.Answer(Of Billingdialog)(Sub(f) f.BTNCancel.PerformClick())
+                     CtrlKey(screen, Keys.S)
+                     Assert.Empty(Desk.Messages)
+                     Assert.Equal(1, Lines(vno, "Product").Rows.Count)
                      Done(screen)
                  End Sub)
     End Sub

@@ -89,6 +89,11 @@ Public NotInheritable Class Desk
     Public Shared Sub Press(target As Control, key As Keys)
         Dim m As Message = Message.Create(target.Handle, &H100, New IntPtr(key), IntPtr.Zero)
         If target.PreProcessControlMessage(m) = PreProcessControlState.MessageProcessed Then Return
+        Deliver(target, m)
+    End Sub
+
+    ''' <summary>Hands a window message to the control's own message handling (WndProc).</summary>
+    Private Shared Sub Deliver(target As Control, m As Message)
         GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {m})
     End Sub
 
@@ -105,7 +110,7 @@ Public NotInheritable Class Desk
         Finally
             Ctrl(False)
         End Try
-        If pressed Then GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {Message.Create(target.Handle, &H101, New IntPtr(key), IntPtr.Zero)})
+        If pressed Then Deliver(target, Message.Create(target.Handle, &H101, New IntPtr(key), IntPtr.Zero))
     End Sub
 
     ''' <summary>Marks Ctrl down or let go in Mono's X11 key-state table.</summary>

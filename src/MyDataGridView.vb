@@ -77,7 +77,7 @@ Public Class MyDataGridView
     ''' Under Mono the rows are deleted here as .NET deletes them.
     ''' </summary>
     Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
-        If e.KeyCode <> Keys.Delete OrElse Type.GetType("Mono.Runtime") Is Nothing OrElse Not AllowUserToDeleteRows OrElse IsCurrentCellInEditMode Then Return MyBase.ProcessDataGridViewKey(e)
+        If e.KeyCode <> Keys.Delete OrElse Not On_Mono OrElse Not AllowUserToDeleteRows OrElse IsCurrentCellInEditMode Then Return MyBase.ProcessDataGridViewKey(e)
         For Each row As DataGridViewRow In SelectedRows.Cast(Of DataGridViewRow).ToList()
             If row.IsNewRow Then Continue For
             Dim ask As New DataGridViewRowCancelEventArgs(row)

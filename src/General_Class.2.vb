@@ -113,7 +113,8 @@ Partial Module General_Class
             Dim name As Object = If(lines.Columns.Contains("Product"), Scalar("SELECT Name FROM Master_Product WHERE ID = @id", "@id", line("Product")), Nothing)
             ' A cash voucher's line of its own (header) account names the party on its other side; a line
             ' settling a bill (bill clearing) names its side that is not the header's Contra, the cash or bank.
-            If name Is Nothing AndAlso lines.Columns.Contains("Account") Then name = Scalar("SELECT Name FROM Master_Account WHERE ID = @id", "@id", If(lines.Columns.Contains("Contra") AndAlso head.Columns.Contains("Account") AndAlso C_String(line("Account")) = C_String(h(If(lines.Columns.Contains("TowardsVNo") AndAlso C_String(line("TowardsVNo")) <> "", "Contra", "Account"))), line("Contra"), line("Account")))
+            Dim counter As String = If(lines.Columns.Contains("TowardsVNo") AndAlso C_String(line("TowardsVNo")) <> "", "Contra", "Account")
+            If name Is Nothing AndAlso lines.Columns.Contains("Account") Then name = Scalar("SELECT Name FROM Master_Account WHERE ID = @id", "@id", If(lines.Columns.Contains("Contra") AndAlso head.Columns.Contains("Account") AndAlso C_String(line("Account")) = C_String(h(counter)), line("Contra"), line("Account")))
             rows.Add({CStr(rows.Count + 1), C_String(name), Bill_Value(line.Row, "Quantity", "0.000"), Bill_Value(line.Row, rate, "0.00"), Bill_Value(line.Row, amount, "0.00")})
         Next
         Bill_Heads.Add(heads)

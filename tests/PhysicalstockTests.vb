@@ -131,6 +131,7 @@ Public Class PhysicalstockTests
                      Assert.Equal({30D, 32D}, {Cell(screen.PGrid, 0, "NetAmount"), Cell(screen.PGrid, 1, "NetAmount")})
                      Fill(screen.PGrid, 2, "Barcode", "PS SALT")
                      Assert.Equal("PS SALT", screen.PGrid.Rows(2).Cells("Product").Value)
+                     Fill(screen.PGrid, 2, "Quantity", "4")
                      Dim vno As String = Part(screen, "TInvoice").Text
                      Desk.Click(screen.BTNSave)
                      Assert.Empty(Desk.Messages)
@@ -140,6 +141,12 @@ Public Class PhysicalstockTests
                      Assert.Equal(3, lines.Rows.Count)
                      ' Each batch keeps its inclusive rate.
                      Assert.Equal(32D, SingleDecimal("Select SPLInclRate From Master_BatchList Where ID=" & second))
+                     ' Loaded again, a batch line shows its batch number and the batch's stock, a line
+                     ' without a batch the product's barcode and stock.
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
+                     Assert.Equal({"PST-1", "1.000"}, {CellText(screen.PGrid, 0, "Barcode"), CellText(screen.PGrid, 0, "BalanceQty")})
+                     Assert.Equal({"PS SALT", "4.000"}, {CellText(screen.PGrid, 2, "Barcode"), CellText(screen.PGrid, 2, "BalanceQty")})
+                     Desk.Click(screen.BTNNew)
                      screen.Close()
                  End Sub)
     End Sub

@@ -9,11 +9,11 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
             If PGrid.Rows(RowIndex).ErrorText <> "" Then MsgBox("Check " & PGrid.Rows(RowIndex).ErrorText & " In Row Number " & RowIndex + 1) : Exit Sub
         Next
 
-        SAVERECORD = Cmd_Execute("Delete  From Cash_Body Where VNO='" & TVNo.Text & "'")
-        SAVERECORD = Cmd_Execute("Delete  From Cash_Header Where VNO='" & TVNo.Text & "'")
+        SAVERECORD = Cmd_Execute("Delete  From Cash_Body Where VNO='" & QuoteText(TVNo.Text) & "'")
+        SAVERECORD = Cmd_Execute("Delete  From Cash_Header Where VNO='" & QuoteText(TVNo.Text) & "'")
 
         SAVERECORD = Cmd_Execute("INSERT INTO Cash_Header(Date,Type,VNo,Account,Contra,AccountType,NetAmount,Remarks,Username,Company)" & _
-                                        "VALUES ('" & Vdate & "','" & SalesType.Text & "','" & TVNo.Text & "','" & TAccount.Tag & "','" & Accountxt.Tag & "',1,'" & Val(LNetAmount.Text) & "','','" & Val(MAINFORM.Username.Tag) & "','" & Val(MAINFORM.CompanyName.Tag) & "')")
+                                        "VALUES ('" & Vdate & "','" & SalesType.Text & "','" & QuoteText(TVNo.Text) & "','" & TAccount.Tag & "','" & Accountxt.Tag & "',1,'" & Val(LNetAmount.Text) & "','','" & Val(MAINFORM.Username.Tag) & "','" & Val(MAINFORM.CompanyName.Tag) & "')")
 
         If SAVERECORD = True Then
             For i = 0 To PGrid.Rows.Count - 1
@@ -22,13 +22,14 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
                 Acc = Val(PGrid.Rows(i).Cells("Account").Tag)
                 CrId = Val(PGrid.Rows(i).Cells("Contra").Tag)
                 SAVERECORD = Cmd_Execute("INSERT INTO Cash_Body(VNo,Date,Type,TowardsVNo,Account,Contra,Amount,NetAmount,Comment1 ,Comment2,Comment3,Billingtime,Username )" & _
-                                      "VALUES ('" & TVNo.Text & "','" & Vdate & "','" & SalesType.Text & "','" & QuoteText(PGrid.Rows(i).Cells("VNO").Value) & "'," & Acc & "," & CrId & ",'" & Val(PGrid.Rows(i).Cells("Netamount").Value) & "','" & Val(PGrid.Rows(i).Cells("Netamount").Value) & "','" & QuoteText(PGrid.Rows(i).Cells("Comment1").Value) & "','" & QuoteText(PGrid.Rows(i).Cells("Comment2").Value) & "','" & QuoteText(PGrid.Rows(i).Cells("Mode").Value) & "','" & Vdate & Format(Now, " hh:mm:ss ttt") & "','" & Val(MAINFORM.Username.Tag) & "')")
+                                      "VALUES ('" & QuoteText(TVNo.Text) & "','" & Vdate & "','" & SalesType.Text & "','" & QuoteText(PGrid.Rows(i).Cells("VNO").Value) & "'," & Acc & "," & CrId & ",'" & Val(PGrid.Rows(i).Cells("Netamount").Value) & "','" & Val(PGrid.Rows(i).Cells("Netamount").Value) & "','" & QuoteText(PGrid.Rows(i).Cells("Comment1").Value) & "','" & QuoteText(PGrid.Rows(i).Cells("Comment2").Value) & "','" & QuoteText(PGrid.Rows(i).Cells("Mode").Value) & "','" & Vdate & Format(Now, " hh:mm:ss ttt") & "','" & Val(MAINFORM.Username.Tag) & "')")
+                If SAVERECORD = False Then Exit For
             Next
         End If
 
         If SAVERECORD = False Then
-            SAVERECORD = Cmd_Execute("Delete  From Cash_Body Where VNO='" & TVNo.Text & "'")
-            SAVERECORD = Cmd_Execute("Delete  From Cash_Header Where VNO='" & TVNo.Text & "'")
+            SAVERECORD = Cmd_Execute("Delete  From Cash_Body Where VNO='" & QuoteText(TVNo.Text) & "'")
+            SAVERECORD = Cmd_Execute("Delete  From Cash_Header Where VNO='" & QuoteText(TVNo.Text) & "'")
             MsgBox(TVNo.Text & " storing failed, please check the error")
             Exit Sub
         End If
@@ -42,15 +43,16 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
         Return Convert.ToString(value).Replace("'", "''")
     End Function
     Private Sub BTNSaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim SAVERECORD As Boolean = False
+        Dim SAVERECORD As Boolean = False, ALLSAVED As Boolean = True
         For Each I As DataGridViewColumn In PGrid.Columns
             If SingleInteger("Select Count(*) From GridAdjustment Where Field='" & PGrid.Columns(I.Index).Name & "' And GridName='" & SalesType.Text & "'", False) = 0 Then
                 SAVERECORD = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SalesType.Text & "','" & PGrid.Columns(I.Index).Name & "','" & PGrid.Columns(I.Index).Width & "','" & PGrid.Columns(I.Index).HeaderText & "','" & PGrid.Columns(I.Index).Visible & "','" & PGrid.Columns(I.Index).DisplayIndex & "')")
             Else
                 SAVERECORD = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(I.Index).Width & "' Where Field='" & PGrid.Columns(I.Index).Name & "' And GridName='" & SalesType.Text & "'")
             End If
+            ALLSAVED = ALLSAVED And SAVERECORD
         Next
-        If SAVERECORD Then
+        If SAVERECORD And ALLSAVED Then
             MsgBox("Template Saved")
         Else
             MsgBox("Try Again! Failed")
@@ -114,6 +116,7 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
     Private Sub TDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TDate.Click, Label12.Click
         Dim DB As New DATESEARCH
         If DB.ShowDialog = Windows.Forms.DialogResult.OK Then TDate.Text = Format(DB.MCalender.SelectionStart.Date, "dd/MM/yyyy") : DateValue = DB.MCalender.SelectionStart.Date
+        DB.Dispose()
     End Sub
     Private Sub MASTER_BILLCLEAR_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         PGrid.Focus()
@@ -150,7 +153,7 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
     End Sub
     Private Sub BTNData_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNData.Click
         Dim Searchcmd As String
-        If SingleInteger("Select Count(*) from Cash_Body bv where vno='" & TVNo.Text & "'", False) <> 0 Then
+        If SingleInteger("Select Count(*) from Cash_Body bv where vno='" & QuoteText(TVNo.Text) & "'", False) <> 0 Then
             Try
                 Dim ITEMSEARCH As New SEARCHDIALOG
                 Try
@@ -166,7 +169,7 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
                     If ITEMSEARCH IsNot Nothing Then ITEMSEARCH.Dispose()
                 End Try
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         End If
     End Sub

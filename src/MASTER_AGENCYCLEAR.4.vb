@@ -9,9 +9,9 @@ Partial Public Class MASTER_AGENCYCLEAR
             If General_Class.SingleInteger("select Count(*) from Master_User Where UserType ='ADMIN' And Password='" & Replace(PASSWORDFORM.TextBox1.Text.ToUpper, "'", "''") & "'", False) <> 0 Then
                 If MsgBox("Confirm To Delete This Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     RESULT = General_Class.Cmd_Execute("Delete  From Cash_Body Where VNO='" & Replace(TVNo.Text, "'", "''") & "'")
-                    RESULT = General_Class.Cmd_Execute("Delete  From Cash_Header Where VNO='" & Replace(TVNo.Text, "'", "''") & "'")
+                    RESULT = General_Class.Cmd_Execute("Delete  From Cash_Header Where VNO='" & Replace(TVNo.Text, "'", "''") & "'") And RESULT
 
-                    MsgBox("Deleted Successfully")
+                    If RESULT = True Then MsgBox("Deleted Successfully") Else MsgBox(TVNo.Text & " deleting failed, please check the error")
                     BTNNew_Click(sender, e)
                 End If
             Else
@@ -44,6 +44,7 @@ Partial Public Class MASTER_AGENCYCLEAR
                 RESULT = General_Class.Cmd_Execute("INSERT INTO Cash_Body" &
          "(VNo,Date,Type,TowardsVNo,Account,Contra,Amount,NetAmount,Comment1 ,Comment2,Comment3,Billingtime,Username )" &
                  "VALUES ('" & Replace(TVNo.Text, "'", "''") & "','" & DATES & "','" & Replace(SalesType.Text, "'", "''") & "','" & Replace(PGrid.Rows(ROWS).Cells("VNO").Value & "", "'", "''") & "'," & Account & "," & Contra & ",'" & Val(PGrid.Rows(ROWS).Cells("Netamount").Value) & "','" & Val(PGrid.Rows(ROWS).Cells("Netamount").Value) & "','" & Replace(PGrid.Rows(ROWS).Cells("Comment1").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(ROWS).Cells("Comment2").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(ROWS).Cells("Mode").Value & "", "'", "''") & "','" & DATES & Format(Now, " hh:mm:ss ttt") & "','" & Val(MAINFORM.Username.Tag) & "')")
+                If RESULT = False Then Exit For
             Next
         End If
         If RESULT = False Then
@@ -67,9 +68,12 @@ Partial Public Class MASTER_AGENCYCLEAR
             Else
                 RESULT = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(COLUMN).Width & "' Where Field='" & Replace(PGrid.Columns(COLUMN).Name, "'", "''") & "' And GridName='" & Replace(SalesType.Text, "'", "''") & "'")
             End If
+            If RESULT = False Then Exit For
         Next
         If RESULT = True Then
-            If RESULT = True Then MsgBox("Template Saved") Else MsgBox("Try Again! Failed")
+            MsgBox("Template Saved")
+        Else
+            MsgBox("Try Again! Failed")
         End If
     End Sub
     Sub Template()
@@ -93,6 +97,13 @@ Partial Public Class MASTER_AGENCYCLEAR
         Next
     End Sub
     Private Sub PGrid_CellEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEnter
+        Try
+            PGrid.BeginInvoke(New MethodInvoker(AddressOf FocusNetAmountCell))
+        Catch ex As Exception
+
+        End Try
+    End Sub
+    Private Sub FocusNetAmountCell()
         Try
             PGrid.CurrentCell = PGrid.CurrentRow.Cells("netamount")
         Catch ex As Exception

@@ -548,9 +548,9 @@ Public Class MASTER_CASH
                                 "',Account='" & TAccount.Tag & _
                                 "',NetAmount='" & LNetAmount.Text & _
                                 "',Remarks='" & "' " & CompanyUser & " WHERE VNO='" & SqlText(TVNo.Text) & "'")
-                Edit = Cmd_Execute("Delete  From Cash_Body Where VNO='" & SqlText(TVNo.Text) & "'")
+                If Edit Then Edit = Cmd_Execute("Delete  From Cash_Body Where VNO='" & SqlText(TVNo.Text) & "'")
                 REPPWEB = "update"
-                GoTo EndSave
+                If Edit Then GoTo EndSave
             Else
                 Exit Sub
             End If
@@ -620,8 +620,8 @@ EndSave:
                               SqlText(PGrid.Rows(i).Cells("CollectionDate").Value) & "','" & _
                               SqlText(PGrid.Rows(i).Cells("Comment1").Value) & "','" & _
                               SqlText(PGrid.Rows(i).Cells("Comment2").Value) & "','" & _
-                              SqlText(PGrid.Rows(i).Cells("Comment3").Value) & "','" & Val(MAINFORM.Username.Tag) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & DateValue & "','" & DateValue & Format(Now, " hh:mm:ss ttt") & "' )") Then
-                    Edit = Cmd_Execute("Delete From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'")
+                              SqlText(PGrid.Rows(i).Cells("Comment3").Value) & "','" & Val(MAINFORM.Username.Tag) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & DateRPT & "','" & DateRPT & Format(Now, " hh:mm:ss ttt") & "' )") Then
+                    If REPPWEB = "insert" Then Edit = Cmd_Execute("Delete From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'")
                     MsgBox("Invalid Details,Check Data File ")
                     Exit Sub
                 End If
@@ -682,8 +682,12 @@ EndSave:
                 If MsgBox("Confirm To Delete This " & TVNo.Text & " Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
                     ERROR_FOUND = Cmd_Execute("Delete From Cash_Body Where VNo='" & SqlText(TVNo.Text) & "'")
-                    ERROR_FOUND = Cmd_Execute("Delete From Cash_Header Where VNo='" & SqlText(TVNo.Text) & "'")
-                    MsgBox("Deleted Successfully")
+                    If ERROR_FOUND Then ERROR_FOUND = Cmd_Execute("Delete From Cash_Header Where VNo='" & SqlText(TVNo.Text) & "'")
+                    If ERROR_FOUND Then
+                        MsgBox("Deleted Successfully")
+                    Else
+                        MsgBox("Try Again! Failed")
+                    End If
                     NewSales_Click(sender, e)
                 End If
             Else
@@ -812,10 +816,10 @@ EndSave:
 
     End Sub
     Private Sub BTNSaveTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim ERR_FOUND As Boolean = False
+        Dim ERR_FOUND As Boolean = True
         Cmd_Execute("Delete From GridAdjustment Where GridName='" & TSType.Text & "'")
         For I As Integer = 0 To PGrid.ColumnCount - 1
-            ERR_FOUND = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & TSType.Text & "','" & PGrid.Columns(I).Name & "','" & PGrid.Columns(I).Width & "','" & PGrid.Columns(I).HeaderText & "','" & PGrid.Columns(I).Visible & "','" & PGrid.Columns(I).DisplayIndex & "')")
+            If Not Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & TSType.Text & "','" & PGrid.Columns(I).Name & "','" & PGrid.Columns(I).Width & "','" & PGrid.Columns(I).HeaderText & "','" & PGrid.Columns(I).Visible & "','" & PGrid.Columns(I).DisplayIndex & "')") Then ERR_FOUND = False
         Next
         If ERR_FOUND Then
             MsgBox("Template Saved")

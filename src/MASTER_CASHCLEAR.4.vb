@@ -15,9 +15,13 @@ Partial Public Class MASTER_CASHCLEAR
                 If MsgBox("Confirm To Delete This Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     ' Body rows are deleted before the header, the same order used on save.
                     BOOLResult = Cmd_Execute("Delete  From Cash_Body Where VNO='" & SqlText(TVNo.Text) & "'")
-                    BOOLResult = Cmd_Execute("Delete  From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'")
-                    MsgBox("Deleted Successfully")
-                    Call BTNNew_Click(sender, e)
+                    If BOOLResult = True Then BOOLResult = Cmd_Execute("Delete  From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'")
+                    If BOOLResult = True Then
+                        MsgBox("Deleted Successfully")
+                        Call BTNNew_Click(sender, e)
+                    Else
+                        MsgBox(TVNo.Text & " deleting failed, please check the error")
+                    End If
                 End If
             Else
                 MsgBox("Wrong Password! Can't Delete It")
@@ -63,6 +67,7 @@ Partial Public Class MASTER_CASHCLEAR
                 BOOLResult = Cmd_Execute("INSERT INTO Cash_Body(VNo,Date,Type,TowardsVNo,Account,Contra,Amount,NetAmount,Comment1 ,Comment2,Comment3,Billingtime,Username )" & _
                 "VALUES ('" & SqlText(TVNo.Text) & "','" & SDate & "','" & SqlText(SalesType.Text) & "','" & SqlText(PGrid.Rows(n).Cells("VNO").Value) & "'," & _
                 "" & BillAcc & "," & BillContra & ",'" & Val(PGrid.Rows(n).Cells("Netamount").Value) & "','" & Val(PGrid.Rows(n).Cells("Netamount").Value) & "','" & SqlText(PGrid.Rows(n).Cells("Comment1").Value) & "','" & SqlText(PGrid.Rows(n).Cells("Comment2").Value) & "','" & SqlText(PGrid.Rows(n).Cells("Mode").Value) & "','" & SDate & Format(Now, " hh:mm:ss ttt") & "','" & Val(MAINFORM.Username.Tag) & "')")
+                If BOOLResult = False Then Exit For
             Next
         End If
 
@@ -128,7 +133,14 @@ Partial Public Class MASTER_CASHCLEAR
         Try
             ' Whichever cell is entered, focus moves to the allocation column, so only that column
             ' is edited.
-            PGrid.CurrentCell = PGrid.CurrentRow.Cells("netamount")
+            PGrid.BeginInvoke(New MethodInvoker(AddressOf MoveToNetAmount))
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub MoveToNetAmount()
+        Try
+            If PGrid.CurrentRow IsNot Nothing Then PGrid.CurrentCell = PGrid.CurrentRow.Cells("netamount")
         Catch ex As Exception
         End Try
     End Sub

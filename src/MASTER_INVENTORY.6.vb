@@ -117,6 +117,7 @@ Partial Public Class MASTER_INVENTORY
                 If TableName.ToLower.Contains("salesorder") Or TableName.ToLower.Contains("deliverynote") Then RowSummations(i, "") : Summations("")
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
         End Try
         Summations("View")

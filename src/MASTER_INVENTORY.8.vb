@@ -82,7 +82,7 @@ Partial Public Class MASTER_INVENTORY
         ' A row tag of 1 marks a batch-tracked product, which needs a chosen batch. Any other row
         ' has its batch forced to "BASE".
         If Val(PGrid.Rows(RowIndex).Tag) = 1 Then
-            If PGrid.Rows(RowIndex).Cells("BatchNO").Value.ToString = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
+            If Convert.ToString(PGrid.Rows(RowIndex).Cells("BatchNO").Value) = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = "Invalid BatchNO"
                 Error_Text = Error_Text & "BatchNO" & ";"
                 hasr_Error = True
@@ -133,7 +133,7 @@ Partial Public Class MASTER_INVENTORY
         ' In fuel-station mode, petrol, diesel and power lines need a salesman. The product name
         ' is matched without regard to case.
         If cynetra.MAINFORM.GENERAL_OPTIONS_1("Petrolbunk") = 1 Then
-            Select Case PGrid.Rows(RowIndex).Cells("Product").Value.ToString.ToLower
+            Select Case Convert.ToString(PGrid.Rows(RowIndex).Cells("Product").Value).ToLower
                 Case "petrol", "diesel", "power"
                     If Val(PGrid.Rows(RowIndex).Cells("Salesman").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Salesman").Value = "" Then
                         PGrid.Rows(RowIndex).Cells("Salesman").ErrorText = "Invalid " & PGrid.Columns("Salesman").HeaderText

@@ -82,7 +82,7 @@ Partial Public Class MASTER_INVENTORY
                     End If
                     Send_sms(SalesType.Text, Action, TInvoice.Text)
                 Catch ex As Exception
-
+                    MsgBox(ex.Message)
                 Finally
 
                 End Try
@@ -98,13 +98,13 @@ Partial Public Class MASTER_INVENTORY
 
     End Sub
     Private Sub SaveTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim SaveHeader As Boolean = False
+        Dim SaveHeader As Boolean = True
         Dim i As Integer = 0
         For n As Integer = 0 To PGrid.ColumnCount - 1
             If SingleInteger("Select Count(*) From GridAdjustment Where Field='" & PGrid.Columns(n).Name.Replace("'", "''") & "' And GridName='" & SalesType.Text.Replace("'", "''") & "'") = 0 Then
-                SaveHeader = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SalesType.Text.Replace("'", "''") & "','" & PGrid.Columns(n).Name.Replace("'", "''") & "','" & PGrid.Columns(n).Width & "','" & PGrid.Columns(n).HeaderText.Replace("'", "''") & "','" & PGrid.Columns(n).Visible & "','" & PGrid.Columns(n).DisplayIndex & "')")
+                SaveHeader = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SalesType.Text.Replace("'", "''") & "','" & PGrid.Columns(n).Name.Replace("'", "''") & "','" & PGrid.Columns(n).Width & "','" & PGrid.Columns(n).HeaderText.Replace("'", "''") & "','" & PGrid.Columns(n).Visible & "','" & PGrid.Columns(n).DisplayIndex & "')") And SaveHeader
             Else
-                SaveHeader = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(n).Width & "' Where Field='" & PGrid.Columns(n).Name.Replace("'", "''") & "' And GridName='" & SalesType.Text.Replace("'", "''") & "'")
+                SaveHeader = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(n).Width & "' Where Field='" & PGrid.Columns(n).Name.Replace("'", "''") & "' And GridName='" & SalesType.Text.Replace("'", "''") & "'") And SaveHeader
             End If
         Next
         i = 0
@@ -118,9 +118,9 @@ Partial Public Class MASTER_INVENTORY
             Dim LabelWidth As Integer = HeaderControls("L" & Field).Width
             Field = controlnames(j)
             If SingleInteger("Select Count(*) From HeaderAdjustment Where Field='" & Field.Replace("'", "''") & "' And HeaderName='" & SalesType.Text.Replace("'", "''") & "'") = 0 Then
-                SaveHeader = Cmd_Execute("INSERT INTO HeaderAdjustment(HeaderName,Field,Width,Visiblity,LabelName,LabelWidth)Values('" & SalesType.Text.Replace("'", "''") & "','" & Field.Replace("'", "''") & "','" & InputWidth & "','" & Visiblity & "','" & LabelName.Replace("'", "''") & "','" & LabelWidth & "')")
+                SaveHeader = Cmd_Execute("INSERT INTO HeaderAdjustment(HeaderName,Field,Width,Visiblity,LabelName,LabelWidth)Values('" & SalesType.Text.Replace("'", "''") & "','" & Field.Replace("'", "''") & "','" & InputWidth & "','" & Visiblity & "','" & LabelName.Replace("'", "''") & "','" & LabelWidth & "')") And SaveHeader
             Else
-                SaveHeader = Cmd_Execute("Update HeaderAdjustment Set Width='" & InputWidth & "',Visiblity='" & Visiblity & "',LabelName='" & LabelName.Replace("'", "''") & "',LabelWidth='" & LabelWidth & "' Where  Field='" & Field.Replace("'", "''") & "' And HeaderName='" & SalesType.Text.Replace("'", "''") & "'")
+                SaveHeader = Cmd_Execute("Update HeaderAdjustment Set Width='" & InputWidth & "',Visiblity='" & Visiblity & "',LabelName='" & LabelName.Replace("'", "''") & "',LabelWidth='" & LabelWidth & "' Where  Field='" & Field.Replace("'", "''") & "' And HeaderName='" & SalesType.Text.Replace("'", "''") & "'") And SaveHeader
             End If
             If i = 12 Then Exit For
             i = i + 1
@@ -250,8 +250,9 @@ Partial Public Class MASTER_INVENTORY
 
                 If MsgBox("Confirm To Delete This " & TInvoice.Text & " Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     boal = Cmd_Execute("Delete From Netcharges_Body Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
-                    boal = Cmd_Execute("Delete From " & TABLE & "_Body Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
-                    boal = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
+                    If boal Then boal = Cmd_Execute("Delete From " & TABLE & "_Body Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
+                    If boal Then boal = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
+                    If Not boal Then MsgBox("Try Again! Failed") : Exit Sub
                     MsgBox("Deleted Successfully")
                     Action = "delete"
                     Send_sms(SalesType.Text, Action, TInvoice.Text)

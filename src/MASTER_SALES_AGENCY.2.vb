@@ -203,9 +203,10 @@ Partial Public Class MASTER_SALES_AGENCY
                 DeductionAmount = (Rate * (DeductionRate / 100)) * Quantity
                 PGrid.CurrentRow.Cells("Deductionamount1").Value = DeductionAmount
                 If MAINFORM.GENERAL_OPTIONS_1("DISCOUNT2_FROM_MRP_INCL") = 1 Then
-                    ' DeductionAmount is the line total, not a per-unit figure. For example, MRP
-                    ' 50 at 10% with quantity 2 gives 10, so Inclrate becomes 40.
-                    PGrid.CurrentRow.Cells(Inclrate.Name).Value = Rate - DeductionAmount
+                    ' DeductionAmount is the line total, so the per-unit deduction is taken from
+                    ' the rate. For example, MRP 50 at 10% with quantity 2 gives 10, and Inclrate
+                    ' becomes 45.
+                    PGrid.CurrentRow.Cells(Inclrate.Name).Value = Rate - (Rate * (DeductionRate / 100))
                     RowSummations(PGrid.CurrentRow.Index, "inclrate")
                 End If
             ElseIf ColumnName = "Deductionamount1" Then
@@ -218,7 +219,7 @@ Partial Public Class MASTER_SALES_AGENCY
                 DeductionRate = ((DeductionAmount * 100) / (Rate * Quantity))
                 PGrid.CurrentRow.Cells("Deductionrate1").Value = DeductionRate
                 If MAINFORM.GENERAL_OPTIONS_1("DISCOUNT2_FROM_MRP_INCL") = 1 Then
-                    PGrid.CurrentRow.Cells(Inclrate.Name).Value = Rate - DeductionAmount
+                    PGrid.CurrentRow.Cells(Inclrate.Name).Value = Rate - (DeductionAmount / Quantity)
                     RowSummations(PGrid.CurrentRow.Index, "inclrate")
                 End If
             ElseIf ColumnName = "Deductionrate2" Then

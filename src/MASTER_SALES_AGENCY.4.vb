@@ -75,9 +75,8 @@ Partial Public Class MASTER_SALES_AGENCY
         If Val(PGrid.Rows(RN).Cells("Inclrate").Tag) = 1 Or Sender.ToLower = "inclrate" Then
 
             If Sender.ToLower = "inclrate" Then
-                ' CDec throws on an empty or non-numeric cell, and nothing in this branch catches
-                ' it.
-                Disc_1 = CDec(PGrid.Rows(RN).Cells("Inclrate").Value)
+                ' An empty or non-numeric cell reads as 0.
+                Disc_1 = CDec(Val(PGrid.Rows(RN).Cells("Inclrate").Value))
             Else
                 Disc_1 = Val(PGrid.Rows(RN).Cells("Inclrate").ToolTipText)
                 If Disc_1 = 0 Then
@@ -87,8 +86,8 @@ Partial Public Class MASTER_SALES_AGENCY
 
             TotalQty = Val(PGrid.Rows(RN).Cells("Quantity").Value)
             ' A zero quantity is forced to 1 so the rate division below has a divisor. A
-            ' weight-scale item with zero weight still makes TotalQty zero, and that division then
-            ' throws.
+            ' weight-scale item with zero weight still makes TotalQty zero, and the SalesRate cell
+            ' then keeps its old value.
             If TotalQty = 0 Then
                 TotalQty = 1
                 PGrid.Rows(RN).Cells("Quantity").Value = 1
@@ -109,8 +108,12 @@ Partial Public Class MASTER_SALES_AGENCY
 
             If MAINFORM.GENERAL_OPTIONS_1("DISCOUNT1TYPE") = "GROSSVAT" Then
                 ItemDiscount = (Val(PGrid.Rows(RN).Cells("DiscountRate").Value))
-                TDisc = CDec((GrossTot * ItemDiscount) / 100)
-                TaxPer = CDec((GrossTot * TotalTaxCOST) / 100)
+                ' Tax and discount are both shares of the exclusive gross (net = gross + tax -
+                ' discount, as in the branch below), so they are worked back from the net.
+                If 100 + TotalTaxCOST - ItemDiscount <> 0 Then
+                    TDisc = CDec((GrossTot * ItemDiscount) / (100 + TotalTaxCOST - ItemDiscount))
+                    TaxPer = CDec((GrossTot * TotalTaxCOST) / (100 + TotalTaxCOST - ItemDiscount))
+                End If
 
             Else
                 ItemDiscount = (Val(PGrid.Rows(RN).Cells("DiscountRate").Value))
@@ -120,8 +123,10 @@ Partial Public Class MASTER_SALES_AGENCY
                 ' With tax inside the rate, the discount is grossed up so that taking ItemDiscount
                 ' percent off the pre-discount value leaves the taxable value: taxable 100 at 10
                 ' gives 100 × 10 / 90 = 11.11, and 111.11 less 10 percent is 100. A rate of 100
-                ' divides by zero and throws, and nothing in this branch catches it.
-                TDisc = CDec(((GrossTot - TaxPer) * ItemDiscount) / (100 - ItemDiscount))
+                ' leaves the discount at 0.
+                If ItemDiscount <> 100 Then
+                    TDisc = CDec(((GrossTot - TaxPer) * ItemDiscount) / (100 - ItemDiscount))
+                End If
             End If
 
 
@@ -140,7 +145,9 @@ Partial Public Class MASTER_SALES_AGENCY
 
             PGrid.Rows(RN).Cells("Inclrate").Value = Disc_1
             PGrid.Rows(RN).Cells("GROSS").Value = TNet
-            PGrid.Rows(RN).Cells("SalesRate").Value = CDec(TNet / TotalQty)
+            If TotalQty <> 0 Then
+                PGrid.Rows(RN).Cells("SalesRate").Value = CDec(TNet / TotalQty)
+            End If
         Else
 
             Try

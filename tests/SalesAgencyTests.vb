@@ -94,9 +94,15 @@ Public Class SalesAgencyTests
                      Dim kettle = NewProduct("AGY KETTLE", rate:=99.99D)
                      Assert.True(Cmd_Execute("Update Master_Product Set InclRate=1, Tax=@tax Where ID=@id", "@id", kettle, "@tax", tax))
                      Fill(screen.PGrid, 1, "Product", "AGY KETTLE")
-                     ' 99.99 with 5% tax in it: both rounded to two places.
-                     Assert.Equal({94.99, 5.0}, {Val(CellText(screen.PGrid, 1, "SalesRate")), Val(CellText(screen.PGrid, 1, "TAXAmount"))})
+                     ' 99.99 with 5% tax in it: 95.23 and 4.76, both rounded to two places.
+                     Assert.Equal({95.23, 4.76}, {Val(CellText(screen.PGrid, 1, "SalesRate")), Val(CellText(screen.PGrid, 1, "TAXAmount"))})
                      Assert.Equal("215", Part(screen, "LInvoicevalue").Text)
+                     Dim jug = NewProduct("AGY JUG", rate:=95D)
+                     Assert.True(Cmd_Execute("Update Master_Product Set InclRate=1, Tax=@tax Where ID=@id", "@id", jug, "@tax", tax))
+                     Assert.True(Cmd_Execute("Update Master_Pricelist Set DiscountRate=10 Where ProductName=@id", "@id", jug))
+                     Fill(screen.PGrid, 2, "Product", "AGY JUG")
+                     ' 95 holds 5% tax and 10% off a gross of 100: 100 + 5 - 10 = 95.
+                     Assert.Equal({100.0, 5.0, 10.0}, {Val(CellText(screen.PGrid, 2, "SalesRate")), Val(CellText(screen.PGrid, 2, "TAXAmount")), Val(CellText(screen.PGrid, 2, "DiscountAmount"))})
                      Done(screen, Keys.L)
                  End Sub)
     End Sub

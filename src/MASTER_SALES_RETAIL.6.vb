@@ -67,9 +67,8 @@ Partial Public Class MASTER_SALES_RETAIL
                 ''''WHEN INCLUSIVE RATE IS ENABLED
 
                 If Sender.ToLower = "inclrate" Then
-                    ' Uses the edited cell without Val. This branch has no Try, so a value that
-                    ' cannot convert reaches the caller.
-                    INCLRATE = PGrid.Rows.Item(RN).Cells("Inclrate").Value
+                    ' Uses the edited cell; an empty cell or text that is not numeric reads as 0.
+                    INCLRATE = CellValue(PGrid.Rows.Item(RN).Cells("Inclrate").Value)
                 Else
                     INCLRATE = Val(PGrid.Rows.Item(RN).Cells("Inclrate").ToolTipText)
                     If INCLRATE = 0 Then INCLRATE = PGrid.Rows.Item(RN).Cells("SalesRate").Value
@@ -108,10 +107,11 @@ Partial Public Class MASTER_SALES_RETAIL
                 ''DISCOUNT 1  GROSSVAT  GROSSLESSVAT  NETVAT::::: ADVANCED
                 If (MAINFORM.GENERAL_OPTIONS_1.Item("DISCOUNT1TYPE") = "GROSSVAT") Then
                     DISCNT = Val(PGrid.Rows.Item(RN).Cells("DiscountRate").Value)
-                    ADDDISCNTAMT = (PRATE * DISCNT) / 100
-                    ' Under GROSSVAT the tax is added on top of the inclusive amount rather than
-                    ' taken out of it.
-                    TXAMT = (((PRATE) * TX) / 100)
+                    If 100 + TX - DISCNT = 0 Then Exit Sub
+                    ADDDISCNTAMT = ((PRATE * 100) / (100 + TX - DISCNT)) * DISCNT / 100
+                    ' Under GROSSVAT tax and discount are both shares of the gross, which is worked
+                    ' back so that gross plus tax less discount gives the inclusive amount.
+                    TXAMT = ((PRATE * 100) / (100 + TX - DISCNT)) * TX / 100
                 Else
                     DISCNT = Val(PGrid.Rows.Item(RN).Cells("DiscountRate").Value)
                     ' Outside GROSSVAT the tax is taken out of the inclusive amount; 112 at 12%
@@ -119,7 +119,9 @@ Partial Public Class MASTER_SALES_RETAIL
                     TXAMT = (((PRATE) * TX) / (TX + 100))
                     ' Discount is grossed up from the tax-free amount, so it is a share of GRSS.
                     ' With PRATE 112, tax 12% and discount 10%: tax 12, discount 100 × 10 / 90 =
-                    ' 11.11, GRSS 111.11. A discount rate of 100 divides by zero.
+                    ' 11.11, GRSS 111.11. A discount rate of 100 has no such gross, and the row is
+                    ' left as it stands.
+                    If DISCNT = 100 Then Exit Sub
                     ADDDISCNTAMT = ((PRATE - TXAMT) * DISCNT) / (100 - DISCNT)
                 End If
                 GRSS = (PRATE - TXAMT) + ADDDISCNTAMT
@@ -182,9 +184,9 @@ Partial Public Class MASTER_SALES_RETAIL
                 End If
 
 
-                ADDDISCNTAMT = CDec(PGrid.Rows.Item(RN).Cells("DiscountAmount").Value)
-                DEDUCTIONAT1 = CDec(PGrid.Rows.Item(RN).Cells("Deductionamount1").Value)
-                DEDUCTIONAT2 = CDec(PGrid.Rows.Item(RN).Cells("Deductionamount2").Value)
+                ADDDISCNTAMT = CellValue(PGrid.Rows.Item(RN).Cells("DiscountAmount").Value)
+                DEDUCTIONAT1 = CellValue(PGrid.Rows.Item(RN).Cells("Deductionamount1").Value)
+                DEDUCTIONAT2 = CellValue(PGrid.Rows.Item(RN).Cells("Deductionamount2").Value)
 
                 ' GROSSLESSVAT amounts come off before tax and shrink the taxable base; GROSSVAT
                 ' amounts come off after tax. Any other setting leaves the amount out of the net
@@ -229,6 +231,11 @@ Partial Public Class MASTER_SALES_RETAIL
             ' Rounding runs on both paths, even after a caught failure in the plain rate path.
             Roundof_info(RN, 2)
     End Sub
+
+    Private Function CellValue(ByVal V As Object) As Decimal
+        If V Is Nothing OrElse IsDBNull(V) Then Return 0
+        Return CDec(Val(V))
+    End Function
 
     Public Sub RowSummationsCELLEND()
         Dim DDTAX As Decimal = 0

@@ -106,8 +106,8 @@ Public Class SalesRetailTests
                      Type(screen.PGrid, 0, "Weight", "2")
                      Assert.Equal(150.0, Val(CellText(screen.PGrid, 0, "NetAmount")))
                      Type(screen.PGrid, 1, "Barcode", "RTL KETTLE")
-                     ' 99.99 with 5% tax on top of its 94.99: both rounded to two places.
-                     Assert.Equal({94.99, 5.0}, {Val(CellText(screen.PGrid, 1, "SalesRate")), Val(Part(screen, "LTax").Text)})
+                     ' 99.99 with 5% tax in it: 95.23 and 4.76, both rounded to two places.
+                     Assert.Equal({95.23, 4.76}, {Val(CellText(screen.PGrid, 1, "SalesRate")), Val(Part(screen, "LTax").Text)})
                      Assert.Equal("250", Part(screen, "LInvoicevalue").Text)
                      Done(screen, Keys.N)
                  End Sub)

@@ -24,8 +24,10 @@ Partial Public Class MASTER_SALES_RETAIL
         If Column_Name = "BENEFIT" Then
             ' BENEFIT takes CGrid's current row, not row 0, so the user's highlighted choice in
             ' the lookup list is used.
-            PGrid.CurrentRow.Cells("BENEFIT").Tag = CGrid.CurrentRow.Cells("ID").Value
-            PGrid.CurrentRow.Cells("BENEFIT").Value = CGrid.CurrentRow.Cells("Name").Value
+            If CGrid.CurrentRow IsNot Nothing Then
+                PGrid.CurrentRow.Cells("BENEFIT").Tag = CGrid.CurrentRow.Cells("ID").Value
+                PGrid.CurrentRow.Cells("BENEFIT").Value = CGrid.CurrentRow.Cells("Name").Value
+            End If
             ''+------------------------------------------------------------------------------------------------------------------------------
         ElseIf Column_Name = "Barcode" Then
             barcoderesult = BARCODESEARCH(PGrid.CurrentRow.Cells("Barcode").Value, "Grid")
@@ -357,7 +359,7 @@ Partial Public Class MASTER_SALES_RETAIL
         If productlocation <= batchlocation Then
             PGrid.CurrentCell = PGrid.Rows.Item(0).Cells("Product")
         Else
-            PGrid.CurrentCell = PGrid.Rows.Item(0).Cells("Batch")
+            PGrid.CurrentCell = PGrid.Rows.Item(0).Cells("BatchNO")
         End If
         PGrid.CurrentCell.Style.SelectionBackColor = Color.Goldenrod
     End Sub

@@ -26,7 +26,13 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         TAccount.Tag = "0"
     End Sub
     Private Sub SaveTemplate_Click(sender As Object, e As EventArgs) Handles BTNSaveTemplate.Click
-        Dim Inserted As Boolean = False
+        Dim Inserted As Boolean = True
+        ' The read-only marks saved for this sales type are kept, as the rows are rewritten below.
+        ' The grid's own ReadOnly is not used: while a saved bill is shown, every column reports it.
+        Dim ReadOnlyFields As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        For Each R As DataRow In General_Class.Get_Datatable("Select Field,Readonlyfield From GridAdjustment Where GridName=@grid", "@grid", Salestype.Text).Rows
+            If R("Readonlyfield").ToString.ToLower = "true" Or R("Readonlyfield").ToString.ToLower = "1" Then ReadOnlyFields.Add(R("Field").ToString)
+        Next
         ' Every saved row for this sales type is removed first, so the layout is rebuilt from the
         ' grid as it stands now. Quotes are doubled so a name containing ' stays literal inside
         ' the SQL text.
@@ -36,16 +42,16 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             ' same loop.
             Dim N As Boolean = General_Class.SingleInteger("Select Count(*) From GridAdjustment Where Field='" & Replace(PGrid.Columns(i).Name, "'", "''") & "' And GridName='" & Replace(Salestype.Text, "'", "''") & "'", False) = 0
             If N Then
-                Dim iInserted As Boolean = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & Replace(Salestype.Text, "'", "''") & "','" & Replace(PGrid.Columns(i).Name, "'", "''") & "','" & PGrid.Columns(i).Width & "','" & Replace(PGrid.Columns(i).HeaderText, "'", "''") & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "')")
-                Inserted = iInserted
+                Dim iInserted As Boolean = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at,Readonlyfield)Values('" & Replace(Salestype.Text, "'", "''") & "','" & Replace(PGrid.Columns(i).Name, "'", "''") & "','" & PGrid.Columns(i).Width & "','" & Replace(PGrid.Columns(i).HeaderText, "'", "''") & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "','" & ReadOnlyFields.Contains(PGrid.Columns(i).Name) & "')")
+                Inserted = Inserted And iInserted
             Else
 
                 Dim iInserted As Boolean = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & Replace(PGrid.Columns(i).Name, "'", "''") & "' And GridName='" & Replace(Salestype.Text, "'", "''") & "'")
-                Inserted = iInserted
+                Inserted = Inserted And iInserted
 
             End If
         Next
-        ' Only the last column's insert or update decides which message is shown.
+        ' Success is shown only when every column's insert or update succeeded.
         If Inserted = True Then
             MsgBox("Template Saved")
         Else

@@ -151,8 +151,9 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         If e.KeyCode = Keys.F5 Then
             Try
                 If PGrid.RowCount = 1 Then
-                    Dim P As Integer = Val(InputBox("Additional Sales % ", "Additional?", Val(LAdditional.Text)))
-                    If P >= 0 Then LAdditional.Text = P
+                    Dim S As String = InputBox("Additional Sales % ", "Additional?", Val(LAdditional.Text))
+                    Dim P As Integer = Val(S)
+                    If S <> "" And P >= 0 Then LAdditional.Text = P
                 End If
             Catch ex As Exception
             End Try
@@ -207,6 +208,9 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                     MAINFORM.Username.Tag = MAINFORM.UList(K).ToString.Split("~")(0)
                     MAINFORM.Username.Text = MAINFORM.UList(K).ToString.Split("~")(1)
                     MAINFORM.Usertype.Text = MAINFORM.UList(K).ToString.Split("~")(2)
+                    BTN_Username.AccessibleDescription = MAINFORM.Usertype.Text
+                    BTN_Username.AccessibleName = MAINFORM.Username.Text
+                    K = K + 1
                 End If
             End If
             TInvoice.Text = InvoiceID(Salestype.Text, TABLE & "_Header", Val(MAINFORM.Username.Tag), "", Val(TAccount.Tag), Format(DateValue, "dd/MM/yy"), "")

@@ -431,6 +431,10 @@ Public Class RetailSmartagentTests
                          AnswerInput("10")
                          Desk.Key(screen, Keys.F5)
                          Assert.Equal("10", Part(screen, "LAdditional").Text)
+                         ' Cancelling the box keeps the percent.
+                         AnswerInput("")
+                         Desk.Key(screen, Keys.F5)
+                         Assert.Equal("10", Part(screen, "LAdditional").Text)
                          Type(screen.PGrid, 0, "Barcode", "RSA-902")
                          Assert.Equal(99.0, Val(screen.PGrid.Rows(0).Cells("SalesRate").Value))
                          AnswerInput("5%")

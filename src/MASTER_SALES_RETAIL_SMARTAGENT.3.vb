@@ -18,9 +18,9 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             ' Blank or all-space input returns False; '#' is stripped before the name lookup.
             If SEARCHFORM.SEARCHTXT.Text.Replace(" ", "") = "" Then Return False
             SEARCHFORM.SEARCHTXT.Text = SEARCHFORM.SEARCHTXT.Text.Replace("#", "")
-            ' When the typed name has no Master_Account match and the picker gave no ID, the
+            ' When the typed name has no Master_Product match and the picker gave no ID, the
             ' product editor opens; an empty result leaves the function returning False.
-            If SingleInteger("Select ID From Master_Account Where Name='" & SEARCHFORM.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 And Val(SEARCHFORM.SEARCHTXT.Tag) = 0 Then
+            If SingleInteger("Select ID From Master_Product Where Name='" & SEARCHFORM.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 And Val(SEARCHFORM.SEARCHTXT.Tag) = 0 Then
                 PRODUCTNAME = EDIT_PRODUCT(0, SEARCHFORM.SEARCHTXT.Text)
                 If PRODUCTNAME = "" Then
                     Exit Function

@@ -195,7 +195,12 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             End If ' keyENter
 
         Catch ex As Exception
-
+            cgridoff = 0
+            Try
+                RowSummations(PGrid.CurrentRow.Index, PGridSearch)
+                Summations("")
+            Catch
+            End Try
         End Try
 
     End Sub
@@ -215,10 +220,9 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             Dim DiscountS, DiscountP, DiscountQ As Decimal
             Dim DeductionS1, DeductionP1, DeductionQ1 As Decimal
             Dim DeductionS2, DeductionP2, DeductionQ2 As Decimal
-            ' SalesRate is converted straight to Decimal. A cleared row holds "" here, so the cast
-            ' throws and the catch below leaves every branch, including Unit and TAX, without
-            ' changing anything.
-            Price = PGrid.CurrentRow.Cells("Salesrate").Value
+            ' SalesRate is read through Val. A cleared row holds "" here, which gives a price
+            ' of 0.
+            Price = Val(PGrid.CurrentRow.Cells("Salesrate").Value)
 
             If ColumnName = "DiscountRate" Then
                 'Multiply Purchaserate for pricebatchcosting
@@ -246,9 +250,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 DiscountQ = PGrid.CurrentRow.Cells("Quantity").Value
                 PGrid.CurrentRow.Cells("DiscountAmount").Value = DiscountS
                 ' This is the reverse of the percent branch. For example, 15 * 100 / (100 * 3) =
-                ' 5%. A zero price or quantity makes the Decimal division throw, so DiscountAmount
-                ' is already rewritten but DiscountRate keeps its old value.
-                DiscountP = (((DiscountS * 100) / (Price * DiscountQ)))     'Amount
+                ' 5%. A zero price or quantity leaves the percent at 0.
+                If Price * DiscountQ <> 0 Then DiscountP = (((DiscountS * 100) / (Price * DiscountQ)))     'Amount
                 PGrid.CurrentRow.Cells("DiscountRate").Value = DiscountP
 
             ElseIf ColumnName = "Deductionrate1" Then
@@ -276,8 +279,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 DeductionQ1 = PGrid.CurrentRow.Cells("Quantity").Value
                 PGrid.CurrentRow.Cells("Deductionamount1").Value = DeductionS1
 
-                ' Zero price or quantity throws here as well, leaving Deductionrate1 unchanged.
-                DeductionP1 = (((DeductionS1 * 100) / (Price * DeductionQ1)))
+                ' A zero price or quantity leaves the percent at 0 here as well.
+                If Price * DeductionQ1 <> 0 Then DeductionP1 = (((DeductionS1 * 100) / (Price * DeductionQ1)))
                 PGrid.CurrentRow.Cells("Deductionrate1").Value = DeductionP1
 
                 'deduction 2
@@ -304,8 +307,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 DeductionQ2 = PGrid.CurrentRow.Cells("Quantity").Value
                 PGrid.CurrentRow.Cells("Deductionamount2").Value = DeductionS2
 
-                ' Zero price or quantity throws here as well, leaving Deductionrate2 unchanged.
-                DeductionP2 = (((DeductionS2 * 100) / (Price * DeductionQ2)))
+                ' A zero price or quantity leaves the percent at 0 here as well.
+                If Price * DeductionQ2 <> 0 Then DeductionP2 = (((DeductionS2 * 100) / (Price * DeductionQ2)))
                 PGrid.CurrentRow.Cells("Deductionrate2").Value = DeductionP2
 
             ElseIf ColumnName = "Unit" Then
@@ -348,7 +351,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         PGrid.Rows(RN).Cells("Unit").Value = ""
         PGrid.Rows(RN).Cells("Unit").Tag = ""
 
-        ' SalesRate is cleared to "", not 0, which makes Grid_Row_Batch_Less skip the row until a
+        ' SalesRate is cleared to "", not 0, which Grid_Row_Batch_Less reads as a price of 0 until a
         ' rate is filled.
         PGrid.Rows(RN).Cells("SalesRate").Value = ""
         PGrid.Rows(RN).Cells("MRPRate").Value = ""

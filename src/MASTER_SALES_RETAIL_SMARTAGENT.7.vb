@@ -56,7 +56,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         End If
         ' A row tagged 1 must name a batch. Any other row is forced to "BASE" and never flagged.
         If Val(PGrid.Rows(RowIndex).Tag) = 1 Then
-            If PGrid.Rows(RowIndex).Cells("BatchNO").Value.ToString = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
+            If Convert.ToString(PGrid.Rows(RowIndex).Cells("BatchNO").Value) = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = "Invalid BatchNO"
                 ERROR_DESC &= "BatchNO;"
                 BOOL_ERROR = True
@@ -117,7 +117,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = "Negative Stock"
                 BOOL_ERROR = True
             Else
-                PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = ""
+                If Not ERROR_DESC.StartsWith("Qty;") Then PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = ""
             End If
         End If
 

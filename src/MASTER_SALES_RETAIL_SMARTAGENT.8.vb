@@ -11,8 +11,10 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Clear_Un_Releted_GridValue(e.RowIndex, e.ColumnIndex, "E")
         Dim DD As String = PGrid.Columns(e.ColumnIndex).Name
         If DD = "BENEFIT" Then
-            PGrid.CurrentRow.Cells("BENEFIT").Tag = CGrid.CurrentRow.Cells("ID").Value
-            PGrid.CurrentRow.Cells("BENEFIT").Value = CGrid.CurrentRow.Cells("Name").Value
+            If CGrid.CurrentRow IsNot Nothing Then
+                PGrid.CurrentRow.Cells("BENEFIT").Tag = CGrid.CurrentRow.Cells("ID").Value
+                PGrid.CurrentRow.Cells("BENEFIT").Value = CGrid.CurrentRow.Cells("Name").Value
+            End If
         ElseIf DD = "Barcode" Then
             T_Action = BARCODESEARCH(PGrid.CurrentRow.Cells("Barcode").Value, "Grid")
             If T_Action = True Then

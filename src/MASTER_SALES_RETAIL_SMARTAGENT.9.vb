@@ -170,6 +170,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 End If
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         Mode = "NEW"

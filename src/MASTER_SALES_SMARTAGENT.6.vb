@@ -90,7 +90,10 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             PRDRATE = Val(PGrid.Rows.Item(RN).Cells(Inclrate.Name).ToolTipText)
 
             If PRDRATE = 0 Then
-                PRDRATE = PGrid.Rows.Item(RN).Cells("SalesRate").Value
+                PRDRATE = Val(PGrid.Rows.Item(RN).Cells("SalesRate").Value)
+                ' SalesRate is rewritten below as the tax-exclusive rate, so the inclusive rate is
+                ' kept in the tooltip for the next recalculation, as a product load does.
+                PGrid.Rows.Item(RN).Cells(Inclrate.Name).ToolTipText = CStr(PRDRATE)
             End If
             ProductQty = Val(PGrid.Rows.Item(RN).Cells("Quantity").Value)
             FreeQty = Val(PGrid.Rows.Item(RN).Cells(FreeProductQty.Name).Value)
@@ -203,8 +206,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             PGrid.Rows.Item(RN).Cells("TAXAmount").Value = TxableAMount
             PGrid.Rows.Item(RN).Cells("Inclrate").Value = PRDRATE
 
-            ' SalesRate now holds the tax-exclusive unit rate, and the rate fallback above reads
-            ' this same cell when the tooltip rate is zero.
+            ' SalesRate now holds the tax-exclusive unit rate; the inclusive rate stays in the tooltip.
             PGrid.Rows.Item(RN).Cells("GROSS").Value = ExcludVatAmount * ProductQty
             PGrid.Rows.Item(RN).Cells("SalesRate").Value = ExcludVatAmount
 
@@ -319,9 +321,12 @@ Partial Public Class MASTER_SALES_SMARTAGENT
 
                 PGrid.Rows.Item(RN).Cells("GROSS").Value = PrecadAmount
                 PGrid.Rows.Item(RN).Cells("NetAmount").Value = NetAmt
-                ' Net per unit, tax included. A zero quantity makes this division throw. The catch
-                ' then leaves Inclrate unchanged, while GROSS and NetAmount are already written.
-                PGrid.Rows.Item(RN).Cells("Inclrate").Value = NetAmt / ProductQty
+                ' Net per unit, tax included. A zero quantity writes 0 instead.
+                If ProductQty <> 0 Then
+                    PGrid.Rows.Item(RN).Cells("Inclrate").Value = NetAmt / ProductQty
+                Else
+                    PGrid.Rows.Item(RN).Cells("Inclrate").Value = 0
+                End If
 
             Catch ex As Exception
 

@@ -124,6 +124,13 @@ Public Class SalesSmartagentTests
                      ' 100 with its 5% tax in it, rounded.
                      Assert.Equal({"4.76", "95.24"}, {Part(screen, "LTax").Text, CStr(screen.PGrid.Rows(1).Cells("SalesRate").Value)})
                      Assert.Equal("130", Part(screen, "LInvoicevalue").Text)
+                     ' An inclusive product without a price keeps the typed rate as it is recalculated.
+                     Dim jug = NewProduct("SA JUG", 0, "SA-303", tax:="SMA GST 5")
+                     Assert.True(Cmd_Execute("Update Master_Product Set InclRate=1 Where ID=@id", "@id", jug))
+                     Type(screen.PGrid, 2, "Barcode", "SA-303")
+                     Type(screen.PGrid, 2, "SalesRate", "105")
+                     Type(screen.PGrid, 2, "Quantity", "2")
+                     Assert.Equal({210.0, 100.0}, {Val(screen.PGrid.Rows(2).Cells("NetAmount").Value), Val(screen.PGrid.Rows(2).Cells("SalesRate").Value)})
                      Done(screen)
                  End Sub)
     End Sub

@@ -276,7 +276,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             End If
             ' With the Petrolbunk option, fuel lines must name a salesman.
             If MAINFORM.GENERAL_OPTIONS_1("Petrolbunk") = 1 Then
-                Dim P_PROD As String = PGrid.Rows(RowIndex).Cells("Product").Value.ToString.ToLower
+                Dim P_PROD As String = Convert.ToString(PGrid.Rows(RowIndex).Cells("Product").Value).ToLower
                 If P_PROD = "petrol" Or P_PROD = "diesel" Or P_PROD = "power" Then
                     If Val(PGrid.Rows(RowIndex).Cells("Salesman").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Salesman").Value = "" Then
                         PGrid.Rows(RowIndex).Cells("Salesman").ErrorText = "Invalid " & PGrid.Columns("Salesman").HeaderText
@@ -293,7 +293,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                     ErrMsg = ErrMsg & PGrid.Columns("Quantity").HeaderText & ";"
                     PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = "Negative Stock"
                     FoundError = True
-                Else
+                ElseIf PGrid.Rows(RowIndex).Cells("Quantity").ErrorText <> "Invalid Quantity" Then
                     PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = ""
                 End If
             End If

@@ -19,6 +19,10 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         PGrid_CellENTER(sender, e)
         Select Case PGrid.Columns(e.ColumnIndex).Name
             Case "BENEFIT"
+                If CGrid.RowCount = 0 OrElse CGrid.CurrentRow Is Nothing Then
+                    PGrid.CurrentRow.Cells("BENEFIT").Value = "" : PGrid.CurrentRow.Cells("BENEFIT").Tag = ""
+                    Exit Sub
+                End If
                 PGrid.CurrentRow.Cells("BENEFIT").Tag = CGrid.CurrentRow.Cells("ID").Value
                 PGrid.CurrentRow.Cells("BENEFIT").Value = CGrid.CurrentRow.Cells("Name").Value
             Case "Barcode"

@@ -47,8 +47,8 @@ Partial Public Class MASTER_SALES_SUPERMART
             TaxPerc = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag)
             DisPercTemp = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
             If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
-                DisAmr = (NetAmr * DisPercTemp) / 100D
-                TaxAmr = (NetAmr * TaxPerc) / 100D
+                DisAmr = (NetAmr * DisPercTemp) / (100D + TaxPerc - DisPercTemp)
+                TaxAmr = (NetAmr * TaxPerc) / (100D + TaxPerc - DisPercTemp)
             Else
                 ' This takes the tax back out of a tax-inclusive amount. For example, 112 at 12%
                 ' gives 112*12/112 = 12.
@@ -67,9 +67,9 @@ Partial Public Class MASTER_SALES_SUPERMART
             PGrid.Rows(RN).Cells("Inclrate").Value = Inclrate
             PGrid.Rows(RN).Cells("GROSS").Value = GrossAmt
 
-            ' This line needs a nonzero quantity, and a nonzero weight for weighed items. Decimal
-            ' division by zero throws, and this branch has no Try.
-            PGrid.Rows(RN).Cells("SalesRate").Value = GrossAmt / UnitValue
+            ' The sales rate is only updated for a nonzero quantity, and a nonzero weight for
+            ' weighed items.
+            If UnitValue <> 0 Then PGrid.Rows(RN).Cells("SalesRate").Value = GrossAmt / UnitValue
         Else
             Try
                 Inclrate = Val(PGrid.Rows(RN).Cells("SalesRate").Value)

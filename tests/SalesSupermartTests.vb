@@ -331,6 +331,8 @@ Public Class SalesSupermartTests
                      Scan(screen.TBatchNo, "SH-XL")
                      Scan(screen.TBatchNo, "SM SEARCH GHEE")
                      Assert.Equal("410", Part(screen, "LInvoicevalue").Text)
+                     ' 110 with its 10% tax in it: tax 10 on a gross of 100.
+                     Assert.Equal({10.0, 100.0}, {Val(screen.PGrid.Rows(1).Cells("TAXAmount").Value), Val(screen.PGrid.Rows(1).Cells("GROSS").Value)})
                      Desk.Key(screen, Keys.Control Or Keys.H)
                      Assert.Equal("Cancel/Save Current Records!, Can't Search", screen.LStatus.Text)
                      Dim vno As String = Part(screen, "TInvoice").Text

@@ -26,8 +26,9 @@ Partial Public Class MASTER_SALES_SUPERMART
         If MsgBox("Confirm To Delete This " & TInvoice.Text & " Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Dim delVno As String = TInvoice.Text.Replace("'", "''")
             passing = Cmd_Execute("Delete From Netcharges_Body Where VNo='" & delVno & "'")
-            passing = Cmd_Execute("Delete From " & TABLE & "_Body Where VNo='" & delVno & "'")
-            passing = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & delVno & "'")
+            If passing Then passing = Cmd_Execute("Delete From " & TABLE & "_Body Where VNo='" & delVno & "'")
+            If passing Then passing = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & delVno & "'")
+            If Not passing Then MsgBox("Delete Failed For " & TInvoice.Text & " Voucher") : Exit Sub
             MsgBox("Deleted Successfully")
             Action = "delete"
             Send_sms(Salestype.Text, Action, TInvoice.Text)
@@ -86,7 +87,7 @@ Partial Public Class MASTER_SALES_SUPERMART
                     TBatchNo.Focus()
                 End If
             End If
-        Catch : End Try
+        Catch ex As Exception : MsgBox(ex.Message) : End Try
         MODE = "NEW"
         TInvoice.Text = thissupinv
         TABLE = thisTABLE
@@ -204,7 +205,7 @@ Partial Public Class MASTER_SALES_SUPERMART
                 Else
                     LDiscount_II.AccessibleName = "%"
                 End If
-            Catch : End Try
+            Catch : Exit Sub : End Try
             If dis >= 0 And dis <= Superdiscount Then
                 LDiscount_II.Tag = dis : Summations("")
             End If

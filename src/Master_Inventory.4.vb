@@ -104,7 +104,7 @@ Partial Public Class MASTER_INVENTORY
                 PGrid.Rows(INS).Cells("TAX").Tag = SingleInteger("Select Min(ID) From Master_Account Where AccountType=50", False)
             End If
             PGrid.Rows(INS).Cells("inclrate").ToolTipText = CStr(MRP_RATE)
-            PGrid.Rows(INS).Cells("TAXAmount").Tag = SingleDouble("Select TaxRate From Master_Account Where ID='" & DT.Rows(0).Item("STAX") & "'")
+            PGrid.Rows(INS).Cells("TAXAmount").Tag = SingleDouble("Select TaxRate From Master_Account Where ID='" & PGrid.Rows(INS).Cells("TAX").Tag & "'")
             ' This is the tax for one unit after discount, e.g. 5% on (100 - 10) gives 4.50. It is
             ' not multiplied by quantity.
             PGrid.Rows(INS).Cells("TAXAmount").Value = (Val(PGrid.Rows(INS).Cells("TAXAmount").Tag) / 100) * (PGrid.Rows(INS).Cells("SalesRate").Value - Val((PGrid.Rows(INS).Cells("DiscountRate").Value)))

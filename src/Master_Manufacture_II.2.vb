@@ -223,11 +223,11 @@ Partial Public Class Master_Manufacture_II
                     RGrid.Rows(i).ErrorText = ""
 
                     'Checking Indiviual Column Names Which one is Really Having the Error
-                    If RGrid.Rows(i).Cells("rproduct").Value.ToString.ToLower <> (SingleString("Select Name from Master_Product Where ID='" & Val(RGrid.Rows(i).Cells("RProduct").Tag) & "'").ToLower) Then
+                    If Convert.ToString(RGrid.Rows(i).Cells("rproduct").Value).ToLower <> (SingleString("Select Name from Master_Product Where ID='" & Val(RGrid.Rows(i).Cells("RProduct").Tag) & "'").ToLower) Then
                         RGrid.Rows(i).Cells("rproduct").ErrorText = "Invalid " & RGrid.Columns("RProduct").Name
                     End If
-                    If RGrid.Rows(i).Cells("rbatchno").Value.ToString.ToLower <> (SingleString("Select BatchNo from Master_Batchlist Where ID='" & Val(RGrid.Rows(i).Cells("rbatchno").Tag) & "'").ToLower) Then
-                        If RGrid.Rows(i).Cells("rbatchno").Value.ToString.ToLower <> ("base") Then
+                    If Convert.ToString(RGrid.Rows(i).Cells("rbatchno").Value).ToLower <> (SingleString("Select BatchNo from Master_Batchlist Where ID='" & Val(RGrid.Rows(i).Cells("rbatchno").Tag) & "'").ToLower) Then
+                        If Convert.ToString(RGrid.Rows(i).Cells("rbatchno").Value).ToLower <> ("base") Then
                             RGrid.Rows(i).Cells("rbatchno").ErrorText = "Invalid " & RGrid.Columns("RBatchNO").Name
                         Else
                             ' A "base" batch is stored with the text "Null" as its Tag, not a
@@ -235,7 +235,7 @@ Partial Public Class Master_Manufacture_II
                             RGrid.Rows(i).Cells("rbatchno").Tag = "Null"
                         End If
                     End If
-                    If RGrid.Rows(i).Cells("runit").Value.ToString.ToLower <> (SingleString("Select (Select Name From Master_Unit Where ID=Mp.Unit) from Master_Pricelist mp Where ID='" & Val(RGrid.Rows(i).Cells("RUnit").Tag) & "'").ToLower) Then
+                    If Convert.ToString(RGrid.Rows(i).Cells("runit").Value).ToLower <> (SingleString("Select (Select Name From Master_Unit Where ID=Mp.Unit) from Master_Pricelist mp Where ID='" & Val(RGrid.Rows(i).Cells("RUnit").Tag) & "'").ToLower) Then
                         RGrid.Rows(i).Cells("runit").ErrorText = "Invalid " & RGrid.Columns("RUnit").Name
                     End If
                     ' A net amount of 0 counts as invalid, so a row needs both a quantity and a
@@ -250,7 +250,7 @@ Partial Public Class Master_Manufacture_II
                     ' quantity errors mark their cells but do not stop the check.
                     RGrid.Rows(i).ErrorText = RGrid.Rows(i).Cells("rproduct").ErrorText & RGrid.Rows(i).Cells("runit").ErrorText & RGrid.Rows(i).Cells("rnetamount").ErrorText
                     If RGrid.Rows(i).ErrorText <> "" Then
-                        TabControl1.TabPages(0).Show()
+                        TabControl1.SelectedTab = TabControl1.TabPages(0)
                         Return (RGrid.Rows(i).ErrorText)
                     End If
                 Catch ex As Exception
@@ -269,18 +269,18 @@ Partial Public Class Master_Manufacture_II
                     PGrid.Rows(i).ErrorText = ""
 
                     'Checking Indiviual Column Names Which one is Really Having the Error
-                    If PGrid.Rows(i).Cells("pproduct").Value.ToString.ToLower <> (SingleString("Select Name from Master_Product Where ID='" & Val(PGrid.Rows(i).Cells("pProduct").Tag) & "'").ToLower) Then
+                    If Convert.ToString(PGrid.Rows(i).Cells("pproduct").Value).ToLower <> (SingleString("Select Name from Master_Product Where ID='" & Val(PGrid.Rows(i).Cells("pProduct").Tag) & "'").ToLower) Then
                         PGrid.Rows(i).Cells("pproduct").ErrorText = "Invalid " & PGrid.Columns("PProduct").Name
                     End If
-                    If PGrid.Rows(i).Cells("pbatchno").Value.ToString.ToLower <> (SingleString("Select BatchNo from Master_Batchlist Where ID='" & Val(PGrid.Rows(i).Cells("pbatchno").Tag) & "'").ToLower) Then
-                        If PGrid.Rows(i).Cells("pbatchno").Value.ToString.ToLower <> ("base") Then
+                    If Convert.ToString(PGrid.Rows(i).Cells("pbatchno").Value).ToLower <> (SingleString("Select BatchNo from Master_Batchlist Where ID='" & Val(PGrid.Rows(i).Cells("pbatchno").Tag) & "'").ToLower) Then
+                        If Convert.ToString(PGrid.Rows(i).Cells("pbatchno").Value).ToLower <> ("base") Then
                             PGrid.Rows(i).Cells("pbatchno").ErrorText = "Invalid " & PGrid.Columns("PBatchNO").Name
                         Else
 
                             PGrid.Rows(i).Cells("pbatchno").Tag = "Null"
                         End If
                     End If
-                    If PGrid.Rows(i).Cells("punit").Value.ToString.ToLower <> (SingleString("Select (Select Name From Master_Unit Where ID=Mp.Unit) from Master_Pricelist mp Where ID='" & Val(PGrid.Rows(i).Cells("pUnit").Tag) & "'").ToLower) Then
+                    If Convert.ToString(PGrid.Rows(i).Cells("punit").Value).ToLower <> (SingleString("Select (Select Name From Master_Unit Where ID=Mp.Unit) from Master_Pricelist mp Where ID='" & Val(PGrid.Rows(i).Cells("pUnit").Tag) & "'").ToLower) Then
                         PGrid.Rows(i).Cells("punit").ErrorText = "Invalid " & PGrid.Columns("PUnit").Name
                     End If
                     If Val(PGrid.Rows(i).Cells("pnetamount").Value) = 0 Then
@@ -291,7 +291,7 @@ Partial Public Class Master_Manufacture_II
                     End If
                     PGrid.Rows(i).ErrorText = PGrid.Rows(i).Cells("pproduct").ErrorText & PGrid.Rows(i).Cells("punit").ErrorText & PGrid.Rows(i).Cells("pnetamount").ErrorText
                     If PGrid.Rows(i).ErrorText <> "" Then
-                        TabControl1.TabPages(1).Show()
+                        TabControl1.SelectedTab = TabControl1.TabPages(1)
                         Return (PGrid.Rows(i).ErrorText)
                     End If
                 Catch ex As Exception

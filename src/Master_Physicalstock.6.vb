@@ -16,6 +16,7 @@ Partial Public Class Master_Physicalstock
         PGrid_CellENTER(sender, e)
         Select Case PGrid.Columns(e.ColumnIndex).Name
             Case "BENEFIT"
+                If CGrid.CurrentRow Is Nothing Then Exit Sub
                 PGrid.CurrentRow.Cells("BENEFIT").Tag = CGrid.CurrentRow.Cells("ID").Value
                 PGrid.CurrentRow.Cells("BENEFIT").Value = CGrid.CurrentRow.Cells("Name").Value
             Case "Barcode"
@@ -204,7 +205,7 @@ Partial Public Class Master_Physicalstock
         End If
     End Sub
     Sub SetCurrentCell()
-        If PGrid.Columns("Product").DisplayIndex <= PGrid.Columns("BatchNO").DisplayIndex Then PGrid.CurrentCell = PGrid.Rows(0).Cells("Product") Else PGrid.CurrentCell = PGrid.Rows(0).Cells("Batch")
+        If PGrid.Columns("Product").DisplayIndex <= PGrid.Columns("BatchNO").DisplayIndex Then PGrid.CurrentCell = PGrid.Rows(0).Cells("Product") Else PGrid.CurrentCell = PGrid.Rows(0).Cells("BatchNO")
         PGrid.CurrentCell.Style.SelectionBackColor = Color.Goldenrod
     End Sub
     Sub Accountinfor()

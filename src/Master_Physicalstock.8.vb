@@ -45,7 +45,7 @@ Partial Public Class Master_Physicalstock
                 Catch ex As Exception
                     Width = 0
                 End Try
-                B = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(n).Width & "' Where Field='" & SqlText(PGrid.Columns(n).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'")
+                B = Cmd_Execute("Update GridAdjustment Set Width='" & Width & "' Where Field='" & SqlText(PGrid.Columns(n).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'")
             End If
         Next
         If B = True Then
@@ -103,7 +103,8 @@ Partial Public Class Master_Physicalstock
 
                 If MsgBox("Confirm To Delete This " & TInvoice.Text & " Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     bln = Cmd_Execute("Delete From " & TABLE & "_Body Where VNo='" & SqlText(TInvoice.Text) & "'")
-                    bln = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & SqlText(TInvoice.Text) & "'")
+                    If bln = True Then bln = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & SqlText(TInvoice.Text) & "'")
+                    If bln = False Then MsgBox("Try Again! Failed") : Exit Sub
                     MsgBox("Deleted Successfully", MsgBoxStyle.OkOnly)
                     Call NewSales_Click(sender, e, True, False)
                     Exit Sub

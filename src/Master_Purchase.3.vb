@@ -120,6 +120,7 @@ Partial Public Class Master_Purchase
             Summations("")
             CLEARINFO()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -69,6 +69,7 @@ Partial Public Class Master_Purchase
                     Call General_Class.Send_sms(SalesType.Text, Action, TInvoice.Text)
 
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 Finally
                 End Try
                 Footerclear()
@@ -179,9 +180,13 @@ Partial Public Class Master_Purchase
             If General_Class.SingleInteger("select Count(*) from Master_User Where UserType IN ('ADMIN','MANAGER') And Password='" & PASSWORDFORM.TextBox1.Text.Replace("'", "''") & "'", False) <> 0 Then
                 If MsgBox("Confirm To Delete This " & TInvoice.Text & " Voucher?", MsgBoxStyle.YesNo) = vbYes Then
                     bResults = General_Class.Cmd_Execute("Delete From " + TABLE + "_Body Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
-                    bResults = General_Class.Cmd_Execute("Delete From " + TABLE + "_Header Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
-                    MsgBox("Deleted Successfully")
-                    NewSales_Click(sender, e, True, False)
+                    If bResults = True Then bResults = General_Class.Cmd_Execute("Delete From " + TABLE + "_Header Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
+                    If bResults = True Then
+                        MsgBox("Deleted Successfully")
+                        NewSales_Click(sender, e, True, False)
+                    Else
+                        MsgBox("Try Again! Delete Failed")
+                    End If
                 End If
             Else
                 MsgBox("Wrong Password! Can't Delete It")

@@ -4,7 +4,7 @@ Partial Public Class Master_Purchase
     Inherits System.Windows.Forms.Form
 
     Private Sub BTNOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal Str As String = "") Handles BTNOrder.Click, BTNDelivery.Click
-        Dim sforms As SEARCHDIALOG = New SEARCHDIALOG
+        Using sforms As SEARCHDIALOG = New SEARCHDIALOG
         ' A caller can pass the source type in Str. Otherwise the button name decides, so it must
         ' contain "order" or "delivery".
         If Str = "" Then Str = sender.Name
@@ -19,6 +19,7 @@ Partial Public Class Master_Purchase
         If sforms.ShowDialog = Windows.Forms.DialogResult.OK Then
             VIEWRowAdd(sforms.Table_Name, sforms.SEARCHTXT.Text, sforms.Tag) : PGrid.Focus()
         End If
+        End Using
     End Sub
     Private Sub BTNBarcodePrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNBarcodePrint.Click
         Using F1 As New BARCODE_PRINT

@@ -159,7 +159,7 @@ Partial Public Class Master_Purchase_SUPERMART
         If PCI <= BI Then
             PGrid.CurrentCell = PGrid.Rows(0).Cells("Product")
         Else
-            PGrid.CurrentCell = PGrid.Rows(0).Cells("Batch")
+            PGrid.CurrentCell = PGrid.Rows(0).Cells("BatchNO")
         End If
         PGrid.CurrentCell.Style.SelectionBackColor = Color.Goldenrod
     End Sub

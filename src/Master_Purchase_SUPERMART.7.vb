@@ -67,14 +67,14 @@ Partial Public Class Master_Purchase_SUPERMART
                 Catch ex As Exception
                     Tempw = 0
                 End Try
-                Flag = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('SM_" & Replace(Salestype.Text & "", "'", "''") & "','" & Replace(PGrid.Columns.Item(I).Name & "", "'", "''") & "','" & Tempw & "','" & Replace(PGrid.Columns.Item(I).HeaderText & "", "'", "''") & "','" & PGrid.Columns.Item(I).Visible & "','" & PGrid.Columns.Item(I).DisplayIndex & "')")
+                Flag = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('SM_" & Replace(Salestype.Text & "", "'", "''") & "','" & Replace(PGrid.Columns.Item(I).Name & "", "'", "''") & "','" & Tempw & "','" & Replace(PGrid.Columns.Item(I).HeaderText & "", "'", "''") & "','" & PGrid.Columns.Item(I).Visible & "','" & PGrid.Columns.Item(I).DisplayIndex & "')") And (Flag Or I = 0)
             Else
                 Try
                     Tempw = PGrid.Columns.Item(I).FillWeight
                 Catch ex As Exception
                     Tempw = 0
                 End Try
-                Flag = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns.Item(I).Width & "' Where Field='" & Replace(PGrid.Columns.Item(I).Name & "", "'", "''") & "' And GridName='SM_" & Replace(Salestype.Text & "", "'", "''") & "'")
+                Flag = Cmd_Execute("Update GridAdjustment Set Width='" & Tempw & "' Where Field='" & Replace(PGrid.Columns.Item(I).Name & "", "'", "''") & "' And GridName='SM_" & Replace(Salestype.Text & "", "'", "''") & "'") And (Flag Or I = 0)
             End If
         Next
         If Flag = True Then
@@ -118,8 +118,12 @@ Partial Public Class Master_Purchase_SUPERMART
             If SingleInteger("select Count(*) from Master_User Where UserType IN ('ADMIN','MANAGER') And Password='" & Replace(PASSWORDFORM.TextBox1.Text, "'", "''") & "'", False) <> 0 Then
                 If MsgBox("Confirm To Delete This " & TInvoice.Text & " Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     Flag = Cmd_Execute("Delete From " & TABLE & "_Body Where VNo='" & Replace(TInvoice.Text & "", "'", "''") & "'")
-                    Flag = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & Replace(TInvoice.Text & "", "'", "''") & "'")
-                    MsgBox("Deleted Successfully")
+                    If Flag = True Then Flag = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & Replace(TInvoice.Text & "", "'", "''") & "'")
+                    If Flag = True Then
+                        MsgBox("Deleted Successfully")
+                    Else
+                        MsgBox("Try Again! Failed")
+                    End If
                     NewSales_Click(sender, e, True, False)
                 End If
             Else

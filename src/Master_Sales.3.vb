@@ -34,9 +34,9 @@ Partial Public Class Master_Sales
                 TPatient.Tag = DT.Rows(I).Item("Patient")
                 TDoctor.Tag = DT.Rows(I).Item("Doctor")
 
-                TPricelist.Text = DT.Rows(I).Item("Pricelist")
+                TPricelist.Text = DT.Rows(I).Item("Pricelist").ToString
 
-                TTowardsvno.Text = DT.Rows(I).Item("Towardsvno")
+                TTowardsvno.Text = DT.Rows(I).Item("Towardsvno").ToString
                 NetchargeLBL.Text = SingleDouble("Select IsNull(Netcharges,0) From  " & TABLE & "_Header Where VNO='" & Replace(TInvoice.Text, "'", "''") & "'")
 
                 TAccount.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I).Item("Account") & "'")
@@ -154,7 +154,9 @@ Partial Public Class Master_Sales
                 End If
             Next
         Catch ex As Exception
-
+            PGrid.Rows.Clear()
+            MsgBox(ex.Message)
+            Exit Sub
         Finally
 
         End Try

@@ -93,6 +93,7 @@ Partial Public Class Master_Sales
                     End If
                     General_Class.Send_sms(SalesType.Text, Me.Action, TInvoice.Text)
                 Catch ex As Exception
+                    MsgBox(ex.Message)
                 End Try
                 Footerclear()
             End Using

@@ -87,16 +87,17 @@ Partial Public Class Master_Sales
         Dim SEARCH As New SEARCHDIALOG : If Str = "" Then Str = sender.name
         ' A DBNull account tag counts as 0, meaning no customer, and nothing is searched.
         If IsDBNull(TAccount.Tag) Then TAccount.Tag = 0
-        If 0.0 = Val(TAccount.Tag) Then Exit Sub
+        If 0.0 = Val(TAccount.Tag) Then SEARCH.Dispose() : Exit Sub
         If Str.ToLower.Contains("order") Then
             SEARCH.Tag = "salesorder" : SEARCH.Table_Name = "salesorder" : SEARCH.AccessibleName = TAccount.Tag
         ElseIf Str.ToLower.Contains("delivery") Then
             SEARCH.Tag = "deliverynote" : SEARCH.Table_Name = "deliverynote" : SEARCH.AccessibleName = TAccount.Tag
         End If
         If SEARCH.ShowDialog = Windows.Forms.DialogResult.OK Then VIEWRowAdd(SEARCH.Table_Name, SEARCH.SEARCHTXT.Text, SEARCH.Tag) : PGrid.Focus()
+        SEARCH.Dispose()
     End Sub
     Private Sub BTNNetcharges_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNNetcharges.Click
-        Dim DIALOG As New MASTER_NETCHARGES : DIALOG.TVNo.Text = TInvoice.Text : DIALOG.Tag = SalesType.Text : DIALOG.NetchargeLBL.AccessibleDescription = Load_Netcharges()
+        Dim DIALOG As New MASTER_NETCHARGES : DIALOG.TVNo.Text = TInvoice.Text : DIALOG.Tag = SalesType.Text : DIALOG.NetchargeLBL.AccessibleDescription = If(NetchargeLBL.AccessibleDescription <> "", NetchargeLBL.AccessibleDescription, Load_Netcharges())
         If DIALOG.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Charges are encoded as rows ending in "~", with fields split by "`" in the order
             ' type, account, amount, Remarks1 to Remarks6. Load_Netcharges returns the same
@@ -106,7 +107,7 @@ Partial Public Class Master_Sales
             For I As Integer = 0 To DIALOG.DGV.RowCount - 2
                 NetchargeLBL.AccessibleDescription &= DIALOG.DGV.Rows(I).Cells("type").Value & "`" & DIALOG.DGV.Rows(I).Cells("Account").Tag & "`" & DIALOG.DGV.Rows(I).Cells("Amount").Value & "`" & DIALOG.DGV.Rows(I).Cells("Remarks1").Value & "`" & DIALOG.DGV.Rows(I).Cells("Remarks2").Value & "`" & DIALOG.DGV.Rows(I).Cells("Remarks3").Value & "`" & DIALOG.DGV.Rows(I).Cells("Remarks4").Value & "`" & DIALOG.DGV.Rows(I).Cells("Remarks5").Value & "`" & DIALOG.DGV.Rows(I).Cells("Remarks6").Value & "~"
             Next : NetchargeLBL.Text = Val(DIALOG.NetchargeLBL.Text) : Summations("")
-        End If : DIALOG.Close()
+        End If : DIALOG.Close() : DIALOG.Dispose()
     End Sub
     Private Function Sql_Text(ByVal Value As Object) As String
         ' Doubles single quotes for SQL literals. Concatenating with "" turns Nothing into an

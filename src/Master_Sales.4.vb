@@ -20,10 +20,10 @@ Partial Public Class Master_Sales
                     Taxrate = Val(PGrid.Rows(RN).Cells("TaxAmount").Tag)
                     DiscountRate = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
                     If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
-                        ' In GROSS mode, these percentages are taken straight from the edited net
-                        ' amount.
-                        DiscountAmount = Net * DiscountRate / 100
-                        Taxamount = Net * Taxrate / 100
+                        ' In GROSS mode tax and discount are both shares of the gross, so they are
+                        ' worked back from the edited net: 110 at 10% tax gives tax 10 on 100.
+                        DiscountAmount = Net * DiscountRate / (100 + Taxrate - DiscountRate)
+                        Taxamount = Net * Taxrate / (100 + Taxrate - DiscountRate)
                     Else
                         Taxamount = Net * Taxrate / (100 + Taxrate)
                         ' This reverses the non-GROSS forward path in the last branch. For
@@ -56,8 +56,8 @@ Partial Public Class Master_Sales
                     Taxrate = Val(PGrid.Rows(RN).Cells("TaxAmount").Tag)
                     DiscountRate = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
                     If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
-                        DiscountAmount = Net * DiscountRate / 100
-                        Taxamount = Net * Taxrate / 100
+                        DiscountAmount = Net * DiscountRate / (100 + Taxrate - DiscountRate)
+                        Taxamount = Net * Taxrate / (100 + Taxrate - DiscountRate)
                     Else
                         Taxamount = Net * Taxrate / (100 + Taxrate)
                         DiscountAmount = (Net - Taxamount) * DiscountRate / (100 - DiscountRate)
@@ -113,8 +113,8 @@ Partial Public Class Master_Sales
             Taxrate = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag)
             DiscountRate = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
             If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
-                DiscountAmount = Net * DiscountRate / 100
-                Taxamount = Net * Taxrate / 100
+                DiscountAmount = Net * DiscountRate / (100 + Taxrate - DiscountRate)
+                Taxamount = Net * Taxrate / (100 + Taxrate - DiscountRate)
             Else
                 Taxamount = Net * Taxrate / (100 + Taxrate)
                 DiscountAmount = (Net - Taxamount) * DiscountRate / (100 - DiscountRate)

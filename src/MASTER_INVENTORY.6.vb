@@ -36,7 +36,7 @@ Partial Public Class MASTER_INVENTORY
                 PGrid.Rows(i).Tag = SingleInteger("Select Batch From Master_Product Where ID='" & DT.Rows(i)("Product") & "'", False)
                 PGrid.Rows(i).Cells("Weightscale").Tag = SingleInteger("Select Weightscale From Master_Product Where ID='" & DT.Rows(i)("Product") & "'", False)
                 PGrid.Rows(i).Cells("inclrate").Tag = SingleInteger("Select inclrate From Master_Product Where ID='" & DT.Rows(i)("Product") & "'", False)
-                If Val(PGrid.Rows(i).Cells("inclrate").Tag) = 0 Then
+                If Val(PGrid.Rows(i).Cells("inclrate").Tag) = 1 Then
                     PGrid.Rows(i).Cells("Inclrate").Value = Decimal.Round(DT.Rows(i)("inclrate"), 4)
                     PGrid.Rows(i).Cells("Inclrate").ToolTipText = Decimal.Round(DT.Rows(i)("inclrate"), 4)
                 End If

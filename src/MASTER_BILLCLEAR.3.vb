@@ -237,7 +237,8 @@ Partial Public Class MASTER_BILLCLEAR
                 If MsgBox("Confirm To Delete This Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
                     Ched = Cmd_Execute("Delete  From Cash_Body Where VNO='" + Replace(TVNo.Text, "'", "''") + "'")
-                    Ched = Cmd_Execute("Delete  From Cash_Header Where VNO='" + Replace(TVNo.Text, "'", "''") + "'")
+                    If Ched Then Ched = Cmd_Execute("Delete  From Cash_Header Where VNO='" + Replace(TVNo.Text, "'", "''") + "'")
+                    If Not Ched Then MsgBox("Try Again! Failed") : Exit Sub
                     MsgBox("Deleted Successfully")
                     BTNNew_Click(sender, e)
                 End If

@@ -67,7 +67,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         End Using
         If MsgBox("Confirm To Delete This " & TInvoice.Text & " Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             For Each Table_Name As String In {"Netcharges_Body", TABLE & "_Body", TABLE & "_Header"}
-                Cmd_Execute("Delete From " & Table_Name & " Where VNo=@vno", "@vno", TInvoice.Text)
+                If Not Cmd_Execute("Delete From " & Table_Name & " Where VNo=@vno", "@vno", TInvoice.Text) Then MsgBox("Try Again! Failed") : Exit Sub
             Next
             MsgBox("Deleted Successfully")
             Action = "delete"

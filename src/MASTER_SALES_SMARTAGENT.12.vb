@@ -43,8 +43,9 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         If e.KeyCode = Keys.F12 And LastBill <> "" Then Set_PrintInfo(Salestype.Text, LastBill, False)
         ' The additional % is set before the first line, which takes it on its rate.
         If e.KeyCode = Keys.F5 And PGrid.RowCount = 1 Then
-            Dim P As Integer = Val(InputBox("Additional Sales % ", "Additional?", Val(LAdditional.Text)))
-            If P >= 0 Then LAdditional.Text = P
+            Dim S As String = InputBox("Additional Sales % ", "Additional?", Val(LAdditional.Text))
+            Dim P As Integer = Val(S)
+            If S <> "" And P >= 0 Then LAdditional.Text = P
         End If
         ' F6 turns the price list through STANDARD and the PRICELIST_COUNT lists after it; once the
         ' bill has lines only when NEWBILL_PRICELIST_CHANGE is 0.
@@ -106,7 +107,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         End Using
         If MsgBox("Confirm To Delete This " & TInvoice.Text & " Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             For Each Table_Name As String In {"Netcharges_Body", TABLE & "_Body", TABLE & "_Header"}
-                Cmd_Execute("Delete From " & Table_Name & " Where VNo=@vno", "@vno", TInvoice.Text)
+                If Not Cmd_Execute("Delete From " & Table_Name & " Where VNo=@vno", "@vno", TInvoice.Text) Then MsgBox("Try Again! Failed") : Exit Sub
             Next
             MsgBox("Deleted Successfully")
             Action = "delete"

@@ -47,18 +47,20 @@ Partial Public Class MASTER_BILLCLEAR
         End If
     End Sub
     Private Sub BTNSaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim FLAG As Boolean = False
+        Dim FLAG As Boolean = True
         For Pint As Integer = 0 To PGrid.ColumnCount - 1
             ' A new field gets a full row. An existing one has only its width updated, so label,
             ' visibility and order stay as first saved.
             If General_Class.SingleInteger("Select Count(*) From GridAdjustment Where Field='" + Replace(PGrid.Columns(Pint).Name, "'", "''") + "' And GridName='" + Replace(SalesType.Text, "'", "''") + "'", False) = 0 Then
-                FLAG = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" + Replace(SalesType.Text, "'", "''") + "','" + Replace(PGrid.Columns(Pint).Name, "'", "''") + "','" & PGrid.Columns(Pint).Width & "','" + Replace(PGrid.Columns(Pint).HeaderText, "'", "''") + "','" & PGrid.Columns(Pint).Visible & "','" & PGrid.Columns(Pint).DisplayIndex & "')")
+                FLAG = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" + Replace(SalesType.Text, "'", "''") + "','" + Replace(PGrid.Columns(Pint).Name, "'", "''") + "','" & PGrid.Columns(Pint).Width & "','" + Replace(PGrid.Columns(Pint).HeaderText, "'", "''") + "','" & PGrid.Columns(Pint).Visible & "','" & PGrid.Columns(Pint).DisplayIndex & "')") And FLAG
             Else
-                FLAG = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(Pint).Width & "' Where Field='" + Replace(PGrid.Columns(Pint).Name, "'", "''") + "' And GridName='" + Replace(SalesType.Text, "'", "''") + "'")
+                FLAG = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(Pint).Width & "' Where Field='" + Replace(PGrid.Columns(Pint).Name, "'", "''") + "' And GridName='" + Replace(SalesType.Text, "'", "''") + "'") And FLAG
             End If
         Next
         If FLAG = True Then
-            If FLAG = True Then MsgBox("Template Saved") Else MsgBox("Try Again! Failed")
+            MsgBox("Template Saved")
+        Else
+            MsgBox("Try Again! Failed")
         End If
     End Sub
     Public Sub Template()

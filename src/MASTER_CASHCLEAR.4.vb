@@ -87,17 +87,17 @@ Partial Public Class MASTER_CASHCLEAR
     End Sub
 
     Private Sub BTNSaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim BOOLResult As Boolean = False
+        Dim BOOLResult As Boolean = True
         For n As Integer = 0 To PGrid.ColumnCount - 1
             ' The first save of a column stores width, visibility, header and position. Later
             ' saves update only the width.
             If SingleInteger("Select Count(*) From GridAdjustment Where Field='" & SqlText(PGrid.Columns(n).Name) & "' And GridName='" & SqlText(SalesType.Text) & "'") = 0 Then
-                BOOLResult = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SqlText(SalesType.Text) & "','" & SqlText(PGrid.Columns(n).Name) & "','" & PGrid.Columns(n).Width & "','" & SqlText(PGrid.Columns(n).HeaderText) & "','" & PGrid.Columns(n).Visible & "','" & PGrid.Columns(n).DisplayIndex & "')")
+                BOOLResult = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SqlText(SalesType.Text) & "','" & SqlText(PGrid.Columns(n).Name) & "','" & PGrid.Columns(n).Width & "','" & SqlText(PGrid.Columns(n).HeaderText) & "','" & PGrid.Columns(n).Visible & "','" & PGrid.Columns(n).DisplayIndex & "')") And BOOLResult
             Else
-                BOOLResult = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(n).Width & "' Where Field='" & SqlText(PGrid.Columns(n).Name) & "' And GridName='" & SqlText(SalesType.Text) & "'")
+                BOOLResult = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(n).Width & "' Where Field='" & SqlText(PGrid.Columns(n).Name) & "' And GridName='" & SqlText(SalesType.Text) & "'") And BOOLResult
             End If
         Next
-        ' Only the outcome of the last column's statement decides this message.
+        ' Success is shown only when every column's insert or update succeeded.
         If BOOLResult = True Then
             MsgBox("Template Saved")
         Else

@@ -43,19 +43,19 @@ Partial Public Class MASTER_SALES_AGENCY
     End Sub
     Private Sub SaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
         Dim Val As Boolean
-        Val = False
+        Val = True
         ' All saved rows for this sale type are removed first, so the count check below finds zero
         ' and each column is inserted fresh with its current width, caption, visibility and
         ' position.
         Cmd_Execute("Delete From GridAdjustment Where GridName='" & SqlText(Salestype.Text) & "'")
         For i = 0 To PGrid.ColumnCount - 1
             If SingleInteger("Select Count(*) From GridAdjustment Where Field='" & SqlText(PGrid.Columns(i).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'", False) = 0 Then
-                Val = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SqlText(Salestype.Text) & "','" + SqlText(PGrid.Columns(i).Name) & "','" & PGrid.Columns(i).Width & "','" & SqlText(PGrid.Columns(i).HeaderText) & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "')")
+                Val = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SqlText(Salestype.Text) & "','" + SqlText(PGrid.Columns(i).Name) & "','" & PGrid.Columns(i).Width & "','" & SqlText(PGrid.Columns(i).HeaderText) & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "')") And Val
             Else
-                Val = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & SqlText(PGrid.Columns(i).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'")
+                Val = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & SqlText(PGrid.Columns(i).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'") And Val
             End If
         Next
-        ' Val holds only the result of the last statement run in the loop.
+        ' Val is True only when every column's insert or update succeeded.
         If Val = True Then
             If Val = True Then MsgBox("Template Saved")
         Else

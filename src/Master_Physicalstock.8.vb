@@ -28,7 +28,7 @@ Partial Public Class Master_Physicalstock
 #Region "Template"
 
     Private Sub SaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim B As Boolean = False
+        Dim B As Boolean = True
         Dim Width As Integer = 0
         For n As Integer = 0 To PGrid.Columns.Count - 1
             If SingleInteger("Select Count(*) From GridAdjustment Where Field='" & SqlText(PGrid.Columns(n).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'", False) = 0 Then
@@ -38,14 +38,14 @@ Partial Public Class Master_Physicalstock
                     Width = 0
                 End Try
                 B = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)" _
-                                                                       & "Values('" & SqlText(Salestype.Text) & "','" & SqlText(PGrid.Columns(n).Name) & "','" & Width & "','" & SqlText(PGrid.Columns(n).HeaderText) & "','" & PGrid.Columns(n).Visible & "','" & PGrid.Columns(n).DisplayIndex & "')")
+                                                                       & "Values('" & SqlText(Salestype.Text) & "','" & SqlText(PGrid.Columns(n).Name) & "','" & Width & "','" & SqlText(PGrid.Columns(n).HeaderText) & "','" & PGrid.Columns(n).Visible & "','" & PGrid.Columns(n).DisplayIndex & "')") And B
             Else
                 Try
                     Width = PGrid.Columns(n).FillWeight
                 Catch ex As Exception
                     Width = 0
                 End Try
-                B = Cmd_Execute("Update GridAdjustment Set Width='" & Width & "' Where Field='" & SqlText(PGrid.Columns(n).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'")
+                B = Cmd_Execute("Update GridAdjustment Set Width='" & Width & "' Where Field='" & SqlText(PGrid.Columns(n).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'") And B
             End If
         Next
         If B = True Then

@@ -78,15 +78,15 @@ Partial Public Class Master_Purchase
         End If
     End Sub
     Private Sub SaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim bResults As Boolean = False
+        Dim bResults As Boolean = True
         Dim sGridName As String = SqlText(SalesType.Text)
         For iCols As Integer = 0 To PGrid.ColumnCount - 1
             Dim sColName As String = SqlText(PGrid.Columns.Item(iCols).Name)
             Dim sHeaderText As String = SqlText(PGrid.Columns.Item(iCols).HeaderText)
             If General_Class.SingleInteger("Select Count(*) From GridAdjustment Where Field='" & sColName & "' And GridName='" & sGridName & "'", False) = 0 Then
-                bResults = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & sGridName & "','" & sColName & "','" & PGrid.Columns.Item(iCols).Width & "','" & sHeaderText & "','" & PGrid.Columns.Item(iCols).Visible & "','" & PGrid.Columns.Item(iCols).DisplayIndex & "')")
+                bResults = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & sGridName & "','" & sColName & "','" & PGrid.Columns.Item(iCols).Width & "','" & sHeaderText & "','" & PGrid.Columns.Item(iCols).Visible & "','" & PGrid.Columns.Item(iCols).DisplayIndex & "')") And bResults
             Else
-                bResults = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns.Item(iCols).Width & "' Where Field='" & sColName & "' And GridName='" & sGridName & "'")
+                bResults = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns.Item(iCols).Width & "' Where Field='" & sColName & "' And GridName='" & sGridName & "'") And bResults
             End If
         Next
         Dim iCount As Integer = 0
@@ -98,9 +98,9 @@ Partial Public Class Master_Purchase
             Dim iLabelWidth As Integer = HeaderControls.Item("L" + sFname).Width
             sFname = SqlText(conName)
             If General_Class.SingleInteger("Select Count(*) From HeaderAdjustment Where Field='" & sFname & "' And HeaderName='" & sGridName & "'", False) = 0 Then
-                bResults = General_Class.Cmd_Execute("INSERT INTO HeaderAdjustment(HeaderName,Field,Width,Visiblity,LabelName,LabelWidth)Values('" & sGridName & "','" & sFname & "','" & iWidth & "','" & bVisible & "','" & sLabelName & "','" & iLabelWidth & "')")
+                bResults = General_Class.Cmd_Execute("INSERT INTO HeaderAdjustment(HeaderName,Field,Width,Visiblity,LabelName,LabelWidth)Values('" & sGridName & "','" & sFname & "','" & iWidth & "','" & bVisible & "','" & sLabelName & "','" & iLabelWidth & "')") And bResults
             Else
-                bResults = General_Class.Cmd_Execute("Update HeaderAdjustment Set Width='" & iWidth & "',Visiblity='" & bVisible & "',LabelName='" & sLabelName & "',LabelWidth='" & iLabelWidth & "' Where  Field='" & sFname & "' And HeaderName='" & sGridName & "'")
+                bResults = General_Class.Cmd_Execute("Update HeaderAdjustment Set Width='" & iWidth & "',Visiblity='" & bVisible & "',LabelName='" & sLabelName & "',LabelWidth='" & iLabelWidth & "' Where  Field='" & sFname & "' And HeaderName='" & sGridName & "'") And bResults
             End If
             If iCount = 12 Then Exit For
             iCount += 1

@@ -10,17 +10,17 @@ Partial Public Class Master_Manufacture_II
     Dim GridName As String
 
     Private Sub TEMPLATEToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TEMPLATEToolStripMenuItem.Click
-        Dim Flag As Boolean = False
+        Dim Flag As Boolean = True
         ' Deleting first makes the inserts replace the saved layout instead of adding to it.
         General_Class.Cmd_Execute("Delete From GridAdjustment Where GridName='RAWMATERIAL'")
         For i As Integer = 0 To RGrid.ColumnCount - 1
             ' Doubled single quotes let names and headers sit inside SQL string literals.
-            Flag = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Display_at,Visiblity)Values('" & "RAWMATERIAL" & "','" & RGrid.Columns(i).Name.Replace("'", "''") & "','" & RGrid.Columns(i).Width & "','" & RGrid.Columns(i).HeaderText.Replace("'", "''") & "','" & RGrid.Columns(i).DisplayIndex & "','" & RGrid.Columns(i).Visible & "')")
+            Flag = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Display_at,Visiblity)Values('" & "RAWMATERIAL" & "','" & RGrid.Columns(i).Name.Replace("'", "''") & "','" & RGrid.Columns(i).Width & "','" & RGrid.Columns(i).HeaderText.Replace("'", "''") & "','" & RGrid.Columns(i).DisplayIndex & "','" & RGrid.Columns(i).Visible & "')") And Flag
         Next
         Dim Str As String = ""
 
-        ' Flag holds only the last raw-material insert's result, and stays False when RGrid has no
-        ' columns.
+        ' Flag is True only when every raw-material insert succeeded, and stays True when RGrid has
+        ' no columns.
         If (Flag = True) Then
             If (Flag = True) Then
                 Str = " Both"
@@ -28,11 +28,10 @@ Partial Public Class Master_Manufacture_II
         End If
         General_Class.Cmd_Execute("Delete From GridAdjustment Where GridName='PRODUCTION'")
         For i As Integer = 0 To PGrid.ColumnCount - 1
-            Flag = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Display_at,Visiblity)Values('" & "PRODUCTION" & "','" & PGrid.Columns(i).Name.Replace("'", "''") & "','" & PGrid.Columns(i).Width & "','" & PGrid.Columns(i).HeaderText.Replace("'", "''") & "','" & PGrid.Columns(i).DisplayIndex & "','" & PGrid.Columns(i).Visible & "')")
+            Flag = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Display_at,Visiblity)Values('" & "PRODUCTION" & "','" & PGrid.Columns(i).Name.Replace("'", "''") & "','" & PGrid.Columns(i).Width & "','" & PGrid.Columns(i).HeaderText.Replace("'", "''") & "','" & PGrid.Columns(i).DisplayIndex & "','" & PGrid.Columns(i).Visible & "')") And Flag
         Next
 
-        ' This reflects only the last production insert; with no PGrid columns the raw-material
-        ' result carries over.
+        ' This is True only when every raw-material and production insert succeeded.
         If Flag = True Then
             If (Flag = True) Then
                 MsgBox(Str & "Template Saved")

@@ -29,20 +29,25 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         Return CStr(value).Replace("'", "''")
     End Function
     Private Sub SaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim Inserted As Boolean = False
+        Dim Inserted As Boolean = True
+        ' The read-only marks saved for this sales type are kept, as the rows are rewritten below.
+        ' The grid's own ReadOnly is not used: while a saved bill is shown, every column reports it.
+        Dim ReadOnlyFields As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        For Each R As DataRow In General_Class.Get_Datatable("Select Field,Readonlyfield From GridAdjustment Where GridName=@grid", "@grid", Salestype.Text).Rows
+            If R("Readonlyfield").ToString.ToLower = "true" Or R("Readonlyfield").ToString.ToLower = "1" Then ReadOnlyFields.Add(R("Field").ToString)
+        Next
         ' The layout is stored per sales type, so every row for this type is removed and rewritten
         ' from the current grid.
         General_Class.Cmd_Execute("Delete From GridAdjustment Where GridName='" & EscapeSql(Salestype.Text) & "'")
 
         For i As Integer = 0 To PGrid.ColumnCount - 1
             If General_Class.SingleInteger("Select Count(*) From GridAdjustment Where Field='" & EscapeSql(PGrid.Columns(i).Name) & "' And GridName='" & EscapeSql(Salestype.Text) & "'", False) = 0 Then
-                Inserted = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & EscapeSql(Salestype.Text) & "','" & EscapeSql(PGrid.Columns(i).Name) & "','" & PGrid.Columns(i).Width & "','" & EscapeSql(PGrid.Columns(i).HeaderText) & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "')")
+                Inserted = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at,Readonlyfield)Values('" & EscapeSql(Salestype.Text) & "','" & EscapeSql(PGrid.Columns(i).Name) & "','" & PGrid.Columns(i).Width & "','" & EscapeSql(PGrid.Columns(i).HeaderText) & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "','" & ReadOnlyFields.Contains(PGrid.Columns(i).Name) & "')") And Inserted
             Else
-                Inserted = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & EscapeSql(PGrid.Columns(i).Name) & "' And GridName='" & EscapeSql(Salestype.Text) & "'")
+                Inserted = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & EscapeSql(PGrid.Columns(i).Name) & "' And GridName='" & EscapeSql(Salestype.Text) & "'") And Inserted
             End If
         Next
-        ' Inserted holds only the result of the last column's statement, and stays False when the
-        ' grid has no columns.
+        ' Success is shown only when every column's insert or update succeeded.
         If Inserted = True Then
             MsgBox("Template Saved")
         Else

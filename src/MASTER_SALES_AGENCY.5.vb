@@ -57,7 +57,7 @@ Partial Public Class MASTER_SALES_AGENCY
 
         'check batchno
         If Val(PGrid.Rows(RowIndex).Tag) = 1 Then
-            If PGrid.Rows(RowIndex).Cells("BatchNO").Value.ToString = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
+            If Convert.ToString(PGrid.Rows(RowIndex).Cells("BatchNO").Value) = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = "Invalid BatchNO"
                 ERROR_MESSG = ERROR_MESSG & "BatchNO" & ";"
                 ERROR_FLAG = True
@@ -119,7 +119,7 @@ Partial Public Class MASTER_SALES_AGENCY
 
         ' check Salesman
         If MAINFORM.GENERAL_OPTIONS_1("Petrolbunk") = 1 Then
-            I = PGrid.Rows(RowIndex).Cells("Product").Value.ToString.ToLower
+            I = Convert.ToString(PGrid.Rows(RowIndex).Cells("Product").Value).ToLower
             If (I = "petrol" Or I = "diesel" Or I = "power") Then
                 If (Val(PGrid.Rows(RowIndex).Cells("Salesman").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Salesman").Value = "") Then
                     PGrid.Rows(RowIndex).Cells("Salesman").ErrorText = "Invalid " & PGrid.Columns("Salesman").HeaderText
@@ -137,7 +137,7 @@ Partial Public Class MASTER_SALES_AGENCY
             ERROR_MESSG = ERROR_MESSG & PGrid.Columns("Quantity").HeaderText & ";"
             PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = "Negative Stock"
             ERROR_FLAG = True
-        Else
+        ElseIf PGrid.Rows(RowIndex).Cells("Quantity").ErrorText <> "Invalid Quantity" Then
             PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = ""
         End If
 
@@ -252,7 +252,7 @@ Partial Public Class MASTER_SALES_AGENCY
     Sub SetCurrentCell()
         ' Editing starts on whichever of product or batch is shown first.
         If PGrid.Columns("Product").DisplayIndex > PGrid.Columns("BatchNO").DisplayIndex Then
-            PGrid.CurrentCell = PGrid.Rows(0).Cells("Batch")
+            PGrid.CurrentCell = PGrid.Rows(0).Cells("BatchNO")
         Else
             PGrid.CurrentCell = PGrid.Rows(0).Cells("Product")
         End If

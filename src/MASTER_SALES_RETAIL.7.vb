@@ -174,7 +174,7 @@ Partial Public Class MASTER_SALES_RETAIL
         ' With this option on, a salesman is required only for petrol, diesel and power, matched
         ' without regard to case.
         If MAINFORM.GENERAL_OPTIONS_1("Petrolbunk") = 1 Then
-            Dim Selecteditem As String = PGrid.Rows(RowIndex).Cells("Product").Value.ToString().ToLower()
+            Dim Selecteditem As String = Convert.ToString(PGrid.Rows(RowIndex).Cells("Product").Value).ToLower()
             If Selecteditem = "petrol" Or Selecteditem = "diesel" Or Selecteditem = "power" Then
                 If Val(PGrid.Rows(RowIndex).Cells("Salesman").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Salesman").Value = "" Then
                     PGrid.Rows(RowIndex).Cells("Salesman").ErrorText = "Invalid " & PGrid.Columns("Salesman").HeaderText
@@ -186,14 +186,14 @@ Partial Public Class MASTER_SALES_RETAIL
             End If
 
         End If
-        ' This writes the same Quantity error text as the earlier check, so its result replaces
-        ' that message. Free quantity is not part of this comparison.
+        ' This writes the same Quantity cell's error text as the earlier check, but never clears an
+        ' "Invalid Quantity" set there. Free quantity is not part of this comparison.
         If MAINFORM.GENERAL_OPTIONS_1("NEGATIVESTOCK") = "NOT ALLOW" Then
             If Val(PGrid.Rows(RowIndex).Cells("BALANCEQTY").Value) < Val(PGrid.Rows(RowIndex).Cells("Quantity").Value) Then
                 Tmpstrig &= PGrid.Columns("Quantity").HeaderText & ";"
                 PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = "Negative Stock"
                 IsError = True
-            Else
+            ElseIf PGrid.Rows(RowIndex).Cells("Quantity").ErrorText <> "Invalid Quantity" Then
                 PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = ""
             End If
         End If

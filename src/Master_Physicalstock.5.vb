@@ -194,7 +194,7 @@ Partial Public Class Master_Physicalstock
         End If
         ' Rows with Tag 1 need a batch. Every other row gets the fixed batch "BASE".
         If Val(PGrid.Rows(RowIndex).Tag) = 1 Then
-            If PGrid.Rows(RowIndex).Cells("BatchNO").Value.ToString = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
+            If Convert.ToString(PGrid.Rows(RowIndex).Cells("BatchNO").Value) = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = "Invalid BatchNO"
                 DESC = DESC & "BatchNO;"
                 ENABLE = True

@@ -32,7 +32,7 @@ Partial Public Class Master_Purchase
                         BTNGrnvoucher.Text = DT.Rows(I)("RefVNo")
                     Catch ex As Exception
                     End Try
-                    TDate.Value = DT.Rows(I)("Date") : TAccount.Tag = DT.Rows(I)("Account") : TSalesman.Tag = DT.Rows(I)("Salesman") : TPatient.Tag = DT.Rows(I)("Patient") : TDoctor.Tag = DT.Rows(I)("Doctor") : TPricelist.Text = DT.Rows(I)("Pricelist") : TTowardsvno.Text = DT.Rows(I)("Towardsvno") : NetchargeLBL.Text = SingleDouble("Select IsNull(Netcharges,0) From  " & TABLE & "_Header Where VNO='" & Replace(TInvoice.Text & "", "'", "''") & "'")
+                    TDate.Value = DT.Rows(I)("Date") : TAccount.Tag = DT.Rows(I)("Account") : TSalesman.Tag = DT.Rows(I)("Salesman") : TPatient.Tag = DT.Rows(I)("Patient") : TDoctor.Tag = DT.Rows(I)("Doctor") : TPricelist.Text = DT.Rows(I)("Pricelist").ToString : TTowardsvno.Text = DT.Rows(I)("Towardsvno").ToString : NetchargeLBL.Text = SingleDouble("Select IsNull(Netcharges,0) From  " & TABLE & "_Header Where VNO='" & Replace(TInvoice.Text & "", "'", "''") & "'")
                     TAccount.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I)("Account") & "'")
                     TSalesman.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I)("Salesman") & "'")
                     TDoctor.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I)("Doctor") & "'")

@@ -144,7 +144,7 @@ Partial Public Class Master_Purchase
         Dim P As New MASTER_NETCHARGES
         P.TVNo.Text = TInvoice.Text
         P.Tag = SalesType.Text
-        P.NetchargeLBL.AccessibleDescription = Load_Netcharges()
+        P.NetchargeLBL.AccessibleDescription = If(NetchargeLBL.AccessibleDescription <> "", NetchargeLBL.AccessibleDescription, Load_Netcharges())
         If P.ShowDialog = Windows.Forms.DialogResult.OK Then
             NetchargeLBL.AccessibleDescription = ""
             ' RowCount - 2 skips the grid's new-row placeholder. Fields are joined by "`" and each

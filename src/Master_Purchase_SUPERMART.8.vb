@@ -48,7 +48,7 @@ Partial Public Class Master_Purchase_SUPERMART
         Dim frm As New MASTER_NETCHARGES
         frm.TVNo.Text = TInvoice.Text
         frm.Tag = Salestype.Text
-        frm.NetchargeLBL.AccessibleDescription = Load_Netcharges()
+        frm.NetchargeLBL.AccessibleDescription = If(NetchargeLBL.AccessibleDescription <> "", NetchargeLBL.AccessibleDescription, Load_Netcharges())
         If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
             NetchargeLBL.AccessibleDescription = ""
             For p As Integer = 0 To frm.DGV.RowCount - 2

@@ -109,9 +109,12 @@ Partial Public Class MASTER_SALES_SUPERMART
 
                 ' This stores the effective per-unit inclusive rate. For example, 2 at 50 with 10%
                 ' discount and 5% tax on the discounted amount gives 50 + 2.25 - 5 = 47.25. A zero
-                ' UnitValue throws here and is swallowed, leaving the old rate while the amounts
-                ' are already written.
-                PGrid.Rows(RN).Cells("Inclrate").Value = Inclrate + (TaxAmr / UnitValue) - (DisAmr / UnitValue)
+                ' UnitValue writes 0 instead.
+                If UnitValue <> 0 Then
+                    PGrid.Rows(RN).Cells("Inclrate").Value = Inclrate + (TaxAmr / UnitValue) - (DisAmr / UnitValue)
+                Else
+                    PGrid.Rows(RN).Cells("Inclrate").Value = 0
+                End If
             Catch ex As Exception
             Finally
             End Try

@@ -114,8 +114,8 @@ Partial Public Class MASTER_INVENTORY
                     A = ((A1) * B2) / (100 + B2)
                     B1 = ((A1 - A) * A2) / (100 - A2)
                 End If
-                ' This branch has no Try, so a zero quantity raises DivideByZeroException at the
-                ' SalesRate step below.
+                ' This branch has no Try, so the SalesRate step below is only run for a nonzero
+                ' quantity.
                 B = (A1 - A) + B1
 
                 PGrid.Rows(RN).Cells("NetAmount").Value = A1
@@ -123,7 +123,7 @@ Partial Public Class MASTER_INVENTORY
                 PGrid.Rows(RN).Cells("DiscountAmount").Value = B1
                 PGrid.Rows(RN).Cells("Inclrate").Value = VSALESRATE
                 PGrid.Rows(RN).Cells("GROSS").Value = B
-                PGrid.Rows(RN).Cells("SalesRate").Value = B / QT
+                If QT <> 0 Then PGrid.Rows(RN).Cells("SalesRate").Value = B / QT
             Else
                 Try
 

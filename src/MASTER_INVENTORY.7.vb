@@ -23,8 +23,8 @@ Partial Public Class MASTER_INVENTORY
                     B2 = Val(PGrid.Rows(RN).Cells("TaxAmount").Tag)
                     A2 = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
                     If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
-                        B1 = (A1 * A2) / 100
-                        A = (A1 * B2) / 100
+                        B1 = (A1 * A2) / (100 + B2 - A2)
+                        A = (A1 * B2) / (100 + B2 - A2)
                     Else
                         ' In net mode the tax is taken out of a tax-inclusive amount and the
                         ' discount is grossed up. Example: net 112, tax 12%, discount 10% gives
@@ -51,8 +51,8 @@ Partial Public Class MASTER_INVENTORY
                     B2 = Val(PGrid.Rows(RN).Cells("TaxAmount").Tag)
                     A2 = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
                     If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
-                        B1 = (A1 * A2) / 100
-                        A = (A1 * B2) / 100
+                        B1 = (A1 * A2) / (100 + B2 - A2)
+                        A = (A1 * B2) / (100 + B2 - A2)
                     Else
                         A = ((A1) * B2) / (100 + B2)
                         B1 = ((A1 - A) * A2) / (100 - A2)
@@ -108,8 +108,8 @@ Partial Public Class MASTER_INVENTORY
                 B2 = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag)
                 A2 = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
                 If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
-                    B1 = (A1 * A2) / 100
-                    A = (A1 * B2) / 100
+                    B1 = (A1 * A2) / (100 + B2 - A2)
+                    A = (A1 * B2) / (100 + B2 - A2)
                 Else
                     A = ((A1) * B2) / (100 + B2)
                     B1 = ((A1 - A) * A2) / (100 - A2)
@@ -154,7 +154,11 @@ Partial Public Class MASTER_INVENTORY
                     A1 = (B + A) - B1
                     PGrid.Rows(RN).Cells("GROSS").Value = B
                     PGrid.Rows(RN).Cells("NetAmount").Value = A1
-                    PGrid.Rows(RN).Cells("Inclrate").Value = (VSALESRATE + (A / QT)) - (B1 / QT)
+                    If QT <> 0 Then
+                        PGrid.Rows(RN).Cells("Inclrate").Value = (VSALESRATE + (A / QT)) - (B1 / QT)
+                    Else
+                        PGrid.Rows(RN).Cells("Inclrate").Value = 0
+                    End If
                 Catch ex As Exception
 
                 End Try

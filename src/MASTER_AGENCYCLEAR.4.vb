@@ -146,6 +146,7 @@ Partial Public Class MASTER_AGENCYCLEAR
             TDate.Text = Format(FRM.MCalender.SelectionStart.Date, "dd/MM/yyyy")
             DateValue = FRM.MCalender.SelectionStart.Date
         End If
+        FRM.Dispose()
     End Sub
     Private Sub Data_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TBatchNo.GotFocus
         sender.BackColor = Color.NavajoWhite

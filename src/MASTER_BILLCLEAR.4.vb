@@ -31,6 +31,7 @@ Partial Public Class MASTER_BILLCLEAR
                 ' Amount and NetAmount get the same row value. Billingtime joins the voucher date
                 ' with the current clock time.
                 FLAG = General_Class.Cmd_Execute("INSERT INTO Cash_Body(VNo,Date,Type,TowardsVNo,Account,Contra,Amount,NetAmount,Comment1 ,Comment2,Comment3,Billingtime,Username )VALUES ('" + Replace(TVNo.Text, "'", "''") + "','" + TDATEINFO + "','" + Replace(SalesType.Text, "'", "''") + "','" & Replace(PGrid.Rows(Pint).Cells("VNO").Value & "", "'", "''") & "'," & Taccountid & "," & Tcontraid & ",'" & Val(PGrid.Rows(Pint).Cells("Netamount").Value) & "','" & Val(PGrid.Rows(Pint).Cells("Netamount").Value) & "','" & Replace(PGrid.Rows(Pint).Cells("Comment1").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(Pint).Cells("Comment2").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(Pint).Cells("Mode").Value & "", "'", "''") & "','" & TDATEINFO & Format(Now, " hh:mm:ss ttt") & "','" & Val(MAINFORM.Username.Tag) & "')")
+                If FLAG = False Then Exit For
             Next
         End If
         ' Both tables are cleared for this number, so a failed save leaves no half-stored voucher.
@@ -122,6 +123,7 @@ Partial Public Class MASTER_BILLCLEAR
             ' DateValue keeps the picked date for saving. The label holds only its display text.
             DateValue = PopCall.MCalender.SelectionStart.Date
         End If
+        PopCall.Dispose()
     End Sub
     Private Sub MASTER_BILLCLEAR_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         PGrid.Focus()

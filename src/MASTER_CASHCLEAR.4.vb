@@ -176,6 +176,7 @@ Partial Public Class MASTER_CASHCLEAR
             TDate.Text = Format(DTForm.MCalender.SelectionStart.Date, "dd/MM/yyyy")
             DateValue = DTForm.MCalender.SelectionStart.Date
         End If
+        DTForm.Dispose()
     End Sub
     Private Sub Data_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TBatchNo.GotFocus
         sender.BackColor = Color.NavajoWhite

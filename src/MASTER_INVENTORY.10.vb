@@ -113,6 +113,7 @@ Partial Public Class MASTER_INVENTORY
     Sub SEARCHPOINTCUSTOMER()
         Dim SEARCHDIALOG As New SEARCHDIALOG : SEARCHDIALOG.Tag = "POINTSCUSTOMER"
         If SEARCHDIALOG.ShowDialog() = Windows.Forms.DialogResult.OK Then PointsIDLbl.Tag = SingleInteger("Select Id from Master_Account Where Name='" & SqlQuote(SEARCHDIALOG.SEARCHTXT.Text) & "'", False) : ADDPOINTS(PointsIDLbl.Tag) : Summations("") : If TBatchNo.Visible Then TBatchNo.Focus()
+        SEARCHDIALOG.Dispose()
     End Sub
 
     Sub ADDPOINTS(ByVal pc As Integer)

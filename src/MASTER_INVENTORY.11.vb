@@ -80,7 +80,7 @@ Partial Public Class MASTER_INVENTORY
         If Str = "" Then Str = sender.Name
         ' A DBNull tag is treated as 0, and with no account chosen no dialog opens.
         If IsDBNull(TAccount.Tag) = True Then TAccount.Tag = 0
-        If 0 = Val(TAccount.Tag) Then Exit Sub
+        If 0 = Val(TAccount.Tag) Then p.Dispose() : Exit Sub
         If Str.ToLower.Contains("order") Then
             p.Tag = "salesorder"
             p.Table_Name = "salesorder"
@@ -95,6 +95,7 @@ Partial Public Class MASTER_INVENTORY
             VIEWRowAdd(p.Table_Name, p.SEARCHTXT.Text, p.Tag)
             PGrid.Focus()
         End If
+        p.Dispose()
     End Sub
     Private Sub BTNNetcharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNNetcharges.Click
         Dim p As New MASTER_NETCHARGES
@@ -118,6 +119,7 @@ Partial Public Class MASTER_INVENTORY
             Summations("")
         End If
         p.Close()
+        p.Dispose()
     End Sub
     Private Function SqlText(ByVal Value As String) As String
         ' This doubles single quotes so values can sit inside quoted SQL string literals.

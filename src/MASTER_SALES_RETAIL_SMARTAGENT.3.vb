@@ -8,7 +8,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
 
     Function PRODUCTSEARCH(ByVal BARCODE As String, ByVal INDEXFROM As String) As Boolean
         Dim SELECTQUERY, PRODUCTNAME, BATCHSTATUS As String
-        Dim SEARCHFORM As New SEARCHDIALOG
+        Using SEARCHFORM As New SEARCHDIALOG
         Dim PRODUCTID As Integer
         SEARCHFORM.Tag = "PRODUCT"
         SEARCHFORM.AccessibleDescription = "STOPENTER"
@@ -67,6 +67,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Else
             Return False
         End If
+        End Using
         Return True
     End Function
     Function BARCODESEARCH(ByVal BARCODEVALUE As String, ByVal Indexfrom As String) As Boolean

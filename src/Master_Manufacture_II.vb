@@ -279,7 +279,7 @@ Partial Public Class Master_Manufacture_II
     End Function
 
     Public Function rPRODUCTSEARCH(ByVal BARCODE As String, ByVal INDEXFROM As String, ByVal r As Integer) As Boolean
-        Dim SELECTNAME As New SEARCHDIALOG
+        Using SELECTNAME As New SEARCHDIALOG
         SELECTNAME.Tag = "PRODUCT"
         SELECTNAME.AccessibleDescription = "STOPENTER"
         SELECTNAME.TITLELabel.Text = "PRODUCT NAME"
@@ -324,11 +324,12 @@ LINE1:
         Else
             Return False
         End If
+        End Using
         Return True
     End Function
 
     Public Function pPRODUCTSEARCH(ByVal BARCODE As String, ByVal INDEXFROM As String, ByVal r As Integer) As Boolean
-        Dim SELECTNAME As New SEARCHDIALOG
+        Using SELECTNAME As New SEARCHDIALOG
         SELECTNAME.Tag = "PRODUCT"
         SELECTNAME.AccessibleDescription = "STOPENTER"
         SELECTNAME.TITLELabel.Text = "PRODUCT NAME"
@@ -366,6 +367,7 @@ LINE1:
         Else
             Return False
         End If
+        End Using
         Return True
     End Function
 

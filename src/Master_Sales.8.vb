@@ -182,6 +182,7 @@ Partial Public Class Master_Sales
             Summations("")
             If TBatchNo.Visible = True Then TBatchNo.Focus()
         End If
+        Frm.Dispose()
     End Sub
     Public Sub ADDPOINTS(ByVal pc As Integer)
         If CDbl(Val(pc)) = 0 = False Then

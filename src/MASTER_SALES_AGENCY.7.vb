@@ -234,6 +234,7 @@ Partial Public Class MASTER_SALES_AGENCY
             Call Summations("")
         End If
         dummy.Close()
+        dummy.Dispose()
     End Sub
     Sub Save_Netcharges(ByVal acttype As Integer)
         Try

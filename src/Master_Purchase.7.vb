@@ -157,6 +157,7 @@ Partial Public Class Master_Purchase
             Summations("")
         End If
         P.Close()
+        P.Dispose()
     End Sub
 
     Public Sub Save_Netcharges(ByVal acttype As Integer)

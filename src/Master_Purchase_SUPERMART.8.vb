@@ -58,6 +58,7 @@ Partial Public Class Master_Purchase_SUPERMART
             Summations("")
         End If
         frm.Close()
+        frm.Dispose()
     End Sub
     Public Sub Save_Netcharges(ByVal acttype As Integer)
         Try

@@ -41,6 +41,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                         LSalesman.Text = vnew.SManID.Text & " " & vnew.SMan.Text
                         If Print_Str = "PRINT" Then If MsgBox("Confirm To Print Yes!", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Print_Str = "stop"
                     End If
+                    vnew.Dispose()
                 End If
             End If
         Catch ex As Exception

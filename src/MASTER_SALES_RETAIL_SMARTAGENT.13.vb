@@ -62,6 +62,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                             LSalesman.Tag = Val(chgage.SManID.Tag)
                             LSalesman.Text = chgage.SManID.Text & " " & chgage.SMan.Text
                         End If
+                        chgage.Dispose()
                     Catch ex As Exception
                     End Try
 

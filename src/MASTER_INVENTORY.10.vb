@@ -107,6 +107,7 @@ Partial Public Class MASTER_INVENTORY
                 PointsInfoLBL.Text = SingleString("Select Phone1+'-'+City from Master_Account Where ID='" & PointsIDLbl.Tag & "'")
                 ADDPOINTS(PointsIDLbl.Tag) : Summations("") : If TBatchNo.Visible Then TBatchNo.Focus()
             End If
+            SEARCHDIALOG.Dispose()
 
         End If
     End Sub

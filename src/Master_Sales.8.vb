@@ -169,6 +169,7 @@ Partial Public Class Master_Sales
                 Summations("")
                 If TBatchNo.Visible = True Then TBatchNo.Focus()
             End If
+            WPointCustomer.Dispose()
 
 
         End If

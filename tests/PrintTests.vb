@@ -21,7 +21,7 @@ Public Class PrintTests
                      Dim teapot As Integer = SingleInteger("SELECT ID FROM Master_Product WHERE Name = 'TEAPOT'")
                      Dim kettle As Integer = SingleInteger("SELECT ID FROM Master_Product WHERE Name = 'KETTLE'")
                      Dim cash As Integer = SingleInteger("SELECT ID FROM Master_Account WHERE Name = 'CASH'")
-                     ' The rows as the sales screens save them (MASTER_SALES_SUPERMART.4.vb).
+                     ' The rows as the sales screens save them (MASTER_SALES_SUPERMART.Save.vb).
                      Assert.True(Cmd_Execute("INSERT INTO SALES_Header(VNo, Account,Contra,Date,BillTime,Quantity,NetAmount,InvoiceValue,Gross,Company,Billingtime) VALUES ('PT-7' ," & cash & " ,1 ,'12/24/2024' ,'10:00 AM' ,'5','131.5','132','131.5','1','12/24/2024 10:00:00 AM')"))
                      Assert.True(Cmd_Execute("INSERT INTO SALES_Body (VNo,Product,SalesRate,Quantity,NetAmount) VALUES ('PT-7','" & teapot & "','45.25','2','90.5')"))
                      Assert.True(Cmd_Execute("INSERT INTO SALES_Body (VNo,Product,SalesRate,Quantity,NetAmount) VALUES ('PT-7','" & kettle & "','13.667','3','41')"))
@@ -64,7 +64,7 @@ Public Class PrintTests
                      CUI_Voucher.Load_Layout("SALES")
                      Assert.Contains("CASHRECEIPT", New ClsBilltype().GetStandardValues(Nothing).Cast(Of String))
 
-                     ' A receipt as the bill-clearing screens save it (MASTER_CASHCLEAR.4.vb), in Cash_Header/Cash_Body.
+                     ' A receipt as the bill-clearing screens save it (MASTER_CASHCLEAR.Commands.vb), in Cash_Header/Cash_Body.
                      Dim cash As Integer = SingleInteger("SELECT ID FROM Master_Account WHERE Name = 'CASH'")
                      Assert.True(Cmd_Execute("INSERT INTO Cash_Header (VNo, Date, Type, Account, Contra, NetAmount) VALUES ('PT-9', '12/24/2024', 'CASHRECEIPT', " & cash & ", " & cash & ", '150')"))
                      For Each amount As String In {"100", "50"}

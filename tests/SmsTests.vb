@@ -8,7 +8,7 @@ Imports cynetra
 Public Class SmsTests
 
     Private Shared Sub Save_Sales(ByVal vno As String, ByVal account As Integer)
-        ' The header columns that Master_Sales's SaveHeader fills (MASTER_SALES.6.vb:58).
+        ' The header columns that Master_Sales's SaveHeader fills (Master_Sales.Save.vb:58).
         Assert.True(Cmd_Execute("INSERT INTO Sales_Header(VNo, Account, Contra, Date, NetAmount, RoundedPaise, InvoiceValue, Status) VALUES ('" & vno & "', " & account & ", 1, '03/05/2024', '117.6', '0.4', '118', 1)"))
     End Sub
 

@@ -1,4 +1,4 @@
-' Stand-in for the SMS gateway behind Send_sms (src/General_Class.3.vb). No SMS gateway can be had
+' Stand-in for the SMS gateway behind Send_sms (src/General_Class.Sms.vb). No SMS gateway can be had
 ' here, so this console program takes its place: it listens on the address of the SmsGateway
 ' setting in the program's config file (http://127.0.0.1:port/...?to={0}&text={1}) and, for each
 ' request, appends a line "number<TAB>text" (the query's to and text) to a file, then answers 200.

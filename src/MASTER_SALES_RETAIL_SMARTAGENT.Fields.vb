@@ -32,8 +32,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Private LastBill As String = ""
     Private HeaderIn As Boolean = False
     Private cgridoff As Integer = 0
-    Private DataView As Boolean = False
-    Private C_E_i_t As Integer = 0
+    Private BulkLoading As Boolean = False
+    Private CellEditEnded As Integer = 0
     Private P_Enter As Boolean = False
     Private TransactionType As String = ""
     ''' <summary>
@@ -61,7 +61,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Private OLDCellCIndex As Integer = 0
     Private cellEnter As String = ""
     Private MULTIUSER_BILLING As Integer = 0
-    Private K As Integer = 0
+    Private NextUserIndex As Integer = 0
     Private PRICELIST_COUNT As Integer = 0
 
     Public Goto_VNO As String = ""

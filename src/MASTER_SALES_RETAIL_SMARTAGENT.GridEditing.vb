@@ -4,7 +4,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Inherits System.Windows.Forms.Form
 
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
-        C_E_i_t = 1
+        CellEditEnded = 1
         Dim T_Action As Boolean = False
         HeaderIn = False
         Grid_Search_By = "Body"
@@ -301,7 +301,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Private Sub PGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles PGrid.RowsAdded
         HeaderIn = False
         ' During a bulk load, all headers are renumbered in one pass.
-        If DataView = True Then
+        If BulkLoading = True Then
             For i As Integer = 0 To (PGrid.Rows.Count - 1)
                 PGrid.Rows(i).HeaderCell.Value = (i + 1).ToString
             Next

@@ -35,7 +35,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
 
             If (e.KeyCode = Keys.Enter) Then
                 cgridoff = 1
-                C_E_i_t = 0
+                CellEditEnded = 0
                 If Grid_Search_By = "Body" Then
                     TAB_Enter_By = True
                     If Not CGrid Is Nothing Then

@@ -193,25 +193,25 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 End Try
             End If
             If Rotate_User Then
-                If MAINFORM.UList.Count > K Then
-                    BTN_Username.Text = MAINFORM.UList(K)
-                    BTN_Username.Tag = MAINFORM.UList(K).ToString.Split("~")(0)
-                    MAINFORM.Username.Tag = MAINFORM.UList(K).ToString.Split("~")(0)
-                    MAINFORM.Username.Text = MAINFORM.UList(K).ToString.Split("~")(1)
-                    MAINFORM.Usertype.Text = MAINFORM.UList(K).ToString.Split("~")(2)
+                If MAINFORM.UList.Count > NextUserIndex Then
+                    BTN_Username.Text = MAINFORM.UList(NextUserIndex)
+                    BTN_Username.Tag = MAINFORM.UList(NextUserIndex).ToString.Split("~")(0)
+                    MAINFORM.Username.Tag = MAINFORM.UList(NextUserIndex).ToString.Split("~")(0)
+                    MAINFORM.Username.Text = MAINFORM.UList(NextUserIndex).ToString.Split("~")(1)
+                    MAINFORM.Usertype.Text = MAINFORM.UList(NextUserIndex).ToString.Split("~")(2)
                     BTN_Username.AccessibleDescription = MAINFORM.Usertype.Text
                     BTN_Username.AccessibleName = MAINFORM.Username.Text
-                    K = K + 1
+                    NextUserIndex = NextUserIndex + 1
                 Else
-                    K = 0
-                    BTN_Username.Text = MAINFORM.UList(K)
-                    BTN_Username.Tag = MAINFORM.UList(K).ToString.Split("~")(0)
-                    MAINFORM.Username.Tag = MAINFORM.UList(K).ToString.Split("~")(0)
-                    MAINFORM.Username.Text = MAINFORM.UList(K).ToString.Split("~")(1)
-                    MAINFORM.Usertype.Text = MAINFORM.UList(K).ToString.Split("~")(2)
+                    NextUserIndex = 0
+                    BTN_Username.Text = MAINFORM.UList(NextUserIndex)
+                    BTN_Username.Tag = MAINFORM.UList(NextUserIndex).ToString.Split("~")(0)
+                    MAINFORM.Username.Tag = MAINFORM.UList(NextUserIndex).ToString.Split("~")(0)
+                    MAINFORM.Username.Text = MAINFORM.UList(NextUserIndex).ToString.Split("~")(1)
+                    MAINFORM.Usertype.Text = MAINFORM.UList(NextUserIndex).ToString.Split("~")(2)
                     BTN_Username.AccessibleDescription = MAINFORM.Usertype.Text
                     BTN_Username.AccessibleName = MAINFORM.Username.Text
-                    K = K + 1
+                    NextUserIndex = NextUserIndex + 1
                 End If
             End If
             TInvoice.Text = InvoiceID(Salestype.Text, TABLE & "_Header", Val(MAINFORM.Username.Tag), "", Val(TAccount.Tag), Format(DateValue, "dd/MM/yy"), "")

@@ -250,9 +250,9 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     ''' </summary>
     Public Sub Loadinfo()
         If MULTIUSER_BILLING <> 1 Or MAINFORM.Usertype.Text = "ADMIN" Then Exit Sub
-        If K >= MAINFORM.UList.Count Then K = 0
-        Dim U() As String = MAINFORM.UList(K).ToString.Split("~"c)
-        K = K + 1
+        If NextUserIndex >= MAINFORM.UList.Count Then NextUserIndex = 0
+        Dim U() As String = MAINFORM.UList(NextUserIndex).ToString.Split("~"c)
+        NextUserIndex = NextUserIndex + 1
         MAINFORM.Username.Tag = U(0) : MAINFORM.Username.Text = U(1) : MAINFORM.Usertype.Text = U(2)
         BTN_Username.Text = String.Join("~", U) : BTN_Username.Tag = U(0)
         BTN_Username.AccessibleName = U(1) : BTN_Username.AccessibleDescription = U(2)

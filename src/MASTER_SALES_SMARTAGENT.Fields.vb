@@ -19,9 +19,9 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     Public AFTER_SALES_HEADER_CLEAR As Integer = 0
     Dim PricelistS As String = "STANDARD"
     Dim HeaderIn As Boolean = False
-    Dim DataView As Boolean = False
+    Dim BulkLoading As Boolean = False
     Dim TCashreceipt As Decimal = 0
-    Dim C_E_i_t As Integer = 0
+    Dim CellEditEnded As Integer = 0
     Dim TransactionType As String = ""
     Dim Mode As String = "NEW"
     Dim Action As String = ""
@@ -33,7 +33,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     Dim OLDCellRIndex As Integer = 0
     Dim OLDCellCIndex As Integer = 0
     Dim MULTIUSER_BILLING As Integer = 0
-    Dim K As Integer = 0
+    Dim NextUserIndex As Integer = 0
     Dim PRICELIST_COUNT As Integer = 0
     Public Goto_VNO As String = ""
     Public MSales As Boolean = False

@@ -10,7 +10,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
         ' Marks that a cell edit just finished. PGrid_KeyDown reads this on Enter, sends one
         ' {Left} and resets it to 0, so each edit gets only one step back.
-        C_E_i_t = 1
+        CellEditEnded = 1
         Dim CheckFlag As Boolean = False
         HeaderIn = False
         Grid_Search_By = "Body"
@@ -218,7 +218,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             End Try
         End If
         If e.KeyCode = Keys.Enter Then
-            If C_E_i_t = 1 Then SendKeys.Send("{Left}") : C_E_i_t = 0
+            If CellEditEnded = 1 Then SendKeys.Send("{Left}") : CellEditEnded = 0
         End If
         ' Keys.Return and Keys.Enter are the same value, so this block and the one above both run
         ' on a single Enter press.
@@ -245,9 +245,9 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     End Sub
     Private Sub PGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles PGrid.RowsAdded
         HeaderIn = False
-        ' When DataView is set, every row is renumbered. Otherwise only the added row and the
+        ' When BulkLoading is set, every row is renumbered. Otherwise only the added row and the
         ' placeholder row get numbers.
-        If DataView = True Then
+        If BulkLoading = True Then
             For i As Integer = 0 To PGrid.Rows.Count - 1
                 PGrid.Rows(i).HeaderCell.Value = (i + 1).ToString
             Next

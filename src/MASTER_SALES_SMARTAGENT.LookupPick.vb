@@ -15,7 +15,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     Private Sub CGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
-                C_E_i_t = 0
+                CellEditEnded = 0
                 If Grid_Search_By = "Body" Then
                     TAB_Enter_By = True
                     If Not CGrid Is Nothing Then

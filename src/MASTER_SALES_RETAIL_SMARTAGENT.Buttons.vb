@@ -43,13 +43,13 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         ' Ctrl+H comes here too; Template disables the search for users it is not allowed.
         If BTNSearch.Enabled = False Then Exit Sub
         If PGrid.RowCount <> 1 Then LStatus.Text = "Cancel/Save Current Records!, Can't Search" : Exit Sub
-        Using DUMMY As New SEARCHDIALOG
-            DUMMY.Table_Name = TABLE & "_HEADER"
-            DUMMY.Tag = "INVOICE"
-            If MAINFORM.GENERAL_OPTIONS_1("DATESEARCH") = 1 Then DUMMY.AccessibleDescription = " AND DATE='" & Format(DateValue, "MM/dd/yyyy") & "'"
-            If DUMMY.ShowDialog = DialogResult.OK Then
+        Using invoiceSearch As New SEARCHDIALOG
+            invoiceSearch.Table_Name = TABLE & "_HEADER"
+            invoiceSearch.Tag = "INVOICE"
+            If MAINFORM.GENERAL_OPTIONS_1("DATESEARCH") = 1 Then invoiceSearch.AccessibleDescription = " AND DATE='" & Format(DateValue, "MM/dd/yyyy") & "'"
+            If invoiceSearch.ShowDialog = DialogResult.OK Then
                 Mode = "VIEW"
-                TInvoice.Text = DUMMY.SEARCHTXT.Text
+                TInvoice.Text = invoiceSearch.SEARCHTXT.Text
                 ViewDataInfo()
                 If ViewData = True Then BTNNew_Click(sender, e) : Exit Sub
                 BTNReprint.Visible = True : BTNDELETE.Visible = True
@@ -129,13 +129,13 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
 
     ''' <summary>The salesman of the bill (F11): an account of type 6.</summary>
     Private Sub Salesman_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Using chgage As New SEARCHDIALOG
-            chgage.Tag = "ACCOUNT"
-            chgage.TITLELabel.Text = "SALESMAN"
-            chgage.AccessibleDescription = " AND accounttype IN (6)"
-            If chgage.ShowDialog() = DialogResult.OK AndAlso Val(chgage.SEARCHTXT.Tag) <> 0 Then
-                LSalesman.Tag = Val(chgage.SEARCHTXT.Tag)
-                LSalesman.Text = chgage.SEARCHTXT.Text & " " & SingleString("Select FullName From Master_Account Where ID=@id", "@id", CInt(LSalesman.Tag))
+        Using salesmanSearch As New SEARCHDIALOG
+            salesmanSearch.Tag = "ACCOUNT"
+            salesmanSearch.TITLELabel.Text = "SALESMAN"
+            salesmanSearch.AccessibleDescription = " AND accounttype IN (6)"
+            If salesmanSearch.ShowDialog() = DialogResult.OK AndAlso Val(salesmanSearch.SEARCHTXT.Tag) <> 0 Then
+                LSalesman.Tag = Val(salesmanSearch.SEARCHTXT.Tag)
+                LSalesman.Text = salesmanSearch.SEARCHTXT.Text & " " & SingleString("Select FullName From Master_Account Where ID=@id", "@id", CInt(LSalesman.Tag))
             End If
         End Using
     End Sub
@@ -181,10 +181,10 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     End Sub
 
     Private Sub BTNBarcodePrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNBarcodePrint.Click
-        Using dummy As New BARCODE_PRINT
-            dummy.DGV = PGrid
-            dummy.TITLELabel.Text = Salestype.Text
-            dummy.ShowDialog()
+        Using barcodePrint As New BARCODE_PRINT
+            barcodePrint.DGV = PGrid
+            barcodePrint.TITLELabel.Text = Salestype.Text
+            barcodePrint.ShowDialog()
         End Using
     End Sub
 

@@ -5,19 +5,19 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
 
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
         CellEditEnded = 1
-        Dim T_Action As Boolean = False
+        Dim ItemAdded As Boolean = False
         HeaderIn = False
         Grid_Search_By = "Body"
         Clear_Un_Releted_GridValue(e.RowIndex, e.ColumnIndex, "E")
-        Dim DD As String = PGrid.Columns(e.ColumnIndex).Name
-        If DD = "BENEFIT" Then
+        Dim EditedColumn As String = PGrid.Columns(e.ColumnIndex).Name
+        If EditedColumn = "BENEFIT" Then
             If CGrid.CurrentRow IsNot Nothing Then
                 PGrid.CurrentRow.Cells("BENEFIT").Tag = CGrid.CurrentRow.Cells("ID").Value
                 PGrid.CurrentRow.Cells("BENEFIT").Value = CGrid.CurrentRow.Cells("Name").Value
             End If
-        ElseIf DD = "Barcode" Then
-            T_Action = BARCODESEARCH(PGrid.CurrentRow.Cells("Barcode").Value, "Grid")
-            If T_Action = True Then
+        ElseIf EditedColumn = "Barcode" Then
+            ItemAdded = BARCODESEARCH(PGrid.CurrentRow.Cells("Barcode").Value, "Grid")
+            If ItemAdded = True Then
                 ' With SALESBARCODEDOWN set to 1, a matched barcode moves the cursor to the next
                 ' row. A failed match moves it left so the entry can be corrected.
                 If MAINFORM.GENERAL_OPTIONS_1("SALESBARCODEDOWN") = 1 Then
@@ -28,7 +28,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             Else
                 SendKeys.Send("{Left}")
             End If
-        ElseIf DD = "Product" Then
+        ElseIf EditedColumn = "Product" Then
             ' With no match, the row is cleared and {Left} plus {F2} put the cursor back into edit
             ' mode on the product cell for another try.
             If CGrid.RowCount = 0 Then
@@ -65,8 +65,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 If My.Settings.Purchase_KeyDN = False Then
                     ' The batch picker opens only when Purchase_KeyDN is off. If no batch is
                     ' picked, the row is emptied and the cursor moves back.
-                    T_Action = BATCHSEARCH("SELECT", Val(PGrid.CurrentRow.Cells("Product").Tag), "Grid")
-                    If T_Action = False Then
+                    ItemAdded = BATCHSEARCH("SELECT", Val(PGrid.CurrentRow.Cells("Product").Tag), "Grid")
+                    If ItemAdded = False Then
                         PGrid.CurrentRow.Cells("BatchNO").Value = ""
                         PGrid.CurrentRow.Cells("BatchNO").Tag = ""
                         Check_Error_Grid(PGrid.CurrentRow.Index, 0)
@@ -93,7 +93,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                     PGrid.CurrentRow.Cells(Remarks2.Name).Value = Str
                 End If
             End If
-        ElseIf DD = Groupname.Name Then
+        ElseIf EditedColumn = Groupname.Name Then
             If CGrid.RowCount = 0 Then
                 PGrid.CurrentRow.Cells(Groupname.Name).Value = ""
                 PGrid.CurrentRow.Cells(Groupname.Name).Tag = ""
@@ -107,7 +107,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             ' Returning here skips the row and bill recalculation below, as every other early exit
             ' in this handler does.
             Exit Sub
-        ElseIf DD = "FreeProduct" Then
+        ElseIf EditedColumn = "FreeProduct" Then
 
             If CGrid.RowCount = 0 Then
                 PGrid.CurrentRow.Cells("FreeProduct").Value = ""
@@ -118,7 +118,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             PGrid.CurrentRow.Cells("FreeProduct").Tag = CGrid.Rows(0).Cells("ID").Value
             PGrid.CurrentRow.Cells("FreeProduct").Value = CGrid.Rows(0).Cells("Name").Value
             Exit Sub
-        ElseIf DD = "Salesman" Then
+        ElseIf EditedColumn = "Salesman" Then
 
             If CGrid.RowCount = 0 Then
                 PGrid.CurrentRow.Cells("Salesman").Value = ""
@@ -128,7 +128,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             End If
             PGrid.CurrentRow.Cells("Salesman").Tag = CGrid.Rows(0).Cells("ID").Value
             PGrid.CurrentRow.Cells("Salesman").Value = CGrid.Rows(0).Cells("Name").Value
-        ElseIf DD = "Unit" Then
+        ElseIf EditedColumn = "Unit" Then
             If CGrid.RowCount = 0 Then
                 Exit Sub
             End If
@@ -180,11 +180,11 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 ' have been scaled.
                 PGrid.CurrentRow.Cells(UnitQty.Name).Tag = General_Class.SingleDecimal("SELECT Qty  FROM Master_Pricelist WHERE ID='" & Val(PGrid.CurrentRow.Cells("Unit").Tag) & "'")
             End If
-        ElseIf DD = "Weightscale" Then
+        ElseIf EditedColumn = "Weightscale" Then
             If Val(MAINFORM.GENERAL_OPTIONS_1("WEIGHTSCALE")) = 1 Then
                 PGrid.CurrentRow.Cells("Weight").Value = General_Class.Get_Expression(PGrid.CurrentRow.Cells("Weightscale").Value)
             End If
-        ElseIf DD = "TAX" Then
+        ElseIf EditedColumn = "TAX" Then
 
             If CGrid.RowCount = 0 Then
                 Exit Sub
@@ -192,44 +192,44 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             PGrid.CurrentRow.Cells("TAX").Tag = CGrid.Rows(0).Cells(0).Value 'TaxCode 
             PGrid.CurrentRow.Cells("TAX").Value = CGrid.Rows(0).Cells(1).Value
             PGrid.CurrentRow.Cells("TAXAmount").Tag = CGrid.Rows(0).Cells(2).Value 'TAX Amount 
-        ElseIf DD = "Inclrate" Then
+        ElseIf EditedColumn = "Inclrate" Then
             PGrid.CurrentRow.Cells("Inclrate").ToolTipText = Val(PGrid.CurrentRow.Cells("Inclrate").Value)
-        ElseIf DD = "Quantity" Then
+        ElseIf EditedColumn = "Quantity" Then
             Try
             Catch ex As Exception
             End Try
         End If
         ' An edited inclusive rate is copied into SalesRate, because the row and bill totals below
         ' are computed from SalesRate.
-        If Inclrate.Name = DD Then
+        If Inclrate.Name = EditedColumn Then
             PGrid.Rows(e.RowIndex).Cells(Inclrate.Name).ToolTipText = Val(PGrid.Rows(e.RowIndex).Cells(Inclrate.Name).Value)
             PGrid.Rows(e.RowIndex).Cells(SalesRate.Name).Value = Val(PGrid.Rows(e.RowIndex).Cells(Inclrate.Name).Value)
         End If
         ' Order matters here: the row is filled first, then its totals, then the bill totals, and
         ' the error check runs last on the final values.
-        Grid_Row_Batch_Less(DD)
-        RowSummations(PGrid.CurrentRow.Index, DD)
+        Grid_Row_Batch_Less(EditedColumn)
+        RowSummations(PGrid.CurrentRow.Index, EditedColumn)
         Summations("")
         Check_Error_Grid(PGrid.CurrentCell.RowIndex, 0)
         Try
             If MAINFORM.GENERAL_OPTIONS_1("TEXTILES") = 1 Then
-                Dim colm As String = PGrid.Columns(e.ColumnIndex).HeaderText
-                Dim Col_nameB As String
-                Col_nameB = PGrid.Columns("Barcode").HeaderText
-                Dim Col_Type As String
-                ' Col_Type is the row's batch flag as text. Leaving the "#ss" column jumps to the
+                Dim EditedHeader As String = PGrid.Columns(e.ColumnIndex).HeaderText
+                Dim BarcodeHeader As String
+                BarcodeHeader = PGrid.Columns("Barcode").HeaderText
+                Dim BatchFlag As String
+                ' BatchFlag is the row's batch flag as text. Leaving the "#ss" column jumps to the
                 ' next row only when the flag is not 0.
-                Col_Type = Val(PGrid.Rows(e.RowIndex).Tag)
-                If Col_nameB.ToLower = "itemcode" Then
-                    If colm.ToLower = "itemcode" Then
+                BatchFlag = Val(PGrid.Rows(e.RowIndex).Tag)
+                If BarcodeHeader.ToLower = "itemcode" Then
+                    If EditedHeader.ToLower = "itemcode" Then
                         Try
                             SendKeys.Send("{Tab}")
                             PGrid.Focus()
                         Catch ex As Exception
                         End Try
-                    ElseIf colm.ToLower = "#ss" Then
+                    ElseIf EditedHeader.ToLower = "#ss" Then
                         Try
-                            If Col_Type <> "0" Then
+                            If BatchFlag <> "0" Then
                                 SendKeys.Send("{Down}")
                                 SendKeys.Send("{Home}")
                                 PGrid.Focus()
@@ -240,7 +240,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
 
                 End If
             End If
-            If DD = SalesRate.Name Or Inclrate.Name = DD Then
+            If EditedColumn = SalesRate.Name Or Inclrate.Name = EditedColumn Then
                 ' Entry of a rate moves on to the first cell of the next row only when the rate is
                 ' not zero.
                 If Val(PGrid.CurrentCell.Value) <> "0" Then

@@ -137,21 +137,21 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Accountinfo()
     End Sub
     Private Sub HOLDCLICK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles hold1.Click, hold2.Click, hold3.Click, hold4.Click, hold5.Click, hold6.Click, hold7.Click, hold8.Click, hold9.Click, hold10.Click, hold11.Click
-        Dim HNO As String = MAINFORM.Username.Tag.ToString & sender.Name.ToString.ToLower, PTable As String
-        Dim VNO As String = "", PVNo As String = ""
+        Dim HoldVNo As String = MAINFORM.Username.Tag.ToString & sender.Name.ToString.ToLower, SavedTable As String
+        Dim VNO As String = "", SavedVNo As String = ""
         Try
-            VNO = SingleString("Select VNo From Hold_Header Where VNo='" & HNO & "' and Username='" & Val(MAINFORM.Username.Tag) & "'")
+            VNO = SingleString("Select VNo From Hold_Header Where VNo='" & HoldVNo & "' and Username='" & Val(MAINFORM.Username.Tag) & "'")
             If PGrid.RowCount <> 1 And VNO <> "" Then
                 LStatus.Text = "Cancel/Save Current Record and UnHold Records"
                 Exit Sub
             End If
         Catch ex As Exception
         End Try
-        PTable = TABLE : PVNo = TInvoice.Text
+        SavedTable = TABLE : SavedVNo = TInvoice.Text
         Try
             TABLE = "HOLD"
             Mode = "HOLD"
-            TInvoice.Text = HNO
+            TInvoice.Text = HoldVNo
             If VNO <> "" Then
                 VIEWRowAdd(TABLE, VNO, "")
                 DateValue = Now
@@ -164,7 +164,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             Else
                 If SaveHeader() = True Then
                     sender.ForeColor = Color.Black
-                    sender.TAG = HNO.ToUpper & "; Items=" & PGrid.RowCount & "; InvoiceValue=" & LInvoicevalue.Text
+                    sender.TAG = HoldVNo.ToUpper & "; Items=" & PGrid.RowCount & "; InvoiceValue=" & LInvoicevalue.Text
                     BTNNew_Click(sender, e)
                     PGrid.Focus()
                 End If
@@ -174,8 +174,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         End Try
 
         Mode = "NEW"
-        TInvoice.Text = PVNo
-        TABLE = PTable
+        TInvoice.Text = SavedVNo
+        TABLE = SavedTable
 
 
     End Sub
@@ -251,11 +251,11 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Return True
     End Function
     Sub ASSINGNULLVALUE(ByVal I As Integer, ByVal COLNAME As String)
-        Dim NOROWS As Boolean = False
-        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then NOROWS = True
-        If NOROWS = False Then If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then NOROWS = True
-        If NOROWS = False Then If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then NOROWS = True
-        If NOROWS = True Then PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
+        Dim TagIsEmpty As Boolean = False
+        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then TagIsEmpty = True
+        If TagIsEmpty = False Then If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then TagIsEmpty = True
+        If TagIsEmpty = False Then If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then TagIsEmpty = True
+        If TagIsEmpty = True Then PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
     End Sub
     Sub AssignInfo(ByVal I As Integer)
         ASSINGNULLVALUE(I, "TAX") : ASSINGNULLVALUE(I, "FreeProduct") : ASSINGNULLVALUE(I, "Salesman") : ASSINGNULLVALUE(I, "BatchNo")

@@ -42,12 +42,12 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 ' An empty group yields '' so the filter ('' = '' Or Parent = '') matches every
                 ' group. A set group limits results to products whose Parent equals it.
                 Dim SqlGroup As String = "''" : If PGrid.CurrentRow.Cells("groupname").Value <> "" Then SqlGroup = "'" & EscapeSqlText(PGrid.CurrentRow.Cells("groupname").Value) & "'"
-                Dim Uid As String = "" : Try
+                Dim UserFilter As String = "" : Try
                     ' With multi-user billing on, non-admin users see only products for their own
                     ' user ID. If the options can't be read, no user filter is added.
                     If Val(MAINFORM.GENERAL_OPTIONS_1.Item("MULTIUSER_BILLING")) = 1 And MAINFORM.Usertype.Text <> "ADMIN" Then
-                        Uid = " And Username='" & Val(MAINFORM.Username.Tag) & "'"
-                    Else : Uid = ""
+                        UserFilter = " And Username='" & Val(MAINFORM.Username.Tag) & "'"
+                    Else : UserFilter = ""
                     End If
                 Catch ex As Exception
                 End Try
@@ -57,8 +57,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 Dim Searchstr As String = EscapeSqlText(PGrid.CurrentRow.Cells(Product.Name).Value) : If PGrid.CurrentRow.Cells(Product.Name).Value = "" Then Searchstr = "%"
                 ' Price is the BASE sales rate of the product's default unit. Stock is shown with
                 ' two decimals.
-                Dim B As String = "Select  MP.ID,MP.NAME, MP.SHORTNAME AS SN,MP.BARCODE AS BC,(Select Convert(Decimal(15,2),Salesrate) from Master_Pricelist  Where Mp.ID=ProductName and id=mp.DefaultUnit and type='BASE' ) as Price,cONVERT(DECIMAL(15,2),Quantity) as Stock From Master_Product MP Where Mp.name like '" & Searchstr & "'  AND MP.ISGroup='False' And  (" & SqlGroup & "='' Or Parent=" & SqlGroup & ") " & Uid & " "
-                CGrid.DataSource = Get_Datatable(B)
+                Dim ProductSql As String = "Select  MP.ID,MP.NAME, MP.SHORTNAME AS SN,MP.BARCODE AS BC,(Select Convert(Decimal(15,2),Salesrate) from Master_Pricelist  Where Mp.ID=ProductName and id=mp.DefaultUnit and type='BASE' ) as Price,cONVERT(DECIMAL(15,2),Quantity) as Stock From Master_Product MP Where Mp.name like '" & Searchstr & "'  AND MP.ISGroup='False' And  (" & SqlGroup & "='' Or Parent=" & SqlGroup & ") " & UserFilter & " "
+                CGrid.DataSource = Get_Datatable(ProductSql)
                 CGrid.Columns("ID").Visible = False
                 CGrid.Columns("NAME").FillWeight = 60
                 Try

@@ -51,8 +51,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Dim FreeQty As Decimal = 0, ItemQty As Decimal = 0
         Dim Taxpercentage As Decimal = 0
         Dim DISC_GROSSLESSVAT As Decimal = 0, DISC_GROSSVAT As Decimal = 0
-        Dim TaxAmount As Decimal = 0, Actualqty As Decimal = 0
-        Dim Rate As Decimal, Netrate As Decimal, Taxlessrate As Decimal
+        Dim RowTax As Decimal = 0, Actualqty As Decimal = 0
+        Dim Rate As Decimal, Netrate As Decimal, TaxDivisor As Decimal
         Dim GrossVatAmount As Decimal, GrossvatDiscount As Decimal, IncRate As Decimal
         Try
             ' The tag holds free units per unit sold, so tag 0.5 with Quantity 10 gives 5 free. A
@@ -200,14 +200,14 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             ' Tax is taken out of a tax-inclusive gross, and only discounts booked as GROSSLESSVAT
             ' reduce the base. For example, gross 105 at 5% with no such discount gives 105 × 5 /
             ' 105 = 5.
-            TaxAmount = ((gross - DISC_GROSSLESSVAT) * Taxpercentage) / (100 + Taxpercentage)
+            RowTax = ((gross - DISC_GROSSLESSVAT) * Taxpercentage) / (100 + Taxpercentage)
 
             Rate = 0
             ' This is the tax-free unit rate. For example, (105 - 0 - 5) / 1 = 100. When ItemQty
             ' is 0 the rate stays 0 instead of dividing by zero.
-            If ItemQty <> 0 Then Rate = ((gross - DISC_GROSSLESSVAT - TaxAmount)) / ItemQty
+            If ItemQty <> 0 Then Rate = ((gross - DISC_GROSSLESSVAT - RowTax)) / ItemQty
             PGrid.Rows(RN).Cells("NetAmount").Value = (gross - Val(PGrid.Rows(RN).Cells(DiscountAmount.Name).Value) - Val(PGrid.Rows(RN).Cells(Deductionamount1.Name).Value) - Val(PGrid.Rows(RN).Cells(Deductionamount2.Name).Value))
-            PGrid.Rows(RN).Cells("TAXAmount").Value = TaxAmount
+            PGrid.Rows(RN).Cells("TAXAmount").Value = RowTax
             PGrid.Rows(RN).Cells("Inclrate").Value = Netrate
             ' In this branch GROSS holds the tax-free gross and SalesRate the tax-free rate,
             ' replacing the inclusive figures used above.
@@ -216,9 +216,9 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             Try
                 ' The divisor is 1 + p/100, so 1.05 at 5%. A gross of 105 then gives
                 ' GrossVatAmount 100 and IncRate 100 per unit.
-                Taxlessrate = (Taxpercentage * 0.01) + 1
-                GrossVatAmount = (ItemQty * Netrate) / Taxlessrate
-                IncRate = Netrate / Taxlessrate
+                TaxDivisor = (Taxpercentage * 0.01) + 1
+                GrossVatAmount = (ItemQty * Netrate) / TaxDivisor
+                IncRate = Netrate / TaxDivisor
                 ' This is the tax-free gross before discounts minus the tax-free gross after the
                 ' pre-tax discount. For example, 100 - 95 = 5.
                 GrossvatDiscount = GrossVatAmount - (ItemQty * Rate)
@@ -327,9 +327,9 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 ' Tax is p% of gross less the pre-tax discounts. For example, gross 200, pre-tax
                 ' discount 20 and 5% give 9.
                 PGrid.Rows(RN).Cells("TAXAmount").Value = ((Val(PGrid.Rows(RN).Cells("TAXAmount").Tag) / 100) * (gross - DISC_GROSSLESSVAT))
-                TaxAmount = PGrid.Rows(RN).Cells("TAXAmount").Value
+                RowTax = PGrid.Rows(RN).Cells("TAXAmount").Value
                 ' For example, 200 + 9 - 20 - 0 = 189.
-                NetAmt = (gross + TaxAmount) - DISC_GROSSLESSVAT - DISC_GROSSVAT
+                NetAmt = (gross + RowTax) - DISC_GROSSLESSVAT - DISC_GROSSVAT
                 PGrid.Rows(RN).Cells("GROSS").Value = gross
                 PGrid.Rows(RN).Cells("NetAmount").Value = NetAmt
                 ' This is the tax-inclusive unit rate after discounts, so 189 / 2 = 94.5. When

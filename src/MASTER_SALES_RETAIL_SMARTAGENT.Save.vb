@@ -5,10 +5,10 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Dim N As Integer
         Dim CashA As String, CashR As Decimal, BankA As String, BankR As Decimal
         Dim BType As Integer, BillDate As String, Billtime As String
-        Dim ProductInfo As String, RoundedPaise As Decimal
+        Dim BodyInsertSql As String, RoundedPaise As Decimal
         SaveHeader = False : Call Check_Update()
         If PGrid.RowCount = 0 Then Exit Function
-        ProductInfo = "" : Action = ""
+        BodyInsertSql = "" : Action = ""
         Try
             For N = 0 To PGrid.RowCount - 2
                 If PGrid.Rows(N).ErrorText <> "" Then MsgBox("Read/Correct " & N + 1 & " Rows Error Symbol" & vbCrLf & PGrid.Rows(N).ErrorText) : Exit Function
@@ -27,21 +27,21 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Try
             If Sales_Attendar_Must_Enter = 1 And TABLE <> "HOLD" Then
                 If Val(LSalesman.Tag) = 0 And Val(AManID = 0) Then
-                    Dim vnew As New Billingdialog
-                    If vnew.ShowDialog = DialogResult.OK Then
-                        CName = vnew.CName.Text
-                        CAddres = vnew.CAddress.Text
-                        CPhone = vnew.CPhone.Text
-                        CPlace = vnew.CPlace.Text
-                        cgstno = vnew.CGSTNO.Text
-                        AManID = Val(vnew.AManID.Tag)
+                    Dim detailsDialog As New Billingdialog
+                    If detailsDialog.ShowDialog = DialogResult.OK Then
+                        CName = detailsDialog.CName.Text
+                        CAddres = detailsDialog.CAddress.Text
+                        CPhone = detailsDialog.CPhone.Text
+                        CPlace = detailsDialog.CPlace.Text
+                        cgstno = detailsDialog.CGSTNO.Text
+                        AManID = Val(detailsDialog.AManID.Tag)
 
 
-                        LSalesman.Tag = Val(vnew.SManID.Tag)
-                        LSalesman.Text = vnew.SManID.Text & " " & vnew.SMan.Text
+                        LSalesman.Tag = Val(detailsDialog.SManID.Tag)
+                        LSalesman.Text = detailsDialog.SManID.Text & " " & detailsDialog.SMan.Text
                         If Print_Str = "PRINT" Then If MsgBox("Confirm To Print Yes!", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Print_Str = "stop"
                     End If
-                    vnew.Dispose()
+                    detailsDialog.Dispose()
                 End If
             End If
         Catch ex As Exception
@@ -126,9 +126,9 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 End Try
             End If
         End If
-        Dim DoctorID As String : DoctorID = ""
+        Dim HoldUserFilter As String : HoldUserFilter = ""
         If TABLE = "HOLD" Then
-            DoctorID = " AND USERNAME='" & Val(MAINFORM.Username.Tag) & "'"
+            HoldUserFilter = " AND USERNAME='" & Val(MAINFORM.Username.Tag) & "'"
             If SingleInteger("Select Count(*) from sales_header where vno='" & Replace(TInvoice.Text, "'", "''") & "'", False) = 0 Then
                 GoTo StoreHeader
             Else
@@ -141,7 +141,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             If TInvoice.AccessibleDescription = "" Then
                 TInvoice.Text = General_Class.InvoiceID(Salestype.Text, TABLE & "_Header", Val(MAINFORM.Username.Tag), "", Val(TAccount.Tag), Format(DateValue, "dd/MM/yy"), TInvoice.Tag)
             End If
-            If SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & Replace(TInvoice.Text, "'", "''") & "' " & DoctorID, False) <> 0 Then
+            If SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & Replace(TInvoice.Text, "'", "''") & "' " & HoldUserFilter, False) <> 0 Then
                 If TInvoice.AccessibleDescription = "Insert" Then
                     MsgBox("Cannot Insert V.No " & TInvoice.Text & ",V.No Already Exist!")
                     TInvoice.Text = General_Class.InvoiceID(Salestype.Text, TABLE & "_Header", Val(MAINFORM.Username.Tag), "", Val(TAccount.Tag), Format(DateValue, "dd/MM/yy"), TInvoice.Tag)
@@ -188,21 +188,21 @@ UpdateHeader:
         End If
 SaveBody:
         If Responce_Value = True Then
-            For VNos As Integer = 0 To PGrid.RowCount - 2
-                AssignInfo(VNos)
-                If IsDBNull(PGrid.Rows(VNos).Cells("Weight").Value) = True Then PGrid.Rows(VNos).Cells("Weight").Value = ""
-                If IsDBNull(PGrid.Rows(VNos).Cells("WeightScale").Value) = True Then PGrid.Rows(VNos).Cells("WeightScale").Value = ""
-                If IsDBNull(PGrid.Rows(VNos).Cells("inclrate").Value) = True Then PGrid.Rows(VNos).Cells("inclrate").Value = 0
+            For RowNo As Integer = 0 To PGrid.RowCount - 2
+                AssignInfo(RowNo)
+                If IsDBNull(PGrid.Rows(RowNo).Cells("Weight").Value) = True Then PGrid.Rows(RowNo).Cells("Weight").Value = ""
+                If IsDBNull(PGrid.Rows(RowNo).Cells("WeightScale").Value) = True Then PGrid.Rows(RowNo).Cells("WeightScale").Value = ""
+                If IsDBNull(PGrid.Rows(RowNo).Cells("inclrate").Value) = True Then PGrid.Rows(RowNo).Cells("inclrate").Value = 0
 
-                ProductInfo = "INSERT INTO " & TABLE & "_Body (VNo,Product,Package,BatchNo,SalesRate,MRPRate,Purchaserate,Gross,Quantity,Pricelist,UnitQty,Unit,FreeProduct,FreeProductQty,Salesman,DiscountRate,DiscountAmount,Tax,TaxAmount,NetAmount,Variance,Weightscale,Weight,Inclrate,Company,Systemname,Username,Remarks1,deductionrate1,deductionamount1,deductionrate2,deductionamount2,Remarks2,Othercostamount1,Remarks3,Inc_GrossRate, Inc_GrossDiscount,Inc_Rate,PInclRate) VALUES ('" & Replace(TInvoice.Text, "'", "''") & "','" & PGrid.Rows(VNos).Cells("Product").Tag & "','" & Replace(Convert.ToString(PGrid.Rows(VNos).Cells("Package").Value), "'", "''") & "'," & PGrid.Rows(VNos).Cells("BatchNO").Tag & _
-                        ",'" & Val(PGrid.Rows(VNos).Cells("Salesrate").Value) & "','" & Val(PGrid.Rows(VNos).Cells("MRPRate").Value) & "' ,'" & Val(PGrid.Rows(VNos).Cells("Purchaserate").Value) & "','" & Val(PGrid.Rows(VNos).Cells("Gross").Value) & "','" & Val(PGrid.Rows(VNos).Cells("Quantity").Value) & "','" & Replace(Convert.ToString(PGrid.Rows(VNos).Cells("Pricelist").Value), "'", "''") & _
-                        "','" & Val(PGrid.Rows(VNos).Cells("UnitQty").Value) & "','" & Val(PGrid.Rows(VNos).Cells("Unit").Tag) & "'," & PGrid.Rows(VNos).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(VNos).Cells("FreeProductQty").Value) & "'," & PGrid.Rows(VNos).Cells("Salesman").Tag & ",'" & Val(PGrid.Rows(VNos).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(VNos).Cells("DiscountAmount").Value) & "'," & PGrid.Rows(VNos).Cells("Tax").Tag & ",'" & Val(PGrid.Rows(VNos).Cells("TaxAmount").Value) & "','" & Val(PGrid.Rows(VNos).Cells("NetAmount").Value) & "','" & Val(PGrid.Rows(VNos).Cells("Variance").Value) & "','" & _
-                        Replace(Convert.ToString(PGrid.Rows(VNos).Cells("WeightScale").Value), "'", "''") & "','" & Val(PGrid.Rows(VNos).Cells("Weight").Value) & "','" & Val(PGrid.Rows(VNos).Cells("inclrate").Value) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & Val(MAINFORM.Systemname.Text) & "','" & Val(MAINFORM.Username.Tag) & "','" & Val(PGrid.Rows(VNos).Cells("Remarks1").Value) & "','" & Val(PGrid.Rows(VNos).Cells("deductionrate1").Value) & "','" & Val(PGrid.Rows(VNos).Cells("deductionamount1").Value) & "','" & Val(PGrid.Rows(VNos).Cells("deductionrate2").Value) & "','" & Val(PGrid.Rows(VNos).Cells("deductionamount2").Value) & "','" & Replace(Convert.ToString(PGrid.Rows(VNos).Cells(Remarks2.Name).Value), "'", "''") & "','" & Val(PGrid.Rows(VNos).Cells(Othercostamount1.Name).Value) & "','" & Val(PGrid.Rows(VNos).Cells(WeightPlusQty.Name).Value) & "','" & Val(PGrid.Rows(VNos).Cells(Inc_GrossVat.Name).Value) & "', '" & Val(PGrid.Rows(VNos).Cells(Inc_GrossDiscount.Name).Value) & "','" & Val(PGrid.Rows(VNos).Cells(Inc_Rate.Name).Value) & "','" & Val(PGrid.Rows(VNos).Cells(PurchaseRate.Name).Tag) & "')"
+                BodyInsertSql = "INSERT INTO " & TABLE & "_Body (VNo,Product,Package,BatchNo,SalesRate,MRPRate,Purchaserate,Gross,Quantity,Pricelist,UnitQty,Unit,FreeProduct,FreeProductQty,Salesman,DiscountRate,DiscountAmount,Tax,TaxAmount,NetAmount,Variance,Weightscale,Weight,Inclrate,Company,Systemname,Username,Remarks1,deductionrate1,deductionamount1,deductionrate2,deductionamount2,Remarks2,Othercostamount1,Remarks3,Inc_GrossRate, Inc_GrossDiscount,Inc_Rate,PInclRate) VALUES ('" & Replace(TInvoice.Text, "'", "''") & "','" & PGrid.Rows(RowNo).Cells("Product").Tag & "','" & Replace(Convert.ToString(PGrid.Rows(RowNo).Cells("Package").Value), "'", "''") & "'," & PGrid.Rows(RowNo).Cells("BatchNO").Tag & _
+                        ",'" & Val(PGrid.Rows(RowNo).Cells("Salesrate").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("MRPRate").Value) & "' ,'" & Val(PGrid.Rows(RowNo).Cells("Purchaserate").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("Gross").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("Quantity").Value) & "','" & Replace(Convert.ToString(PGrid.Rows(RowNo).Cells("Pricelist").Value), "'", "''") & _
+                        "','" & Val(PGrid.Rows(RowNo).Cells("UnitQty").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("Unit").Tag) & "'," & PGrid.Rows(RowNo).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(RowNo).Cells("FreeProductQty").Value) & "'," & PGrid.Rows(RowNo).Cells("Salesman").Tag & ",'" & Val(PGrid.Rows(RowNo).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("DiscountAmount").Value) & "'," & PGrid.Rows(RowNo).Cells("Tax").Tag & ",'" & Val(PGrid.Rows(RowNo).Cells("TaxAmount").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("NetAmount").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("Variance").Value) & "','" & _
+                        Replace(Convert.ToString(PGrid.Rows(RowNo).Cells("WeightScale").Value), "'", "''") & "','" & Val(PGrid.Rows(RowNo).Cells("Weight").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("inclrate").Value) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & Val(MAINFORM.Systemname.Text) & "','" & Val(MAINFORM.Username.Tag) & "','" & Val(PGrid.Rows(RowNo).Cells("Remarks1").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("deductionrate1").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("deductionamount1").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("deductionrate2").Value) & "','" & Val(PGrid.Rows(RowNo).Cells("deductionamount2").Value) & "','" & Replace(Convert.ToString(PGrid.Rows(RowNo).Cells(Remarks2.Name).Value), "'", "''") & "','" & Val(PGrid.Rows(RowNo).Cells(Othercostamount1.Name).Value) & "','" & Val(PGrid.Rows(RowNo).Cells(WeightPlusQty.Name).Value) & "','" & Val(PGrid.Rows(RowNo).Cells(Inc_GrossVat.Name).Value) & "', '" & Val(PGrid.Rows(RowNo).Cells(Inc_GrossDiscount.Name).Value) & "','" & Val(PGrid.Rows(RowNo).Cells(Inc_Rate.Name).Value) & "','" & Val(PGrid.Rows(RowNo).Cells(PurchaseRate.Name).Tag) & "')"
 
-                If Cmd_Execute(ProductInfo) = False Then
+                If Cmd_Execute(BodyInsertSql) = False Then
                     Responce_Value = Cmd_Execute("Delete from " & TABLE & "_Body where vno='" & Replace(TInvoice.Text, "'", "''") & "'")
                     Responce_Value = Cmd_Execute("Delete from " & TABLE & "_header where vno='" & Replace(TInvoice.Text, "'", "''") & "'")
-                    MsgBox(TInvoice.Text & " failed, please check the error") : LStatus.Text = "Please Check Line No " & VNos + 1 : Exit Function
+                    MsgBox(TInvoice.Text & " failed, please check the error") : LStatus.Text = "Please Check Line No " & RowNo + 1 : Exit Function
                 End If
             Next
 
@@ -211,15 +211,15 @@ SaveBody:
                 If Pointscustomer.Visible = True Then
                     Try
                         If Val(Pointscustomer.Tag) <> 0 Then
-                            Dim VRowID As Integer : VRowID = 0
+                            Dim PointsCredit As Integer : PointsCredit = 0
                             Try
                                 Dim VMoney, Vpoints
                                 VMoney = Val(MAINFORM.GENERAL_OPTIONS_2.Item("POINTS"))
                                 Vpoints = Val(MAINFORM.GENERAL_OPTIONS_3.Item("POINTS"))
-                                VRowID = SingleDecimal("Select SUM(Invoicevalue) from Sales_Header  where PointsCustomer ='" & Pointscustomer.Tag & "'") / VMoney * Vpoints
+                                PointsCredit = SingleDecimal("Select SUM(Invoicevalue) from Sales_Header  where PointsCustomer ='" & Pointscustomer.Tag & "'") / VMoney * Vpoints
                             Catch ex As Exception
                             End Try
-                            Cmd_Execute("update master_account set pointscredit=" & Val(VRowID) & " Where Id='" & Val(Pointscustomer.Tag) & "'")
+                            Cmd_Execute("update master_account set pointscredit=" & Val(PointsCredit) & " Where Id='" & Val(Pointscustomer.Tag) & "'")
                         End If
                     Catch ex As Exception
                     End Try

@@ -41,28 +41,28 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             If Sales_Attendar_Must_Enter = 1 Then
                 If e.KeyCode = Keys.X Then
                     Try
-                        Dim chgage As New Billingdialog
-                        chgage.CName.Text = CName
-                        chgage.CAddress.Text = CAddres
-                        chgage.CPhone.Text = CPhone
-                        chgage.CPlace.Text = CPlace
-                        chgage.CGSTNO.Text = cgstno
-                        chgage.SManID.Text = SingleString("Select Name from Master_Account Where ID='" & Val(LSalesman.Tag) & "'")
-                        chgage.SMan.Text = SingleString("Select FullName from Master_Account Where ID='" & Val(LSalesman.Tag) & "'")
+                        Dim detailsDialog As New Billingdialog
+                        detailsDialog.CName.Text = CName
+                        detailsDialog.CAddress.Text = CAddres
+                        detailsDialog.CPhone.Text = CPhone
+                        detailsDialog.CPlace.Text = CPlace
+                        detailsDialog.CGSTNO.Text = cgstno
+                        detailsDialog.SManID.Text = SingleString("Select Name from Master_Account Where ID='" & Val(LSalesman.Tag) & "'")
+                        detailsDialog.SMan.Text = SingleString("Select FullName from Master_Account Where ID='" & Val(LSalesman.Tag) & "'")
 
-                        chgage.AManID.Text = SingleString("Select Name from Master_Account Where ID='" & AManID & "'")
-                        chgage.AName.Text = SingleString("Select FullName from Master_Account Where ID='" & AManID & "'")
-                        If chgage.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                            CName = chgage.CName.Text
-                            CAddres = chgage.CAddress.Text
-                            CPhone = chgage.CPhone.Text
-                            CPlace = chgage.CPlace.Text
-                            cgstno = chgage.CGSTNO.Text
-                            AManID = Val(chgage.AManID.Tag)
-                            LSalesman.Tag = Val(chgage.SManID.Tag)
-                            LSalesman.Text = chgage.SManID.Text & " " & chgage.SMan.Text
+                        detailsDialog.AManID.Text = SingleString("Select Name from Master_Account Where ID='" & AManID & "'")
+                        detailsDialog.AName.Text = SingleString("Select FullName from Master_Account Where ID='" & AManID & "'")
+                        If detailsDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                            CName = detailsDialog.CName.Text
+                            CAddres = detailsDialog.CAddress.Text
+                            CPhone = detailsDialog.CPhone.Text
+                            CPlace = detailsDialog.CPlace.Text
+                            cgstno = detailsDialog.CGSTNO.Text
+                            AManID = Val(detailsDialog.AManID.Tag)
+                            LSalesman.Tag = Val(detailsDialog.SManID.Tag)
+                            LSalesman.Text = detailsDialog.SManID.Text & " " & detailsDialog.SMan.Text
                         End If
-                        chgage.Dispose()
+                        detailsDialog.Dispose()
                     Catch ex As Exception
                     End Try
 
@@ -121,13 +121,13 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         If e.KeyCode = Keys.F8 Then
             Select Case MAINFORM.Usertype.Text
                 Case "ADMIN"
-                    Dim d As New Decimal
-                    Dim P As Decimal
+                    Dim MarginTotal As New Decimal
+                    Dim Qty As Decimal
                     For i = 0 To PGrid.RowCount - 1
-                        Try : P = Val(PGrid.Rows(i).Cells("Quantity").Value) : If Val(PGrid.Rows(i).Cells("SalesRate").Value) > Val(PGrid.Rows(i).Cells("PurchaseRate").Value) Then d = d + (P * (CDec(Val(PGrid.Rows(i).Cells("SalesRate").Value) - Val(PGrid.Rows(i).Cells("PurchaseRate").Value))))
+                        Try : Qty = Val(PGrid.Rows(i).Cells("Quantity").Value) : If Val(PGrid.Rows(i).Cells("SalesRate").Value) > Val(PGrid.Rows(i).Cells("PurchaseRate").Value) Then MarginTotal = MarginTotal + (Qty * (CDec(Val(PGrid.Rows(i).Cells("SalesRate").Value) - Val(PGrid.Rows(i).Cells("PurchaseRate").Value))))
                         Catch ex As Exception : End Try
                     Next
-                    MsgBox(d)
+                    MsgBox(MarginTotal)
             End Select
         End If
 
@@ -232,17 +232,17 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     End Sub
 
     Private Sub Creditaccount_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LAccount.Click
-        Using chgage As New SEARCHDIALOG
-            chgage.Tag = "ACCOUNT"
-            chgage.TITLELabel.Text = "CREDIT CUSTOMER"
-            chgage.AccessibleDescription = " AND accounttype IN (3,1,5)"
-            If chgage.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        Using accountSearch As New SEARCHDIALOG
+            accountSearch.Tag = "ACCOUNT"
+            accountSearch.TITLELabel.Text = "CREDIT CUSTOMER"
+            accountSearch.AccessibleDescription = " AND accounttype IN (3,1,5)"
+            If accountSearch.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-                If SingleInteger("Select Id from Master_Account Where Name='" & chgage.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 Then
-                    EDIT_ACCOUNT(TAccount, 0, "customer", 3, chgage.SEARCHTXT.Text)
+                If SingleInteger("Select Id from Master_Account Where Name='" & accountSearch.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 Then
+                    EDIT_ACCOUNT(TAccount, 0, "customer", 3, accountSearch.SEARCHTXT.Text)
                 Else
-                    TAccount.Text = chgage.SEARCHTXT.Text
-                    TAccount.Tag = SingleInteger("Select Id from Master_Account Where Name='" & chgage.SEARCHTXT.Text.Replace("'", "''") & "'", False)
+                    TAccount.Text = accountSearch.SEARCHTXT.Text
+                    TAccount.Tag = SingleInteger("Select Id from Master_Account Where Name='" & accountSearch.SEARCHTXT.Text.Replace("'", "''") & "'", False)
                 End If
                 If SingleInteger("Select accounttype from Master_Account Where ID='" & TAccount.Tag & "'", False) <> 1 Then LTERM.Text = "CREDIT"
                 Accountinfo()

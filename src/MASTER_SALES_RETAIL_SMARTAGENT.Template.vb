@@ -40,14 +40,14 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         For i As Integer = 0 To PGrid.ColumnCount - 1
             ' Because of the delete above, this count only finds rows inserted earlier in this
             ' same loop.
-            Dim N As Boolean = General_Class.SingleInteger("Select Count(*) From GridAdjustment Where Field='" & Replace(PGrid.Columns(i).Name, "'", "''") & "' And GridName='" & Replace(Salestype.Text, "'", "''") & "'", False) = 0
-            If N Then
-                Dim iInserted As Boolean = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at,Readonlyfield)Values('" & Replace(Salestype.Text, "'", "''") & "','" & Replace(PGrid.Columns(i).Name, "'", "''") & "','" & PGrid.Columns(i).Width & "','" & Replace(PGrid.Columns(i).HeaderText, "'", "''") & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "','" & ReadOnlyFields.Contains(PGrid.Columns(i).Name) & "')")
-                Inserted = Inserted And iInserted
+            Dim IsNewField As Boolean = General_Class.SingleInteger("Select Count(*) From GridAdjustment Where Field='" & Replace(PGrid.Columns(i).Name, "'", "''") & "' And GridName='" & Replace(Salestype.Text, "'", "''") & "'", False) = 0
+            If IsNewField Then
+                Dim ColumnSaved As Boolean = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at,Readonlyfield)Values('" & Replace(Salestype.Text, "'", "''") & "','" & Replace(PGrid.Columns(i).Name, "'", "''") & "','" & PGrid.Columns(i).Width & "','" & Replace(PGrid.Columns(i).HeaderText, "'", "''") & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "','" & ReadOnlyFields.Contains(PGrid.Columns(i).Name) & "')")
+                Inserted = Inserted And ColumnSaved
             Else
 
-                Dim iInserted As Boolean = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & Replace(PGrid.Columns(i).Name, "'", "''") & "' And GridName='" & Replace(Salestype.Text, "'", "''") & "'")
-                Inserted = Inserted And iInserted
+                Dim ColumnSaved As Boolean = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & Replace(PGrid.Columns(i).Name, "'", "''") & "' And GridName='" & Replace(Salestype.Text, "'", "''") & "'")
+                Inserted = Inserted And ColumnSaved
 
             End If
         Next
@@ -130,32 +130,32 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         For i As Integer = 0 To PGrid.ColumnCount - 1
             PGrid.Columns(i).Visible = False
         Next
-        Dim ds As New DataTable
+        Dim GridLayout As New DataTable
         PGrid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         CGrid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         ' Rows come back ordered by Display_At, so DisplayIndex is assigned in ascending order. A
         ' row with a null Visiblity is treated as visible.
-        ds = General_Class.Get_Datatable("Select Field,Width,ISNull(Visiblity,'True') As Visiblity,LabelName,Display_At,Readonlyfield From GridAdjustment Where GridName='" & Replace(Salestype.Text, "'", "''") & "' Order By Display_At")
-        For i As Integer = 0 To ds.Rows.Count - 1
+        GridLayout = General_Class.Get_Datatable("Select Field,Width,ISNull(Visiblity,'True') As Visiblity,LabelName,Display_At,Readonlyfield From GridAdjustment Where GridName='" & Replace(Salestype.Text, "'", "''") & "' Order By Display_At")
+        For i As Integer = 0 To GridLayout.Rows.Count - 1
             ' Each row is applied separately, so a saved field with no matching column is skipped
             ' without stopping the rest.
             Try
-                PGrid.Columns(ds.Rows(i)(0)).Width = Val(ds.Rows(i)(1))
-                PGrid.Columns(ds.Rows(i)(0)).Visible = ds.Rows(i)(2)
-                PGrid.Columns(ds.Rows(i)(0)).HeaderText = ds.Rows(i)(3)
-                PGrid.Columns(ds.Rows(i)(0)).DisplayIndex = Val(ds.Rows(i)(4))
-                PGrid.Columns(ds.Rows(i)(0)).SortMode = DataGridViewColumnSortMode.NotSortable
+                PGrid.Columns(GridLayout.Rows(i)(0)).Width = Val(GridLayout.Rows(i)(1))
+                PGrid.Columns(GridLayout.Rows(i)(0)).Visible = GridLayout.Rows(i)(2)
+                PGrid.Columns(GridLayout.Rows(i)(0)).HeaderText = GridLayout.Rows(i)(3)
+                PGrid.Columns(GridLayout.Rows(i)(0)).DisplayIndex = Val(GridLayout.Rows(i)(4))
+                PGrid.Columns(GridLayout.Rows(i)(0)).SortMode = DataGridViewColumnSortMode.NotSortable
                 ' In Fill mode the saved width acts as a share of the grid, so widths 100 and 300
                 ' split the space 1:3.
-                PGrid.Columns(ds.Rows(i)(0)).FillWeight = Val(ds.Rows(i)(1))
+                PGrid.Columns(GridLayout.Rows(i)(0)).FillWeight = Val(GridLayout.Rows(i)(1))
             Catch ex As Exception
 
             End Try
             Try
                 ' "true" or "1" in any case marks the column read-only. This code only ever sets
                 ' ReadOnly and never clears it.
-                If ds.Rows(i)("Readonlyfield").ToString.ToLower = "true" Or ds.Rows(i)("Readonlyfield").ToString.ToLower = "1" Then
-                    PGrid.Columns(ds.Rows(i)(0)).ReadOnly = True
+                If GridLayout.Rows(i)("Readonlyfield").ToString.ToLower = "true" Or GridLayout.Rows(i)("Readonlyfield").ToString.ToLower = "1" Then
+                    PGrid.Columns(GridLayout.Rows(i)(0)).ReadOnly = True
                 End If
             Catch ex As Exception
 

@@ -204,14 +204,14 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
 
     Public Sub RowSummationsCELLEND()
         Dim RowIndex As Integer
-        Dim BtnAmount As Decimal = 0D
+        Dim RowDiscount As Decimal = 0D
         Dim RowTaxAmount As Decimal = 0D
         Dim NETAMT As Decimal = 0D
-        Dim Taxper As Decimal = 0D
+        Dim TaxPercent As Decimal = 0D
         Dim Baseunqty As Decimal = 0D
         Dim BasepurchaseRate As Decimal = 0D
-        Dim DiscPerr As Decimal = 0D
-        Dim TaxPerr As Decimal = 0D
+        Dim DiscountPercent As Decimal = 0D
+        Dim RowGross As Decimal = 0D
         Try
             RowIndex = PGrid.CurrentCell.RowIndex
             ' FreeProductQty.Tag is a free-to-sold ratio: tag 0.1 with quantity 20 gives 2 free. A
@@ -222,22 +222,22 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         If PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name.ToUpper = "NETAMOUNT" Then
             Try
                 NETAMT = Val(PGrid.CurrentRow.Cells("NetAmount").Value) 'netamount from detailsform
-                Taxper = Val(PGrid.CurrentRow.Cells("TaxAmount").Tag)
+                TaxPercent = Val(PGrid.CurrentRow.Cells("TaxAmount").Tag)
                 ' Typed net amount includes tax, so tax is backed out: net 118 at 18% gives 118 *
                 ' 18 / 118 = 18.
-                RowTaxAmount = NETAMT * Taxper / (100 + Taxper)
-                DiscPerr = Val(PGrid.Rows(PGrid.CurrentRow.Index).Cells("DiscountRate").Value)
-                BtnAmount = NETAMT - RowTaxAmount
+                RowTaxAmount = NETAMT * TaxPercent / (100 + TaxPercent)
+                DiscountPercent = Val(PGrid.Rows(PGrid.CurrentRow.Index).Cells("DiscountRate").Value)
+                RowDiscount = NETAMT - RowTaxAmount
                 ' Converts the discount from a share of gross into an amount grossed back up: 100
                 ' at 10% gives 100 * 10 / 90 = 11.111. A 100% discount divides by zero and is
                 ' swallowed by the Catch.
-                BtnAmount = BtnAmount * DiscPerr / (100 - DiscPerr)
+                RowDiscount = RowDiscount * DiscountPercent / (100 - DiscountPercent)
                 ' Gross = net + discount - tax, e.g. 118 + 11.111 - 18 = 111.111. Running the
                 ' forward path on it returns the same 118.
-                TaxPerr = NETAMT + BtnAmount - RowTaxAmount
-                PGrid.CurrentRow.Cells("GROSS").Value = TaxPerr
+                RowGross = NETAMT + RowDiscount - RowTaxAmount
+                PGrid.CurrentRow.Cells("GROSS").Value = RowGross
                 PGrid.CurrentRow.Cells("TAXAmount").Value = Decimal.Round(RowTaxAmount, 3)
-                PGrid.CurrentRow.Cells("DiscountAmount").Value = BtnAmount
+                PGrid.CurrentRow.Cells("DiscountAmount").Value = RowDiscount
                 ' UnitQty.Tag is the units-per-quantity factor: quantity 2 with tag 12 gives 24.
                 PGrid.CurrentRow.Cells("UnitQty").Value = PGrid.CurrentRow.Cells("Quantity").Value * PGrid.CurrentRow.Cells("UnitQty").Tag
 
@@ -248,7 +248,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 End If
                 ' Rate per base unit. A zero base quantity throws here and leaves Purchaserate as
                 ' it was.
-                BasepurchaseRate = TaxPerr / Baseunqty
+                BasepurchaseRate = RowGross / Baseunqty
                 PGrid.CurrentRow.Cells("Purchaserate").Value = BasepurchaseRate
             Catch ex As Exception
             End Try
@@ -268,14 +268,14 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 ' discount = 5, 18% tax on 45 = 8.1, net = 53.1.
                 BasepurchaseRate = Baseunqty * BasepurchaseRate
 
-                DiscPerr = Val(PGrid.Rows(PGrid.CurrentRow.Index).Cells("DiscountRate").Value)
-                BtnAmount = DiscPerr / 100 * BasepurchaseRate
-                PGrid.Rows(PGrid.CurrentRow.Index).Cells("DiscountAmount").Value = BtnAmount
+                DiscountPercent = Val(PGrid.Rows(PGrid.CurrentRow.Index).Cells("DiscountRate").Value)
+                RowDiscount = DiscountPercent / 100 * BasepurchaseRate
+                PGrid.Rows(PGrid.CurrentRow.Index).Cells("DiscountAmount").Value = RowDiscount
 
-                RowTaxAmount = Val(PGrid.CurrentRow.Cells("TAXAmount").Tag) / 100 * (BasepurchaseRate - BtnAmount)
-                PGrid.CurrentRow.Cells("TAXAmount").Value = Val(PGrid.CurrentRow.Cells("TAXAmount").Tag) / 100 * (BasepurchaseRate - BtnAmount)
+                RowTaxAmount = Val(PGrid.CurrentRow.Cells("TAXAmount").Tag) / 100 * (BasepurchaseRate - RowDiscount)
+                PGrid.CurrentRow.Cells("TAXAmount").Value = Val(PGrid.CurrentRow.Cells("TAXAmount").Tag) / 100 * (BasepurchaseRate - RowDiscount)
                 PGrid.CurrentRow.Cells("GROSS").Value = BasepurchaseRate
-                NETAMT = (BasepurchaseRate + RowTaxAmount) - (BtnAmount)
+                NETAMT = (BasepurchaseRate + RowTaxAmount) - (RowDiscount)
                 PGrid.Rows(PGrid.CurrentRow.Index).Cells("NetAmount").Value = NETAMT
             Catch ex As Exception
             End Try
@@ -285,19 +285,19 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Dim DiscAmount As Double
         Dim TaxAmount As Decimal
         Dim total As Double
-        Dim a As Double
+        Dim GrossTotal As Double
         Dim salesamount As Decimal
         Dim BaseQty As Decimal
         Dim QtyValue As Decimal
         Dim Weight As Decimal
-        Dim PW0 As Decimal
-        Dim pw2 As Double
+        Dim UnitQtyTotal As Decimal
+        Dim FreeQtyTotal As Double
         Dim pw3 As Decimal
         Try
 
 
             TaxAmount = 0
-            a = 0
+            GrossTotal = 0
             total = 0
             salesamount = 0
             BaseQty = 0
@@ -308,7 +308,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
             ' Stops one short of RowCount, treating the last grid row as the new-entry row.
             For i As Integer = 0 To PGrid.RowCount - 2
                 Try
-                    a = a + Val(PGrid.Rows(i).Cells("Gross").Value)
+                    GrossTotal = GrossTotal + Val(PGrid.Rows(i).Cells("Gross").Value)
                     If PGrid.Rows(i).Tag = 1 Then
                         BaseQty = BaseQty + Val(PGrid.Rows(i).Cells("UnitQty").Value)
                     Else : BaseQty = BaseQty + Val(PGrid.Rows(i).Cells("Quantity").Value)
@@ -323,11 +323,11 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                     Weight = Weight + Val(PGrid.Rows(i).Cells("weight").Value)
 
 
-                    PW0 = PW0 + Val(PGrid.Rows(i).Cells("UnitQty").Value) 'for Pw
+                    UnitQtyTotal = UnitQtyTotal + Val(PGrid.Rows(i).Cells("UnitQty").Value) 'for Pw
 
                     If IsDBNull(PGrid.Rows(i).Cells("FreeProductQty").Value) Then
-                        pw2 = pw2 + 0
-                    Else : pw2 = pw2 + Val(PGrid.Rows(i).Cells("FreeProductQty").Value)
+                        FreeQtyTotal = FreeQtyTotal + 0
+                    Else : FreeQtyTotal = FreeQtyTotal + Val(PGrid.Rows(i).Cells("FreeProductQty").Value)
                     End If
 
                     pw3 = Val(PGrid.Rows(i).Cells("Quantity").Value) * Val(PGrid.Rows(i).Cells("Mrprate").Value)
@@ -342,29 +342,29 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 Catch ex As Exception
                 End Try
             Next
-            Dim L_NF As New Decimal
-            Try : L_NF = Val(LDiscount_II.Tag) ' in currency displaying invoice disc, but in db the percentage will save, if the txt is saving in currency, then the percentage will lost, hence xtra field using tag for % 
-            Catch EX As Exception : L_NF = 0D
+            Dim InvoiceDiscountPercent As New Decimal
+            Try : InvoiceDiscountPercent = Val(LDiscount_II.Tag) ' in currency displaying invoice disc, but in db the percentage will save, if the txt is saving in currency, then the percentage will lost, hence xtra field using tag for % 
+            Catch EX As Exception : InvoiceDiscountPercent = 0D
             End Try
 
             LTax.Text = TaxAmount
-            UnitqtyLBL.Text = PW0
+            UnitqtyLBL.Text = UnitQtyTotal
             LQty.Text = BaseQty
-            LFreeQty.Text = pw2
-            LGross.Text = a
+            LFreeQty.Text = FreeQtyTotal
+            LGross.Text = GrossTotal
             LDiscount.Text = Math.Round(DiscAmount, 2)
             LNetAmount.Text = total
             Try
                 ' With "%", the Tag holds the percentage and the amount is derived from it: a
                 ' total of 1000 at 5 gives 50.
                 If LDiscount_II.AccessibleName = "%" Then
-                    LDiscount_II.Text = Math.Round(total * Decimal.Divide(L_NF, 100), 2)
+                    LDiscount_II.Text = Math.Round(total * Decimal.Divide(InvoiceDiscountPercent, 100), 2)
                 Else
                     ' An amount typed in the box is turned into a percentage of the total. When
                     ' viewing, the stored percentage is kept so the amount follows the total.
                     If Not actionFrom.ToLower = "view" Then LDiscount_II.Tag = Val(LDiscount_II.Text) / Val(total) * 100
-                    L_NF = Val(LDiscount_II.Tag)
-                    LDiscount_II.Text = Math.Round(total * Decimal.Divide(L_NF, 100), 2)
+                    InvoiceDiscountPercent = Val(LDiscount_II.Tag)
+                    LDiscount_II.Text = Math.Round(total * Decimal.Divide(InvoiceDiscountPercent, 100), 2)
                 End If
             Catch ex As Exception
 

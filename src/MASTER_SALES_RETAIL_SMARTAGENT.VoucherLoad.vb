@@ -29,25 +29,25 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                     TAccount.Tag = DT.Rows(i)("Account")
                     NetchargeLBL.Text = General_Class.SingleDouble("Select IsNull(Netcharges,0) From  " & TABLE & "_Header Where VNO='" & TInvoice.Text & "'")
                     TAccount.Text = General_Class.SingleString("Select Name From Master_Account Where ID='" & DT.Rows(i)("Account") & "'")
-                    Dim Z As Integer = 0
+                    Dim AccountType As Integer = 0
                     Try
                         LSalesman.Tag = DT.Rows(i)("HSaleman")
                         LSalesman.Text = DT.Rows(i)("HSalesmanName")
                         AManID = Val(DT.Rows(i)("Doctor"))
                     Catch ex As Exception
                     End Try
-                    Z = General_Class.SingleInteger("Select accounttype From Master_Account Where ID='" & DT.Rows(i)("Account") & "'", False)
-                    If Z = 1 Then TCashreceipt.Text = Val(DT.Rows(i)("CashReceived")) Else TCashreceipt.Text = Val(General_Class.SingleDecimal("Select CashReceipt From Sales_Header Where VNo='" & TInvoice.Text & "'"))
+                    AccountType = General_Class.SingleInteger("Select accounttype From Master_Account Where ID='" & DT.Rows(i)("Account") & "'", False)
+                    If AccountType = 1 Then TCashreceipt.Text = Val(DT.Rows(i)("CashReceived")) Else TCashreceipt.Text = Val(General_Class.SingleDecimal("Select CashReceipt From Sales_Header Where VNo='" & TInvoice.Text & "'"))
                     TCashreceipt.Tag = "old"
                     Try
                         LAdditional.Text = Val(DT.Rows(i)("Remarks4"))
                     Catch ex As Exception
                     End Try
                     Try
-                        Dim gg As Decimal = Val(DT.Rows(i)("TNetamount"))
-                        Dim ff As Decimal = Val(DT.Rows(i)("Discount1"))
-                        Dim dsc As Decimal = (100 * ff) / Val(gg)
-                        LDiscount_II.Tag = dsc
+                        Dim BillNetAmount As Decimal = Val(DT.Rows(i)("TNetamount"))
+                        Dim BillDiscount As Decimal = Val(DT.Rows(i)("Discount1"))
+                        Dim BillDiscountPercent As Decimal = (100 * BillDiscount) / Val(BillNetAmount)
+                        LDiscount_II.Tag = BillDiscountPercent
                         TMessage.Text = DT.Rows(i)("Message")
                     Catch ex As Exception
                     End Try
@@ -145,8 +145,8 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 PGrid.Rows(i).Cells("Quantity").Value = Val(Decimal.Round(CDec(DT.Rows(i)("Quantity")), 4))
                 PGrid.Rows(i).Cells("Pricelist").Value = DT.Rows(i)("BPricelist")
                 If TableName.ToLower.Contains("salesorder") Or TableName.ToLower.Contains("deliverynote") Then
-                    Dim Kk As Decimal = General_Class.SingleDecimal("Select Quantity From Orderreport Where VNo='" & VNo & "' And ID='" & DT.Rows(i)("ID") & "'")
-                    PGrid.Rows(i).Cells("Quantity").Value = Kk
+                    Dim OrderQty As Decimal = General_Class.SingleDecimal("Select Quantity From Orderreport Where VNo='" & VNo & "' And ID='" & DT.Rows(i)("ID") & "'")
+                    PGrid.Rows(i).Cells("Quantity").Value = OrderQty
                     PGrid.Rows(i).Cells("OrderDeliveryVNo").Value = VNo
                 End If
                 PGrid.Rows(i).Cells("UnitQty").Value = DT.Rows(i)("UnitQty")

@@ -83,13 +83,13 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     Private Sub BTNSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSearch.Click
         If BTNSearch.Enabled = False Then Exit Sub
         If PGrid.RowCount <> 1 Then LStatus.Text = "Cancel/Save Current Records!, Can't Search" : Exit Sub
-        Using DUMMY As New SEARCHDIALOG
-            DUMMY.Table_Name = TABLE & "_HEADER"
-            DUMMY.Tag = "INVOICE"
-            If MAINFORM.GENERAL_OPTIONS_1("DATESEARCH") = 1 Then DUMMY.AccessibleDescription = " AND DATE='" & Format(DateValue, "MM/dd/yyyy") & "'"
-            If DUMMY.ShowDialog = DialogResult.OK Then
+        Using invoiceSearch As New SEARCHDIALOG
+            invoiceSearch.Table_Name = TABLE & "_HEADER"
+            invoiceSearch.Tag = "INVOICE"
+            If MAINFORM.GENERAL_OPTIONS_1("DATESEARCH") = 1 Then invoiceSearch.AccessibleDescription = " AND DATE='" & Format(DateValue, "MM/dd/yyyy") & "'"
+            If invoiceSearch.ShowDialog = DialogResult.OK Then
                 Mode = "VIEW"
-                TInvoice.Text = DUMMY.SEARCHTXT.Text
+                TInvoice.Text = invoiceSearch.SEARCHTXT.Text
                 ViewDataInfo()
                 If ViewData = True Then BTNNew_Click(sender, e) : Exit Sub
                 BTNReprint.Visible = True : BTNDELETE.Visible = True
@@ -169,13 +169,13 @@ Partial Public Class MASTER_SALES_SMARTAGENT
 
     ''' <summary>The salesman of the bill (F11): an account of type 6.</summary>
     Private Sub Salesman_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Using chgage As New SEARCHDIALOG
-            chgage.Tag = "ACCOUNT"
-            chgage.TITLELabel.Text = "SALESMAN"
-            chgage.AccessibleDescription = " AND accounttype IN (6)"
-            If chgage.ShowDialog() = DialogResult.OK AndAlso Val(chgage.SEARCHTXT.Tag) <> 0 Then
-                LSalesman.Tag = Val(chgage.SEARCHTXT.Tag)
-                LSalesman.Text = chgage.SEARCHTXT.Text
+        Using salesmanSearch As New SEARCHDIALOG
+            salesmanSearch.Tag = "ACCOUNT"
+            salesmanSearch.TITLELabel.Text = "SALESMAN"
+            salesmanSearch.AccessibleDescription = " AND accounttype IN (6)"
+            If salesmanSearch.ShowDialog() = DialogResult.OK AndAlso Val(salesmanSearch.SEARCHTXT.Tag) <> 0 Then
+                LSalesman.Tag = Val(salesmanSearch.SEARCHTXT.Tag)
+                LSalesman.Text = salesmanSearch.SEARCHTXT.Text
             End If
         End Using
     End Sub
@@ -197,16 +197,16 @@ Partial Public Class MASTER_SALES_SMARTAGENT
 
     ''' <summary>The customer of the bill (F7): a credit customer, cash or bank; a new name makes a customer.</summary>
     Private Sub Creditaccount_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LAccount.Click
-        Using chgage As New SEARCHDIALOG
-            chgage.Tag = "ACCOUNT"
-            chgage.TITLELabel.Text = "CREDIT CUSTOMER"
-            chgage.AccessibleDescription = " AND accounttype IN (3,1,5)"
-            If chgage.ShowDialog() = DialogResult.OK Then
-                Dim ID As Integer = Found_ID("Select ID From Master_Account Where Name=@code", chgage.SEARCHTXT.Text)
+        Using accountSearch As New SEARCHDIALOG
+            accountSearch.Tag = "ACCOUNT"
+            accountSearch.TITLELabel.Text = "CREDIT CUSTOMER"
+            accountSearch.AccessibleDescription = " AND accounttype IN (3,1,5)"
+            If accountSearch.ShowDialog() = DialogResult.OK Then
+                Dim ID As Integer = Found_ID("Select ID From Master_Account Where Name=@code", accountSearch.SEARCHTXT.Text)
                 If ID = 0 Then
-                    EDIT_ACCOUNT(TAccount, 0, "customer", 3, chgage.SEARCHTXT.Text)
+                    EDIT_ACCOUNT(TAccount, 0, "customer", 3, accountSearch.SEARCHTXT.Text)
                 Else
-                    TAccount.Text = chgage.SEARCHTXT.Text : TAccount.Tag = ID
+                    TAccount.Text = accountSearch.SEARCHTXT.Text : TAccount.Tag = ID
                 End If
                 Accountinfo()
                 PGrid.Focus()
@@ -260,10 +260,10 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     End Sub
 
     Private Sub BTNBarcodePrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNBarcodePrint.Click
-        Using dummy As New BARCODE_PRINT
-            dummy.DGV = PGrid
-            dummy.TITLELabel.Text = Salestype.Text
-            dummy.ShowDialog()
+        Using barcodePrint As New BARCODE_PRINT
+            barcodePrint.DGV = PGrid
+            barcodePrint.TITLELabel.Text = Salestype.Text
+            barcodePrint.ShowDialog()
         End Using
     End Sub
 

@@ -181,7 +181,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             If MAINFORM.GENERAL_OPTIONS_1.Item("TEXTILES") = 1 Then
                 Dim edithdr As String = PGrid.Columns(e.ColumnIndex).HeaderText
                 Dim barcodehdr As String = PGrid.Columns("Barcode").HeaderText
-                Dim Rowedit As String = Val(PGrid.Rows(e.RowIndex).Tag)
+                Dim BatchFlag As String = Val(PGrid.Rows(e.RowIndex).Tag)
                 If barcodehdr.ToLower = "itemcode" Then
                     If edithdr.ToLower = "itemcode" Then
                         Try
@@ -192,7 +192,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                         End Try
                     ElseIf edithdr.ToLower = "#ss" Then
                         Try
-                            If Not Rowedit = "0" Then
+                            If Not BatchFlag = "0" Then
                                 SendKeys.Send("{Down}") : SendKeys.Send("{Home}")
                                 PGrid.Focus()
                             End If

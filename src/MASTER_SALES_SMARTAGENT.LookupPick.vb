@@ -30,9 +30,9 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                                 PGrid.CurrentRow.Cells("Product").Value = CGrid.CurrentRow.Cells("Name").Value
                                 PGrid.CurrentRow.Cells("Location").Value = General_Class.SingleString("Select Name From Master_Location Where ID=(Select Location From Master_Product Where ID='" & Convert.ToString(PGrid.CurrentRow.Cells("Product").Tag).Replace("'", "''") & "')")
                                 PGrid.Focus()
-                                Dim TempUnitID As Integer = 0
+                                Dim PickedProductID As Integer = 0
                                 Try
-                                    TempUnitID = Val(PGrid.CurrentRow.Cells("Product").Tag)
+                                    PickedProductID = Val(PGrid.CurrentRow.Cells("Product").Tag)
                                 Catch ex As Exception
                                 End Try
                                 ' The row is reset and refilled only when BATCHSEARCH returns
@@ -42,10 +42,10 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                                     ' it to decide whether BatchNO becomes "BASE".
                                     PGrid.CurrentRow.Tag = General_Class.SingleInteger("Select Batch From Master_Product Where ID='" & Val(PGrid.CurrentRow.Cells("Product").Tag) & "'", False)
                                     Grid_Row_Clear(PGrid.CurrentRow.Index)
-                                    ' TempUnitID was read before the clear, so the product ID
+                                    ' PickedProductID was read before the clear, so the product ID
                                     ' passed here comes from the Tag captured at the time of
                                     ' selection.
-                                    Grid_Row_Product_Only(PGrid.CurrentRow.Index, "Grid", TempUnitID)
+                                    Grid_Row_Product_Only(PGrid.CurrentRow.Index, "Grid", PickedProductID)
                                     Check_Error_Grid(PGrid.CurrentRow.Index)
                                 End If
                             ElseIf PGridSearch = "FreeProduct" Then
@@ -165,69 +165,69 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     ''' </summary>
     Sub Grid_Row_Batch_Less(ByVal ColumnName As String)
         Try
-            Dim SalesRate, DiscountAmount, DiscountRate, DeductionAmount1, DeductionRate1, DeductionAmount2, DeductionRate2 As Decimal
-            SalesRate = CDec(PGrid.CurrentRow.Cells("Salesrate").Value)
+            Dim Price, RowDiscountAmount, RowDiscountRate, RowDeductionAmount1, RowDeductionRate1, RowDeductionAmount2, RowDeductionRate2 As Decimal
+            Price = CDec(PGrid.CurrentRow.Cells("Salesrate").Value)
             If ColumnName = "DiscountRate" Then
                 If Val(PGrid.CurrentRow.Cells(Inclrate.Name).Tag) = 1 Then
-                    SalesRate = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
+                    Price = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
                 End If
-                DiscountRate = Val(PGrid.CurrentRow.Cells("DiscountRate").Value)
-                Dim Quantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
-                PGrid.CurrentRow.Cells("DiscountRate").Value = DiscountRate
+                RowDiscountRate = Val(PGrid.CurrentRow.Cells("DiscountRate").Value)
+                Dim RowQuantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
+                PGrid.CurrentRow.Cells("DiscountRate").Value = RowDiscountRate
                 ' With a rate of 50, a 10% discount and a quantity of 4, the amount is 50 × 0.10 ×
                 ' 4 = 20.
-                DiscountAmount = ((SalesRate * (DiscountRate / 100)) * Quantity)
-                PGrid.CurrentRow.Cells("DiscountAmount").Value = DiscountAmount
+                RowDiscountAmount = ((Price * (RowDiscountRate / 100)) * RowQuantity)
+                PGrid.CurrentRow.Cells("DiscountAmount").Value = RowDiscountAmount
             ElseIf ColumnName = "DiscountAmount" Then
                 If Val(PGrid.CurrentRow.Cells(Inclrate.Name).Tag) = 1 Then
-                    SalesRate = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
+                    Price = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
                 End If
-                DiscountAmount = Val(PGrid.CurrentRow.Cells("DiscountAmount").Value)
-                Dim Quantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
-                PGrid.CurrentRow.Cells("DiscountAmount").Value = DiscountAmount
+                RowDiscountAmount = Val(PGrid.CurrentRow.Cells("DiscountAmount").Value)
+                Dim RowQuantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
+                PGrid.CurrentRow.Cells("DiscountAmount").Value = RowDiscountAmount
                 ' This is the inverse of the rate branch: 20 × 100 / (50 × 4) = 10. With a zero
                 ' quantity or zero rate, the Decimal division throws. The amount stays written,
                 ' and the rate cell keeps its old value.
-                DiscountRate = ((DiscountAmount * 100) / (SalesRate * Quantity))
-                PGrid.CurrentRow.Cells("DiscountRate").Value = DiscountRate
+                RowDiscountRate = ((RowDiscountAmount * 100) / (Price * RowQuantity))
+                PGrid.CurrentRow.Cells("DiscountRate").Value = RowDiscountRate
             ElseIf ColumnName = "Deductionrate1" Then
                 If Val(PGrid.CurrentRow.Cells(Inclrate.Name).Tag) = 1 Then
-                    SalesRate = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
+                    Price = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
                 End If
-                DeductionRate1 = Val(PGrid.CurrentRow.Cells("Deductionrate1").Value)
-                Dim Quantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
-                PGrid.CurrentRow.Cells("Deductionrate1").Value = DeductionRate1
+                RowDeductionRate1 = Val(PGrid.CurrentRow.Cells("Deductionrate1").Value)
+                Dim RowQuantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
+                PGrid.CurrentRow.Cells("Deductionrate1").Value = RowDeductionRate1
                 ' The same formula as the discount applies. Deductions are each taken on the full
                 ' sales rate, not on the amount left after the discount.
-                DeductionAmount1 = ((SalesRate * (DeductionRate1 / 100)) * Quantity)
-                PGrid.CurrentRow.Cells("Deductionamount1").Value = DeductionAmount1
+                RowDeductionAmount1 = ((Price * (RowDeductionRate1 / 100)) * RowQuantity)
+                PGrid.CurrentRow.Cells("Deductionamount1").Value = RowDeductionAmount1
             ElseIf ColumnName = "Deductionamount1" Then
                 If Val(PGrid.CurrentRow.Cells(Inclrate.Name).Tag) = 1 Then
-                    SalesRate = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
+                    Price = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
                 End If
-                DeductionAmount1 = Val(PGrid.CurrentRow.Cells("Deductionamount1").Value)
-                Dim Quantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
-                PGrid.CurrentRow.Cells("Deductionamount1").Value = DeductionAmount1
-                DeductionRate1 = ((DeductionAmount1 * 100) / (SalesRate * Quantity))
-                PGrid.CurrentRow.Cells("Deductionrate1").Value = DeductionRate1
+                RowDeductionAmount1 = Val(PGrid.CurrentRow.Cells("Deductionamount1").Value)
+                Dim RowQuantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
+                PGrid.CurrentRow.Cells("Deductionamount1").Value = RowDeductionAmount1
+                RowDeductionRate1 = ((RowDeductionAmount1 * 100) / (Price * RowQuantity))
+                PGrid.CurrentRow.Cells("Deductionrate1").Value = RowDeductionRate1
             ElseIf ColumnName = "Deductionrate2" Then
                 If Val(PGrid.CurrentRow.Cells(Inclrate.Name).Tag) = 1 Then
-                    SalesRate = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
+                    Price = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
                 End If
-                DeductionRate2 = Val(PGrid.CurrentRow.Cells("Deductionrate2").Value)
-                Dim Quantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
-                PGrid.CurrentRow.Cells("Deductionrate2").Value = DeductionRate2
-                DeductionAmount2 = ((SalesRate * (DeductionRate2 / 100)) * Quantity)
-                PGrid.CurrentRow.Cells("Deductionamount2").Value = DeductionAmount2
+                RowDeductionRate2 = Val(PGrid.CurrentRow.Cells("Deductionrate2").Value)
+                Dim RowQuantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
+                PGrid.CurrentRow.Cells("Deductionrate2").Value = RowDeductionRate2
+                RowDeductionAmount2 = ((Price * (RowDeductionRate2 / 100)) * RowQuantity)
+                PGrid.CurrentRow.Cells("Deductionamount2").Value = RowDeductionAmount2
             ElseIf ColumnName = "Deductionamount2" Then
                 If Val(PGrid.CurrentRow.Cells(Inclrate.Name).Tag) = 1 Then
-                    SalesRate = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
+                    Price = Val(PGrid.CurrentRow.Cells(Inclrate.Name).ToolTipText)
                 End If
-                DeductionAmount2 = Val(PGrid.CurrentRow.Cells("Deductionamount2").Value)
-                Dim Quantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
-                PGrid.CurrentRow.Cells("Deductionamount2").Value = DeductionAmount2
-                DeductionRate2 = ((DeductionAmount2 * 100) / (SalesRate * Quantity))
-                PGrid.CurrentRow.Cells("Deductionrate2").Value = DeductionRate2
+                RowDeductionAmount2 = Val(PGrid.CurrentRow.Cells("Deductionamount2").Value)
+                Dim RowQuantity As Decimal = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
+                PGrid.CurrentRow.Cells("Deductionamount2").Value = RowDeductionAmount2
+                RowDeductionRate2 = ((RowDeductionAmount2 * 100) / (Price * RowQuantity))
+                PGrid.CurrentRow.Cells("Deductionrate2").Value = RowDeductionRate2
             ElseIf ColumnName = "Unit" Then
                 ' Base quantity is the entered quantity times the units per pack. For example, 3
                 ' packs of 12 give 36.

@@ -64,11 +64,11 @@ Partial Public Class MASTER_SALES_SMARTAGENT
 
         Dim RPER As Decimal = 0
         Dim Wdta As Decimal = 0
-        Dim TxableAMount As Decimal = 0
+        Dim RowTax As Decimal = 0
         Dim NetAmt As Decimal = 0
 
-        Dim GrossVatAmount As Decimal = 0
-        Dim Gross_Less_Discount As Decimal = 0
+        Dim DiscountAfterTax As Decimal = 0
+        Dim DiscountBeforeTax As Decimal = 0
 
 
         Try
@@ -174,36 +174,36 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             ' Each discount is classed by its own type. Any value other than GROSSVAT or
             ' GROSSLESSVAT adds it to neither total.
             If MAINFORM.GENERAL_OPTIONS_1("DISCOUNT1TYPE") = "GROSSVAT" Then
-                GrossVatAmount = GrossVatAmount + DiscAmount
+                DiscountAfterTax = DiscountAfterTax + DiscAmount
             ElseIf MAINFORM.GENERAL_OPTIONS_1("DISCOUNT1TYPE") = "GROSSLESSVAT" Then
-                Gross_Less_Discount = Gross_Less_Discount + DiscAmount
+                DiscountBeforeTax = DiscountBeforeTax + DiscAmount
             End If
             If MAINFORM.GENERAL_OPTIONS_1("DISCOUNT2TYPE") = "GROSSVAT" Then
-                GrossVatAmount = GrossVatAmount + Deduction1Amount
+                DiscountAfterTax = DiscountAfterTax + Deduction1Amount
             ElseIf MAINFORM.GENERAL_OPTIONS_1("DISCOUNT2TYPE") = "GROSSLESSVAT" Then
-                Gross_Less_Discount = Gross_Less_Discount + Deduction1Amount
+                DiscountBeforeTax = DiscountBeforeTax + Deduction1Amount
             End If
 
             If MAINFORM.GENERAL_OPTIONS_1("DISCOUNT3TYPE") = "GROSSVAT" Then
-                GrossVatAmount = GrossVatAmount + Deduction2Amount
+                DiscountAfterTax = DiscountAfterTax + Deduction2Amount
             ElseIf MAINFORM.GENERAL_OPTIONS_1("DISCOUNT3TYPE") = "GROSSLESSVAT" Then
-                Gross_Less_Discount = Gross_Less_Discount + Deduction2Amount
+                DiscountBeforeTax = DiscountBeforeTax + Deduction2Amount
             End If
 
 
             ' Extracts the tax already inside the price: 115 at 15% gives 115 * 15 / 115 = 15.
             ' Only GROSSLESSVAT discounts are removed first; GROSSVAT ones do not change the tax.
-            TxableAMount = (PrecadAmount - Gross_Less_Discount) * RPER / (100 + RPER)
+            RowTax = (PrecadAmount - DiscountBeforeTax) * RPER / (100 + RPER)
             Dim ExcludVatAmount As Decimal = 0
             ' A row with only free items keeps quantity 0. The unit rate then stays 0, so GROSS
             ' and SalesRate are written as 0.
             If ProductQty <> 0 Then
-                ExcludVatAmount = (PrecadAmount - Gross_Less_Discount - TxableAMount) / ProductQty
+                ExcludVatAmount = (PrecadAmount - DiscountBeforeTax - RowTax) / ProductQty
             End If
             ' Reads the three amounts from the cells, so manual discounts count. Tax is not added
             ' because the price already holds it.
             PGrid.Rows.Item(RN).Cells("NetAmount").Value = PrecadAmount - Val(PGrid.Rows.Item(RN).Cells(DiscountAmount.Name).Value) - Val(PGrid.Rows.Item(RN).Cells(Deductionamount1.Name).Value) - Val(PGrid.Rows.Item(RN).Cells(Deductionamount2.Name).Value)
-            PGrid.Rows.Item(RN).Cells("TAXAmount").Value = TxableAMount
+            PGrid.Rows.Item(RN).Cells("TAXAmount").Value = RowTax
             PGrid.Rows.Item(RN).Cells("Inclrate").Value = PRDRATE
 
             ' SalesRate now holds the tax-exclusive unit rate; the inclusive rate stays in the tooltip.
@@ -290,34 +290,34 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                 Deduction2Amount = PGrid.Rows.Item(RN).Cells("Deductionamount2").Value
 
                 If MAINFORM.GENERAL_OPTIONS_1("DISCOUNT1TYPE") = "GROSSVAT" Then
-                    GrossVatAmount = GrossVatAmount + DiscAmount
+                    DiscountAfterTax = DiscountAfterTax + DiscAmount
                 ElseIf MAINFORM.GENERAL_OPTIONS_1("DISCOUNT1TYPE") = "GROSSLESSVAT" Then
-                    Gross_Less_Discount = Gross_Less_Discount + DiscAmount
+                    DiscountBeforeTax = DiscountBeforeTax + DiscAmount
                 End If
                 If MAINFORM.GENERAL_OPTIONS_1("DISCOUNT2TYPE") = "GROSSVAT" Then
-                    GrossVatAmount = GrossVatAmount + Deduction1Amount
+                    DiscountAfterTax = DiscountAfterTax + Deduction1Amount
                 ElseIf MAINFORM.GENERAL_OPTIONS_1("DISCOUNT2TYPE") = "GROSSLESSVAT" Then
-                    Gross_Less_Discount = Gross_Less_Discount + Deduction1Amount
+                    DiscountBeforeTax = DiscountBeforeTax + Deduction1Amount
                 End If
 
 
                 If MAINFORM.GENERAL_OPTIONS_1("DISCOUNT3TYPE") = "GROSSVAT" Then
-                    GrossVatAmount = GrossVatAmount + Deduction2Amount
+                    DiscountAfterTax = DiscountAfterTax + Deduction2Amount
                 ElseIf MAINFORM.GENERAL_OPTIONS_1("DISCOUNT3TYPE") = "GROSSLESSVAT" Then
-                    Gross_Less_Discount = Gross_Less_Discount + Deduction2Amount
+                    DiscountBeforeTax = DiscountBeforeTax + Deduction2Amount
                 End If
 
 
                 ' Tax is charged on gross less the GROSSLESSVAT discounts: 100 with a 10 discount
                 ' at 15% gives 13.5.
-                PGrid.Rows.Item(RN).Cells("TAXAmount").Value = Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Tag) / 100 * (PrecadAmount - Gross_Less_Discount)
-                TxableAMount = PGrid.Rows.Item(RN).Cells("TAXAmount").Value
+                PGrid.Rows.Item(RN).Cells("TAXAmount").Value = Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Tag) / 100 * (PrecadAmount - DiscountBeforeTax)
+                RowTax = PGrid.Rows.Item(RN).Cells("TAXAmount").Value
 
 
                 ' GROSSVAT discounts come off after tax: with a further 5 of them, NetAmount is
                 ' 100 + 13.5 - 10 - 5 = 98.5. A discount of neither type is stored but not
                 ' deducted here.
-                NetAmt = PrecadAmount + TxableAMount - Gross_Less_Discount - GrossVatAmount
+                NetAmt = PrecadAmount + RowTax - DiscountBeforeTax - DiscountAfterTax
 
                 PGrid.Rows.Item(RN).Cells("GROSS").Value = PrecadAmount
                 PGrid.Rows.Item(RN).Cells("NetAmount").Value = NetAmt

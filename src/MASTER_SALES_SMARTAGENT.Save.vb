@@ -5,9 +5,9 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     Public Function SaveHeader() As Boolean
         Check_Update()
         If PGrid.RowCount = 0 Then Return False
-        Dim CLine As String = ""
+        Dim BodyInsertSql As String = ""
         Action = ""
-        Dim CPaymode As Integer = General_Class.SingleInteger("Select AccountType From Master_Account Where ID='" & TAccount.Tag & "'", False)
+        Dim AccountType As Integer = General_Class.SingleInteger("Select AccountType From Master_Account Where ID='" & TAccount.Tag & "'", False)
         If Val(TAccount.Tag) = 0 Then Return False
         If Val(LInvoicevalue.Text) = 0 Then
             If Val(LFreeQty.Text) = 0 Then
@@ -15,13 +15,13 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                 Return False
             End If
         End If
-        Dim Paymode As String = "", CPayamount As Decimal = 0
-        If CPaymode = 1 Then
-            Paymode = TAccount.Tag
-            CPayamount = Val(LInvoicevalue.Text)
+        Dim CashAccount As String = "", CashReceipt As Decimal = 0
+        If AccountType = 1 Then
+            CashAccount = TAccount.Tag
+            CashReceipt = Val(LInvoicevalue.Text)
         Else
-            Paymode = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=1 and isgroup=0", False)
-            CPayamount = 0
+            CashAccount = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=1 and isgroup=0", False)
+            CashReceipt = 0
         End If
         Dim DiscID As String = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=16", False)
         If Val(DiscID) = 0 Then DiscID = "Null"
@@ -35,7 +35,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
 
         End Try
 
-        Dim CashCredit As Boolean = False
+        Dim Saved As Boolean = False
         Dim TransactionDate As String = Format(DateValue, "MM/dd/yyyy")
         Dim Tym As String = Format(Now, "hh:mm tt")
 
@@ -72,9 +72,9 @@ ReInsert:
                     TInvoice.Text = General_Class.InvoiceID(Me.Salestype.Text, TABLE & "_Header", Val(MAINFORM.Username.Tag), "", Val(TAccount.Tag), Format(DateValue, "dd/MM/yy"), TInvoice.Tag)
                 End If
             End If
-            CashCredit = General_Class.Cmd_Execute("INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,PointDiscount,PointsCustomer,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,Remarks1,CashRefund,Billingtime,Message,Remarks4)VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & Salestype.Tag & " ,NULL ,NULL ,'" & TPricelist.Text & "','" & TransactionDate & "' ,'" & Tym & "' ,'" & Val(LQty.Text) & "','" & Val(LFreeQty.Text) & "','" & Val(PGrid.RowCount) & "','" & Val(LTax.Text) & "','" & Val(LDiscount.Text) & "','" & Val(LDiscount_II.Text) & "'," & Val(PointDisc) & "," & PointsAccount & ",'" & Val(LNetAmount.Text) & "', " & Salesman & ", '" & MAINFORM.Systemname.Text & "','" & Val(MAINFORM.Username.Tag) & "',1," & Paymode & ",'" & CPayamount & "','" & RoundedPaise & "','" & InvAmt & "',''," & DiscID & ",'" & Val(LGross.Text) & "','" & Val(NetchargeLBL.Text) & "' ,'" & Val(MAINFORM.CompanyName.Tag) & "','','0','" & TransactionDate & Format(Now, " hh:mm:ss ttt") & "',N'" & TMessage.Text.Replace("'", "''") & "' ,N'" & Val(LAdditional.Text) & "' )")
-            If CashCredit = True Then Me.TInvoice.AccessibleDescription = ""
-            If CashCredit = False Then
+            Saved = General_Class.Cmd_Execute("INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,PointDiscount,PointsCustomer,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,Remarks1,CashRefund,Billingtime,Message,Remarks4)VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & Salestype.Tag & " ,NULL ,NULL ,'" & TPricelist.Text & "','" & TransactionDate & "' ,'" & Tym & "' ,'" & Val(LQty.Text) & "','" & Val(LFreeQty.Text) & "','" & Val(PGrid.RowCount) & "','" & Val(LTax.Text) & "','" & Val(LDiscount.Text) & "','" & Val(LDiscount_II.Text) & "'," & Val(PointDisc) & "," & PointsAccount & ",'" & Val(LNetAmount.Text) & "', " & Salesman & ", '" & MAINFORM.Systemname.Text & "','" & Val(MAINFORM.Username.Tag) & "',1," & CashAccount & ",'" & CashReceipt & "','" & RoundedPaise & "','" & InvAmt & "',''," & DiscID & ",'" & Val(LGross.Text) & "','" & Val(NetchargeLBL.Text) & "' ,'" & Val(MAINFORM.CompanyName.Tag) & "','','0','" & TransactionDate & Format(Now, " hh:mm:ss ttt") & "',N'" & TMessage.Text.Replace("'", "''") & "' ,N'" & Val(LAdditional.Text) & "' )")
+            If Saved = True Then Me.TInvoice.AccessibleDescription = ""
+            If Saved = False Then
                 If i <= 1 Then
                     i = i + 1
                     GoTo ReInsert
@@ -86,8 +86,8 @@ ReInsert:
                 Action = "insert"
             End If
         ElseIf Me.Mode = "VIEW" Then
-            CashCredit = General_Class.Cmd_Execute("UPDATE " & TABLE & "_Header SET Remarks4=N'" & Val(LAdditional.Text) & "',Account=" & TAccount.Tag & ",Contra=1,Doctor=NULL,Patient=NULL,Pricelist='" & TPricelist.Text & "',Date='" & TransactionDate & "',BillTime='" & Tym & "',Quantity='" & Val(LQty.Text) & "',FreeProductQty='" & Val(LFreeQty.Text) & "',TotalItems='" & Val(PGrid.RowCount) & "',Tax='" & Val(LTax.Text) & "',Salesman=" & Salesman & ",Discount='" & Val(LDiscount.Text) & "',Discount1='" & Val(LDiscount_II.Text) & "',PointDiscount='" & Val(PointDisc) & "',PointsCustomer=" & PointsAccount & ",NetAmount='" & Val(LNetAmount.Text) & "',InvoiceValue='" & InvAmt & "',RoundedPaise='" & RoundedPaise & "',Systemname='" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "',Status=0,TowardsVNo='',DiscountID=" & DiscID & ",Gross='" & Val(LGross.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',CashAccount=" & Paymode & ",Remarks1='',CashReceipt='" & CPayamount & "',CashRefund='0',Message=N'" & TMessage.Text.Replace("'", "''") & "' Where VNo='" & TInvoice.Text & "'")
-            If CashCredit = True Then
+            Saved = General_Class.Cmd_Execute("UPDATE " & TABLE & "_Header SET Remarks4=N'" & Val(LAdditional.Text) & "',Account=" & TAccount.Tag & ",Contra=1,Doctor=NULL,Patient=NULL,Pricelist='" & TPricelist.Text & "',Date='" & TransactionDate & "',BillTime='" & Tym & "',Quantity='" & Val(LQty.Text) & "',FreeProductQty='" & Val(LFreeQty.Text) & "',TotalItems='" & Val(PGrid.RowCount) & "',Tax='" & Val(LTax.Text) & "',Salesman=" & Salesman & ",Discount='" & Val(LDiscount.Text) & "',Discount1='" & Val(LDiscount_II.Text) & "',PointDiscount='" & Val(PointDisc) & "',PointsCustomer=" & PointsAccount & ",NetAmount='" & Val(LNetAmount.Text) & "',InvoiceValue='" & InvAmt & "',RoundedPaise='" & RoundedPaise & "',Systemname='" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "',Status=0,TowardsVNo='',DiscountID=" & DiscID & ",Gross='" & Val(LGross.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',CashAccount=" & CashAccount & ",Remarks1='',CashReceipt='" & CashReceipt & "',CashRefund='0',Message=N'" & TMessage.Text.Replace("'", "''") & "' Where VNo='" & TInvoice.Text & "'")
+            If Saved = True Then
                 General_Class.Cmd_Execute("Delete from " & Me.TABLE & "_body where vno='" & Me.TInvoice.Text & "'")
             End If
             Action = "update"
@@ -99,39 +99,39 @@ ReInsert:
             End If
         End If
 
-        If CashCredit = True Then
+        If Saved = True Then
             For j As Integer = 0 To PGrid.RowCount - 2
                 AssignInfo(j)
                 If IsDBNull(PGrid.Rows(j).Cells("Weight").Value) = True Then PGrid.Rows(j).Cells("Weight").Value = ""
                 If IsDBNull(PGrid.Rows(j).Cells("WeightScale").Value) = True Then PGrid.Rows(j).Cells("WeightScale").Value = ""
                 If IsDBNull(PGrid.Rows(j).Cells("inclrate").Value) = True Then PGrid.Rows(j).Cells("inclrate").Value = 0
-                CLine = "INSERT INTO " & TABLE & "_Body (VNo,Product,Package,BatchNo,SalesRate,MRPRate,Purchaserate,Gross,Quantity,Pricelist,UnitQty,Unit,FreeProduct,FreeProductQty,Salesman,DiscountRate,DiscountAmount,Tax,TaxAmount,NetAmount,Variance,Weightscale,Weight,Inclrate,Company,Systemname,Username,Remarks1,deductionrate1,deductionamount1,deductionrate2,deductionamount2,Remarks2,Othercostamount1,Remarks3,Inc_GrossRate, Inc_GrossDiscount,Inc_Rate) VALUES ('" & TInvoice.Text & "','" & PGrid.Rows(j).Cells("Product").Tag & "','" & PGrid.Rows(j).Cells("Package").Value & "'," & PGrid.Rows(j).Cells("BatchNO").Tag & ",'" & Val(PGrid.Rows(j).Cells("Salesrate").Value) & "','" & Val(PGrid.Rows(j).Cells("MRPRate").Value) & "' ,'" & Val(PGrid.Rows(j).Cells("Purchaserate").Value) & "','" & Val(PGrid.Rows(j).Cells("Gross").Value) & "','" & Val(PGrid.Rows(j).Cells("Quantity").Value) & "','" & PGrid.Rows(j).Cells("Pricelist").Value & "','" & Val(PGrid.Rows(j).Cells("UnitQty").Value) & "','" & Val(PGrid.Rows(j).Cells("Unit").Tag) & "'," & PGrid.Rows(j).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(j).Cells("FreeProductQty").Value) & "'," & PGrid.Rows(j).Cells("Salesman").Tag & ",'" & Val(PGrid.Rows(j).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(j).Cells("DiscountAmount").Value) & "'," & PGrid.Rows(j).Cells("Tax").Tag & ",'" & Val(PGrid.Rows(j).Cells("TaxAmount").Value) & "','" & Val(PGrid.Rows(j).Cells("NetAmount").Value) & "','" & Val(PGrid.Rows(j).Cells("Variance").Value) & "','" & PGrid.Rows(j).Cells("WeightScale").Value & "','" & Val(PGrid.Rows(j).Cells("Weight").Value) & "','" & Val(PGrid.Rows(j).Cells("inclrate").Value) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & Val(MAINFORM.Systemname.Text) & "','" & Val(MAINFORM.Username.Tag) & "','" & Val(PGrid.Rows(j).Cells("Remarks1").Value) & "','" & Val(PGrid.Rows(j).Cells("deductionrate1").Value) & "','" & Val(PGrid.Rows(j).Cells("deductionamount1").Value) & "','" & Val(PGrid.Rows(j).Cells("deductionrate2").Value) & "','" & Val(PGrid.Rows(j).Cells("deductionamount2").Value) & "','" & PGrid.Rows(j).Cells(Remarks2.Name).Value & "','" & Val(PGrid.Rows(j).Cells(Othercostamount1.Name).Value) & "','" & Val(PGrid.Rows(j).Cells(WeightPlusQty.Name).Value) & "','" & Val(PGrid.Rows(j).Cells(Inc_GrossVat.Name).Value) & "', '" & Val(PGrid.Rows(j).Cells(Inc_GrossDiscount.Name).Value) & "','" & Val(PGrid.Rows(j).Cells(Inc_Rate.Name).Value) & "')"
-                If General_Class.Cmd_Execute(CLine) = False Then
-                    CashCredit = General_Class.Cmd_Execute("Delete from " & Me.TABLE & "_Body where vno='" & Me.TInvoice.Text & "'")
-                    CashCredit = General_Class.Cmd_Execute("Delete from " & Me.TABLE & "_header where vno='" & Me.TInvoice.Text & "'")
+                BodyInsertSql = "INSERT INTO " & TABLE & "_Body (VNo,Product,Package,BatchNo,SalesRate,MRPRate,Purchaserate,Gross,Quantity,Pricelist,UnitQty,Unit,FreeProduct,FreeProductQty,Salesman,DiscountRate,DiscountAmount,Tax,TaxAmount,NetAmount,Variance,Weightscale,Weight,Inclrate,Company,Systemname,Username,Remarks1,deductionrate1,deductionamount1,deductionrate2,deductionamount2,Remarks2,Othercostamount1,Remarks3,Inc_GrossRate, Inc_GrossDiscount,Inc_Rate) VALUES ('" & TInvoice.Text & "','" & PGrid.Rows(j).Cells("Product").Tag & "','" & PGrid.Rows(j).Cells("Package").Value & "'," & PGrid.Rows(j).Cells("BatchNO").Tag & ",'" & Val(PGrid.Rows(j).Cells("Salesrate").Value) & "','" & Val(PGrid.Rows(j).Cells("MRPRate").Value) & "' ,'" & Val(PGrid.Rows(j).Cells("Purchaserate").Value) & "','" & Val(PGrid.Rows(j).Cells("Gross").Value) & "','" & Val(PGrid.Rows(j).Cells("Quantity").Value) & "','" & PGrid.Rows(j).Cells("Pricelist").Value & "','" & Val(PGrid.Rows(j).Cells("UnitQty").Value) & "','" & Val(PGrid.Rows(j).Cells("Unit").Tag) & "'," & PGrid.Rows(j).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(j).Cells("FreeProductQty").Value) & "'," & PGrid.Rows(j).Cells("Salesman").Tag & ",'" & Val(PGrid.Rows(j).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(j).Cells("DiscountAmount").Value) & "'," & PGrid.Rows(j).Cells("Tax").Tag & ",'" & Val(PGrid.Rows(j).Cells("TaxAmount").Value) & "','" & Val(PGrid.Rows(j).Cells("NetAmount").Value) & "','" & Val(PGrid.Rows(j).Cells("Variance").Value) & "','" & PGrid.Rows(j).Cells("WeightScale").Value & "','" & Val(PGrid.Rows(j).Cells("Weight").Value) & "','" & Val(PGrid.Rows(j).Cells("inclrate").Value) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & Val(MAINFORM.Systemname.Text) & "','" & Val(MAINFORM.Username.Tag) & "','" & Val(PGrid.Rows(j).Cells("Remarks1").Value) & "','" & Val(PGrid.Rows(j).Cells("deductionrate1").Value) & "','" & Val(PGrid.Rows(j).Cells("deductionamount1").Value) & "','" & Val(PGrid.Rows(j).Cells("deductionrate2").Value) & "','" & Val(PGrid.Rows(j).Cells("deductionamount2").Value) & "','" & PGrid.Rows(j).Cells(Remarks2.Name).Value & "','" & Val(PGrid.Rows(j).Cells(Othercostamount1.Name).Value) & "','" & Val(PGrid.Rows(j).Cells(WeightPlusQty.Name).Value) & "','" & Val(PGrid.Rows(j).Cells(Inc_GrossVat.Name).Value) & "', '" & Val(PGrid.Rows(j).Cells(Inc_GrossDiscount.Name).Value) & "','" & Val(PGrid.Rows(j).Cells(Inc_Rate.Name).Value) & "')"
+                If General_Class.Cmd_Execute(BodyInsertSql) = False Then
+                    Saved = General_Class.Cmd_Execute("Delete from " & Me.TABLE & "_Body where vno='" & Me.TInvoice.Text & "'")
+                    Saved = General_Class.Cmd_Execute("Delete from " & Me.TABLE & "_header where vno='" & Me.TInvoice.Text & "'")
                     MsgBox(TInvoice.Text & " failed, please check the error")
                     LStatus.Text = "Please Check Line No " & j + 1
                     Return False
                 End If
             Next
 
-            If CashCredit = True Then
-                Save_Netcharges(CPaymode)
+            If Saved = True Then
+                Save_Netcharges(AccountType)
                 Sales_Return(TInvoice.Text, Val(LInvoicevalue.Text))
 
 
                 If Pointscustomer.Visible = True Then
                     Try
                         If Val(Pointscustomer.Tag) <> 0 Then
-                            Dim a1 As Integer = 0
+                            Dim PointsCredit As Integer = 0
                             Try
                                 Dim p1 As Object = Val(MAINFORM.GENERAL_OPTIONS_2("POINTS"))
                                 Dim p2 As Object = Val(MAINFORM.GENERAL_OPTIONS_3("POINTS"))
-                                a1 = (General_Class.SingleDecimal("Select SUM(Invoicevalue) from Sales_Header  where PointsCustomer ='" & Pointscustomer.Tag & "'") / p1) * p2
+                                PointsCredit = (General_Class.SingleDecimal("Select SUM(Invoicevalue) from Sales_Header  where PointsCustomer ='" & Pointscustomer.Tag & "'") / p1) * p2
                             Catch ex1 As Exception
 
                             End Try
-                            General_Class.Cmd_Execute("update master_account set pointscredit=" & Val(a1) & " Where Id='" & Val(Pointscustomer.Tag) & "'")
+                            General_Class.Cmd_Execute("update master_account set pointscredit=" & Val(PointsCredit) & " Where Id='" & Val(Pointscustomer.Tag) & "'")
                         End If
                     Catch ex As Exception
 

@@ -39,16 +39,16 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         Return True
     End Function
     Public Sub ASSINGNULLVALUE(ByVal I As Integer, ByVal COLNAME As String)
-        Dim FLAG As Boolean = False
-        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then FLAG = True
-        If FLAG = False Then
-            If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then FLAG = True
+        Dim TagIsEmpty As Boolean = False
+        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then TagIsEmpty = True
+        If TagIsEmpty = False Then
+            If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then TagIsEmpty = True
         End If
-        If FLAG = False Then
+        If TagIsEmpty = False Then
             ' Val gives 0 for non-numeric text, so any text tag is also rewritten to "Null".
-            If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then FLAG = True
+            If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then TagIsEmpty = True
         End If
-        If FLAG Then
+        If TagIsEmpty Then
             PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
         End If
     End Sub

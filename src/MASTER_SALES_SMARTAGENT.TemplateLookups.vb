@@ -86,32 +86,32 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         For i As Integer = 0 To PGrid.ColumnCount - 1
             PGrid.Columns(i).Visible = False
         Next
-        Dim Dtemp As New DataTable
+        Dim GridLayout As New DataTable
 
         PGrid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         CGrid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         ' A row with no visibility value counts as visible.
-        Dtemp = General_Class.Get_Datatable("Select Field,Width,ISNull(Visiblity,'True') As Visiblity,LabelName,Display_At,Readonlyfield From GridAdjustment Where GridName='" & EscapeSql(Salestype.Text) & "' Order By Display_At")
+        GridLayout = General_Class.Get_Datatable("Select Field,Width,ISNull(Visiblity,'True') As Visiblity,LabelName,Display_At,Readonlyfield From GridAdjustment Where GridName='" & EscapeSql(Salestype.Text) & "' Order By Display_At")
 
-        For i As Integer = 0 To Dtemp.Rows.Count - 1
+        For i As Integer = 0 To GridLayout.Rows.Count - 1
             Try
                 ' The whole block is skipped for a saved field that no longer matches a grid
                 ' column.
-                PGrid.Columns(Dtemp.Rows(i)(0)).Width = Val(Dtemp.Rows(i)(1))
-                PGrid.Columns(Dtemp.Rows(i)(0)).Visible = Dtemp.Rows(i)(2)
-                PGrid.Columns(Dtemp.Rows(i)(0)).HeaderText = Dtemp.Rows(i)(3)
-                PGrid.Columns(Dtemp.Rows(i)(0)).DisplayIndex = Val(Dtemp.Rows(i)(4))
-                PGrid.Columns(Dtemp.Rows(i)(0)).SortMode = DataGridViewColumnSortMode.NotSortable
+                PGrid.Columns(GridLayout.Rows(i)(0)).Width = Val(GridLayout.Rows(i)(1))
+                PGrid.Columns(GridLayout.Rows(i)(0)).Visible = GridLayout.Rows(i)(2)
+                PGrid.Columns(GridLayout.Rows(i)(0)).HeaderText = GridLayout.Rows(i)(3)
+                PGrid.Columns(GridLayout.Rows(i)(0)).DisplayIndex = Val(GridLayout.Rows(i)(4))
+                PGrid.Columns(GridLayout.Rows(i)(0)).SortMode = DataGridViewColumnSortMode.NotSortable
                 ' With Fill mode the saved widths act as proportions, e.g. widths 100 and 300 give
                 ' the columns a 1:3 share.
-                PGrid.Columns(Dtemp.Rows(i)(0)).FillWeight = (Val(Dtemp.Rows(i)(1)))
+                PGrid.Columns(GridLayout.Rows(i)(0)).FillWeight = (Val(GridLayout.Rows(i)(1)))
             Catch ex As Exception
             End Try
             Try
                 ' Accepts "true" or "1" in any case. Read-only is only ever set here, never
                 ' cleared.
-                If Dtemp.Rows(i)("Readonlyfield").ToString.ToLower = "true" Or Dtemp.Rows(i)("Readonlyfield").ToString.ToLower = "1" Then
-                    PGrid.Columns(Dtemp.Rows(i)(0)).ReadOnly = True
+                If GridLayout.Rows(i)("Readonlyfield").ToString.ToLower = "true" Or GridLayout.Rows(i)("Readonlyfield").ToString.ToLower = "1" Then
+                    PGrid.Columns(GridLayout.Rows(i)(0)).ReadOnly = True
                 End If
             Catch ex As Exception
             End Try
@@ -128,9 +128,9 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         Catch ex As Exception
         End Try
         Try
-            Dim ss As Integer = Val(MAINFORM.GENERAL_OPTIONS_1("SALESSUMMARYWIDTH"))
+            Dim SummaryWidth As Integer = Val(MAINFORM.GENERAL_OPTIONS_1("SALESSUMMARYWIDTH"))
             ' Sizes outside 301 to 500 keep the designer width.
-            If ss > 300 And ss <= 500 Then PNL_SUMMARY.Width = ss
+            If SummaryWidth > 300 And SummaryWidth <= 500 Then PNL_SUMMARY.Width = SummaryWidth
         Catch ex As Exception
         End Try
     End Sub
@@ -158,23 +158,23 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                 End If
             Case "Product"
                 CGrid.DataSource = Nothing
-                ' With no group, CP is the literal '' and the filter (''='' Or Parent='') matches
+                ' With no group, GroupFilter is the literal '' and the filter (''='' Or Parent='') matches
                 ' every product. With a group, only its children match.
-                Dim CP As String = "''"
-                If PGrid.CurrentRow.Cells("groupname").Value <> "" Then CP = "'" & EscapeSql(PGrid.CurrentRow.Cells("groupname").Value) & "'"
-                Dim PERM As String = ""
+                Dim GroupFilter As String = "''"
+                If PGrid.CurrentRow.Cells("groupname").Value <> "" Then GroupFilter = "'" & EscapeSql(PGrid.CurrentRow.Cells("groupname").Value) & "'"
+                Dim UserFilter As String = ""
                 Try
                     ' Products are limited to the current user only when multiuser billing is 1
                     ' and the user type is not ADMIN.
                     If Val(MAINFORM.GENERAL_OPTIONS_1("MULTIUSER_BILLING")) = 1 And MAINFORM.Usertype.Text <> "ADMIN" Then
                         ' Val turns the tag into a number, so a non-numeric tag filters on '0'.
-                        PERM = " And Username='" & CStr(Val(MAINFORM.Username.Tag)) & "'"
+                        UserFilter = " And Username='" & CStr(Val(MAINFORM.Username.Tag)) & "'"
                     Else
-                        PERM = ""
+                        UserFilter = ""
                     End If
                 Catch ex As Exception
                 End Try
-                CGrid.DataSource = General_Class.Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1("TOPSEARCH") & ") MP.ID,MP.NAME From Master_Product MP  Where (Mp.Name Like '%" & EscapeSql(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' )  And  (" & CP & "='' Or Parent=" & CP & ") And IsGroup=0 " & PERM & " Order By MP.Shortname")
+                CGrid.DataSource = General_Class.Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1("TOPSEARCH") & ") MP.ID,MP.NAME From Master_Product MP  Where (Mp.Name Like '%" & EscapeSql(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' )  And  (" & GroupFilter & "='' Or Parent=" & GroupFilter & ") And IsGroup=0 " & UserFilter & " Order By MP.Shortname")
                 If Not CGrid.DataSource Is Nothing Then
                     CGrid.Columns("ID").Visible = False
                     Try

@@ -36,7 +36,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     Sub RowSummationsCELLEND()
         Dim DLine As Decimal = 0
         Dim ItemLine As Decimal = 0
-        Dim FreeProductTotal As Decimal = 0
+        Dim BaseRate As Decimal = 0
         Dim Qty As Decimal = 0
         Dim UnitQty As Decimal = 0
         Dim CurrentTax As Decimal = 0
@@ -84,13 +84,13 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                 End If
                 ' A zero Qty throws here after Gross, tax, discount and UnitQty have already been
                 ' written, so only Purchaserate keeps its old value.
-                FreeProductTotal = ItemLine / Qty
-                PGrid.CurrentRow.Cells("Purchaserate").Value = FreeProductTotal
+                BaseRate = ItemLine / Qty
+                PGrid.CurrentRow.Cells("Purchaserate").Value = BaseRate
             Catch ex As Exception
             End Try
         Else
             Try
-                FreeProductTotal = Val(PGrid.CurrentRow.Cells("Purchaserate").Value)
+                BaseRate = Val(PGrid.CurrentRow.Cells("Purchaserate").Value)
                 PGrid.CurrentRow.Cells("UnitQty").Value = PGrid.CurrentRow.Cells("Quantity").Value * PGrid.CurrentRow.Cells("UnitQty").Tag
                 UnitQty = Val(PGrid.CurrentRow.Cells("UnitQty").Value)
                 If PGrid.CurrentRow.Tag = 1 Then
@@ -100,7 +100,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                 End If
                 ' Example of the forward path: rate 10 and Qty 5 give gross 50, a 10% discount of
                 ' 5, 18% tax on 45 of 8.1, and a net of 53.1.
-                ItemLine = Qty * FreeProductTotal
+                ItemLine = Qty * BaseRate
                 DisRate = Val(PGrid.Rows(PGrid.CurrentRow.Index).Cells("DiscountRate").Value)
                 discount = (DisRate / 100) * ItemLine
                 PGrid.Rows(PGrid.CurrentRow.Index).Cells("DiscountAmount").Value = discount
@@ -117,16 +117,16 @@ Partial Public Class MASTER_SALES_SMARTAGENT
 
 #Region "Suumation"
     Sub Summations(Optional ByVal actionFrom As String = "")
-        Dim DiscountAmount As Double = 0
+        Dim DiscountTotal As Double = 0
         Dim Gross As Double = 0
         Dim TaxTotal As Decimal = 0
-        Dim NetAmount As Double = 0
-        Dim Quantity As Decimal = 0
-        Dim PurchaseRate As Decimal = 0
+        Dim NetTotal As Double = 0
+        Dim QuantityTotal As Decimal = 0
+        Dim PurchaseTotal As Decimal = 0
         Dim UnitQtyTotal As Decimal = 0
         Dim FreeQtyTotal As Double = 0
         Dim MRPAmount As Decimal = 0
-        Dim weight As Decimal = 0
+        Dim WeightTotal As Decimal = 0
         Dim UnitQTYSUM As Decimal = 0
         Dim DiscountRate As Decimal = 0
         Try
@@ -138,9 +138,9 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                 Try
                     Gross = Gross + Val(PGrid.Rows(I).Cells("Gross").Value)
                     If PGrid.Rows(I).Tag = 1 Then
-                        Quantity = Quantity + Val(PGrid.Rows(I).Cells("UnitQty").Value)
+                        QuantityTotal = QuantityTotal + Val(PGrid.Rows(I).Cells("UnitQty").Value)
                     Else
-                        Quantity = Quantity + Val(PGrid.Rows(I).Cells("Quantity").Value)
+                        QuantityTotal = QuantityTotal + Val(PGrid.Rows(I).Cells("Quantity").Value)
                     End If
                     ' A null weight is written back into the grid as 0, not just treated as 0.
                     If IsDBNull(PGrid.Rows(I).Cells("weight").Value) Then
@@ -149,7 +149,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                     If PGrid.Rows(I).Cells("weight").Value Is Nothing Then
                         PGrid.Rows(I).Cells("weight").Value = 0
                     End If
-                    weight = weight + Val(PGrid.Rows(I).Cells("weight").Value)
+                    WeightTotal = WeightTotal + Val(PGrid.Rows(I).Cells("weight").Value)
                     UnitQTYSUM = UnitQTYSUM + Val(PGrid.Rows(I).Cells("UnitQty").Value)
                     If IsDBNull(PGrid.Rows(I).Cells("FreeProductQty").Value) Then
                         FreeQtyTotal += 0
@@ -157,39 +157,39 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                         FreeQtyTotal += Val(PGrid.Rows(I).Cells("FreeProductQty").Value)
                     End If
                     MRPAmount += CDec(Val(PGrid.Rows(I).Cells("Quantity").Value) * Val(PGrid.Rows(I).Cells("Mrprate").Value))
-                    DiscountAmount += Val(PGrid.Rows(I).Cells("DiscountAmount").Value)
+                    DiscountTotal += Val(PGrid.Rows(I).Cells("DiscountAmount").Value)
                     TaxTotal = TaxTotal + Val(PGrid.Rows(I).Cells("TaxAmount").Value)
-                    NetAmount += Val(PGrid.Rows(I).Cells("NetAmount").Value)
-                    PurchaseRate += Val(PGrid.Rows(I).Cells("PurchaseRate").Value) * Val(PGrid.Rows(I).Cells("Quantity").Value)
+                    NetTotal += Val(PGrid.Rows(I).Cells("NetAmount").Value)
+                    PurchaseTotal += Val(PGrid.Rows(I).Cells("PurchaseRate").Value) * Val(PGrid.Rows(I).Cells("Quantity").Value)
                 Catch ex As Exception
                 End Try
             Next
-            Dim LOTHERCHARGE As Decimal = 0
+            Dim InvoiceDiscountPercent As Decimal = 0
             Try
                 ' LDiscount_II.Tag holds the extra discount as a percentage of net.
-                LOTHERCHARGE = Val(LDiscount_II.Tag)
+                InvoiceDiscountPercent = Val(LDiscount_II.Tag)
             Catch ex As Exception
-                LOTHERCHARGE = 0
+                InvoiceDiscountPercent = 0
             End Try
             Dim grossValue As Object = Gross
             LTax.Text = TaxTotal
             UnitqtyLBL.Text = UnitQTYSUM
-            LQty.Text = Quantity
+            LQty.Text = QuantityTotal
             LFreeQty.Text = FreeQtyTotal
             LGross.Text = grossValue
-            LDiscount.Text = Math.Round(DiscountAmount, 2)
-            LNetAmount.Text = NetAmount
+            LDiscount.Text = Math.Round(DiscountTotal, 2)
+            LNetAmount.Text = NetTotal
             Try
                 ' With "%", the Tag percentage drives the amount and the text is only output.
                 If LDiscount_II.AccessibleName = "%" Then
-                    LDiscount_II.Text = Math.Round(NetAmount * (LOTHERCHARGE / 100), 2)
+                    LDiscount_II.Text = Math.Round(NetTotal * (InvoiceDiscountPercent / 100), 2)
                 Else
                     ' A typed amount is turned into a percentage of net so that it keeps tracking
                     ' net later. For example, 50 on a net of 2000 stores a Tag of 2.5. In "view"
                     ' the stored percentage is kept rather than taken from the text.
-                    If actionFrom.ToLower <> "view" Then LDiscount_II.Tag = Val(LDiscount_II.Text) / Val(NetAmount) * 100
-                    LOTHERCHARGE = Val(LDiscount_II.Tag)
-                    LDiscount_II.Text = Math.Round(NetAmount * (LOTHERCHARGE / 100), 2)
+                    If actionFrom.ToLower <> "view" Then LDiscount_II.Tag = Val(LDiscount_II.Text) / Val(NetTotal) * 100
+                    InvoiceDiscountPercent = Val(LDiscount_II.Tag)
+                    LDiscount_II.Text = Math.Round(NetTotal * (InvoiceDiscountPercent / 100), 2)
                 End If
             Catch ex As Exception
             End Try

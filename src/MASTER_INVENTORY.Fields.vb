@@ -23,11 +23,11 @@ Partial Public Class MASTER_INVENTORY
     Public BENEFIT_SEARCH As Integer = 0
     Public AFTER_SALES_HEADER_CLEAR As Integer = 0
     Dim HeaderIn As Boolean = False
-    Dim DataView As Boolean = False
+    Dim LoadingLastRow As Boolean = False
     Dim Stop_TC As Boolean = False
     Dim Ac_balance As Decimal = 0
     Dim Ac_creditlimit As Decimal = 0
-    Dim C_E_i_t As Integer = 0
+    Dim CellEditEnded As Integer = 0
     Dim Mode As String = "NEW"
     Dim Action As String = ""
     Dim ViewData As Boolean = False
@@ -36,7 +36,7 @@ Partial Public Class MASTER_INVENTORY
     Dim OLDCellRIndex As Integer = 0
     Dim OLDCellCIndex As Integer = 0
     Dim WEditMode As Boolean = False
-    Dim dontchangeDATE As Boolean = False
+    Dim DateChangeAllowed As Boolean = False
 
     ''' <summary>
     ''' The field initialisers above have already run when the controls are built here.

@@ -16,7 +16,7 @@ Partial Public Class MASTER_INVENTORY
     ''' those were typed.
     ''' </summary>
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
-        C_E_i_t = 1
+        CellEditEnded = 1
         Clear_Un_Releted_GridValue(e.RowIndex, e.ColumnIndex, "E")
         Dim Column As String = PGrid.Columns(e.ColumnIndex).Name
         If Array.IndexOf(Lookup_Columns, Column) >= 0 Then
@@ -39,7 +39,7 @@ Partial Public Class MASTER_INVENTORY
         HeaderIn = False
         Grid_Search_By = "Body"
         TAB_Enter_By = True
-        If e.KeyCode = Keys.Enter And C_E_i_t = 1 Then SendKeys.Send("{Left}") : C_E_i_t = 0
+        If e.KeyCode = Keys.Enter And CellEditEnded = 1 Then SendKeys.Send("{Left}") : CellEditEnded = 0
     End Sub
 
     ''' <summary>A line taken out is taken out of the totals.</summary>
@@ -112,7 +112,7 @@ Partial Public Class MASTER_INVENTORY
     Private Sub CGrid_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         If e.KeyCode <> Keys.Enter Or CGrid.CurrentRow Is Nothing Then Exit Sub
         e.Handled = True
-        C_E_i_t = 0
+        CellEditEnded = 0
         If Grid_Search_By = "Header" Then
             If HeaderBox IsNot Nothing Then Header_Pick(HeaderBox)
             Exit Sub

@@ -12,18 +12,18 @@ Partial Public Class MASTER_INVENTORY
             If DataIn Is Nothing Then
                 Exit Sub
             End If
-            Dim SPLITE() As String
-            Dim SPLITE1() As String
-            SPLITE = DataIn.Split(";")
+            Dim Entries() As String
+            Dim Pair() As String
+            Entries = DataIn.Split(";")
             Dim I As Integer
             ' Entries look like "KEY,value;". Stopping at Length - 2 skips the empty piece after
             ' the final ";".
-            For I = 0 To SPLITE.Length - 2
-                SPLITE1 = SPLITE(I).Split(",")
-                Select Case SPLITE1(0)
+            For I = 0 To Entries.Length - 2
+                Pair = Entries(I).Split(",")
+                Select Case Pair(0)
 
                     Case "BENEFIT_SEARCH"
-                        BENEFIT_SEARCH = Val(SPLITE1(1))
+                        BENEFIT_SEARCH = Val(Pair(1))
                         ' The column is shown only when the local file sets 1 and exactly one
                         ' matching General_Settings row exists. A duplicate row would give a count
                         ' of 2 and hide it.
@@ -42,7 +42,7 @@ Partial Public Class MASTER_INVENTORY
         End Try
     End Sub
     Private Sub BTN_Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Refresh.Click
-        Master_Sales_Load(sender, e)
+        Form_Load(sender, e)
     End Sub
     Private Sub BTNSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSearch.Click
         Using p = New SEARCHDIALOG
@@ -141,18 +141,18 @@ Partial Public Class MASTER_INVENTORY
 
                 Cmd_Execute("Delete from Netcharges_Body Where VNo='" & SqlText(TInvoice.Text) & "'")
                 Dim SQL As String = " Insert Into Netcharges_Body(VNo,Contra,Account,Type,Debit,Credit,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6)"
-                Dim spliter() As String
-                Dim spliter1() As String
+                Dim ChargeLines() As String
+                Dim Fields() As String
                 Dim I As Integer
-                Dim txtvalue As String
+                Dim ValuesSql As String
                 ' Each charge line is split into fields on "`". Field 0 is "add" or "less"
                 ' (case-insensitive), field 1 is the account, and field 2 is the amount. Fields from
                 ' index 3 onward are appended in order.
-                spliter = NetchargeLBL.AccessibleDescription.Split("~")
-                For I = 0 To spliter.Length - 2
-                    txtvalue = " Values ('" & SqlText(TInvoice.Text) & "','" & SqlText(Convert.ToString(SalesType.Tag)) & "'"
-                    spliter1 = spliter(I).Split("`")
-                    txtvalue = txtvalue & ",'" & SqlText(spliter1(1)) & "','" & SqlText(spliter1(0)) & "'"
+                ChargeLines = NetchargeLBL.AccessibleDescription.Split("~")
+                For I = 0 To ChargeLines.Length - 2
+                    ValuesSql = " Values ('" & SqlText(TInvoice.Text) & "','" & SqlText(Convert.ToString(SalesType.Tag)) & "'"
+                    Fields = ChargeLines(I).Split("`")
+                    ValuesSql = ValuesSql & ",'" & SqlText(Fields(1)) & "','" & SqlText(Fields(0)) & "'"
                     ' Field 2 goes in the first of the two amount values and '0' in the second, or
                     ' the other way round. Which way depends on the table and on acttype. For
                     ' sales with acttype 1, "add" fills the first value. For any other table with
@@ -160,49 +160,49 @@ Partial Public Class MASTER_INVENTORY
                     ' case.
                     If TABLE.ToLower = "sales" Then
                         If acttype = 1 Then
-                            If spliter1(0).ToLower = "add" Then
-                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
-                                txtvalue = txtvalue & ",'0'"
+                            If Fields(0).ToLower = "add" Then
+                                ValuesSql = ValuesSql & ",'" & SqlText(Fields(2)) & "'"
+                                ValuesSql = ValuesSql & ",'0'"
                             Else
-                                txtvalue = txtvalue & ",'0'"
-                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                                ValuesSql = ValuesSql & ",'0'"
+                                ValuesSql = ValuesSql & ",'" & SqlText(Fields(2)) & "'"
                             End If
                         Else
-                            If spliter1(0).ToLower = "less" Then
-                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
-                                txtvalue = txtvalue & ",'0'"
+                            If Fields(0).ToLower = "less" Then
+                                ValuesSql = ValuesSql & ",'" & SqlText(Fields(2)) & "'"
+                                ValuesSql = ValuesSql & ",'0'"
                             Else
-                                txtvalue = txtvalue & ",'0'"
-                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                                ValuesSql = ValuesSql & ",'0'"
+                                ValuesSql = ValuesSql & ",'" & SqlText(Fields(2)) & "'"
                             End If
                         End If
 
                     Else
                         If acttype = 1 Then
-                            If spliter1(0).ToLower = "less" Then
-                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
-                                txtvalue = txtvalue & ",'0'"
+                            If Fields(0).ToLower = "less" Then
+                                ValuesSql = ValuesSql & ",'" & SqlText(Fields(2)) & "'"
+                                ValuesSql = ValuesSql & ",'0'"
                             Else
-                                txtvalue = txtvalue & ",'0'"
-                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                                ValuesSql = ValuesSql & ",'0'"
+                                ValuesSql = ValuesSql & ",'" & SqlText(Fields(2)) & "'"
                             End If
                         Else
-                            If spliter1(0).ToLower = "add" Then
-                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
-                                txtvalue = txtvalue & ",'0'"
+                            If Fields(0).ToLower = "add" Then
+                                ValuesSql = ValuesSql & ",'" & SqlText(Fields(2)) & "'"
+                                ValuesSql = ValuesSql & ",'0'"
                             Else
-                                txtvalue = txtvalue & ",'0'"
-                                txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                                ValuesSql = ValuesSql & ",'0'"
+                                ValuesSql = ValuesSql & ",'" & SqlText(Fields(2)) & "'"
                             End If
                         End If
 
                     End If
-                    txtvalue = txtvalue & ",'" & SqlText(spliter1(2)) & "'"
+                    ValuesSql = ValuesSql & ",'" & SqlText(Fields(2)) & "'"
                     Dim Counter As Integer
-                    For Counter = 3 To spliter1.Length - 1
-                        txtvalue = txtvalue & ",'" & SqlText(spliter1(Counter)) & "'"
+                    For Counter = 3 To Fields.Length - 1
+                        ValuesSql = ValuesSql & ",'" & SqlText(Fields(Counter)) & "'"
                     Next
-                    Dim Success As Boolean = Cmd_Execute(SQL & txtvalue & ")")
+                    Dim Success As Boolean = Cmd_Execute(SQL & ValuesSql & ")")
                 Next
 
             End If
@@ -219,22 +219,22 @@ Partial Public Class MASTER_INVENTORY
     Function Load_Netcharges() As String
         Dim STR As String = ""
         Try
-            Dim DT As New DataTable
-            DT = Get_Datatable("Select Type,Account,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6 From Netcharges_Body Where Vno='" & SqlText(TInvoice.Text) & "'")
+            Dim Charges As New DataTable
+            Charges = Get_Datatable("Select Type,Account,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6 From Netcharges_Body Where Vno='" & SqlText(TInvoice.Text) & "'")
             Dim ROWE As Integer
             Dim x As Integer
-            For ROWE = 0 To DT.Rows.Count - 1
-                For x = 0 To DT.Columns.Count - 1
+            For ROWE = 0 To Charges.Rows.Count - 1
+                For x = 0 To Charges.Columns.Count - 1
                     ' Every field ends with "`", so splitting a row gives an extra empty last
                     ' piece.
-                    STR = STR & DT.Rows(ROWE).Item(x) & "`"
+                    STR = STR & Charges.Rows(ROWE).Item(x) & "`"
                 Next
                 STR = STR & "~"
             Next
             ' When nothing is stored yet, the unsaved string is returned, so charges entered
             ' earlier still show in the dialog. An exception returns whatever was built up to that
             ' point.
-            If DT.Rows.Count = 0 Then
+            If Charges.Rows.Count = 0 Then
                 Return NetchargeLBL.AccessibleDescription
             End If
 
@@ -248,8 +248,8 @@ Partial Public Class MASTER_INVENTORY
     Private Sub BTN_PointsIssue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
-    Private Sub Master_Sales_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        dontchangeDATE = False
+    Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        DateChangeAllowed = False
         Set_accFOCUS("TDate", False)
     End Sub
     Private Sub PGrid_UserDeletingRow(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles PGrid.UserDeletingRow

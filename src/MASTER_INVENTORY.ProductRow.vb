@@ -14,9 +14,9 @@ Partial Public Class MASTER_INVENTORY
             If Indexfrom = "Textbox" And ProductID <> "" And I = 0 Then
                 If NEGATIVESTOCK("MASTER_PRODUCT", ProductID) = False Then Exit Sub
                 I = PRODUCTEXIST(DT.Rows(0)("Product"), 0, "ExistQty")
-                Dim ApportionID As String
-                ApportionID = General_Class.SingleString("select (select Name from Master_Unit Where mpl.Unit =ID) from Master_Pricelist mpl where round(Qty,0)=1 and '" & DT.Rows(0)("Product") & "'=ProductName")
-                If MAINFORM.GENERAL_OPTIONS_1("SEPARATE_ROW_UNIT") = ApportionID Then I = 10001
+                Dim SingleUnitName As String
+                SingleUnitName = General_Class.SingleString("select (select Name from Master_Unit Where mpl.Unit =ID) from Master_Pricelist mpl where round(Qty,0)=1 and '" & DT.Rows(0)("Product") & "'=ProductName")
+                If MAINFORM.GENERAL_OPTIONS_1("SEPARATE_ROW_UNIT") = SingleUnitName Then I = 10001
                 If I = 10001 Then PGrid.Rows.Add() : I = PGrid.Rows.Count - 2
                 TBatchNo.Clear()
                 Dim D As Double = 0
@@ -26,7 +26,7 @@ Partial Public Class MASTER_INVENTORY
                     D = Val(TQuantity.Text)
                 End If
 
-                If MAINFORM.GENERAL_OPTIONS_1("SEPARATE_ROW_UNIT") = ApportionID Then
+                If MAINFORM.GENERAL_OPTIONS_1("SEPARATE_ROW_UNIT") = SingleUnitName Then
                     PGrid.Rows(I).Cells("Quantity").Value = PRODUCTEXIST(DT.Rows(0)("Product"), D, "")
                 Else
                     PGrid.Rows(I).Cells("Quantity").Value = PRODUCTEXIST(DT.Rows(0)("Product"), D, "Qty")
@@ -114,9 +114,9 @@ Partial Public Class MASTER_INVENTORY
 
             Dim SRate As Decimal = PGrid.Rows(I).Cells("SalesRate").Value
             Dim Dis As Decimal = PGrid.Rows(I).Cells("DiscountRate").Value
-            Dim QQQ As Decimal
-            QQQ = PGrid.Rows(I).Cells("UnitQty").Value
-            Dim DisAmount As Decimal = (SRate * (Dis / 100)) * QQQ
+            Dim PricedQty As Decimal
+            PricedQty = PGrid.Rows(I).Cells("UnitQty").Value
+            Dim DisAmount As Decimal = (SRate * (Dis / 100)) * PricedQty
 
             PGrid.Rows(I).Cells("inclrate").ToolTipText = SRate
             PGrid.Rows(I).Cells("DiscountAmount").Value = Math.Round(DisAmount, 2)
@@ -153,8 +153,8 @@ Partial Public Class MASTER_INVENTORY
 
     Public Function SECRETCODE(ByVal D As String) As String
         Try
-            Dim GG As String = D.ToString.Replace("0", "o").Replace("1", "a").Replace("2", "b").Replace("3", "c").Replace("4", "d").Replace("5", "e").Replace("6", "f").Replace("7", "g").Replace("8", "h").Replace("9", "i")
-            Return (GG)
+            Dim Coded As String = D.ToString.Replace("0", "o").Replace("1", "a").Replace("2", "b").Replace("3", "c").Replace("4", "d").Replace("5", "e").Replace("6", "f").Replace("7", "g").Replace("8", "h").Replace("9", "i")
+            Return (Coded)
         Catch ex As Exception
             Return "o"
         End Try

@@ -8,7 +8,7 @@ Partial Public Class MASTER_INVENTORY
     ' The date the voucher keeps while dates are locked (see TDate_ValueChanged).
     Private Voucher_Date As Date = Today
 
-    Private Sub Master_Sales_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If MAINFORM.Usertype.Text <> "ADMIN" And Val(MAINFORM.GENERAL_OPTIONS_1("DISABLE_SEARCH_EXCEPT_ADMIN") & "") = 1 Then BTNSearch.Enabled = False
         BTN_Local_UserID.Tag = Val(MAINFORM.Username.Tag) : BTN_Local_UserID.Text = MAINFORM.Username.Text
         PGrid.AllowUserToAddRows = True : FRMCLOSED = False
@@ -30,7 +30,7 @@ Partial Public Class MASTER_INVENTORY
         Goto_Edit(sender, e)
     End Sub
 
-    Private Sub Master_Sales_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If PGrid.RowCount = 1 Then
             FRMCLOSED = True
         Else
@@ -69,10 +69,10 @@ Partial Public Class MASTER_INVENTORY
 
     ''' <summary>
     ''' With SET_DISABLE_USERDATE_CHANGE_ONLY_CASHIER a user other than ADMIN cannot change the
-    ''' voucher's date, until an admin or manager password (Ctrl+I) allows it (dontchangeDATE).
+    ''' voucher's date, until an admin or manager password (Ctrl+I) allows it (DateChangeAllowed).
     ''' </summary>
     Private Sub TDate_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TDate.ValueChanged
-        If Mode = "VIEW" Or dontchangeDATE Or MAINFORM.Usertype.Text = "ADMIN" Or Val(MAINFORM.GENERAL_OPTIONS_1("SET_DISABLE_USERDATE_CHANGE_ONLY_CASHIER") & "") <> 1 Then
+        If Mode = "VIEW" Or DateChangeAllowed Or MAINFORM.Usertype.Text = "ADMIN" Or Val(MAINFORM.GENERAL_OPTIONS_1("SET_DISABLE_USERDATE_CHANGE_ONLY_CASHIER") & "") <> 1 Then
             Voucher_Date = TDate.Value
         ElseIf TDate.Value <> Voucher_Date Then
             TDate.Value = Voucher_Date

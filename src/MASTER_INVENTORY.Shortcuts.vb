@@ -13,18 +13,18 @@ Partial Public Class MASTER_INVENTORY
                 CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") MP.ID, MP.Name,MP.Description1, MP.Description2,MP.Description3  From Master_Benefit MP  Where Mp.NAME Like '%" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' Order By MP.Name")
                 If Not CGrid.DataSource Is Nothing Then CGrid.Columns("ID").Visible = False
             Case "Product"
-                Dim CalText As String = ""
-                If SingleInteger("SELECT COUNT(*)  FROM General_Settings  WHERE Description ='BENEFIT_SEARCH' AND VALUE1=1", False) = 1 And BENEFIT_SEARCH = 1 Then CalText = " AND BENEFITNAME In(Select ID From Master_Benefit Where Name Like '%" & SqlQuote(PGrid.CurrentRow.Cells("BENEFIT").Value) & "%')"
+                Dim BenefitFilter As String = ""
+                If SingleInteger("SELECT COUNT(*)  FROM General_Settings  WHERE Description ='BENEFIT_SEARCH' AND VALUE1=1", False) = 1 And BENEFIT_SEARCH = 1 Then BenefitFilter = " AND BENEFITNAME In(Select ID From Master_Benefit Where Name Like '%" & SqlQuote(PGrid.CurrentRow.Cells("BENEFIT").Value) & "%')"
                 CGrid.DataSource = Nothing
-                CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") MP.ID,MP.NAME,MP.SHORTNAME,MP.PARENT,MP.DESCRIPTION,MP.QUANTITY AS BALANCE  From Master_Product MP  Where (Mp.ShortName='" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "' Or MP.Parent='" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "' OR MP.Name= '" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "' )" & CalText & "  Order By MP.Shortname")
+                CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") MP.ID,MP.NAME,MP.SHORTNAME,MP.PARENT,MP.DESCRIPTION,MP.QUANTITY AS BALANCE  From Master_Product MP  Where (Mp.ShortName='" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "' Or MP.Parent='" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "' OR MP.Name= '" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "' )" & BenefitFilter & "  Order By MP.Shortname")
                 If Not CGrid.DataSource Is Nothing Then CGrid.Columns("ID").Visible = False
             Case "FreeProduct"
                 CGrid.DataSource = Nothing
                 CGrid.DataSource = Get_Datatable("Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") MP.ID,MP.NAME,MP.SHORTNAME,MP.PARENT,MP.DESCRIPTION,MP.QUANTITY AS BALANCE  From Master_Product MP  Where (Mp.ShortName Like '%" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' Or MP.Parent   Like '%" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' OR MP.Name   Like '%" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' )  Order By MP.Shortname")
                 If Not CGrid.DataSource Is Nothing Then CGrid.Columns("ID").Visible = False
             Case "Salesman"
-                Dim CatID As String = Salesman.Tag.ToString.Replace("group", CStr(PGrid.CurrentRow.Cells("product").Value))
-                CGrid.DataSource = Get_Datatable("With T As (Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") ROW_NUMBER () Over (Order By Name) as TID, ID,Name,Fullname,Parent as Status From Master_Account Where AccountType=6 AND ISGROUP=0 And Name Like '%" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' " & CatID & " ) Select ID,Name,Fullname, Status  From T Where Name Like '" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' Union All Select ID,Name,Fullname, Status From T Where ID Not In (Select ID From T Where Name Like '" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%')")
+                Dim SalesmanFilter As String = Salesman.Tag.ToString.Replace("group", CStr(PGrid.CurrentRow.Cells("product").Value))
+                CGrid.DataSource = Get_Datatable("With T As (Select TOP(" & MAINFORM.GENERAL_OPTIONS_1.Item("TOPSEARCH") & ") ROW_NUMBER () Over (Order By Name) as TID, ID,Name,Fullname,Parent as Status From Master_Account Where AccountType=6 AND ISGROUP=0 And Name Like '%" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' " & SalesmanFilter & " ) Select ID,Name,Fullname, Status  From T Where Name Like '" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%' Union All Select ID,Name,Fullname, Status From T Where ID Not In (Select ID From T Where Name Like '" & SqlQuote(PGrid.CurrentRow.Cells(PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name).Value) & "%')")
                 If Not CGrid.DataSource Is Nothing Then CGrid.Columns("ID").Visible = False
             Case "Quantity"
                 If MAINFORM.GENERAL_OPTIONS_1.Item("Petrolbunk") <> 1 Then CGrid.DataSource = Get_Datatable("Select Top(10) VNo, Date,Quantity,Discount,Discount1,NetAmount   From " & TABLE & "_Header SH Where Account='" & TAccount.Tag & "' Order By DBO.RemoveChar (VNO) Desc")
@@ -44,24 +44,24 @@ Partial Public Class MASTER_INVENTORY
         Return Convert.ToString(value).Replace("'", "''")
     End Function
 
-    Private Sub Master_Product_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         WEditMode = False
         If e.KeyCode = Keys.Enter Then If Not TAB_Enter_By Then If Not HeaderIn Then SendKeys.Send("{TAB }")
         Dim CTRL As Boolean = False : CTRL = My.Computer.Keyboard.CtrlKeyDown
         If e.KeyCode = Keys.U And CTRL Then
-            Dim SEARCHDIALOG As New Logon_Search : SEARCHDIALOG.Tag = "Username"
-            If SEARCHDIALOG.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                BTN_Local_UserID.Text = SEARCHDIALOG.SEARCHTXT.Text
-                BTN_Local_UserID.Tag = SingleInteger("select id from Master_User where name='" & SqlQuote(SEARCHDIALOG.SEARCHTXT.Text) & "'", False)
+            Dim UserSearch As New Logon_Search : UserSearch.Tag = "Username"
+            If UserSearch.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                BTN_Local_UserID.Text = UserSearch.SEARCHTXT.Text
+                BTN_Local_UserID.Tag = SingleInteger("select id from Master_User where name='" & SqlQuote(UserSearch.SEARCHTXT.Text) & "'", False)
             End If
         End If
         If e.KeyCode = Keys.S And CTRL Then sender.Name = "BTNSave" : BTNSave_Click(sender, e)
         If e.KeyCode = Keys.I And CTRL Then
             If PASSWORDFORM.ShowDialog = Windows.Forms.DialogResult.OK Then
                 If Not 0 = SingleInteger("select Count(*) from Master_User Where UserType in ('ADMIN','MANAGER') And Password='" & SqlQuote(PASSWORDFORM.TextBox1.Text) & "'", False) Then
-                    dontchangeDATE = True : MsgBox("Date option enabled temporary")
+                    DateChangeAllowed = True : MsgBox("Date option enabled temporary")
                 Else
-                    dontchangeDATE = False : MsgBox("Sorry,password failed")
+                    DateChangeAllowed = False : MsgBox("Sorry,password failed")
                 End If
             End If
         End If
@@ -101,13 +101,13 @@ Partial Public Class MASTER_INVENTORY
     ' -------------- Point Sales Functions ------------'
     Sub ADDPOINTSCUSTOMER()
         If MAINFORM.GENERAL_OPTIONS_1.Item("POINTS") = 1 Then
-            Dim SEARCHDIALOG As New POINTSCUSTOMER
-            If SEARCHDIALOG.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                PointsIDLbl.Tag = SingleInteger("Select Id from Master_Account Where Name='" & SqlQuote(SEARCHDIALOG.TPOINTSID.Text) & "'", False) : PointsIDLbl.Text = SingleString("Select Name+'-'+FullName from Master_Account Where ID='" & PointsIDLbl.Tag & "'")
+            Dim PointsDialog As New POINTSCUSTOMER
+            If PointsDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                PointsIDLbl.Tag = SingleInteger("Select Id from Master_Account Where Name='" & SqlQuote(PointsDialog.TPOINTSID.Text) & "'", False) : PointsIDLbl.Text = SingleString("Select Name+'-'+FullName from Master_Account Where ID='" & PointsIDLbl.Tag & "'")
                 PointsInfoLBL.Text = SingleString("Select Phone1+'-'+City from Master_Account Where ID='" & PointsIDLbl.Tag & "'")
                 ADDPOINTS(PointsIDLbl.Tag) : Summations("") : If TBatchNo.Visible Then TBatchNo.Focus()
             End If
-            SEARCHDIALOG.Dispose()
+            PointsDialog.Dispose()
 
         End If
     End Sub
@@ -125,19 +125,19 @@ Partial Public Class MASTER_INVENTORY
                 If MAINFORM.GENERAL_OPTIONS_1.Item("POINTS") = 1 Then
                     Dim GOP_CAL As String = MAINFORM.GENERAL_OPTIONS_4.Item("POINTS")
                     If MAINFORM.GENERAL_OPTIONS_4.Item("POINTS") = "SPOTPOINTDISCOUNT" Then
-                        Dim GOP_DIVID As Object = Val(MAINFORM.GENERAL_OPTIONS_2.Item("POINTS"))
-                        Dim GOP_MULTI As Object = Val(MAINFORM.GENERAL_OPTIONS_3.Item("POINTS"))
-                        Dim GOP_MULTI1 As Object = Val(MAINFORM.GENERAL_OPTIONS_1.Item("POINTSDISCOUNT"))
-                        CPointLbl.Text = (Math.Round((Val(NetAmountLBL.Tag) / GOP_DIVID), 0) * GOP_MULTI)
+                        Dim AmountPerStep As Object = Val(MAINFORM.GENERAL_OPTIONS_2.Item("POINTS"))
+                        Dim PointsPerStep As Object = Val(MAINFORM.GENERAL_OPTIONS_3.Item("POINTS"))
+                        Dim DiscountPerPoint As Object = Val(MAINFORM.GENERAL_OPTIONS_1.Item("POINTSDISCOUNT"))
+                        CPointLbl.Text = (Math.Round((Val(NetAmountLBL.Tag) / AmountPerStep), 0) * PointsPerStep)
                         OPointLbl.Text = 0 : TPointLbl.Text = Val(CPointLbl.Text) : IPointLbl.Text = Val(CPointLbl.Text)
-                        PointDiscountLBL.Text = Val(IPointLbl.Text) * GOP_MULTI1
+                        PointDiscountLBL.Text = Val(IPointLbl.Text) * DiscountPerPoint
                     ElseIf MAINFORM.GENERAL_OPTIONS_4.Item("POINTS") = "CREDITPOINTDISCOUNT" Then
-                        Dim GOP_DIVID As Object = Val(MAINFORM.GENERAL_OPTIONS_2.Item("POINTS"))
-                        Dim GOP_MULTI As Object = Val(MAINFORM.GENERAL_OPTIONS_3.Item("POINTS"))
-                        Dim GOP_MULTI1 As Object = Val(MAINFORM.GENERAL_OPTIONS_1.Item("POINTSDISCOUNT"))
-                        CPointLbl.Text = (Math.Round((Val(NetAmountLBL.Tag) / GOP_DIVID), 0) * GOP_MULTI)
-                        Dim TEMPAMT_CR As Decimal = ((SingleDecimal("Select SUM(Invoicevalue) from Sales_Header  where vno<>'" & SqlQuote(TInvoice.Text) & "' And PointsCustomer ='" & pc & "'") / GOP_DIVID) * GOP_MULTI)
-                        Dim TEMPAMT_DR As Decimal = ((SingleDecimal("Select ABS(IsNull(SUM(debit),0)-IsNull(SUM(credit),0)) from pointsissue where vno<>'" & SqlQuote(TInvoice.Text) & "' and PointsCustomer ='" & pc & "'") * GOP_DIVID) / GOP_MULTI)
+                        Dim AmountPerStep As Object = Val(MAINFORM.GENERAL_OPTIONS_2.Item("POINTS"))
+                        Dim PointsPerStep As Object = Val(MAINFORM.GENERAL_OPTIONS_3.Item("POINTS"))
+                        Dim DiscountPerPoint As Object = Val(MAINFORM.GENERAL_OPTIONS_1.Item("POINTSDISCOUNT"))
+                        CPointLbl.Text = (Math.Round((Val(NetAmountLBL.Tag) / AmountPerStep), 0) * PointsPerStep)
+                        Dim TEMPAMT_CR As Decimal = ((SingleDecimal("Select SUM(Invoicevalue) from Sales_Header  where vno<>'" & SqlQuote(TInvoice.Text) & "' And PointsCustomer ='" & pc & "'") / AmountPerStep) * PointsPerStep)
+                        Dim TEMPAMT_DR As Decimal = ((SingleDecimal("Select ABS(IsNull(SUM(debit),0)-IsNull(SUM(credit),0)) from pointsissue where vno<>'" & SqlQuote(TInvoice.Text) & "' and PointsCustomer ='" & pc & "'") * AmountPerStep) / PointsPerStep)
 
 
                         OPointLbl.Text = TEMPAMT_CR - TEMPAMT_DR

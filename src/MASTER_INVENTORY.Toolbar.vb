@@ -55,9 +55,9 @@ Partial Public Class MASTER_INVENTORY
         If CreditLimit() Then Exit Sub
         If TInvoice.Text = "" Then MsgBox("Invalid VNo") : Exit Sub
 
-        Dim SaveHeader As Boolean = Me.SaveHeader()
+        Dim Saved As Boolean = Me.SaveHeader()
         Dim savemode As String = sender.Name.ToString.Substring(3).ToUpper
-        If SaveHeader Then
+        If Saved Then
             Using BILL As New INVOICE_BILL
                 Try
                     BILL.AccessibleName = SalesType.Text
@@ -98,13 +98,13 @@ Partial Public Class MASTER_INVENTORY
 
     End Sub
     Private Sub SaveTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim SaveHeader As Boolean = True
+        Dim TemplateSaved As Boolean = True
         Dim i As Integer = 0
         For n As Integer = 0 To PGrid.ColumnCount - 1
             If SingleInteger("Select Count(*) From GridAdjustment Where Field='" & PGrid.Columns(n).Name.Replace("'", "''") & "' And GridName='" & SalesType.Text.Replace("'", "''") & "'") = 0 Then
-                SaveHeader = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SalesType.Text.Replace("'", "''") & "','" & PGrid.Columns(n).Name.Replace("'", "''") & "','" & PGrid.Columns(n).Width & "','" & PGrid.Columns(n).HeaderText.Replace("'", "''") & "','" & PGrid.Columns(n).Visible & "','" & PGrid.Columns(n).DisplayIndex & "')") And SaveHeader
+                TemplateSaved = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SalesType.Text.Replace("'", "''") & "','" & PGrid.Columns(n).Name.Replace("'", "''") & "','" & PGrid.Columns(n).Width & "','" & PGrid.Columns(n).HeaderText.Replace("'", "''") & "','" & PGrid.Columns(n).Visible & "','" & PGrid.Columns(n).DisplayIndex & "')") And TemplateSaved
             Else
-                SaveHeader = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(n).Width & "' Where Field='" & PGrid.Columns(n).Name.Replace("'", "''") & "' And GridName='" & SalesType.Text.Replace("'", "''") & "'") And SaveHeader
+                TemplateSaved = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(n).Width & "' Where Field='" & PGrid.Columns(n).Name.Replace("'", "''") & "' And GridName='" & SalesType.Text.Replace("'", "''") & "'") And TemplateSaved
             End If
         Next
         i = 0
@@ -118,16 +118,16 @@ Partial Public Class MASTER_INVENTORY
             Dim LabelWidth As Integer = HeaderControls("L" & Field).Width
             Field = controlnames(j)
             If SingleInteger("Select Count(*) From HeaderAdjustment Where Field='" & Field.Replace("'", "''") & "' And HeaderName='" & SalesType.Text.Replace("'", "''") & "'") = 0 Then
-                SaveHeader = Cmd_Execute("INSERT INTO HeaderAdjustment(HeaderName,Field,Width,Visiblity,LabelName,LabelWidth)Values('" & SalesType.Text.Replace("'", "''") & "','" & Field.Replace("'", "''") & "','" & InputWidth & "','" & Visiblity & "','" & LabelName.Replace("'", "''") & "','" & LabelWidth & "')") And SaveHeader
+                TemplateSaved = Cmd_Execute("INSERT INTO HeaderAdjustment(HeaderName,Field,Width,Visiblity,LabelName,LabelWidth)Values('" & SalesType.Text.Replace("'", "''") & "','" & Field.Replace("'", "''") & "','" & InputWidth & "','" & Visiblity & "','" & LabelName.Replace("'", "''") & "','" & LabelWidth & "')") And TemplateSaved
             Else
-                SaveHeader = Cmd_Execute("Update HeaderAdjustment Set Width='" & InputWidth & "',Visiblity='" & Visiblity & "',LabelName='" & LabelName.Replace("'", "''") & "',LabelWidth='" & LabelWidth & "' Where  Field='" & Field.Replace("'", "''") & "' And HeaderName='" & SalesType.Text.Replace("'", "''") & "'") And SaveHeader
+                TemplateSaved = Cmd_Execute("Update HeaderAdjustment Set Width='" & InputWidth & "',Visiblity='" & Visiblity & "',LabelName='" & LabelName.Replace("'", "''") & "',LabelWidth='" & LabelWidth & "' Where  Field='" & Field.Replace("'", "''") & "' And HeaderName='" & SalesType.Text.Replace("'", "''") & "'") And TemplateSaved
             End If
             If i = 12 Then Exit For
             i = i + 1
         Next
 
 
-        If SaveHeader = True Then
+        If TemplateSaved = True Then
             MsgBox("Template Saved")
         Else
             MsgBox("Try Again! Failed")
@@ -244,15 +244,15 @@ Partial Public Class MASTER_INVENTORY
     End Sub
     Private Sub DELETEStripButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNDELETE.Click
         If Not BTNDELETE.Visible Then Exit Sub
-        Dim boal As Boolean = False
+        Dim Deleted As Boolean = False
         If PASSWORDFORM.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             If SingleInteger("select Count(*) from Master_User Where UserType IN ('ADMIN','MANAGER') And Password='" & PASSWORDFORM.TextBox1.Text.Replace("'", "''") & "'") <> 0 Then
 
                 If MsgBox("Confirm To Delete This " & TInvoice.Text & " Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                    boal = Cmd_Execute("Delete From Netcharges_Body Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
-                    If boal Then boal = Cmd_Execute("Delete From " & TABLE & "_Body Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
-                    If boal Then boal = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
-                    If Not boal Then MsgBox("Try Again! Failed") : Exit Sub
+                    Deleted = Cmd_Execute("Delete From Netcharges_Body Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
+                    If Deleted Then Deleted = Cmd_Execute("Delete From " & TABLE & "_Body Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
+                    If Deleted Then Deleted = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & TInvoice.Text.Replace("'", "''") & "'")
+                    If Not Deleted Then MsgBox("Try Again! Failed") : Exit Sub
                     MsgBox("Deleted Successfully")
                     Action = "delete"
                     Send_sms(SalesType.Text, Action, TInvoice.Text)

@@ -8,9 +8,9 @@ Partial Public Class MASTER_INVENTORY
     ''' an Inclrate Tag of 1, works from the tax-inclusive rate. Rates in Tags are percentages.
     ''' </summary>
     Sub RowSummations(ByVal RN As Integer, Optional ByVal Sender As String = "")
-        Dim QT, A, A1, A2, B, B1, VUNITQTY, VSALESRATE As Decimal
-        Dim B2 As Decimal
-        A2 = 0 : A1 = 0 : B1 = 0 : B2 = 0
+        Dim QT, TaxAmt, NetAmt, DiscRate, GrossAmt, DiscAmt, VUNITQTY, VSALESRATE As Decimal
+        Dim TaxRate As Decimal
+        DiscRate = 0 : NetAmt = 0 : DiscAmt = 0 : TaxRate = 0
         Dim VWEIGHT As Decimal = 0
         ' UnitQty Tag holds the units per quantity, so 3 quantity at 12 per unit gives 36.
         PGrid.Rows(RN).Cells("UnitQty").Value = Val(PGrid.Rows(RN).Cells("Quantity").Value) * Val(PGrid.Rows(RN).Cells("UnitQty").Tag)
@@ -19,48 +19,48 @@ Partial Public Class MASTER_INVENTORY
                 ' When this option is 1 the sales rate is kept and the quantity is derived from
                 ' it. Otherwise the quantity is kept and the sales rate is derived.
                 If MAINFORM.GENERAL_OPTIONS_1("NETAMOUNT_ADJUST_QTY") = 1 Then
-                    A1 = Val(PGrid.Rows(RN).Cells("NetAmount").Value)
-                    B2 = Val(PGrid.Rows(RN).Cells("TaxAmount").Tag)
-                    A2 = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
+                    NetAmt = Val(PGrid.Rows(RN).Cells("NetAmount").Value)
+                    TaxRate = Val(PGrid.Rows(RN).Cells("TaxAmount").Tag)
+                    DiscRate = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
                     If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
-                        B1 = (A1 * A2) / (100 + B2 - A2)
-                        A = (A1 * B2) / (100 + B2 - A2)
+                        DiscAmt = (NetAmt * DiscRate) / (100 + TaxRate - DiscRate)
+                        TaxAmt = (NetAmt * TaxRate) / (100 + TaxRate - DiscRate)
                     Else
                         ' In net mode the tax is taken out of a tax-inclusive amount and the
                         ' discount is grossed up. Example: net 112, tax 12%, discount 10% gives
                         ' tax 112*12/112 = 12, discount 100*10/90 = 11.11 and gross 111.11. The
                         ' forward branch below turns these figures back into a net of 112. A
                         ' discount rate of 100 divides by zero.
-                        A = ((A1) * B2) / (100 + B2)
-                        B1 = ((A1 - A) * A2) / (100 - A2)
+                        TaxAmt = ((NetAmt) * TaxRate) / (100 + TaxRate)
+                        DiscAmt = ((NetAmt - TaxAmt) * DiscRate) / (100 - DiscRate)
                     End If
-                    B = (A1 + B1) - A
-                    PGrid.Rows(RN).Cells("GROSS").Value = B
-                    PGrid.Rows(RN).Cells("TAXAmount").Value = A
-                    PGrid.Rows(RN).Cells("DiscountAmount").Value = B1
+                    GrossAmt = (NetAmt + DiscAmt) - TaxAmt
+                    PGrid.Rows(RN).Cells("GROSS").Value = GrossAmt
+                    PGrid.Rows(RN).Cells("TAXAmount").Value = TaxAmt
+                    PGrid.Rows(RN).Cells("DiscountAmount").Value = DiscAmt
                     VSALESRATE = Val(PGrid.Rows(RN).Cells("Salesrate").Value)
                     ' A zero sales rate throws here. The empty Catch then leaves Gross, TAXAmount
                     ' and DiscountAmount already rewritten.
-                    QT = B / VSALESRATE
+                    QT = GrossAmt / VSALESRATE
                     PGrid.Rows(RN).Cells("Quantity").Value = QT
                     PGrid.Rows(RN).Cells("UnitQty").Value = PGrid.Rows(RN).Cells("Quantity").Value * PGrid.Rows(RN).Cells("UnitQty").Tag
                     PGrid.Rows(RN).Cells("weight").Value = 1
-                    PGrid.Rows(RN).Cells("Inclrate").Value = (VSALESRATE + (A / QT)) - (B1 / QT)
+                    PGrid.Rows(RN).Cells("Inclrate").Value = (VSALESRATE + (TaxAmt / QT)) - (DiscAmt / QT)
                 Else
-                    A1 = Val(PGrid.Rows(RN).Cells("NetAmount").Value)
-                    B2 = Val(PGrid.Rows(RN).Cells("TaxAmount").Tag)
-                    A2 = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
+                    NetAmt = Val(PGrid.Rows(RN).Cells("NetAmount").Value)
+                    TaxRate = Val(PGrid.Rows(RN).Cells("TaxAmount").Tag)
+                    DiscRate = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
                     If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
-                        B1 = (A1 * A2) / (100 + B2 - A2)
-                        A = (A1 * B2) / (100 + B2 - A2)
+                        DiscAmt = (NetAmt * DiscRate) / (100 + TaxRate - DiscRate)
+                        TaxAmt = (NetAmt * TaxRate) / (100 + TaxRate - DiscRate)
                     Else
-                        A = ((A1) * B2) / (100 + B2)
-                        B1 = ((A1 - A) * A2) / (100 - A2)
+                        TaxAmt = ((NetAmt) * TaxRate) / (100 + TaxRate)
+                        DiscAmt = ((NetAmt - TaxAmt) * DiscRate) / (100 - DiscRate)
                     End If
-                    B = (A1 + B1) - A
-                    PGrid.Rows(RN).Cells("GROSS").Value = B
-                    PGrid.Rows(RN).Cells("TAXAmount").Value = A
-                    PGrid.Rows(RN).Cells("DiscountAmount").Value = B1
+                    GrossAmt = (NetAmt + DiscAmt) - TaxAmt
+                    PGrid.Rows(RN).Cells("GROSS").Value = GrossAmt
+                    PGrid.Rows(RN).Cells("TAXAmount").Value = TaxAmt
+                    PGrid.Rows(RN).Cells("DiscountAmount").Value = DiscAmt
 
                     PGrid.Rows(RN).Cells("UnitQty").Value = PGrid.Rows(RN).Cells("Quantity").Value * PGrid.Rows(RN).Cells("UnitQty").Tag
 
@@ -76,11 +76,11 @@ Partial Public Class MASTER_INVENTORY
                         VWEIGHT = Val(PGrid.Rows(RN).Cells("weight").Value)
                         QT = VWEIGHT * QT
                     End If
-                    VSALESRATE = B / QT
+                    VSALESRATE = GrossAmt / QT
                     PGrid.Rows(RN).Cells("Salesrate").Value = VSALESRATE
                     ' Inclrate is the per-unit net amount: gross plus tax minus discount, divided
                     ' by the priced quantity.
-                    PGrid.Rows(RN).Cells("Inclrate").Value = (VSALESRATE + (A / QT)) - (B1 / QT)
+                    PGrid.Rows(RN).Cells("Inclrate").Value = (VSALESRATE + (TaxAmt / QT)) - (DiscAmt / QT)
                 End If
             Catch ex As Exception
 
@@ -104,26 +104,26 @@ Partial Public Class MASTER_INVENTORY
                     VWEIGHT = Val(PGrid.Rows(RN).Cells("weight").Value)
                     QT = VWEIGHT * QT
                 End If
-                A1 = QT * VSALESRATE
-                B2 = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag)
-                A2 = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
+                NetAmt = QT * VSALESRATE
+                TaxRate = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag)
+                DiscRate = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
                 If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
-                    B1 = (A1 * A2) / (100 + B2 - A2)
-                    A = (A1 * B2) / (100 + B2 - A2)
+                    DiscAmt = (NetAmt * DiscRate) / (100 + TaxRate - DiscRate)
+                    TaxAmt = (NetAmt * TaxRate) / (100 + TaxRate - DiscRate)
                 Else
-                    A = ((A1) * B2) / (100 + B2)
-                    B1 = ((A1 - A) * A2) / (100 - A2)
+                    TaxAmt = ((NetAmt) * TaxRate) / (100 + TaxRate)
+                    DiscAmt = ((NetAmt - TaxAmt) * DiscRate) / (100 - DiscRate)
                 End If
                 ' This branch has no Try, so the SalesRate step below is only run for a nonzero
                 ' quantity.
-                B = (A1 - A) + B1
+                GrossAmt = (NetAmt - TaxAmt) + DiscAmt
 
-                PGrid.Rows(RN).Cells("NetAmount").Value = A1
-                PGrid.Rows(RN).Cells("TAXAmount").Value = A
-                PGrid.Rows(RN).Cells("DiscountAmount").Value = B1
+                PGrid.Rows(RN).Cells("NetAmount").Value = NetAmt
+                PGrid.Rows(RN).Cells("TAXAmount").Value = TaxAmt
+                PGrid.Rows(RN).Cells("DiscountAmount").Value = DiscAmt
                 PGrid.Rows(RN).Cells("Inclrate").Value = VSALESRATE
-                PGrid.Rows(RN).Cells("GROSS").Value = B
-                If QT <> 0 Then PGrid.Rows(RN).Cells("SalesRate").Value = B / QT
+                PGrid.Rows(RN).Cells("GROSS").Value = GrossAmt
+                If QT <> 0 Then PGrid.Rows(RN).Cells("SalesRate").Value = GrossAmt / QT
             Else
                 Try
 
@@ -139,23 +139,23 @@ Partial Public Class MASTER_INVENTORY
                         VWEIGHT = Val(PGrid.Rows(RN).Cells("weight").Value)
                         QT = VWEIGHT * QT
                     End If
-                    B = QT * VSALESRATE
-                    A2 = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
-                    B1 = (A2 / 100) * B
-                    PGrid.Rows(RN).Cells("DiscountAmount").Value = B1
+                    GrossAmt = QT * VSALESRATE
+                    DiscRate = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
+                    DiscAmt = (DiscRate / 100) * GrossAmt
+                    PGrid.Rows(RN).Cells("DiscountAmount").Value = DiscAmt
                     If MAINFORM.GENERAL_OPTIONS_1("VATTYPE") = "GROSS" Then
                         ' In gross mode tax is charged on the undiscounted gross. In net mode it
                         ' is charged on gross minus discount.
-                        PGrid.Rows(RN).Cells("TAXAmount").Value = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag) / 100 * B
+                        PGrid.Rows(RN).Cells("TAXAmount").Value = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag) / 100 * GrossAmt
                     Else
-                        PGrid.Rows(RN).Cells("TAXAmount").Value = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag) / 100 * (B - B1)
+                        PGrid.Rows(RN).Cells("TAXAmount").Value = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag) / 100 * (GrossAmt - DiscAmt)
                     End If
-                    A = PGrid.Rows(RN).Cells("TAXAmount").Value
-                    A1 = (B + A) - B1
-                    PGrid.Rows(RN).Cells("GROSS").Value = B
-                    PGrid.Rows(RN).Cells("NetAmount").Value = A1
+                    TaxAmt = PGrid.Rows(RN).Cells("TAXAmount").Value
+                    NetAmt = (GrossAmt + TaxAmt) - DiscAmt
+                    PGrid.Rows(RN).Cells("GROSS").Value = GrossAmt
+                    PGrid.Rows(RN).Cells("NetAmount").Value = NetAmt
                     If QT <> 0 Then
-                        PGrid.Rows(RN).Cells("Inclrate").Value = (VSALESRATE + (A / QT)) - (B1 / QT)
+                        PGrid.Rows(RN).Cells("Inclrate").Value = (VSALESRATE + (TaxAmt / QT)) - (DiscAmt / QT)
                     Else
                         PGrid.Rows(RN).Cells("Inclrate").Value = 0
                     End If
@@ -179,12 +179,12 @@ Partial Public Class MASTER_INVENTORY
     ''' </summary>
     Sub Summations(Optional ByVal actionFrom As String = "")
         Dim VPURCHASERATE As Decimal
-        Dim AMT, FRT, NETAMOUNT As Double
-        Dim TQty, MRPRate, PRate, TaxA As Decimal
+        Dim TotalDiscount, TotalGross, NETAMOUNT As Double
+        Dim TQty, TotalMRP, TotalPurchase, TotalTax As Decimal
         Dim FreeQty As Double
         Dim TWEIGHT As Decimal = 0 : Dim TUNITQTY As Decimal = 0
         Dim VDISCOUNTNET As Decimal
-        AMT = 0 : FRT = 0 : NETAMOUNT = 0 : TQty = 0 : MRPRate = 0 : FreeQty = 0 : VDISCOUNTNET = 0
+        TotalDiscount = 0 : TotalGross = 0 : NETAMOUNT = 0 : TQty = 0 : TotalMRP = 0 : FreeQty = 0 : VDISCOUNTNET = 0
         Try
 
             ' The last grid row is left out of every total, and the item count below uses the same
@@ -193,7 +193,7 @@ Partial Public Class MASTER_INVENTORY
                 ' A row that throws partway keeps whatever it had already added to the totals and
                 ' is otherwise skipped.
                 Try
-                    FRT += Val(PGrid.Rows(i).Cells("Gross").Value)
+                    TotalGross += Val(PGrid.Rows(i).Cells("Gross").Value)
                     If PGrid.Rows(i).Tag = 1 Then
                         TQty += Val(PGrid.Rows(i).Cells("UnitQty").Value)
                     Else
@@ -213,25 +213,25 @@ Partial Public Class MASTER_INVENTORY
                         FreeQty += Val(PGrid.Rows(i).Cells("FreeProductQty").Value)
                     End If
 
-                    MRPRate += (Val(PGrid.Rows(i).Cells("Quantity").Value) * Val(PGrid.Rows(i).Cells("Mrprate").Value))
-                    AMT += Val(PGrid.Rows(i).Cells("DiscountAmount").Value)
-                    TaxA += Val(PGrid.Rows(i).Cells("TaxAmount").Value)
+                    TotalMRP += (Val(PGrid.Rows(i).Cells("Quantity").Value) * Val(PGrid.Rows(i).Cells("Mrprate").Value))
+                    TotalDiscount += Val(PGrid.Rows(i).Cells("DiscountAmount").Value)
+                    TotalTax += Val(PGrid.Rows(i).Cells("TaxAmount").Value)
                     NETAMOUNT += Val(PGrid.Rows(i).Cells("NetAmount").Value)
                     ' Purchase value always uses Quantity, whatever the row Tag says.
-                    PRate += Val(PGrid.Rows(i).Cells("PurchaseRate").Value) * Val(PGrid.Rows(i).Cells("Quantity").Value)
+                    TotalPurchase += Val(PGrid.Rows(i).Cells("PurchaseRate").Value) * Val(PGrid.Rows(i).Cells("Quantity").Value)
                 Catch ex As Exception
 
                 End Try
 
             Next
-            GrossLBL.Text = FRT
-            TaxLBL.Text = TaxA
+            GrossLBL.Text = TotalGross
+            TaxLBL.Text = TotalTax
             UnitqtyLBL.Text = TUNITQTY
             QuantityLBL.Text = TQty
             FreeQuantityLBL.Text = FreeQty
             WeightLBL.Text = TWEIGHT
-            MRPRateLBL.Text = MRPRate
-            DiscountLBL.Text = Math.Round(AMT, 2)
+            MRPRateLBL.Text = TotalMRP
+            DiscountLBL.Text = Math.Round(TotalDiscount, 2)
             ' Single quotes in the invoice number are doubled so the value stays inside the SQL
             ' string literal.
             Dim DD1 As Decimal = General_Class.SingleDouble("Select Discount1 From  " & TABLE & "_Header Where VNO='" & TInvoice.Text.Replace("'", "''") & "'")
@@ -248,7 +248,7 @@ Partial Public Class MASTER_INVENTORY
             TotalItemLBL.Text = PGrid.RowCount - 1
             ' With no account chosen, the first account of type 1 by name is used.
             If IsDBNull(TAccount.Tag) Then TAccount.Tag = General_Class.SingleInteger("Select Top(1) Id From Master_Account Where AccountType=1 Order By Name", False)
-            PurchaserateLBL.Text = PRate
+            PurchaserateLBL.Text = TotalPurchase
             Accountinfor()
             ' These overrides run after Accountinfor, so they only affect what is shown from here
             ' on.

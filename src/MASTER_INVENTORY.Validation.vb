@@ -3,8 +3,8 @@ Partial Public Class MASTER_INVENTORY
 
     Sub Accountinfor()
         Try
-            Dim dr As String
-            Dim VisibleStatus As String
+            Dim AccountName As String
+            Dim PartyType As String
             ' The account falls back to the first AccountType=1 account by name when no account
             ' has been chosen, or when the tag holds the text "Null".
             If TAccount.Tag Is Nothing Then
@@ -31,13 +31,13 @@ Partial Public Class MASTER_INVENTORY
             ' and shows PTowardsVno. Any other account does the reverse. Both comparisons ignore
             ' case.
             If General_Class.C_String(cynetra.MAINFORM.GENERAL_OPTIONS_1("Petrolbunk")) = "1" Then
-                VisibleStatus = General_Class.SingleString("Select Partytype from master_account where id='" & TAccount.Tag & "'")
-                dr = General_Class.SingleString("Select Name from master_account where id='" & TAccount.Tag & "'")
-                If dr.ToUpper = "CREDIT CARD" Then
+                PartyType = General_Class.SingleString("Select Partytype from master_account where id='" & TAccount.Tag & "'")
+                AccountName = General_Class.SingleString("Select Name from master_account where id='" & TAccount.Tag & "'")
+                If AccountName.ToUpper = "CREDIT CARD" Then
                     PDoctor.Visible = False
                     LDoctor.Visible = False
                     PTowardsVno.Visible = True
-                ElseIf VisibleStatus.ToUpper = "CASH" Then
+                ElseIf PartyType.ToUpper = "CASH" Then
                     PDoctor.Visible = False
                     LDoctor.Visible = False
                     PTowardsVno.Visible = True
@@ -57,7 +57,7 @@ Partial Public Class MASTER_INVENTORY
     ''' checked.
     ''' </summary>
     Sub Check_Error_Grid(ByVal RowIndex As Integer)
-        Dim hasr_Error As Boolean = False
+        Dim HasError As Boolean = False
         Dim Error_Text As String = ""
         If RowIndex = PGrid.NewRowIndex Then Exit Sub
 
@@ -66,7 +66,7 @@ Partial Public Class MASTER_INVENTORY
             If General_Class.SingleInteger("SELECT Value1 FROM General_Settings WHERE Description ='ZEROQTY'", False) = 0 Then
                 PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = "Invalid Quantity"
                 Error_Text = Error_Text & "Qty" & ";"
-                hasr_Error = True
+                HasError = True
             End If
         Else
             PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = ""
@@ -75,7 +75,7 @@ Partial Public Class MASTER_INVENTORY
         If Val(PGrid.Rows(RowIndex).Cells("Product").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Product").Value = "" Then
             PGrid.Rows(RowIndex).Cells("Product").ErrorText = "Invalid Product"
             Error_Text = Error_Text & "Product" & ";"
-            hasr_Error = True
+            HasError = True
         Else
             PGrid.Rows(RowIndex).Cells("Product").ErrorText = ""
         End If
@@ -85,7 +85,7 @@ Partial Public Class MASTER_INVENTORY
             If Convert.ToString(PGrid.Rows(RowIndex).Cells("BatchNO").Value) = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = "Invalid BatchNO"
                 Error_Text = Error_Text & "BatchNO" & ";"
-                hasr_Error = True
+                HasError = True
             Else
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = ""
             End If
@@ -98,7 +98,7 @@ Partial Public Class MASTER_INVENTORY
             If Val(PGrid.Rows(RowIndex).Cells("weight").Value) <= 0 Then
                 PGrid.Rows(RowIndex).Cells("weight").ErrorText = "Invalid Unit"
                 Error_Text = Error_Text & "weight" & ";"
-                hasr_Error = True
+                HasError = True
             Else
                 PGrid.Rows(RowIndex).Cells("weight").ErrorText = ""
             End If
@@ -109,14 +109,14 @@ Partial Public Class MASTER_INVENTORY
         If Val(PGrid.Rows(RowIndex).Cells("Unit").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Unit").Value = "" Then
             PGrid.Rows(RowIndex).Cells("Unit").ErrorText = "Invalid Unit"
             Error_Text = Error_Text & "Unit" & ";"
-            hasr_Error = True
+            HasError = True
         Else
             PGrid.Rows(RowIndex).Cells("Unit").ErrorText = ""
         End If
         If Val(PGrid.Rows(RowIndex).Cells("Tax").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Tax").Value = "" Then
             PGrid.Rows(RowIndex).Cells("Tax").ErrorText = "Invalid Tax"
             Error_Text = Error_Text & "Tax" & ";"
-            hasr_Error = True
+            HasError = True
         Else
             PGrid.Rows(RowIndex).Cells("Tax").ErrorText = ""
         End If
@@ -125,7 +125,7 @@ Partial Public Class MASTER_INVENTORY
         If Val(PGrid.Rows(RowIndex).Cells("Salesrate").Value) < 0 Then
             PGrid.Rows(RowIndex).Cells("Salesrate").ErrorText = "Invalid " & PGrid.Columns("Salesrate").HeaderText
             Error_Text = Error_Text & PGrid.Columns("Salesrate").HeaderText & ";"
-            hasr_Error = True
+            HasError = True
         Else
             PGrid.Rows(RowIndex).Cells("Salesrate").ErrorText = ""
         End If
@@ -138,19 +138,19 @@ Partial Public Class MASTER_INVENTORY
                     If Val(PGrid.Rows(RowIndex).Cells("Salesman").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Salesman").Value = "" Then
                         PGrid.Rows(RowIndex).Cells("Salesman").ErrorText = "Invalid " & PGrid.Columns("Salesman").HeaderText
                         Error_Text = Error_Text & PGrid.Columns("Salesman").HeaderText & ";"
-                        hasr_Error = True
+                        HasError = True
                     Else
                         PGrid.Rows(RowIndex).Cells("Salesman").ErrorText = ""
                     End If
             End Select
         End If
 
-        If hasr_Error = True Then
+        If HasError = True Then
             PGrid.Rows(RowIndex).ErrorText = "Error: " & Error_Text
         Else
             PGrid.Rows(RowIndex).ErrorText = ""
         End If
-        If hasr_Error = True Then
+        If HasError = True Then
             PGrid.Rows(RowIndex).ErrorText = "Error: " & Error_Text
         Else
             PGrid.Rows(RowIndex).ErrorText = ""

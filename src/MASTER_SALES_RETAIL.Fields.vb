@@ -27,9 +27,9 @@ Partial Public Class MASTER_SALES_RETAIL
     Dim PricelistS As String = "STANDARD"
 
     Dim HeaderIn As Boolean = False
-    Dim DataView As Boolean = False
-    Private TCashreceipt As Decimal = 0
-    Private C_E_i_t As Integer = 0
+    Dim LoadingLastRow As Boolean = False
+    Private CashReceived As Decimal = 0
+    Private CellEditEnded As Integer = 0
 
 
     Dim TransactionType As String = ""

@@ -1,7 +1,7 @@
 Partial Public Class MASTER_SALES_RETAIL
     Inherits System.Windows.Forms.Form
 
-    Private Sub Master_Sales_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PGrid.AllowUserToAddRows = True : FRMCLOSED = False
         DateValue = Now : TDate.Text = Format(DateValue, "dddd, dd,MMMM,yyyy")
         Template()
@@ -10,12 +10,12 @@ Partial Public Class MASTER_SALES_RETAIL
         Goto_Edit(sender, e)
     End Sub
 
-    Private Sub Master_Sales_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         PGrid.Focus()
     End Sub
 
     ''' <summary>Enter goes to the grid; Ctrl+N starts a new bill, F7 picks the customer, F9 the invoice discount.</summary>
-    Private Sub Master_Product_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then PGrid.Focus()
         If My.Computer.Keyboard.CtrlKeyDown And e.KeyCode = Keys.N Then BTNNew_Click(sender, e)
         If e.KeyCode = Keys.F7 Then Creditaccount_Click(sender, e)
@@ -66,15 +66,15 @@ Partial Public Class MASTER_SALES_RETAIL
 
     ''' <summary>The customer of the bill (F7): a credit customer, cash or bank; a new name makes a customer.</summary>
     Private Sub Creditaccount_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LAccount.Click
-        Using chgage As New SEARCHDIALOG
-            chgage.Tag = "ACCOUNT"
-            chgage.TITLELabel.Text = "CREDIT CUSTOMER"
-            chgage.AccessibleDescription = " AND accounttype IN (3,1,5)"
-            If chgage.ShowDialog() = DialogResult.OK Then
-                If Val(chgage.SEARCHTXT.Tag & "") = 0 Then
-                    EDIT_ACCOUNT(TAccount, 0, "customer", 3, chgage.SEARCHTXT.Text)
+        Using CustomerSearch As New SEARCHDIALOG
+            CustomerSearch.Tag = "ACCOUNT"
+            CustomerSearch.TITLELabel.Text = "CREDIT CUSTOMER"
+            CustomerSearch.AccessibleDescription = " AND accounttype IN (3,1,5)"
+            If CustomerSearch.ShowDialog() = DialogResult.OK Then
+                If Val(CustomerSearch.SEARCHTXT.Tag & "") = 0 Then
+                    EDIT_ACCOUNT(TAccount, 0, "customer", 3, CustomerSearch.SEARCHTXT.Text)
                 Else
-                    TAccount.Text = chgage.SEARCHTXT.Text : TAccount.Tag = Val(chgage.SEARCHTXT.Tag)
+                    TAccount.Text = CustomerSearch.SEARCHTXT.Text : TAccount.Tag = Val(CustomerSearch.SEARCHTXT.Tag)
                 End If
                 Accountinfo()
                 PGrid.Focus()
@@ -84,11 +84,11 @@ Partial Public Class MASTER_SALES_RETAIL
 
     ''' <summary>The customer's name, full name, address and city, price list (STANDARD when it names none) and balance.</summary>
     Public Sub Accountinfo()
-        Dim A As DataTable = Get_Datatable("Select Name,FullName,Address1,City,PRICELIST From Master_Account Where ID=@id", "@id", CInt(Val(TAccount.Tag & "")))
+        Dim Account As DataTable = Get_Datatable("Select Name,FullName,Address1,City,PRICELIST From Master_Account Where ID=@id", "@id", CInt(Val(TAccount.Tag & "")))
         LAcccountinformation.Text = "" : TPricelist.Text = "STANDARD"
-        If A.Rows.Count = 0 Then Exit Sub
-        LAcccountinformation.Text = String.Join(vbCrLf, A.Rows(0).ItemArray.Take(4).Select(AddressOf C_String))
-        If C_String(A.Rows(0)("PRICELIST")) <> "" Then TPricelist.Text = C_String(A.Rows(0)("PRICELIST"))
+        If Account.Rows.Count = 0 Then Exit Sub
+        LAcccountinformation.Text = String.Join(vbCrLf, Account.Rows(0).ItemArray.Take(4).Select(AddressOf C_String))
+        If C_String(Account.Rows(0)("PRICELIST")) <> "" Then TPricelist.Text = C_String(Account.Rows(0)("PRICELIST"))
         Balanceinfo()
     End Sub
 
@@ -154,10 +154,10 @@ Partial Public Class MASTER_SALES_RETAIL
     End Sub
 
     Private Sub BTNBarcodePrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNBarcodePrint.Click
-        Using dummy As New BARCODE_PRINT
-            dummy.DGV = PGrid
-            dummy.TITLELabel.Text = Salestype.Text
-            dummy.ShowDialog()
+        Using BarcodePrint As New BARCODE_PRINT
+            BarcodePrint.DGV = PGrid
+            BarcodePrint.TITLELabel.Text = Salestype.Text
+            BarcodePrint.ShowDialog()
         End Using
     End Sub
 

@@ -9,9 +9,9 @@ Partial Public Class MASTER_SALES_RETAIL
     ''' once.
     ''' </summary>
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
-        C_E_i_t = 1
+        CellEditEnded = 1
         Dim barcoderesult As Boolean
-        Dim Excel_Name, Cell_Value As String
+        Dim EditedHeader, RowBatchFlag As String
         Dim Column_Name As String
         HeaderIn = False
         Grid_Search_By = "Body"
@@ -204,20 +204,20 @@ Partial Public Class MASTER_SALES_RETAIL
             ' cell. The "#ss" column moves to the start of the next row only when the row Tag is
             ' non-zero. Column_Name is reused here for the header text.
             If MAINFORM.GENERAL_OPTIONS_1.Item("TEXTILES") = 1 Then
-                Excel_Name = PGrid.Columns.Item(e.ColumnIndex).HeaderText
+                EditedHeader = PGrid.Columns.Item(e.ColumnIndex).HeaderText
                 Column_Name = PGrid.Columns.Item("Barcode").HeaderText
-                Cell_Value = Val(PGrid.Rows.Item(e.RowIndex).Tag)
+                RowBatchFlag = Val(PGrid.Rows.Item(e.RowIndex).Tag)
                 If Column_Name.ToLower = "itemcode" Then
-                    If Excel_Name.ToLower = "itemcode" Then
+                    If EditedHeader.ToLower = "itemcode" Then
                         Try
                             SendKeys.Send("{Tab}")
                             PGrid.Focus()
                         Catch ex As Exception
 
                         End Try
-                    ElseIf Excel_Name.ToLower = "#ss" Then
+                    ElseIf EditedHeader.ToLower = "#ss" Then
                         Try
-                            If Cell_Value <> "0" Then
+                            If RowBatchFlag <> "0" Then
                                 SendKeys.Send("{Down}")
                                 SendKeys.Send("{Home}")
                                 PGrid.Focus()
@@ -247,9 +247,9 @@ Partial Public Class MASTER_SALES_RETAIL
         If e.KeyCode = Keys.Enter Then
             ' After an edit, Enter sends one Left to cancel the grid's move. The flag is reset so
             ' later Enters move normally.
-            If C_E_i_t = 1 Then
+            If CellEditEnded = 1 Then
                 SendKeys.Send("{Left}")
-                C_E_i_t = 0
+                CellEditEnded = 0
             End If
         End If
         If e.KeyCode = Keys.Enter Then
@@ -279,7 +279,7 @@ Partial Public Class MASTER_SALES_RETAIL
     Private Sub PGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles PGrid.RowsAdded
         HeaderIn = False
         ''---------------creating serial no -----------------------
-        If DataView = True Then
+        If LoadingLastRow = True Then
             Dim i As Integer
             For i = 0 To PGrid.Rows.Count - 1
                 PGrid.Rows(i).HeaderCell.Value = (i + 1).ToString()
@@ -297,7 +297,7 @@ Partial Public Class MASTER_SALES_RETAIL
             CGrid.Rows(i).HeaderCell.Value = (i + 1).ToString()
         Next
     End Sub
-    Private Sub Master_Sales_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Form_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' A count of one is taken as only the empty new row remaining. Any other count blocks
         ' closing until the grid is cleared.
         If PGrid.RowCount = 1 Then
@@ -310,7 +310,7 @@ Partial Public Class MASTER_SALES_RETAIL
 
     End Sub
     Sub Setfont()
-        Dim UserSettings As Font
+        Dim GridFont As Font
         Try
             ' GRIDBODYFONT is expected as "name,size,style". For example, "Arial,10,1" gives Arial
             ' 10 Bold. Any other part count, or a failure, leaves the fonts unchanged.
@@ -319,24 +319,24 @@ Partial Public Class MASTER_SALES_RETAIL
                 Dim FontName As String = FontDetails(0)
                 Dim FontSize As Single = Val(FontDetails(1))
                 Dim FontStyle As FontStyle = Val(FontDetails(2))
-                UserSettings = New Font(FontName, FontSize, FontStyle)
+                GridFont = New Font(FontName, FontSize, FontStyle)
             Else
-                UserSettings = Nothing
+                GridFont = Nothing
             End If
         Catch ex As Exception
-            UserSettings = Nothing
+            GridFont = Nothing
         End Try
-        If UserSettings IsNot Nothing Then
-            PGrid.DefaultCellStyle.Font = UserSettings
-            PGrid.RowsDefaultCellStyle.Font = UserSettings
+        If GridFont IsNot Nothing Then
+            PGrid.DefaultCellStyle.Font = GridFont
+            PGrid.RowsDefaultCellStyle.Font = GridFont
             ' The lookup grid uses the same face one point smaller, in regular style.
-            UserSettings = New Font(UserSettings.Name, UserSettings.Size - 1)
+            GridFont = New Font(GridFont.Name, GridFont.Size - 1)
             Try
-                CGrid.RowsDefaultCellStyle.Font = UserSettings
+                CGrid.RowsDefaultCellStyle.Font = GridFont
             Catch ex As Exception
             End Try
 
-            CGrid.DefaultCellStyle.Font = UserSettings
+            CGrid.DefaultCellStyle.Font = GridFont
 
         End If
     End Sub

@@ -7,7 +7,7 @@ Partial Public Class MASTER_SALES_RETAIL
     Private Sub CGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
-                C_E_i_t = 0
+                CellEditEnded = 0
                 ' Enter only acts when the lookup belongs to the body grid; other Grid_Search_By
                 ' values leave the row untouched.
                 If Grid_Search_By = "Body" Then
@@ -159,7 +159,7 @@ Partial Public Class MASTER_SALES_RETAIL
         Try
             ' When SalesRate is empty, as Grid_Row_Clear leaves it, CDec throws and the method
             ' changes nothing.
-            Dim SalesRate As Decimal = CDec(PGrid.CurrentRow.Cells("Salesrate").Value)
+            Dim Rate As Decimal = CDec(PGrid.CurrentRow.Cells("Salesrate").Value)
             Dim d1Amount As Decimal = 0, d1Rate As Decimal = 0, d2Amount As Decimal = 0, d2Rate As Decimal = 0
             Dim drRate As Decimal = 0, drAmount As Decimal = 0, d1Qty As Decimal = 0, d2Qty As Decimal = 0, DQty As Decimal = 0
 
@@ -168,7 +168,7 @@ Partial Public Class MASTER_SALES_RETAIL
                 DQty = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
                 PGrid.CurrentRow.Cells("DiscountRate").Value = drRate
                 ' At SalesRate 50, 10% and quantity 4, the amount is 50 × 0.10 × 4 = 20.
-                drAmount = SalesRate * (drRate / 100) * DQty
+                drAmount = Rate * (drRate / 100) * DQty
                 PGrid.CurrentRow.Cells("DiscountAmount").Value = (drAmount)
 
             ElseIf ColumnName = "DiscountAmount" Then
@@ -179,14 +179,14 @@ Partial Public Class MASTER_SALES_RETAIL
                 PGrid.CurrentRow.Cells("DiscountAmount").Value = drAmount
                 ' The reverse of the rate branch: an amount of 20 at 50 × 4 gives 20 × 100 / 200 =
                 ' 10%.
-                drRate = (drAmount * 100) / (SalesRate * DQty)
+                drRate = (drAmount * 100) / (Rate * DQty)
                 PGrid.CurrentRow.Cells("DiscountRate").Value = (drRate)
 
             ElseIf ColumnName = "Deductionrate1" Then
                 d1Rate = CDec(Val(PGrid.CurrentRow.Cells("Deductionrate1").Value))
                 d1Qty = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
                 PGrid.CurrentRow.Cells("Deductionrate1").Value = d1Rate
-                d1Amount = SalesRate * (d1Rate / 100) * d1Qty
+                d1Amount = Rate * (d1Rate / 100) * d1Qty
                 PGrid.CurrentRow.Cells("Deductionamount1").Value = (d1Amount)
 
             ElseIf ColumnName = "Deductionamount1" Then
@@ -195,14 +195,14 @@ Partial Public Class MASTER_SALES_RETAIL
                 PGrid.CurrentRow.Cells("Deductionamount1").Value = d1Amount
                 ' Same zero rule as DiscountAmount: the amount is kept and the rate is left as it
                 ' was.
-                d1Rate = (d1Amount * 100) / (SalesRate * d1Qty)
+                d1Rate = (d1Amount * 100) / (Rate * d1Qty)
                 PGrid.CurrentRow.Cells("Deductionrate1").Value = d1Rate
 
             ElseIf ColumnName = "Deductionrate2" Then
                 d2Rate = CDec(Val(PGrid.CurrentRow.Cells("Deductionrate2").Value))
                 d2Qty = CDec(PGrid.CurrentRow.Cells("Quantity").Value)
                 PGrid.CurrentRow.Cells("Deductionrate2").Value = d2Rate
-                d2Amount = SalesRate * (d2Rate / 100) * d2Qty
+                d2Amount = Rate * (d2Rate / 100) * d2Qty
                 PGrid.CurrentRow.Cells("Deductionamount2").Value = (d2Amount)
             ElseIf ColumnName = "Deductionamount2" Then
                 d2Amount = CDec(Val(PGrid.CurrentRow.Cells("Deductionamount2").Value))
@@ -210,7 +210,7 @@ Partial Public Class MASTER_SALES_RETAIL
                 PGrid.CurrentRow.Cells("Deductionamount2").Value = d2Amount
                 ' Same zero rule as DiscountAmount: the amount is kept and the rate is left as it
                 ' was.
-                d2Rate = (d2Amount * 100) / (SalesRate * d2Qty)
+                d2Rate = (d2Amount * 100) / (Rate * d2Qty)
                 PGrid.CurrentRow.Cells("Deductionrate2").Value = d2Rate
             ElseIf ColumnName = "Unit" Then
                 ' Total base quantity is the entered quantity times the conversion factor in the

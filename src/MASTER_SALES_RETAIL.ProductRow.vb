@@ -91,16 +91,16 @@ Partial Public Class MASTER_SALES_RETAIL
                 PGrid.Rows(I).Cells("MRPRate").Value = Decimal.Round(DTPriceList.Rows(0).Item("MRPRate"), 4)
                 PGrid.Rows(I).Cells("DiscountRate").Value = Decimal.Round(DTPriceList.Rows(0).Item("DiscountRate"), 4)
             Next
-            Dim PRATE As Decimal = PGrid.Rows(I).Cells("SalesRate").Value
+            Dim Rate As Decimal = PGrid.Rows(I).Cells("SalesRate").Value
             Dim DISPERCENT As Decimal = PGrid.Rows(I).Cells("DiscountRate").Value
             Dim QTY As Decimal = PGrid.Rows(I).Cells("UnitQty").Value
             ' The tooltip keeps the rate before discount.
-            PGrid.Rows(I).Cells("inclrate").ToolTipText = CStr(PRATE)
+            PGrid.Rows(I).Cells("inclrate").ToolTipText = CStr(Rate)
 
             ' The discount is applied to UnitQty, not Quantity. For example, rate 50 at 10% on 36
             ' units gives 180.00.
-            Dim amount1 As Decimal = (PRATE * (DISPERCENT / 100)) * QTY
-            PGrid.Rows(I).Cells("DiscountAmount").Value = Decimal.Round(amount1, 2)
+            Dim DiscountAmt As Decimal = (Rate * (DISPERCENT / 100)) * QTY
+            PGrid.Rows(I).Cells("DiscountAmount").Value = Decimal.Round(DiscountAmt, 2)
             PGrid.Rows(I).Cells("TAX").Tag = DT.Rows(0).Item("TAX")
             PGrid.Rows(I).Cells("TAXAmount").Tag = SingleDouble("Select TaxRate From Master_Account Where ID='" & DT.Rows(0).Item("TAX") & "'")
             ' Tax is per unit, not multiplied by quantity. For example, TaxRate 5, SalesRate 50
@@ -120,8 +120,8 @@ Partial Public Class MASTER_SALES_RETAIL
     ''' </summary>
     Function SECRETCODE(ByVal D As String) As String
         Try
-            Dim CODE = D.ToString.Replace("0", "o").Replace("1", "a").Replace("2", "b").Replace("3", "c").Replace("4", "d").Replace("5", "e").Replace("6", "f").Replace("7", "g").Replace("8", "h").Replace("9", "i")
-            Return CODE
+            Dim Coded = D.ToString.Replace("0", "o").Replace("1", "a").Replace("2", "b").Replace("3", "c").Replace("4", "d").Replace("5", "e").Replace("6", "f").Replace("7", "g").Replace("8", "h").Replace("9", "i")
+            Return Coded
         Catch ex As Exception
             Return "o"
         End Try

@@ -44,7 +44,7 @@ Partial Public Class MASTER_SALES_RETAIL
     Public Sub RowSummations(ByVal RN As Integer, Optional ByVal Sender As String = "")
         Dim VQTY As Decimal = 0
         Dim PRATE As Decimal = 0
-        Dim INCLRATE As Decimal = 0
+        Dim InclusiveRate As Decimal = 0
         Dim DISCNT As Decimal = 0
         Dim TX As Decimal = 0
         Dim TXAMT As Decimal = 0
@@ -57,7 +57,7 @@ Partial Public Class MASTER_SALES_RETAIL
         Dim DEDUCTIONRT1 As Decimal = 0
         Dim DEDUCTIONRT2 As Decimal = 0
         Dim DEDUCTVATAMT As Decimal = 0
-        Dim WIETSCALE As Decimal = 0
+        Dim WeightValue As Decimal = 0
 
         ' UnitQty.Tag holds units per quantity; 3 at 12 gives 36.
         PGrid.Rows(RN).Cells("UnitQty").Value = Val(PGrid.Rows.Item(RN).Cells("Quantity").Value) * Val(PGrid.Rows.Item(RN).Cells("UnitQty").Tag)
@@ -68,10 +68,10 @@ Partial Public Class MASTER_SALES_RETAIL
 
                 If Sender.ToLower = "inclrate" Then
                     ' Uses the edited cell; an empty cell or text that is not numeric reads as 0.
-                    INCLRATE = CellValue(PGrid.Rows.Item(RN).Cells("Inclrate").Value)
+                    InclusiveRate = CellValue(PGrid.Rows.Item(RN).Cells("Inclrate").Value)
                 Else
-                    INCLRATE = Val(PGrid.Rows.Item(RN).Cells("Inclrate").ToolTipText)
-                    If INCLRATE = 0 Then INCLRATE = PGrid.Rows.Item(RN).Cells("SalesRate").Value
+                    InclusiveRate = Val(PGrid.Rows.Item(RN).Cells("Inclrate").ToolTipText)
+                    If InclusiveRate = 0 Then InclusiveRate = PGrid.Rows.Item(RN).Cells("SalesRate").Value
                 End If
 
                 ''''TAKE UPTP PRODUCT QTY.
@@ -86,20 +86,20 @@ Partial Public Class MASTER_SALES_RETAIL
 
                 ''''CHECK IF WEIGHT IS ON'
                 If Val(PGrid.Rows.Item(RN).Cells("Weightscale").Tag) = 1 Then
-                    Dim VWSV As Decimal
+                    Dim ScaleValue As Decimal
                     'FOR WEIGHTSCALE
-                    VWSV = General_Class.SingleWeightscale(PGrid.Rows.Item(RN).Cells("Weightscale").Value)
-                    WIETSCALE = Val(PGrid.Rows.Item(RN).Cells("weight").Value)
+                    ScaleValue = General_Class.SingleWeightscale(PGrid.Rows.Item(RN).Cells("Weightscale").Value)
+                    WeightValue = Val(PGrid.Rows.Item(RN).Cells("weight").Value)
                     ' A zero weight or scale is set to 1 on screen as well, which keeps the
                     ' effective quantity non-zero.
-                    If WIETSCALE = 0 Then PGrid.Rows.Item(RN).Cells("weight").Value = 1 : WIETSCALE = 1
-                    If VWSV = 0 Then PGrid.Rows.Item(RN).Cells("Weightscale").Value = 1 : VWSV = 1
+                    If WeightValue = 0 Then PGrid.Rows.Item(RN).Cells("weight").Value = 1 : WeightValue = 1
+                    If ScaleValue = 0 Then PGrid.Rows.Item(RN).Cells("Weightscale").Value = 1 : ScaleValue = 1
                     ' Effective quantity is weight times scale value times quantity, e.g. 2.5 × 1
                     ' × 2 = 5.
-                    VQTY = WIETSCALE * VWSV * VQTY
+                    VQTY = WeightValue * ScaleValue * VQTY
                 End If
                 ''CALCULATE GROSS AMOUNT
-                PRATE = VQTY * INCLRATE
+                PRATE = VQTY * InclusiveRate
 
                 'GET THE TAX RATE
                 TX = Val(PGrid.Rows.Item(RN).Cells("TAXAmount").Tag)
@@ -131,7 +131,7 @@ Partial Public Class MASTER_SALES_RETAIL
                 PGrid.Rows.Item(RN).Cells("NetAmount").Value = PRATE - Val(PGrid.Rows.Item(RN).Cells("Deductionamount1").Value) - Val(PGrid.Rows.Item(RN).Cells("Deductionamount2").Value)
                 PGrid.Rows.Item(RN).Cells("TAXAmount").Value = TXAMT
                 PGrid.Rows.Item(RN).Cells("DiscountAmount").Value = ADDDISCNTAMT
-                PGrid.Rows.Item(RN).Cells("Inclrate").Value = INCLRATE
+                PGrid.Rows.Item(RN).Cells("Inclrate").Value = InclusiveRate
                 PGrid.Rows.Item(RN).Cells("GROSS").Value = GRSS
                 ' The exclusive rate is worked back from the inclusive one as gross per effective
                 ' quantity.
@@ -148,13 +148,13 @@ Partial Public Class MASTER_SALES_RETAIL
 
                 ''''CHECK IF WEIGHT IS ON'
                 If Val(PGrid.Rows.Item(RN).Cells("Weightscale").Tag) = 1 Then
-                    Dim VWSV As Decimal
+                    Dim ScaleValue As Decimal
                     'FOR WEIGHTSCALE
-                    VWSV = General_Class.SingleWeightscale(PGrid.Rows.Item(RN).Cells("Weightscale").Value)
-                    WIETSCALE = Val(PGrid.Rows.Item(RN).Cells("weight").Value)
-                    If WIETSCALE = 0 Then PGrid.Rows.Item(RN).Cells("weight").Value = 1 : WIETSCALE = 1
-                    If VWSV = 0 Then PGrid.Rows.Item(RN).Cells("Weightscale").Value = 1 : VWSV = 1
-                    VQTY = WIETSCALE * VWSV * VQTY
+                    ScaleValue = General_Class.SingleWeightscale(PGrid.Rows.Item(RN).Cells("Weightscale").Value)
+                    WeightValue = Val(PGrid.Rows.Item(RN).Cells("weight").Value)
+                    If WeightValue = 0 Then PGrid.Rows.Item(RN).Cells("weight").Value = 1 : WeightValue = 1
+                    If ScaleValue = 0 Then PGrid.Rows.Item(RN).Cells("Weightscale").Value = 1 : ScaleValue = 1
+                    VQTY = WeightValue * ScaleValue * VQTY
                 End If
                 'Decimal QTY END
 

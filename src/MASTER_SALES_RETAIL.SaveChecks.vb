@@ -25,10 +25,10 @@ Partial Public Class MASTER_SALES_RETAIL
         End If
 
         ''check error in rows
-        For ROWCOUNT = 0 To PGrid.Rows.Count - 2
+        For I = 0 To PGrid.Rows.Count - 2
             ' The loop ends one before the last row, so that row is never checked.
-            If PGrid.Rows(ROWCOUNT).ErrorText <> "" Then
-                MsgBox("Error In " & ROWCOUNT + 1 & " Row.")
+            If PGrid.Rows(I).ErrorText <> "" Then
+                MsgBox("Error In " & I + 1 & " Row.")
                 Return False
             End If
         Next
@@ -41,13 +41,13 @@ Partial Public Class MASTER_SALES_RETAIL
         Return True
     End Function
     Public Sub ASSINGNULLVALUE(ByVal I As Integer, ByVal COLNAME As String)
-        Dim assing As Boolean = False
-        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then assing = True
-        If assing = False Then If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) = True Then assing = True
+        Dim IsEmpty As Boolean = False
+        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then IsEmpty = True
+        If IsEmpty = False Then If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) = True Then IsEmpty = True
         ' Val returns 0 for zero and for text not starting with a number, so "ABC" also becomes
         ' "Null".
-        If assing = False Then If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then assing = True
-        If assing = True Then PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
+        If IsEmpty = False Then If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then IsEmpty = True
+        If IsEmpty = True Then PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
     End Sub
     ''CHECK NULL VALUES 
     Public Sub AssignInfo(ByVal I As Integer)

@@ -16,13 +16,12 @@ Partial Public Class MASTER_SALES_RETAIL
     Private WithEvents LInvoicevalue As System.Windows.Forms.Label
 
     Public Sub Summations(Optional ByVal actionFrom As String = "")
-        ' These locals share names with the total labels, so the labels below must be reached
-        ' through Me.
-        Dim LGross As Double = 0
-        Dim LDiscount As Double = 0
-        Dim LTax As Decimal = 0
-        Dim LNetAmount As Double = 0
-        Dim FreeProductQty As Double = 0
+        ' The locals hold the grid totals; the total labels below are reached through Me.
+        Dim TotalGross As Double = 0
+        Dim TotalDiscount As Double = 0
+        Dim TotalTax As Decimal = 0
+        Dim TotalNet As Double = 0
+        Dim TotalFreeQty As Double = 0
         Dim LWeight As Decimal = 0
         Dim LPurchasecost As Decimal = 0
         Dim TotalQty As Decimal
@@ -35,7 +34,7 @@ Partial Public Class MASTER_SALES_RETAIL
                 ' A failing row stops partway, so values added before the failure still count in
                 ' the totals.
                 Try
-                    LGross += Val(PGrid.Rows(RowIndex).Cells("Gross").Value)
+                    TotalGross += Val(PGrid.Rows(RowIndex).Cells("Gross").Value)
                     ' For rows tagged 1, the total quantity uses UnitQty instead of Quantity.
                     If PGrid.Rows(RowIndex).Tag = 1 Then
                         TotalQty += Val(PGrid.Rows(RowIndex).Cells("UnitQty").Value)
@@ -53,55 +52,55 @@ Partial Public Class MASTER_SALES_RETAIL
                     LWeight += Val(PGrid.Rows(RowIndex).Cells("weight").Value)
                     UnitQtyLoc += Val(PGrid.Rows(RowIndex).Cells("UnitQty").Value)
                     If IsDBNull(PGrid.Rows(RowIndex).Cells("FreeProductQty").Value) = True Then
-                        FreeProductQty += 0
+                        TotalFreeQty += 0
                     Else
-                        FreeProductQty += Val(PGrid.Rows(RowIndex).Cells("FreeProductQty").Value)
+                        TotalFreeQty += Val(PGrid.Rows(RowIndex).Cells("FreeProductQty").Value)
                     End If
                     Dim LGross1 As Decimal = Val(PGrid.Rows(RowIndex).Cells("Quantity").Value) * Val(PGrid.Rows(RowIndex).Cells("Mrprate").Value)
                     Total = Total + LGross1
-                    LDiscount += Val(PGrid.Rows(RowIndex).Cells("DiscountAmount").Value)
-                    LTax += Val(PGrid.Rows(RowIndex).Cells("TaxAmount").Value)
-                    LNetAmount += Val(PGrid.Rows(RowIndex).Cells("NetAmount").Value)
+                    TotalDiscount += Val(PGrid.Rows(RowIndex).Cells("DiscountAmount").Value)
+                    TotalTax += Val(PGrid.Rows(RowIndex).Cells("TaxAmount").Value)
+                    TotalNet += Val(PGrid.Rows(RowIndex).Cells("NetAmount").Value)
                     LPurchasecost += Val(PGrid.Rows(RowIndex).Cells("PurchaseRate").Value) * Val(PGrid.Rows(RowIndex).Cells("Quantity").Value)
                 Catch ex As Exception
                 End Try
             Next
-            Dim CheckLDiscount_II As Decimal = 0
+            Dim BillDiscountPercent As Decimal = 0
             Try
-                CheckLDiscount_II = Val(LDiscount_II.Tag)
+                BillDiscountPercent = Val(LDiscount_II.Tag)
             Catch ex As Exception
-                CheckLDiscount_II = 0
+                BillDiscountPercent = 0
             End Try
             Dim BillAmount1 As Object
-            BillAmount1 = LGross
-            Me.LTax.Text = LTax
+            BillAmount1 = TotalGross
+            Me.LTax.Text = TotalTax
             UnitqtyLBL.Text = UnitQtyLoc
             Me.LQty.Text = TotalQty
-            Me.LFreeQty.Text = FreeProductQty
+            Me.LFreeQty.Text = TotalFreeQty
             Me.LGross.Text = BillAmount1
-            Me.LDiscount.Text = System.Math.Round(LDiscount, 2)
-            Me.LNetAmount.Text = LNetAmount
+            Me.LDiscount.Text = System.Math.Round(TotalDiscount, 2)
+            Me.LNetAmount.Text = TotalNet
             Try
                 ' The label's Tag holds the bill discount as a percentage. In "%" mode the amount
                 ' is derived from it, e.g. net 1000 at 5 gives 50.00.
                 If Me.LDiscount_II.AccessibleName = "%" Then
-                    Me.LDiscount_II.Text = (System.Math.Round(LNetAmount * CDec(CheckLDiscount_II / 100), 2))
+                    Me.LDiscount_II.Text = (System.Math.Round(TotalNet * CDec(BillDiscountPercent / 100), 2))
                 Else
                     ' In amount mode the percentage is rebuilt from the typed amount and the
                     ' current net, then the amount is recomputed. A zero net amount makes this
                     ' division meaningless, and any failure here is swallowed. A saved bill's
                     ' percentage (View) is the one VIEWRowAdd read.
-                    If actionFrom.ToLower <> "view" Then Me.LDiscount_II.Tag = ((Val(Me.LDiscount_II.Text) / Val(LNetAmount)) * 100)
-                    CheckLDiscount_II = Val(Me.LDiscount_II.Tag)
-                    Me.LDiscount_II.Text = (System.Math.Round(LNetAmount * CDec(CheckLDiscount_II / 100), 2))
+                    If actionFrom.ToLower <> "view" Then Me.LDiscount_II.Tag = ((Val(Me.LDiscount_II.Text) / Val(TotalNet)) * 100)
+                    BillDiscountPercent = Val(Me.LDiscount_II.Tag)
+                    Me.LDiscount_II.Text = (System.Math.Round(TotalNet * CDec(BillDiscountPercent / 100), 2))
                 End If
             Catch ex As Exception
             End Try
             ' Reads the label texts just set, e.g. net 1000 - discount 50 + charges 12.5 = 962.50.
             Me.LInvoiceamount.Text = System.Math.Round(Val(Me.LNetAmount.Text) - Val(Me.LDiscount_II.Text) + Val(NetchargeLBL.Text), 2)
-            Dim Jf As Double = Val(LInvoiceamount.Text)
+            Dim InvoiceAmount As Double = Val(LInvoiceamount.Text)
             ' Midpoints round away from zero, so 962.50 becomes 963 rather than the even 962.
-            LInvoicevalue.Text = System.Math.Round(Jf, 0, MidpointRounding.AwayFromZero)
+            LInvoicevalue.Text = System.Math.Round(InvoiceAmount, 0, MidpointRounding.AwayFromZero)
         Catch ex As Exception
         Finally
         End Try
@@ -109,14 +108,14 @@ Partial Public Class MASTER_SALES_RETAIL
 
     Public Sub Check_Error_Grid(ByVal RowIndex As Integer)
         Dim IsError As Boolean = False
-        Dim Tmpstrig As String = ""
+        Dim FailedFields As String = ""
         ' The new row is never validated.
         If RowIndex = PGrid.NewRowIndex Then Exit Sub
         ' A zero quantity is accepted only when there is a free quantity.
         If Val(PGrid.Rows(RowIndex).Cells("Quantity").Value) = 0 Then
             If Val(PGrid.Rows(RowIndex).Cells("FreeProductQty").Value) = 0 Then
                 PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = "Invalid Quantity"
-                Tmpstrig = "Qty;"
+                FailedFields = "Qty;"
                 IsError = True
             Else
                 PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = ""
@@ -126,7 +125,7 @@ Partial Public Class MASTER_SALES_RETAIL
         End If
         If Val(PGrid.Rows(RowIndex).Cells("Product").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Product").Value = "" Then
             PGrid.Rows(RowIndex).Cells("Product").ErrorText = "Invalid Product"
-            Tmpstrig = Tmpstrig & "Product;"
+            FailedFields = FailedFields & "Product;"
             IsError = True
         Else
             PGrid.Rows(RowIndex).Cells("Product").ErrorText = ""
@@ -135,7 +134,7 @@ Partial Public Class MASTER_SALES_RETAIL
         If Val(PGrid.Rows(RowIndex).Tag) = 1 Then
             If PGrid.Rows(RowIndex).Cells("BatchNO").Value.ToString() = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = "Invalid BatchNO"
-                Tmpstrig = Tmpstrig & "BatchNO;"
+                FailedFields = FailedFields & "BatchNO;"
                 IsError = True
             Else
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = ""
@@ -146,7 +145,7 @@ Partial Public Class MASTER_SALES_RETAIL
         End If
         If Val(PGrid.Rows(RowIndex).Cells("Unit").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Unit").Value = "" Then
             PGrid.Rows(RowIndex).Cells("Unit").ErrorText = "Invalid Unit"
-            Tmpstrig = Tmpstrig & "Unit;"
+            FailedFields = FailedFields & "Unit;"
             IsError = True
         Else
             PGrid.Rows(RowIndex).Cells("Unit").ErrorText = ""
@@ -155,7 +154,7 @@ Partial Public Class MASTER_SALES_RETAIL
         Try
             If IsDBNull(PGrid.Rows(RowIndex).Cells("Tax").Tag) OrElse (Val(PGrid.Rows(RowIndex).Cells("Tax").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Tax").Value = "") Then
                 PGrid.Rows(RowIndex).Cells("Tax").ErrorText = "Invalid Tax"
-                Tmpstrig = Tmpstrig & "Tax;"
+                FailedFields = FailedFields & "Tax;"
                 IsError = True
             Else
                 PGrid.Rows(RowIndex).Cells("Tax").ErrorText = ""
@@ -165,7 +164,7 @@ Partial Public Class MASTER_SALES_RETAIL
 
         If Val(PGrid.Rows(RowIndex).Cells("Salesrate").Value) < 0 Then
             PGrid.Rows(RowIndex).Cells("Salesrate").ErrorText = "Invalid " & PGrid.Columns("Salesrate").HeaderText
-            Tmpstrig &= PGrid.Columns("Salesrate").HeaderText & ";"
+            FailedFields &= PGrid.Columns("Salesrate").HeaderText & ";"
             IsError = True
         Else
             PGrid.Rows(RowIndex).Cells("Salesrate").ErrorText = ""
@@ -178,7 +177,7 @@ Partial Public Class MASTER_SALES_RETAIL
             If Selecteditem = "petrol" Or Selecteditem = "diesel" Or Selecteditem = "power" Then
                 If Val(PGrid.Rows(RowIndex).Cells("Salesman").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Salesman").Value = "" Then
                     PGrid.Rows(RowIndex).Cells("Salesman").ErrorText = "Invalid " & PGrid.Columns("Salesman").HeaderText
-                    Tmpstrig &= PGrid.Columns("Salesman").HeaderText & ";"
+                    FailedFields &= PGrid.Columns("Salesman").HeaderText & ";"
                     IsError = True
                 Else
                     PGrid.Rows(RowIndex).Cells("Salesman").ErrorText = ""
@@ -190,7 +189,7 @@ Partial Public Class MASTER_SALES_RETAIL
         ' "Invalid Quantity" set there. Free quantity is not part of this comparison.
         If MAINFORM.GENERAL_OPTIONS_1("NEGATIVESTOCK") = "NOT ALLOW" Then
             If Val(PGrid.Rows(RowIndex).Cells("BALANCEQTY").Value) < Val(PGrid.Rows(RowIndex).Cells("Quantity").Value) Then
-                Tmpstrig &= PGrid.Columns("Quantity").HeaderText & ";"
+                FailedFields &= PGrid.Columns("Quantity").HeaderText & ";"
                 PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = "Negative Stock"
                 IsError = True
             ElseIf PGrid.Rows(RowIndex).Cells("Quantity").ErrorText <> "Invalid Quantity" Then
@@ -199,13 +198,13 @@ Partial Public Class MASTER_SALES_RETAIL
         End If
         If IsError = True Then
             ' Lists each failed field, e.g. "Error: Qty;Product;".
-            PGrid.Rows(RowIndex).ErrorText = "Error: " & Tmpstrig
+            PGrid.Rows(RowIndex).ErrorText = "Error: " & FailedFields
         Else
             PGrid.Rows(RowIndex).ErrorText = ""
         End If
 
         If IsError = True Then
-            PGrid.Rows(RowIndex).ErrorText = "Error: " & Tmpstrig
+            PGrid.Rows(RowIndex).ErrorText = "Error: " & FailedFields
         Else
             PGrid.Rows(RowIndex).ErrorText = ""
         End If

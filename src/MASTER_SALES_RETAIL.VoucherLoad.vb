@@ -19,18 +19,18 @@ Partial Public Class MASTER_SALES_RETAIL
     Public Sub VIEWRowAdd(ByVal TableName As String, ByVal VNo As String, Optional ByVal OrderNo As String = "")
         Try
             PGrid.Rows.Clear()
-            Dim MyString As String = ""
-            If OrderNo <> "" Then MyString = " And SB.ID In (Select ID From Orderreport Where VNo='" & Replace(VNo, "'", "''") & "')"
+            Dim ExtraFilter As String = ""
+            If OrderNo <> "" Then ExtraFilter = " And SB.ID In (Select ID From Orderreport Where VNo='" & Replace(VNo, "'", "''") & "')"
             ' For held bills this replaces the OrderNo filter instead of adding to it, and limits
             ' both header and body to the signed-in user's rows.
-            If TableName = "HOLD" Then MyString = " And SH.Username='" & Val(MAINFORM.Username.Tag) & "' and Sb.Username='" & Val(MAINFORM.Username.Tag) & "' "
+            If TableName = "HOLD" Then ExtraFilter = " And SH.Username='" & Val(MAINFORM.Username.Tag) & "' and Sb.Username='" & Val(MAINFORM.Username.Tag) & "' "
             ' Header fields repeat on every body row. Ordering by body ID keeps grid rows in entry
             ' order. CashReceived is CashRefund plus Invoicevalue.
-            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,IsNull(SB.Remarks2,'') as Remarks2,IsNull(Message,'') as Message,SB.ID,IsNull(SH.PointsCustomer,0) as PointsCustomer, SB.Product,IsNull(deductionrate1,0) As Deductionrate1,IsNull(deductionamount1,0) As deductionamount1 ,IsNull(deductionrate2,0) As Deductionrate2,IsNull(deductionamount2,0) As deductionamount2 ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName,SH.Discount1,SH.Netamount as TNetamount,IsNull(SH.CashRefund,0)+IsNull(Sh.Invoicevalue,0) as CashReceived From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo='" & Replace(VNo, "'", "''") & "' " & MyString & " Order By sb.ID")
+            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,IsNull(SB.Remarks2,'') as Remarks2,IsNull(Message,'') as Message,SB.ID,IsNull(SH.PointsCustomer,0) as PointsCustomer, SB.Product,IsNull(deductionrate1,0) As Deductionrate1,IsNull(deductionamount1,0) As deductionamount1 ,IsNull(deductionrate2,0) As Deductionrate2,IsNull(deductionamount2,0) As deductionamount2 ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName,SH.Discount1,SH.Netamount as TNetamount,IsNull(SH.CashRefund,0)+IsNull(Sh.Invoicevalue,0) as CashReceived From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo='" & Replace(VNo, "'", "''") & "' " & ExtraFilter & " Order By sb.ID")
             ' With no matching lines the grid stays empty and the sub returns here. Summations and
             ' the customer panel below are skipped.
             If DT.Rows.Count = 0 Then ViewData = True : Exit Sub
-            Dim Value1 As Decimal = 0.0
+            Dim OrderQty As Decimal = 0.0
             With DT
                 For I As Integer = 0 To DT.Rows.Count - 1
                     PGrid.Rows.Add()
@@ -50,9 +50,9 @@ Partial Public Class MASTER_SALES_RETAIL
                         ' Account type 1 uses CashRefund plus Invoicevalue from the loaded header.
                         ' Every other type reads CashReceipt from Sales_Header.
                         If AccountType = 1 Then
-                            TCashreceipt = Val(DT.Rows(I).Item("CashReceived"))
+                            CashReceived = Val(DT.Rows(I).Item("CashReceived"))
                         Else
-                            TCashreceipt = Val(SingleDecimal("Select CashReceipt From Sales_Header Where VNo='" & Replace(TInvoice.Text, "'", "''") & "'"))
+                            CashReceived = Val(SingleDecimal("Select CashReceipt From Sales_Header Where VNo='" & Replace(TInvoice.Text, "'", "''") & "'"))
                         End If
 
                         Try
@@ -134,8 +134,8 @@ Partial Public Class MASTER_SALES_RETAIL
                     ' VNo and line ID, not the saved one. They record the source VNo and get a new
                     ' invoice number, once per row.
                     If TableName.ToLower.Contains("salesorder") Or TableName.ToLower.Contains("deliverynote") Then
-                        Value1 = SingleDecimal("Select Quantity From Orderreport Where VNo='" & Replace(VNo, "'", "''") & "' And ID='" & SqlText(DT.Rows(I).Item("ID")) & "'")
-                        PGrid.Rows(I).Cells("Quantity").Value = Value1
+                        OrderQty = SingleDecimal("Select Quantity From Orderreport Where VNo='" & Replace(VNo, "'", "''") & "' And ID='" & SqlText(DT.Rows(I).Item("ID")) & "'")
+                        PGrid.Rows(I).Cells("Quantity").Value = OrderQty
                         PGrid.Rows(I).Cells("OrderDeliveryVNo").Value = VNo
                         TInvoice.Text = InvoiceID(Salestype.Text, TABLE & "_Header", Val(MAINFORM.Username.Tag), "", Val(TAccount.Tag), Format(DateValue, "dd/MM/yy"), TInvoice.Tag)
 
@@ -185,14 +185,14 @@ Partial Public Class MASTER_SALES_RETAIL
                     Catch ex As Exception
 
                     End Try
-                    Dim Dstring As String = ""
+                    Dim BatchWeight As String = ""
                     Try
-                        Dstring = SingleString("Select BWeight From Master_BatchList where ID='" & SqlText(DT.Rows(I).Item("BatchID")) & "'")
+                        BatchWeight = SingleString("Select BWeight From Master_BatchList where ID='" & SqlText(DT.Rows(I).Item("BatchID")) & "'")
                     Catch ex As Exception
                     End Try
                     ' Batch weight is appended right after the product description with no
                     ' separator. It is empty when there is no batch.
-                    PGrid.Rows(I).Cells("Description").Value = SingleString("Select Description From Master_Product Where ID='" & SqlText(DT.Rows(I).Item("Product")) & "'") & Dstring
+                    PGrid.Rows(I).Cells("Description").Value = SingleString("Select Description From Master_Product Where ID='" & SqlText(DT.Rows(I).Item("Product")) & "'") & BatchWeight
                     ' These line quantities were replaced above, so line and running totals are
                     ' recomputed per row. Other types keep their saved NetAmount until the final
                     ' Summations.

@@ -168,7 +168,7 @@ Partial Class MASTER_SALES_RETAIL
     Public CurrentGrid As String
     Public TABLE As String
     ''' <summary>
-    ''' HTAX is a binary Double while TCashreceipt below is Decimal. A Double holds 0.1 only
+    ''' HTAX is a binary Double while CashReceived below is Decimal. A Double holds 0.1 only
     ''' approximately, so 0.1 + 0.2 kept here compares unequal to 0.3, whereas the same sum in
     ''' Decimal is exactly 0.3. Assigning a Double to a Decimal is a narrowing conversion, which
     ''' Option Strict On rejects without CDec. BatchAvail starts False.
@@ -180,7 +180,7 @@ Partial Class MASTER_SALES_RETAIL
     ''' </summary>
     Dim DateValue As Date
     ''' <summary>
-    ''' VB.NET applies one As clause to every name before it, so BeforeDelete and C_E_i_t are both
+    ''' VB.NET applies one As clause to every name before it, so BeforeDelete and CellEditEnded are both
     ''' Integer, not Object.
     ''' </summary>
     Dim BeforeDelete As Integer

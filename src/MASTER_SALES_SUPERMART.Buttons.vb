@@ -16,7 +16,7 @@ Partial Public Class MASTER_SALES_SUPERMART
     End Sub
     Private Sub DELETEStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNDELETE.Click
         If BTNDELETE.Visible = False Then Exit Sub
-        Dim passing As Boolean = False
+        Dim Deleted As Boolean = False
         Using dlg As New PASSWORDFORM : If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
                 If SingleInteger("select Count(*) from Master_User Where UserType IN ('ADMIN','MANAGER') And Password='" & dlg.TextBox1.Text.Replace("'", "''") & "'", False) = 0 Then
                     MsgBox("Wrong Password! Can't Delete It") : BTNNew_Click(sender, e) : Exit Sub
@@ -25,10 +25,10 @@ Partial Public Class MASTER_SALES_SUPERMART
         End Using
         If MsgBox("Confirm To Delete This " & TInvoice.Text & " Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Dim delVno As String = TInvoice.Text.Replace("'", "''")
-            passing = Cmd_Execute("Delete From Netcharges_Body Where VNo='" & delVno & "'")
-            If passing Then passing = Cmd_Execute("Delete From " & TABLE & "_Body Where VNo='" & delVno & "'")
-            If passing Then passing = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & delVno & "'")
-            If Not passing Then MsgBox("Delete Failed For " & TInvoice.Text & " Voucher") : Exit Sub
+            Deleted = Cmd_Execute("Delete From Netcharges_Body Where VNo='" & delVno & "'")
+            If Deleted Then Deleted = Cmd_Execute("Delete From " & TABLE & "_Body Where VNo='" & delVno & "'")
+            If Deleted Then Deleted = Cmd_Execute("Delete From " & TABLE & "_Header Where VNo='" & delVno & "'")
+            If Not Deleted Then MsgBox("Delete Failed For " & TInvoice.Text & " Voucher") : Exit Sub
             MsgBox("Deleted Successfully")
             Action = "delete"
             Send_sms(Salestype.Text, Action, TInvoice.Text)
@@ -60,7 +60,7 @@ Partial Public Class MASTER_SALES_SUPERMART
     End Sub
 
     Private Sub HOLDCLICK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles hold11.Click, hold10.Click, hold9.Click, hold8.Click, hold7.Click, hold6.Click, hold5.Click, hold4.Click, hold3.Click, hold2.Click, hold1.Click
-        Dim thissupinv As String
+        Dim SavedInvoice As String
         Dim holdvno As String = sender.Name.ToString.ToLower
         Dim vno As String = ""
         Try : vno = SingleString("Select VNo From Hold_Header Where VNo='" & holdvno & "' and Username='" & Val(MAINFORM.Username.Tag) & "'") : Catch : End Try
@@ -68,8 +68,8 @@ Partial Public Class MASTER_SALES_SUPERMART
             LStatus.Text = "Cancel/Save Current Record and UnHold Records"
             Exit Sub
         End If
-        Dim thisTABLE As String = TABLE
-        thissupinv = TInvoice.Text
+        Dim SavedTable As String = TABLE
+        SavedInvoice = TInvoice.Text
         Try
             TABLE = "HOLD"
             MODE = "HOLD"
@@ -89,8 +89,8 @@ Partial Public Class MASTER_SALES_SUPERMART
             End If
         Catch ex As Exception : MsgBox(ex.Message) : End Try
         MODE = "NEW"
-        TInvoice.Text = thissupinv
-        TABLE = thisTABLE
+        TInvoice.Text = SavedInvoice
+        TABLE = SavedTable
     End Sub
     Private Sub hold_MouseHover(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles hold1.MouseHover, hold2.MouseHover, hold3.MouseHover, hold4.MouseHover, hold5.MouseHover, hold6.MouseHover, hold7.MouseHover, hold8.MouseHover, hold9.MouseHover, hold10.MouseHover, hold11.MouseHover
         Try
@@ -212,7 +212,7 @@ Partial Public Class MASTER_SALES_SUPERMART
         Catch : End Try
     End Sub
 
-    Private Sub ap(sender As Object, e As EventArgs) Handles BTNSave.Click
+    Private Sub BTNSave_Clicked(sender As Object, e As EventArgs) Handles BTNSave.Click
         BTNSave_Click(sender, e, "")
     End Sub
 End Class

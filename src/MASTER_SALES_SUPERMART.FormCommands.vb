@@ -83,14 +83,14 @@ Partial Public Class MASTER_SALES_SUPERMART
             Dim Pricelist As Integer = Val(TPricelist.Text.Replace("PRICE", "")) + 1
             If Pricelist > Val(MAINFORM.GENERAL_OPTIONS_1("PRICELIST_COUNT")) Then TPricelist.Text = "STANDARD" Else TPricelist.Text = "PRICE" & Pricelist
         End If
-        If e.KeyCode = Keys.F7 Then Label78_Click(sender, e)
+        If e.KeyCode = Keys.F7 Then Customer_Click(sender, e)
         If e.KeyCode = Keys.F9 Then LDiscount_II_Click(sender, e)
         If e.KeyCode = Keys.F12 Then LastBill()
         MAINFORM.Current_Grid_Form = "SALES"
         MAINFORM.SalesFNO = Me.Tag
     End Sub
 
-    Private Sub Label78_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label78.Click, TAccount.Click
+    Private Sub Customer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label78.Click, TAccount.Click
         Using SEARCH As New SEARCHDIALOG
             SEARCH.Tag = "ACCOUNT"
             SEARCH.TITLELabel.Text = "CREDIT CUSTOMER"

@@ -96,21 +96,21 @@ Partial Public Class MASTER_SALES_SUPERMART
     ''' only ever sees a real value.
     ''' </summary>
     Sub ASSINGNULLVALUE(ByVal I As Integer, ByVal COLNAME As String)
-        Dim Bool As Boolean = False
+        Dim IsEmpty As Boolean = False
         If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then
-            Bool = True
+            IsEmpty = True
         End If
-        If Bool <> True Then
+        If IsEmpty <> True Then
             If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then
-                Bool = True
+                IsEmpty = True
             End If
         End If
-        If Bool <> True Then
+        If IsEmpty <> True Then
             If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then
-                Bool = True
+                IsEmpty = True
             End If
         End If
-        If Bool = True Then
+        If IsEmpty = True Then
             PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
         End If
     End Sub

@@ -12,7 +12,7 @@ Partial Public Class MASTER_SALES_SUPERMART
         If PGrid.RowCount = 0 Then Return False
         Dim Accounttype As Integer
         Dim Cash_Account As String, Cashreceipt As Decimal, insert As String = ""
-        Action = "" : Dim DAlerReceipt As Decimal, RoundedPaise As Decimal, Discount As String
+        Action = "" : Dim RoundingPaise As Decimal, InvoiceValue As Decimal, DiscountAccount As String
         Cash_Account = "" : Cashreceipt = 0
         Accounttype = General_Class.SingleInteger("Select AccountType From Master_Account Where ID='" & TAccount.Tag & "'", False)
 
@@ -38,20 +38,20 @@ Partial Public Class MASTER_SALES_SUPERMART
             Cashreceipt = Val(TCashreceipt.Text)
         End If
 
-        Discount = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=16", False)
-        If Discount = 0 Then Discount = "Null"
+        DiscountAccount = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=16", False)
+        If DiscountAccount = 0 Then DiscountAccount = "Null"
 
-        Dim _POint As String
-        _POint = Val(LPointsCustomer.Tag)
-        If _POint = 0 Then _POint = "Null"
-        Dim Transaction As Boolean = False
+        Dim PointsCustomerID As String
+        PointsCustomerID = Val(LPointsCustomer.Tag)
+        If PointsCustomerID = 0 Then PointsCustomerID = "Null"
+        Dim Stored As Boolean = False
         Dim Dateissue As String = Format(DateValue, "MM/dd/yyyy")
         Dim Timeissue As String
         Timeissue = Format(Now, "hh:mm tt")
 
         If MODE = "NEW" Then TInvoice.Text = General_Class.InvoiceID(Salestype.Text, TABLE & "_Header", Val(MAINFORM.Username.Tag), "", Val(TAccount.Tag), Format(DateValue, "dd/MM/yy"), "")
-        RoundedPaise = Math.Round(CDec(LInvoicevalue.Text), 0)
-        DAlerReceipt = Math.Round(Val(LInvoicevalue.Text) - Val(LInvoiceamount.Text), 2)
+        InvoiceValue = Math.Round(CDec(LInvoicevalue.Text), 0)
+        RoundingPaise = Math.Round(Val(LInvoicevalue.Text) - Val(LInvoiceamount.Text), 2)
 
         Dim Points As Integer = 0, SearchStr As String = ""
         If TABLE = "HOLD" Then SearchStr = " AND USERNAME='" & Val(MAINFORM.Username.Tag) & "'"
@@ -60,26 +60,26 @@ Partial Public Class MASTER_SALES_SUPERMART
         If Accounttype <> 1 Then Duedays = General_Class.SingleInteger("select isnull(Duedays,0)  from Master_Account  Where ID='" & TAccount.Tag & "'", False)
 
         If General_Class.SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & SqlText(TInvoice.Text) & "' " & SearchStr, False) = 0 Then
-            Transaction = General_Class.Cmd_Execute("INSERT INTO " & TABLE & "_Header" & _
+            Stored = General_Class.Cmd_Execute("INSERT INTO " & TABLE & "_Header" & _
                         "(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,PointDiscount,PointsCustomer,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,Remarks1,CashRefund,Billingtime,Remarks6)" & _
-                        "VALUES ('" & SqlText(TInvoice.Text) & "' ," & TAccount.Tag & " ," & Salestype.Tag & " ,NULL ,NULL ,'" & SqlText(TPricelist.Text) & "','" & Dateissue & "' ,'" & Timeissue & "' ,'" & Val(LQty.Text) & "','" & Val(LFreeQty.Text) & "','" & Val(PGrid.RowCount) & "','" & Val(LTax.Text) & "','" & Val(LDiscount.Text) & "','" & Val(LDiscount_II.Text) & "'," & Val(Points) & "," & _POint & ",'" & Val(LNetamount.Text) & "', " & Val(MAINFORM.Username.Tag) & ", '" & SqlText(MAINFORM.Systemname.Text) & "','" & Val(MAINFORM.Username.Tag) & "',1," & Cash_Account & ",'" & Cashreceipt & "','" & DAlerReceipt & "','" & RoundedPaise & "',''," & Discount & ",'" & Val(Grossamount) & "','" & 0 & "' ,'" & Val(MAINFORM.CompanyName.Tag) & "','','" & Val(LRefund.Text) & "','" & Dateissue & Format(Now, " hh:mm:ss ttt") & "','" & Val(Duedays) & "' )")
+                        "VALUES ('" & SqlText(TInvoice.Text) & "' ," & TAccount.Tag & " ," & Salestype.Tag & " ,NULL ,NULL ,'" & SqlText(TPricelist.Text) & "','" & Dateissue & "' ,'" & Timeissue & "' ,'" & Val(LQty.Text) & "','" & Val(LFreeQty.Text) & "','" & Val(PGrid.RowCount) & "','" & Val(LTax.Text) & "','" & Val(LDiscount.Text) & "','" & Val(LDiscount_II.Text) & "'," & Val(Points) & "," & PointsCustomerID & ",'" & Val(LNetamount.Text) & "', " & Val(MAINFORM.Username.Tag) & ", '" & SqlText(MAINFORM.Systemname.Text) & "','" & Val(MAINFORM.Username.Tag) & "',1," & Cash_Account & ",'" & Cashreceipt & "','" & RoundingPaise & "','" & InvoiceValue & "',''," & DiscountAccount & ",'" & Val(Grossamount) & "','" & 0 & "' ,'" & Val(MAINFORM.CompanyName.Tag) & "','','" & Val(LRefund.Text) & "','" & Dateissue & Format(Now, " hh:mm:ss ttt") & "','" & Val(Duedays) & "' )")
 
 
-            If Transaction = False Then MsgBox(TInvoice.Text & " storing failed, please check the error") : Return Transaction
+            If Stored = False Then MsgBox(TInvoice.Text & " storing failed, please check the error") : Return Stored
             Action = "insert"
         Else
-            Transaction = General_Class.Cmd_Execute("UPDATE " & TABLE & "_Header SET " & _
+            Stored = General_Class.Cmd_Execute("UPDATE " & TABLE & "_Header SET " & _
                                     "Account=" & TAccount.Tag & ",Contra=1,Doctor=NULL,Patient=NULL,Pricelist='" & SqlText(TPricelist.Text) & "'," & _
                                     "Date='" & Dateissue & "',BillTime='" & Timeissue & "',Quantity='" & Val(LQty.Text) & "'," & _
                                     "FreeProductQty='" & Val(LFreeQty.Text) & "',TotalItems='" & Val(PGrid.RowCount) & "'," & _
                                     "Tax='" & Val(LTax.Text) & "',Discount='" & Val(LDiscount.Text) & "',Discount1='" & Val(LDiscount_II.Text) & "'," & _
-                                    "PointDiscount='" & Val(0) & "',PointsCustomer=" & _POint & ",NetAmount='" & Val(LNetamount.Text) & "'," & _
-                                    "InvoiceValue='" & RoundedPaise & "',RoundedPaise='" & DAlerReceipt & "',Salesman=NULL,Systemname='" & SqlText(MAINFORM.SERVERNAME.Text.Split("\"c)(0)) & "',Status=0,TowardsVNo='',DiscountID=" & Discount & "," & _
+                                    "PointDiscount='" & Val(0) & "',PointsCustomer=" & PointsCustomerID & ",NetAmount='" & Val(LNetamount.Text) & "'," & _
+                                    "InvoiceValue='" & InvoiceValue & "',RoundedPaise='" & RoundingPaise & "',Salesman=NULL,Systemname='" & SqlText(MAINFORM.SERVERNAME.Text.Split("\"c)(0)) & "',Status=0,TowardsVNo='',DiscountID=" & DiscountAccount & "," & _
                                     "Gross='" & Val(Grossamount) & "',Netcharges='" & Val(0) & "',CashAccount=" & Cash_Account & ",Remarks1='',CashReceipt='" & Cashreceipt & "',CashRefund='" & Val(LRefund.Text) & "' Where VNo='" & SqlText(TInvoice.Text) & "'")
-            If Transaction Then General_Class.Cmd_Execute("delete from " & TABLE & "_body where vno='" & SqlText(TInvoice.Text) & "'")
+            If Stored Then General_Class.Cmd_Execute("delete from " & TABLE & "_body where vno='" & SqlText(TInvoice.Text) & "'")
             Action = "update"
         End If
-        If Transaction Then
+        If Stored Then
             For p As Integer = 0 To PGrid.RowCount - 1
                 AssignInfo(p)
 
@@ -89,14 +89,14 @@ Partial Public Class MASTER_SALES_SUPERMART
                 insert = "INSERT INTO " & TABLE & "_Body (VNo,Product,Package,BatchNo,SalesRate,MRPRate,Purchaserate,Gross,Quantity,Pricelist,UnitQty,Unit,FreeProduct,FreeProductQty,Salesman,DiscountRate,DiscountAmount,Tax,TaxAmount,NetAmount,Variance,Weightscale,Weight,Inclrate,Company,Systemname,Username,Remarks1) " & _
                         "VALUES ('" & SqlText(TInvoice.Text) & "','" & SqlText(PGrid.Rows(p).Cells("Product").Tag) & "','" & SqlText(PGrid.Rows(p).Cells("Package").Value) & "'," & PGrid.Rows(p).Cells("BatchNO").Tag & ",'" & SqlText(PGrid.Rows(p).Cells("Salesrate").Value) & "','" & SqlText(PGrid.Rows(p).Cells("MRPRate").Value) & "' ,'" & SqlText(PGrid.Rows(p).Cells("Purchaserate").Value) & "','" & Val(PGrid.Rows(p).Cells("Gross").Value) & "','" & Val(PGrid.Rows(p).Cells("Quantity").Value) & "','" & SqlText(PGrid.Rows(p).Cells("Pricelist").Value) & "','" & SqlText(PGrid.Rows(p).Cells("UnitQty").Value) & "','" & SqlText(PGrid.Rows(p).Cells("Unit").Tag) & "'," & PGrid.Rows(p).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(p).Cells("FreeProductQty").Value) & "'," & PGrid.Rows(p).Cells("Salesman").Tag & ",'" & Val(PGrid.Rows(p).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(p).Cells("DiscountAmount").Value) & "'," & PGrid.Rows(p).Cells("Tax").Tag & ",'" & Val(PGrid.Rows(p).Cells("TaxAmount").Value) & "','" & Val(PGrid.Rows(p).Cells("NetAmount").Value) & "','" & Val(PGrid.Rows(p).Cells("Variance").Value) & "','" & SqlText(PGrid.Rows(p).Cells("WeightScale").Value) & "','" & Val(PGrid.Rows(p).Cells("Weight").Value) & "','" & Val(PGrid.Rows(p).Cells("inclrate").Value) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & Val(MAINFORM.Systemname.Text) & "','" & Val(MAINFORM.Username.Tag) & "','" & Val(PGrid.Rows(p).Cells("Remarks1").Value) & "')"
                 If General_Class.Cmd_Execute(insert) = False Then
-                    Transaction = General_Class.Cmd_Execute("Delete from " & TABLE & "_header where vno='" & SqlText(TInvoice.Text) & "'")
+                    Stored = General_Class.Cmd_Execute("Delete from " & TABLE & "_header where vno='" & SqlText(TInvoice.Text) & "'")
                     MsgBox(TInvoice.Text & " failed, please check the error") : LStatus.Text = "Please Check Line No " & p + 1
                     Return False
                 End If
             Next
         End If
 
-        If Transaction Then
+        If Stored Then
 
             Try
                 If Val(LPointsCustomer.Tag) <> 0 Then General_Class.Cmd_Execute("update master_account set pointscredit=" & Val(LBalancepoint.Text) & " Where Id='" & Val(LPointsCustomer.Tag) & "'")
@@ -111,7 +111,7 @@ Partial Public Class MASTER_SALES_SUPERMART
 
             Return True
         Else
-            MsgBox(TInvoice.Text & " failed, please check the error") : Return Transaction
+            MsgBox(TInvoice.Text & " failed, please check the error") : Return Stored
         End If
     End Function
 

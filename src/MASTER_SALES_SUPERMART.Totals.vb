@@ -9,7 +9,7 @@ Partial Public Class MASTER_SALES_SUPERMART
         Dim NetAmr As Decimal = 0D
         Dim DisAmr As Decimal = 0D
         Dim TaxAmr As Decimal = 0D
-        Dim Inclrate As Decimal = 0D
+        Dim Rate As Decimal = 0D
         Dim UnitValue As Decimal = 0D
         Dim GrossAmt As Decimal = 0D
         Dim DisPercTemp As Decimal = 0D
@@ -24,13 +24,13 @@ Partial Public Class MASTER_SALES_SUPERMART
         If Val(PGrid.Rows(RN).Cells("Inclrate").Tag) = 1 Or Sender.ToLower = "inclrate" Then
 
             If Sender.ToLower = "inclrate" Then
-                Inclrate = PGrid.Rows(RN).Cells("Inclrate").Value
+                Rate = PGrid.Rows(RN).Cells("Inclrate").Value
             Else
                 ' A rate kept in the tooltip takes priority; the sales rate is only a fallback
                 ' when it is zero.
-                Inclrate = Val(PGrid.Rows(RN).Cells("Inclrate").ToolTipText)
-                If Inclrate = 0 Then
-                    Inclrate = PGrid.Rows(RN).Cells("SalesRate").Value
+                Rate = Val(PGrid.Rows(RN).Cells("Inclrate").ToolTipText)
+                If Rate = 0 Then
+                    Rate = PGrid.Rows(RN).Cells("SalesRate").Value
                 End If
             End If
 
@@ -42,7 +42,7 @@ Partial Public Class MASTER_SALES_SUPERMART
                 UnitValue = WeightTemp * UnitValue
             End If
 
-            NetAmr = UnitValue * Inclrate
+            NetAmr = UnitValue * Rate
 
             TaxPerc = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag)
             DisPercTemp = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
@@ -64,7 +64,7 @@ Partial Public Class MASTER_SALES_SUPERMART
             PGrid.Rows(RN).Cells("TAXAmount").Value = TaxAmr
             PGrid.Rows(RN).Cells("DiscountAmount").Value = DisAmr
 
-            PGrid.Rows(RN).Cells("Inclrate").Value = Inclrate
+            PGrid.Rows(RN).Cells("Inclrate").Value = Rate
             PGrid.Rows(RN).Cells("GROSS").Value = GrossAmt
 
             ' The sales rate is only updated for a nonzero quantity, and a nonzero weight for
@@ -72,7 +72,7 @@ Partial Public Class MASTER_SALES_SUPERMART
             If UnitValue <> 0 Then PGrid.Rows(RN).Cells("SalesRate").Value = GrossAmt / UnitValue
         Else
             Try
-                Inclrate = Val(PGrid.Rows(RN).Cells("SalesRate").Value)
+                Rate = Val(PGrid.Rows(RN).Cells("SalesRate").Value)
                 PGrid.Rows(RN).Cells("UnitQty").Value = PGrid.Rows(RN).Cells("Quantity").Value * PGrid.Rows(RN).Cells("UnitQty").Tag
                 QtyTemp = Val(PGrid.Rows(RN).Cells("UnitQty").Value)
 
@@ -85,7 +85,7 @@ Partial Public Class MASTER_SALES_SUPERMART
                     WeightTemp = Val(PGrid.Rows(RN).Cells("weight").Value)
                     UnitValue = WeightTemp * UnitValue
                 End If
-                GrossAmt = UnitValue * Inclrate
+                GrossAmt = UnitValue * Rate
 
                 DisPercTemp = Val(PGrid.Rows(RN).Cells("DiscountRate").Value)
 
@@ -111,7 +111,7 @@ Partial Public Class MASTER_SALES_SUPERMART
                 ' discount and 5% tax on the discounted amount gives 50 + 2.25 - 5 = 47.25. A zero
                 ' UnitValue writes 0 instead.
                 If UnitValue <> 0 Then
-                    PGrid.Rows(RN).Cells("Inclrate").Value = Inclrate + (TaxAmr / UnitValue) - (DisAmr / UnitValue)
+                    PGrid.Rows(RN).Cells("Inclrate").Value = Rate + (TaxAmr / UnitValue) - (DisAmr / UnitValue)
                 Else
                     PGrid.Rows(RN).Cells("Inclrate").Value = 0
                 End If

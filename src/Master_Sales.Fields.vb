@@ -19,11 +19,11 @@ Partial Public Class Master_Sales
     Public BENEFIT_SEARCH As Integer = 0
     Public AFTER_SALES_HEADER_CLEAR As Integer = 0
     Dim HeaderIn As Boolean = False
-    Dim DataView As Boolean = False
+    Dim AddingLastRow As Boolean = False
     Dim Stop_TC As Boolean = False
     Dim Ac_balance As Decimal = 0
     Dim Ac_creditlimit As Decimal = 0
-    Dim C_E_i_t As Integer = 0
+    Dim CellEditEnded As Integer = 0
     Dim Mode As String = "NEW"
     Dim Action As String = ""
     Dim ViewData As Boolean = False

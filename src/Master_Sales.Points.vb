@@ -91,21 +91,21 @@ Partial Public Class Master_Sales
     '#########################################################################################################'
 
 
-    Private Sub Master_Product_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Master_Sales_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         WEditMode = False
 
         If e.KeyCode = Keys.Enter Then If TAB_Enter_By = False Then If HeaderIn = False Then SendKeys.Send("{TAB }")
 
-        Dim i As Boolean = False : i = My.Computer.Keyboard.CtrlKeyDown
+        Dim CtrlDown As Boolean = False : CtrlDown = My.Computer.Keyboard.CtrlKeyDown
         ''Username
-        If e.KeyCode = Keys.U And i Then
+        If e.KeyCode = Keys.U And CtrlDown Then
 
             Dim Frm As New Logon_Search : Frm.Tag = "Username"
             If Frm.ShowDialog = Windows.Forms.DialogResult.OK Then BTN_Local_UserID.Text = Frm.SEARCHTXT.Text : BTN_Local_UserID.Tag = General_Class.SingleInteger("select id from Master_User where name='" & Frm.SEARCHTXT.Text.Replace("'", "''") & "'", False)
         End If
-        If e.KeyCode = Keys.S And i Then sender.Name = "BTNSave" : BTNSave_Click(sender, e)
-        If e.KeyCode = Keys.I And i Then
+        If e.KeyCode = Keys.S And CtrlDown Then sender.Name = "BTNSave" : BTNSave_Click(sender, e)
+        If e.KeyCode = Keys.I And CtrlDown Then
             If PASSWORDFORM.ShowDialog = Windows.Forms.DialogResult.OK Then
                 If Not (0 = General_Class.SingleInteger("select Count(*) from Master_User Where UserType in ('ADMIN','MANAGER') And Password='" & PASSWORDFORM.TextBox1.Text.Replace("'", "''") & "'", False)) Then
                     dontchangeDATE = True : MsgBox("Date option enabled temporary")
@@ -116,29 +116,29 @@ Partial Public Class Master_Sales
         End If
 
 
-        If (e.KeyCode = Keys.P And i) Or MAINFORM.GENERAL_OPTIONS_1("PRINTKEY").ToString.ToUpper = e.KeyCode.ToString.ToUpper Then
+        If (e.KeyCode = Keys.P And CtrlDown) Or MAINFORM.GENERAL_OPTIONS_1("PRINTKEY").ToString.ToUpper = e.KeyCode.ToString.ToUpper Then
             sender.Name = "BTNPrint"
             BTNSave_Click(sender, e)
             If MAINFORM.GENERAL_OPTIONS_1("PRINTKEY").ToString.ToUpper = "END" Then If MAINFORM.GENERAL_OPTIONS_1("TEXTILES") = 1 Then SendKeys.Send("{HOME}")
         End If
 
 
-        If e.KeyCode = Keys.R And i Then RePrintToolStripButton1_Click(sender, e)
+        If e.KeyCode = Keys.R And CtrlDown Then RePrintToolStripButton1_Click(sender, e)
         ''NewSales
-        If (e.KeyCode = Keys.N Or e.KeyCode = Keys.U) And i Then NewSales_Click(sender, e, True)
-        If e.KeyCode = Keys.E And i Then WEditMode = True : EditToolStripButton_Click(Nothing, Nothing)
+        If (e.KeyCode = Keys.N Or e.KeyCode = Keys.U) And CtrlDown Then NewSales_Click(sender, e, True)
+        If e.KeyCode = Keys.E And CtrlDown Then WEditMode = True : EditToolStripButton_Click(Nothing, Nothing)
         ''SearchInvoice
-        If e.KeyCode = Keys.H And i Then BTNSearch_Click(sender, e)
+        If e.KeyCode = Keys.H And CtrlDown Then BTNSearch_Click(sender, e)
         ''DELETE
-        If e.KeyCode = Keys.D And i Then DELETEStripButton1_Click(sender, e)
+        If e.KeyCode = Keys.D And CtrlDown Then DELETEStripButton1_Click(sender, e)
 
         ''SAVE TEMPLATE
-        If e.KeyCode = Keys.T And i Then SaveTemplate_Click(sender, e)
-        If e.KeyCode = Keys.X And i Then BTNOrder_Click(sender, e, "order")
-        If e.KeyCode = Keys.Y And i Then BTNOrder_Click(sender, e, "delivery")
-        If e.KeyCode = Keys.G And i Then BTNNetcharges_Click(sender, e)
+        If e.KeyCode = Keys.T And CtrlDown Then SaveTemplate_Click(sender, e)
+        If e.KeyCode = Keys.X And CtrlDown Then BTNOrder_Click(sender, e, "order")
+        If e.KeyCode = Keys.Y And CtrlDown Then BTNOrder_Click(sender, e, "delivery")
+        If e.KeyCode = Keys.G And CtrlDown Then BTNNetcharges_Click(sender, e)
         If e.KeyCode = Keys.F7 Then TBatchNo.Focus()
-        If e.KeyCode = Keys.F1 And i Then
+        If e.KeyCode = Keys.F1 And CtrlDown Then
             ADDPOINTSCUSTOMER()
         ElseIf e.KeyCode = Keys.F1 Then
             SEARCHPOINTCUSTOMER()

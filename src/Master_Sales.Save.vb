@@ -4,13 +4,13 @@ Partial Public Class Master_Sales
    Function SaveHeader() As Boolean
       Dim VariableSTR$ = ""
       Dim CASHRECEIPT As Decimal, TrRan As Boolean, RUpdateclause$, TNow$, TDtTmPicker$, REMARKS$, PID$, CASHACCOUNT$
-      Dim ACNAMETYPE%, ledid%
-      Dim VARROUND As Decimal, VARROUNDNUMERIC As Decimal, MRP_SALES_EX$, TOWARDS_VNO$
+      Dim ACNAMETYPE%, AccountType%
+      Dim InvoiceValue As Decimal, RoundedPaise As Decimal, MRP_SALES_EX$, DiscountAccountID$
       Action = ""
-      ledid% = General_Class.SingleInteger("Select AccountType From Master_Account Where ID='" & TAccount.Tag & "'", False)
+      AccountType% = General_Class.SingleInteger("Select AccountType From Master_Account Where ID='" & TAccount.Tag & "'", False)
       '(DISCOUNT HEADER FIELD ID)
-      TOWARDS_VNO$ = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=16", False)
-      If TOWARDS_VNO$ = 0 Then TOWARDS_VNO$ = "Null"
+      DiscountAccountID$ = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=16", False)
+      If DiscountAccountID$ = 0 Then DiscountAccountID$ = "Null"
       PID$ = Val(PointsIDLbl.Tag.ToString)
       If PID$ = 0 Then PID$ = "Null"
 
@@ -34,14 +34,14 @@ Partial Public Class Master_Sales
          End If
       End If
 
-      VARROUND = Math.Round(CDec(NetAmountLBL.Text), 0)
-      VARROUNDNUMERIC = VARROUND - CDec(NetAmountLBL.Text)
+      InvoiceValue = Math.Round(CDec(NetAmountLBL.Text), 0)
+      RoundedPaise = InvoiceValue - CDec(NetAmountLBL.Text)
 
-      If IsDBNull(TAccount.Tag) Then INVOICE_BILL.Account = 1 : TAccount.Tag = 1 Else INVOICE_BILL.Account = ledid%
+      If IsDBNull(TAccount.Tag) Then INVOICE_BILL.Account = 1 : TAccount.Tag = 1 Else INVOICE_BILL.Account = AccountType%
 
       If MAINFORM.GENERAL_OPTIONS_1("SALESCASHDIALOG") = 1 Then
          ACNAMETYPE% = General_Class.SingleInteger("Select Accounttype From Master_Account Where ID=(Select Account From " & TABLE & "_Header Where VNO='" & SqlLiteral(TInvoice.Text) & "')", False)
-         If ledid% = 1 Then
+         If AccountType% = 1 Then
             CASHACCOUNT$ = TAccount.Tag : CASHRECEIPT = Math.Round(Val(NetAmountLBL.Text))
          ElseIf ACNAMETYPE% = 1 Then
             CASHACCOUNT$ = "Null" : CASHRECEIPT = 0
@@ -51,12 +51,12 @@ Partial Public Class Master_Sales
             If CASHACCOUNT$ = 0 Then CASHACCOUNT$ = "Null" : CASHRECEIPT = 0
          End If
       Else
-         If ledid% = 1 Then CASHACCOUNT$ = TAccount.Tag : CASHRECEIPT = Math.Round(Val(NetAmountLBL.Text)) Else CASHACCOUNT$ = "Null" : CASHRECEIPT = 0
+         If AccountType% = 1 Then CASHACCOUNT$ = TAccount.Tag : CASHRECEIPT = Math.Round(Val(NetAmountLBL.Text)) Else CASHACCOUNT$ = "Null" : CASHRECEIPT = 0
       End If
       If General_Class.SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & SqlLiteral(TInvoice.Text) & "'", False) = 0 Then
 
          TrRan = General_Class.Cmd_Execute("INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,PointDiscount,PointsCustomer,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,Remarks1)" _
-                & "VALUES ('" & SqlLiteral(TInvoice.Text) & "' ," & TAccount.Tag & " ," & SalesType.Tag & " ," & TDoctor.Tag & " ," & TPatient.Tag & " ,'" & SqlLiteral(TPricelist.Text) & "','" & TDtTmPicker$ & "' ,'" & TNow$ & "' ,'" & SqlLiteral(QuantityLBL.Text) & "','" & SqlLiteral(FreeQuantityLBL.Text) & "','" & SqlLiteral(TotalItemLBL.Text) & "','" & SqlLiteral(TaxLBL.Text) & "','" & Val(DiscountLBL.Text) & "','" & Val(DiscountLBL1.Text) & "'," & Val(PointDiscountLBL.Text) & "," & PID$ & ",'" & SqlLiteral(NetAmountLBL.Text) & "', " & TSalesman.Tag & ", '" & SqlLiteral(MAINFORM.Systemname.Text) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CASHACCOUNT$ & ",'" & CASHRECEIPT & "','" & VARROUNDNUMERIC & "','" & VARROUND & "','" & TTowardsvno.Text.Replace("'", "''") & "'," & TOWARDS_VNO$ & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "' ,'" & Val(MAINFORM.CompanyName.Tag) & "','" & PRESCRITIONNO$.Replace("'", "''") & "' )")
+                & "VALUES ('" & SqlLiteral(TInvoice.Text) & "' ," & TAccount.Tag & " ," & SalesType.Tag & " ," & TDoctor.Tag & " ," & TPatient.Tag & " ,'" & SqlLiteral(TPricelist.Text) & "','" & TDtTmPicker$ & "' ,'" & TNow$ & "' ,'" & SqlLiteral(QuantityLBL.Text) & "','" & SqlLiteral(FreeQuantityLBL.Text) & "','" & SqlLiteral(TotalItemLBL.Text) & "','" & SqlLiteral(TaxLBL.Text) & "','" & Val(DiscountLBL.Text) & "','" & Val(DiscountLBL1.Text) & "'," & Val(PointDiscountLBL.Text) & "," & PID$ & ",'" & SqlLiteral(NetAmountLBL.Text) & "', " & TSalesman.Tag & ", '" & SqlLiteral(MAINFORM.Systemname.Text) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CASHACCOUNT$ & ",'" & CASHRECEIPT & "','" & RoundedPaise & "','" & InvoiceValue & "','" & TTowardsvno.Text.Replace("'", "''") & "'," & DiscountAccountID$ & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "' ,'" & Val(MAINFORM.CompanyName.Tag) & "','" & PRESCRITIONNO$.Replace("'", "''") & "' )")
          If TrRan = False Then
             MsgBox(TInvoice.Text & " storing failed, please check the error") : Return False
          End If
@@ -64,7 +64,7 @@ Partial Public Class Master_Sales
       Else
          RUpdateclause$ = ""
          If MAINFORM.GENERAL_OPTIONS_1("EDITCOMPANYUSER") = 1 Then RUpdateclause$ = ",Username='" & Val(BTN_Local_UserID.Tag) & "',Company='" & Val(MAINFORM.CompanyName.Tag) & "'"
-         TrRan = General_Class.Cmd_Execute("UPDATE " & TABLE & "_Header SET Account=" & TAccount.Tag & ",Contra=" & SalesType.Tag & ",Doctor=" & TDoctor.Tag & ",Patient=" & TPatient.Tag & ",Pricelist='" & SqlLiteral(TPricelist.Text) & "',Date='" & TDtTmPicker$ & "',BillTime='" & TNow$ & "',Quantity='" & SqlLiteral(QuantityLBL.Text) & "',FreeProductQty='" & SqlLiteral(FreeQuantityLBL.Text) & "',TotalItems='" & SqlLiteral(TotalItemLBL.Text) & "',Tax='" & SqlLiteral(TaxLBL.Text) & "',Discount='" & Val(DiscountLBL.Text) & "',Discount1='" & Val(DiscountLBL1.Text) & "',PointDiscount='" & Val(PointDiscountLBL.Text) & "',PointsCustomer=" & PID$ & ",NetAmount='" & SqlLiteral(NetAmountLBL.Text) & "',InvoiceValue='" & VARROUND & "',RoundedPaise='" & VARROUNDNUMERIC & "',Salesman=" & TSalesman.Tag & ",Systemname='" & SqlLiteral(MAINFORM.SERVERNAME.Text.Split("\")(0)) & "',Status=0,TowardsVNo='" & TTowardsvno.Text.Replace("'", "''") & "',DiscountID=" & TOWARDS_VNO$ & ",Gross='" & Val(GrossLBL.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',CashAccount=" & CASHACCOUNT$ & ",Remarks1='" & PRESCRITIONNO$.Replace("'", "''") & "',CashReceipt='" & CASHRECEIPT & "'" & RUpdateclause$ & " Where VNo='" & SqlLiteral(TInvoice.Text) & "'")
+         TrRan = General_Class.Cmd_Execute("UPDATE " & TABLE & "_Header SET Account=" & TAccount.Tag & ",Contra=" & SalesType.Tag & ",Doctor=" & TDoctor.Tag & ",Patient=" & TPatient.Tag & ",Pricelist='" & SqlLiteral(TPricelist.Text) & "',Date='" & TDtTmPicker$ & "',BillTime='" & TNow$ & "',Quantity='" & SqlLiteral(QuantityLBL.Text) & "',FreeProductQty='" & SqlLiteral(FreeQuantityLBL.Text) & "',TotalItems='" & SqlLiteral(TotalItemLBL.Text) & "',Tax='" & SqlLiteral(TaxLBL.Text) & "',Discount='" & Val(DiscountLBL.Text) & "',Discount1='" & Val(DiscountLBL1.Text) & "',PointDiscount='" & Val(PointDiscountLBL.Text) & "',PointsCustomer=" & PID$ & ",NetAmount='" & SqlLiteral(NetAmountLBL.Text) & "',InvoiceValue='" & InvoiceValue & "',RoundedPaise='" & RoundedPaise & "',Salesman=" & TSalesman.Tag & ",Systemname='" & SqlLiteral(MAINFORM.SERVERNAME.Text.Split("\")(0)) & "',Status=0,TowardsVNo='" & TTowardsvno.Text.Replace("'", "''") & "',DiscountID=" & DiscountAccountID$ & ",Gross='" & Val(GrossLBL.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',CashAccount=" & CASHACCOUNT$ & ",Remarks1='" & PRESCRITIONNO$.Replace("'", "''") & "',CashReceipt='" & CASHRECEIPT & "'" & RUpdateclause$ & " Where VNo='" & SqlLiteral(TInvoice.Text) & "'")
          If TrRan Then General_Class.Cmd_Execute("delete from " & TABLE & "_body where vno='" & SqlLiteral(TInvoice.Text) & "'")
          Action = "update"
       End If
@@ -94,7 +94,7 @@ Partial Public Class Master_Sales
 
             If General_Class.Cmd_Execute(VariableSTR$) = False Then TrRan = General_Class.Cmd_Execute("Delete from " & TABLE & "_header where vno='" & SqlLiteral(TInvoice.Text) & "'") : MsgBox(TInvoice.Text & " failed, please check the error") : Return False
 
-         Next : If TrRan = True Then Save_Netcharges(ledid%) : Return True Else MsgBox(TInvoice.Text & " failed, please check the error") : Return False
+         Next : If TrRan = True Then Save_Netcharges(AccountType%) : Return True Else MsgBox(TInvoice.Text & " failed, please check the error") : Return False
       Else
          MsgBox(TInvoice.Text & " failed, please check the error")
          Return False

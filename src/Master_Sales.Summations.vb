@@ -179,11 +179,11 @@ Partial Public Class Master_Sales
 
     Sub Summations(Optional ByVal actionFrom As String = "")
         Dim Discount As Double
-        Dim i, Grosstotal As Double
+        Dim GrossSum, NetSum As Double
         Dim SUmPromotion As Double
         Dim Totalqty As Decimal
         Dim UnitqtySUm As Decimal
-        Dim Taxrate, DiscountMRP, PurchaseRate As Decimal
+        Dim TaxSum, MrpValueSum, PurchaseRate As Decimal
         Dim weight As Decimal
         ' Any exception outside the per-row Try stops the remaining label updates without any
         ' message.
@@ -197,7 +197,7 @@ Partial Public Class Master_Sales
                 ' A failing row keeps whatever it had already added, and the loop moves on to the
                 ' next row.
                 Try
-                    i += Val(PGrid.Rows(ij).Cells("Gross").Value)
+                    GrossSum += Val(PGrid.Rows(ij).Cells("Gross").Value)
                     If PGrid.Rows(ij).Tag = 1 Then 'UNIT PURCHASE
                         Totalqty += Val(PGrid.Rows(ij).Cells("UnitQty").Value)
                     Else
@@ -219,12 +219,12 @@ Partial Public Class Master_Sales
                         SUmPromotion += Val(PGrid.Rows(ij).Cells("FreeProductQty").Value)
                     End If
 
-                    DiscountMRP += Val(PGrid.Rows(ij).Cells("Quantity").Value) * Val(PGrid.Rows(ij).Cells("Mrprate").Value)
+                    MrpValueSum += Val(PGrid.Rows(ij).Cells("Quantity").Value) * Val(PGrid.Rows(ij).Cells("Mrprate").Value)
                     Discount += Val(PGrid.Rows(ij).Cells("DiscountAmount").Value)
-                    Taxrate += Val(PGrid.Rows(ij).Cells("TaxAmount").Value)
-                    ' Grosstotal sums line net amounts, while i sums line gross, and Taxrate sums
+                    TaxSum += Val(PGrid.Rows(ij).Cells("TaxAmount").Value)
+                    ' NetSum sums line net amounts, while GrossSum sums line gross, and TaxSum sums
                     ' tax amounts.
-                    Grosstotal += Val(PGrid.Rows(ij).Cells("NetAmount").Value)
+                    NetSum += Val(PGrid.Rows(ij).Cells("NetAmount").Value)
                     PurchaseRate += Val(PGrid.Rows(ij).Cells("PurchaseRate").Value) * Val(PGrid.Rows(ij).Cells("Quantity").Value)
                 Catch ex As Exception
 
@@ -233,26 +233,26 @@ Partial Public Class Master_Sales
 
             Next
 
-            GrossLBL.Text = i
-            TaxLBL.Text = Taxrate
+            GrossLBL.Text = GrossSum
+            TaxLBL.Text = TaxSum
             UnitqtyLBL.Text = UnitqtySUm
             QuantityLBL.Text = Totalqty
             FreeQuantityLBL.Text = SUmPromotion
             WeightLBL.Text = weight
-            MRPRateLBL.Text = DiscountMRP
+            MRPRateLBL.Text = MrpValueSum
             DiscountLBL.Text = Math.Round(Discount, 2)
             ' Single quotes in the invoice number are doubled before it is placed in the SQL text.
             Dim DiscountFromHeader As Decimal = SingleDouble("Select Discount1 From  " & TABLE & "_Header Where VNO='" + TInvoice.Text.Replace("'", "''") + "'")
             DiscountLBL1.Text = DiscountFromHeader
             ' The Tag keeps the plain sum of line nets, before charges and point discount.
-            NetAmountLBL.Tag = Grosstotal
+            NetAmountLBL.Tag = NetSum
             ' ADDPOINTS runs before PointDiscountLBL is read. For example, nets 1000 plus charge
             ' 50 less points 20 gives 1030.
             If Val(PointsIDLbl.Tag.ToString) <> 0 Then
                 ADDPOINTS(CInt(Val(PointsIDLbl.Tag)))
-                NetAmountLBL.Text = Grosstotal + Val(NetchargeLBL.Text) - Val(PointDiscountLBL.Text)
+                NetAmountLBL.Text = NetSum + Val(NetchargeLBL.Text) - Val(PointDiscountLBL.Text)
             Else
-                NetAmountLBL.Text = Grosstotal + Val(NetchargeLBL.Text)
+                NetAmountLBL.Text = NetSum + Val(NetchargeLBL.Text)
             End If
             TotalItemLBL.Text = PGrid.RowCount - 1
             ' When no account is set, the first account of type 1 in name order is used.

@@ -102,12 +102,12 @@ Partial Public Class Master_Sales
     End Sub
 
     Private Sub SaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim ThereinSave As Boolean = True
+        Dim AllSaved As Boolean = True
         For i As Integer = 0 To PGrid.ColumnCount - 1
             If General_Class.SingleInteger("Select Count(*) From GridAdjustment Where Field='" & (PGrid.Columns(i).Name.Replace("'", "''")) & "' And GridName='" & SalesType.Text.Replace("'", "''") & "'", False) = 0 Then
-                ThereinSave = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SalesType.Text.Replace("'", "''") & "','" & PGrid.Columns(i).Name.Replace("'", "''") & "','" & PGrid.Columns(i).Width & "','" & PGrid.Columns(i).HeaderText.Replace("'", "''") & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "')") And ThereinSave
+                AllSaved = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SalesType.Text.Replace("'", "''") & "','" & PGrid.Columns(i).Name.Replace("'", "''") & "','" & PGrid.Columns(i).Width & "','" & PGrid.Columns(i).HeaderText.Replace("'", "''") & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "')") And AllSaved
             Else
-                ThereinSave = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & PGrid.Columns(i).Name.Replace("'", "''") & "' And GridName='" & SalesType.Text.Replace("'", "''") & "'") And ThereinSave
+                AllSaved = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & PGrid.Columns(i).Name.Replace("'", "''") & "' And GridName='" & SalesType.Text.Replace("'", "''") & "'") And AllSaved
             End If
         Next
         Dim count As Integer = 0
@@ -123,14 +123,14 @@ Partial Public Class Master_Sales
             Value = ControlArray(Ctr)
 
             If General_Class.SingleInteger("Select Count(*) From HeaderAdjustment Where Field='" & Value.Replace("'", "''") & "' And HeaderName='" & SalesType.Text.Replace("'", "''") & "'", False) = 0 Then
-                ThereinSave = General_Class.Cmd_Execute("INSERT INTO HeaderAdjustment(HeaderName,Field,Width,Visiblity,LabelName,LabelWidth)Values('" & SalesType.Text.Replace("'", "''") & "','" & Value.Replace("'", "''") & "','" & WidthOfControl & "','" & VisibleOfControl & "','" & HeaderText.Replace("'", "''") & "','" & WidthOfLabel & "')") And ThereinSave
+                AllSaved = General_Class.Cmd_Execute("INSERT INTO HeaderAdjustment(HeaderName,Field,Width,Visiblity,LabelName,LabelWidth)Values('" & SalesType.Text.Replace("'", "''") & "','" & Value.Replace("'", "''") & "','" & WidthOfControl & "','" & VisibleOfControl & "','" & HeaderText.Replace("'", "''") & "','" & WidthOfLabel & "')") And AllSaved
             Else
-                ThereinSave = General_Class.Cmd_Execute("Update HeaderAdjustment Set Width='" & WidthOfControl & "',Visiblity='" & VisibleOfControl & "',LabelName='" & HeaderText.Replace("'", "''") & "',LabelWidth='" & WidthOfLabel & "' Where  Field='" & Value.Replace("'", "''") & "' And HeaderName='" & SalesType.Text.Replace("'", "''") & "'") And ThereinSave
+                AllSaved = General_Class.Cmd_Execute("Update HeaderAdjustment Set Width='" & WidthOfControl & "',Visiblity='" & VisibleOfControl & "',LabelName='" & HeaderText.Replace("'", "''") & "',LabelWidth='" & WidthOfLabel & "' Where  Field='" & Value.Replace("'", "''") & "' And HeaderName='" & SalesType.Text.Replace("'", "''") & "'") And AllSaved
             End If
             If count = 12 Then Exit For
             count += 1
         Next
-        If ThereinSave = True Then
+        If AllSaved = True Then
             MsgBox("Template Saved")
         Else
             MsgBox("Try Again! Failed")

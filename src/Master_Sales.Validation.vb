@@ -85,21 +85,21 @@ Partial Public Class Master_Sales
 
     End Function
     Sub ASSINGNULLVALUE(ByVal I As Integer, ByVal COLNAME As String)
-        Dim VAR As Boolean = False
+        Dim TagMissing As Boolean = False
 
 
         ' Each test runs only if the previous ones did not match, so IsDBNull and Val never see
         ' Nothing, and Val never sees DBNull.
-        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then VAR = True
-        If VAR = False Then
-            If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then VAR = True
+        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then TagMissing = True
+        If TagMissing = False Then
+            If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then TagMissing = True
         End If
-        If VAR = False Then
+        If TagMissing = False Then
             ' Val of non-numeric text, such as an earlier "Null", is 0, so calling this again
             ' leaves "Null" in place.
-            If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then VAR = True
+            If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then TagMissing = True
         End If
-        If VAR = True Then
+        If TagMissing = True Then
             PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
         End If
     End Sub

@@ -24,9 +24,9 @@ Partial Public Class Master_Sales
             End If
 
             For I As Integer = 0 To DT.Rows.Count - 1
-                If DT.Rows.Count - 1 = I Then DataView = True
+                If DT.Rows.Count - 1 = I Then AddingLastRow = True
                 PGrid.Rows.Add()
-                DataView = False
+                AddingLastRow = False
                 Grid_Row_Clear(I)
                 TDate.Value = DT.Rows(I).Item("Date")
                 TAccount.Tag = DT.Rows(I).Item("Account")
@@ -136,14 +136,14 @@ Partial Public Class Master_Sales
                 End Try
 
                 PointsIDLbl.Text = SingleString("Select Name From Master_Account Where ID='" & PointsIDLbl.Tag & "'")
-                Dim Wfilter As String = ""
+                Dim BatchWeight As String = ""
                 Try
-                    Wfilter = SingleString("Select BWeight From Master_BatchList where ID='" & DT.Rows(I).Item("BatchID") & "'")
+                    BatchWeight = SingleString("Select BWeight From Master_BatchList where ID='" & DT.Rows(I).Item("BatchID") & "'")
                 Catch ex As Exception
 
                 End Try
 
-                PGrid.Rows(I).Cells("Description").Value = SingleString("Select Description From Master_Product Where ID='" & DT.Rows(I).Item("Product") & "'") & Wfilter
+                PGrid.Rows(I).Cells("Description").Value = SingleString("Select Description From Master_Product Where ID='" & DT.Rows(I).Item("Product") & "'") & BatchWeight
                 If I = 0 Then
                     BTN_Local_UserID.Tag = DT.Rows(I).Item("Username")
                     BTN_Local_UserID.Text = SingleString("select Name from Master_User where Id='" & DT.Rows(I).Item("Username") & "'")

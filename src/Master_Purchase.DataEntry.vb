@@ -17,7 +17,7 @@ Partial Public Class Master_Purchase
     ''' of the lookup list; a weight-scale expression as the weight. Then the line is worked out.
     ''' </summary>
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
-        C_E_i_t = 1
+        CellEditEnded = 1
         Dim Cell As DataGridViewCell = PGrid.Rows(e.RowIndex).Cells(e.ColumnIndex)
         If Val(PGrid.Columns(e.ColumnIndex).DataPropertyName) = 1 And Val(Cell.Value & "") = 0 Then Cell.Value = Val(Cell.ToolTipText)
         Dim Typed As String = (Cell.Value & "").Trim
@@ -42,7 +42,7 @@ Partial Public Class Master_Purchase
         HeaderIn = False
         Grid_Search_By = "Body"
         TAB_Enter_By = True
-        If e.KeyCode = Keys.Enter And C_E_i_t = 1 Then SendKeys.Send("{Left}") : C_E_i_t = 0
+        If e.KeyCode = Keys.Enter And CellEditEnded = 1 Then SendKeys.Send("{Left}") : CellEditEnded = 0
     End Sub
 
     ''' <summary>The rows are numbered; a line taken out is taken out of the totals.</summary>
@@ -127,7 +127,7 @@ Partial Public Class Master_Purchase
     ''' <summary>Enter in the lookup grid puts its row into the line, or into the lookup box in use.</summary>
     Private Sub CGrid_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         If e.KeyCode <> Keys.Enter Or CGrid.CurrentRow Is Nothing Then Exit Sub
-        C_E_i_t = 0
+        CellEditEnded = 0
         TAB_Enter_By = True
         If Grid_Search_By = "Header" Then
             If HeaderBox IsNot Nothing Then Header_Pick(HeaderBox)

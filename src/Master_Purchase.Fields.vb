@@ -18,8 +18,8 @@ Partial Public Class Master_Purchase
     Public DIRECT_GRID_FOCUS As Integer = 0
     Public AFTER_SALES_HEADER_CLEAR As Integer = 0
     Dim HeaderIn As Boolean = False
-    Dim DataView As Boolean = False
-    Dim C_E_i_t As Integer = 0
+    Dim AddingLastRow As Boolean = False
+    Dim CellEditEnded As Integer = 0
     Dim Mode As String = "NEW"
     Dim Action As String = ""
     Dim ViewData As Boolean = False

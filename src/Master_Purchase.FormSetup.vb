@@ -5,7 +5,7 @@ Partial Public Class Master_Purchase
     ' its label "L" + field).
     Private ReadOnly Header_Fields() As String = {"Date", "Account", "Pricelist", "Doctor", "Patient", "Towardsvno", "Invoice", "Salesman", "BatchNo", "Quantity", "Rate", "MRP", "Discount"}
 
-    Private Sub Master_Sales_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Master_Purchase_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             If MAINFORM.Usertype.Text <> "ADMIN" Then
                 If MAINFORM.GENERAL_OPTIONS_1("DISABLE_SEARCH_EXCEPT_ADMIN") = 1 Then BTNSearch.Enabled = False

@@ -4,7 +4,7 @@ Partial Public Class Master_Purchase
     Inherits System.Windows.Forms.Form
 
     Private Sub BTNOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal Str As String = "") Handles BTNOrder.Click, BTNDelivery.Click
-        Using sforms As SEARCHDIALOG = New SEARCHDIALOG
+        Using OrderSearch As SEARCHDIALOG = New SEARCHDIALOG
         ' A caller can pass the source type in Str. Otherwise the button name decides, so it must
         ' contain "order" or "delivery".
         If Str = "" Then Str = sender.Name
@@ -12,20 +12,20 @@ Partial Public Class Master_Purchase
         If IsDBNull(TAccount.Tag) Then TAccount.Tag = 0
         If 0 = Val(TAccount.Tag) Then Exit Sub
         If Str.ToLower.Contains("order") Then
-            sforms.Tag = "salesorder" : sforms.Table_Name = "salesorder" : sforms.AccessibleName = TAccount.Tag
+            OrderSearch.Tag = "salesorder" : OrderSearch.Table_Name = "salesorder" : OrderSearch.AccessibleName = TAccount.Tag
         ElseIf Str.ToLower.Contains("delivery") Then
-            sforms.Tag = "deliverynote" : sforms.Table_Name = "deliverynote" : sforms.AccessibleName = TAccount.Tag
+            OrderSearch.Tag = "deliverynote" : OrderSearch.Table_Name = "deliverynote" : OrderSearch.AccessibleName = TAccount.Tag
         End If
-        If sforms.ShowDialog = Windows.Forms.DialogResult.OK Then
-            VIEWRowAdd(sforms.Table_Name, sforms.SEARCHTXT.Text, sforms.Tag) : PGrid.Focus()
+        If OrderSearch.ShowDialog = Windows.Forms.DialogResult.OK Then
+            VIEWRowAdd(OrderSearch.Table_Name, OrderSearch.SEARCHTXT.Text, OrderSearch.Tag) : PGrid.Focus()
         End If
         End Using
     End Sub
     Private Sub BTNBarcodePrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNBarcodePrint.Click
-        Using F1 As New BARCODE_PRINT
-            F1.DGV = PGrid
-            F1.TITLELabel.Text = SalesType.Text
-            If F1.ShowDialog = Windows.Forms.DialogResult.OK Then
+        Using BarcodeDialog As New BARCODE_PRINT
+            BarcodeDialog.DGV = PGrid
+            BarcodeDialog.TITLELabel.Text = SalesType.Text
+            If BarcodeDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             End If
         End Using
     End Sub

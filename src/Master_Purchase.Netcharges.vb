@@ -84,7 +84,7 @@ Partial Public Class Master_Purchase
         End If
     End Sub
 
-    Private Sub Master_Product_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Master_Purchase_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
 
         If e.KeyCode = Keys.Enter Then
@@ -101,18 +101,18 @@ Partial Public Class Master_Purchase
         CTRL = My.Computer.Keyboard.CtrlKeyDown
 
         If e.KeyCode = Keys.U And CTRL Then
-            Dim H As New Logon_Search : H.Tag = "Username"
-            If H.ShowDialog = Windows.Forms.DialogResult.OK Then
-                BTN_Local_UserID.Text = H.SEARCHTXT.Text
-                BTN_Local_UserID.Tag = SingleInteger("select id from Master_User where name='" & SqlText(H.SEARCHTXT.Text) & "'", False)
+            Dim UserSearch As New Logon_Search : UserSearch.Tag = "Username"
+            If UserSearch.ShowDialog = Windows.Forms.DialogResult.OK Then
+                BTN_Local_UserID.Text = UserSearch.SEARCHTXT.Text
+                BTN_Local_UserID.Tag = SingleInteger("select id from Master_User where name='" & SqlText(UserSearch.SEARCHTXT.Text) & "'", False)
             End If
         End If
 
         If e.KeyCode = Keys.K And CTRL Then
-            Dim H As New Logon_Search : H.Tag = "Companyname"
-            If H.ShowDialog = Windows.Forms.DialogResult.OK Then
-                BTN_Local_CompanyID.Text = H.SEARCHTXT.Text
-                BTN_Local_CompanyID.Tag = SingleInteger("select id from Master_Company where name='" & SqlText(H.SEARCHTXT.Text) & "'", False)
+            Dim CompanySearch As New Logon_Search : CompanySearch.Tag = "Companyname"
+            If CompanySearch.ShowDialog = Windows.Forms.DialogResult.OK Then
+                BTN_Local_CompanyID.Text = CompanySearch.SEARCHTXT.Text
+                BTN_Local_CompanyID.Tag = SingleInteger("select id from Master_Company where name='" & SqlText(CompanySearch.SEARCHTXT.Text) & "'", False)
             End If
         End If
 
@@ -141,23 +141,23 @@ Partial Public Class Master_Purchase
     End Sub
 
     Private Sub BTNNetcharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNNetcharges.Click
-        Dim P As New MASTER_NETCHARGES
-        P.TVNo.Text = TInvoice.Text
-        P.Tag = SalesType.Text
-        P.NetchargeLBL.AccessibleDescription = If(NetchargeLBL.AccessibleDescription <> "", NetchargeLBL.AccessibleDescription, Load_Netcharges())
-        If P.ShowDialog = Windows.Forms.DialogResult.OK Then
+        Dim ChargesDialog As New MASTER_NETCHARGES
+        ChargesDialog.TVNo.Text = TInvoice.Text
+        ChargesDialog.Tag = SalesType.Text
+        ChargesDialog.NetchargeLBL.AccessibleDescription = If(NetchargeLBL.AccessibleDescription <> "", NetchargeLBL.AccessibleDescription, Load_Netcharges())
+        If ChargesDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             NetchargeLBL.AccessibleDescription = ""
             ' RowCount - 2 skips the grid's new-row placeholder. Fields are joined by "`" and each
             ' record ends with "~".
-            For M As Integer = 0 To P.DGV.RowCount - 2
-                NetchargeLBL.AccessibleDescription &= P.DGV.Rows(M).Cells("type").Value & "`" & P.DGV.Rows(M).Cells("Account").Tag & "`" & P.DGV.Rows(M).Cells("Amount").Value & "`" & P.DGV.Rows(M).Cells("Remarks1").Value & "`" & P.DGV.Rows(M).Cells("Remarks2").Value & "`" & P.DGV.Rows(M).Cells("Remarks3").Value & "`" & P.DGV.Rows(M).Cells("Remarks4").Value & "`" & P.DGV.Rows(M).Cells("Remarks5").Value & "`" & P.DGV.Rows(M).Cells("Remarks6").Value & "~"
+            For M As Integer = 0 To ChargesDialog.DGV.RowCount - 2
+                NetchargeLBL.AccessibleDescription &= ChargesDialog.DGV.Rows(M).Cells("type").Value & "`" & ChargesDialog.DGV.Rows(M).Cells("Account").Tag & "`" & ChargesDialog.DGV.Rows(M).Cells("Amount").Value & "`" & ChargesDialog.DGV.Rows(M).Cells("Remarks1").Value & "`" & ChargesDialog.DGV.Rows(M).Cells("Remarks2").Value & "`" & ChargesDialog.DGV.Rows(M).Cells("Remarks3").Value & "`" & ChargesDialog.DGV.Rows(M).Cells("Remarks4").Value & "`" & ChargesDialog.DGV.Rows(M).Cells("Remarks5").Value & "`" & ChargesDialog.DGV.Rows(M).Cells("Remarks6").Value & "~"
             Next
             ' Val gives 0 for empty or non-numeric text.
-            NetchargeLBL.Text = Val(P.NetchargeLBL.Text)
+            NetchargeLBL.Text = Val(ChargesDialog.NetchargeLBL.Text)
             Summations("")
         End If
-        P.Close()
-        P.Dispose()
+        ChargesDialog.Close()
+        ChargesDialog.Dispose()
     End Sub
 
     Public Sub Save_Netcharges(ByVal acttype As Integer)
@@ -175,35 +175,35 @@ Partial Public Class Master_Purchase
 
                     Dim Query As String
                     Query = " Values ('" & SqlText(TInvoice.Text) & "','" & SqlText(SalesType.Tag) & "'"
-                    Dim ReportArr As String() = NetchargeLBL.AccessibleDescription.Split("~")(M).Split("`")
+                    Dim ChargeFields As String() = NetchargeLBL.AccessibleDescription.Split("~")(M).Split("`")
 
-                    Query &= ",'" & SqlText(ReportArr(1)) & "','" & SqlText(ReportArr(0)) & "'"
+                    Query &= ",'" & SqlText(ChargeFields(1)) & "','" & SqlText(ChargeFields(0)) & "'"
 
                     ' For purchase returns an "add" charge is credited. Elsewhere a "less" charge
                     ' is credited. The Amount column always gets the plain value.
                     If TABLE.ToLower = "purchasereturn" Then
-                        If ReportArr(0).ToLower = "add" Then
+                        If ChargeFields(0).ToLower = "add" Then
                             Query &= ",'0'"
-                            Query &= ",'" & SqlText(ReportArr(2)) & "'"
+                            Query &= ",'" & SqlText(ChargeFields(2)) & "'"
                         Else
-                            Query &= ",'" & SqlText(ReportArr(2)) & "'"
+                            Query &= ",'" & SqlText(ChargeFields(2)) & "'"
                             Query &= ",'0'"
                         End If
 
                     Else
-                        If ReportArr(0).ToLower = "less" Then
+                        If ChargeFields(0).ToLower = "less" Then
                             Query &= ",'0'"
-                            Query &= ",'" & SqlText(ReportArr(2)) & "'"
+                            Query &= ",'" & SqlText(ChargeFields(2)) & "'"
                         Else
-                            Query &= ",'" & SqlText(ReportArr(2)) & "'"
+                            Query &= ",'" & SqlText(ChargeFields(2)) & "'"
                             Query &= ",'0'"
                         End If
                     End If
-                    Query &= ",'" & SqlText(ReportArr(2)) & "'"
+                    Query &= ",'" & SqlText(ChargeFields(2)) & "'"
                     ' Fields from index 3 fill Remarks1 to Remarks6, so a record must carry
                     ' exactly nine fields to match the column list.
-                    For V As Integer = 3 To ReportArr.Length - 1
-                        Query &= ",'" & SqlText(ReportArr(V)) & "'"
+                    For V As Integer = 3 To ChargeFields.Length - 1
+                        Query &= ",'" & SqlText(ChargeFields(V)) & "'"
                     Next
                     ' The date is sent as an MM/dd/yyyy string literal.
                     Query &= ",'" & Format(TDate.Value, "MM/dd/yyyy") & "'"
@@ -225,15 +225,15 @@ Partial Public Class Master_Purchase
     Public Function Load_Netcharges() As String
         Load_Netcharges = ""
         Try
-            Dim DT As New DataTable
-            DT = Get_Datatable("Select Type,Account,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6 From Netcharges_Body Where Vno='" & SqlText(TInvoice.Text) & "'")
-            For M As Integer = 0 To DT.Rows.Count - 1
-                For v As Integer = 0 To DT.Columns.Count - 1
-                    Load_Netcharges &= DT.Rows(M)(v) & "`"
+            Dim Charges As New DataTable
+            Charges = Get_Datatable("Select Type,Account,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6 From Netcharges_Body Where Vno='" & SqlText(TInvoice.Text) & "'")
+            For M As Integer = 0 To Charges.Rows.Count - 1
+                For v As Integer = 0 To Charges.Columns.Count - 1
+                    Load_Netcharges &= Charges.Rows(M)(v) & "`"
                 Next
                 Load_Netcharges &= "~"
             Next
-            If DT.Rows.Count = 0 Then Return NetchargeLBL.AccessibleDescription
+            If Charges.Rows.Count = 0 Then Return NetchargeLBL.AccessibleDescription
         Catch ex As Exception
         Finally
         End Try
@@ -309,7 +309,7 @@ Partial Public Class Master_Purchase
 
 
     Private Sub BTN_Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Refresh.Click
-        Master_Sales_Load(sender, e)
+        Master_Purchase_Load(sender, e)
     End Sub
 
     Private Sub BTNSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs, Optional ByVal Search As String = "") Handles BTNSearch.Click

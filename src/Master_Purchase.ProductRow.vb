@@ -2,7 +2,7 @@ Partial Public Class Master_Purchase
     Inherits System.Windows.Forms.Form
 
     Public Sub Grid_Row_Product_Only(ByVal I As Integer, Optional ByVal Indexfrom As String = "", Optional ByVal ProductID As String = "")
-        Dim LWNO As Integer
+        Dim DefaultUnitID As Integer
         Try
 
             ' Single quotes in ProductID are doubled only in this query; later queries use the ID
@@ -85,12 +85,12 @@ Partial Public Class Master_Purchase
             ' Unit quantity is line quantity times the default unit's pack size, e.g. 3 * 12 = 36.
             PGrid.Rows(I).Cells("UnitQty").Value = PGrid.Rows(I).Cells("Quantity").Value * PGrid.Rows(I).Cells("UnitQty").Tag
 
-            LWNO = SingleInteger("Select DefaultUnit from Master_Product Where ID ='" & DT.Rows(0)("Product") & "'", False)
+            DefaultUnitID = SingleInteger("Select DefaultUnit from Master_Product Where ID ='" & DT.Rows(0)("Product") & "'", False)
             Dim DTUNIT As New DataTable
-            PGrid.Rows(I).Cells("Unit").Value = SingleString("Select (Select NAME From Master_Unit Where ID=P.Unit) from  Master_Pricelist P Where  ID=" & LWNO)
-            PGrid.Rows(I).Cells("Unit").Tag = LWNO
+            PGrid.Rows(I).Cells("Unit").Value = SingleString("Select (Select NAME From Master_Unit Where ID=P.Unit) from  Master_Pricelist P Where  ID=" & DefaultUnitID)
+            PGrid.Rows(I).Cells("Unit").Tag = DefaultUnitID
 
-            DTUNIT = Get_Datatable("Select IsNull(SalesRate,0) As SalesRate,IsNull(SalesRate1,0) as SalesRate1,IsNull(SalesRate2,0) As SalesRate2,IsNull(SalesRate3,0) As SalesRate3,IsNull(PurchaseRate,0) As PurchaseRate,IsNull(MRPRate,0) AS MRPRate,IsNull(DiscountRate,0) AS DiscountRate,IsNull(Freeproduct,0) AS Freeproduct  From Master_PriceList Where ID='" & LWNO & "'")
+            DTUNIT = Get_Datatable("Select IsNull(SalesRate,0) As SalesRate,IsNull(SalesRate1,0) as SalesRate1,IsNull(SalesRate2,0) As SalesRate2,IsNull(SalesRate3,0) As SalesRate3,IsNull(PurchaseRate,0) As PurchaseRate,IsNull(MRPRate,0) AS MRPRate,IsNull(DiscountRate,0) AS DiscountRate,IsNull(Freeproduct,0) AS Freeproduct  From Master_PriceList Where ID='" & DefaultUnitID & "'")
 
             ' Every pass reads row 0, so the result is the same for one or many price-list rows.
             ' With none, the four rate cells keep their earlier values and the following lines

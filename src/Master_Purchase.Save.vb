@@ -16,33 +16,33 @@ Partial Public Class Master_Purchase
         Dim RateTable As String = ""
         Dim SaveStatus As Boolean = False
 
-        Dim PayModeAccId As Integer
+        Dim AccountType As Integer
         Action = ""
-        PayModeAccId = General_Class.SingleInteger("Select AccountType From Master_Account Where ID='" & TAccount.Tag & "'", False)
-        Dim RoundedPaise As Decimal
-        RoundedPaise = Math.Round(CDec(NetAmountLBL.Text), 0)
-        Dim RoundOffValue As Decimal = RoundedPaise - CDec(NetAmountLBL.Text)
+        AccountType = General_Class.SingleInteger("Select AccountType From Master_Account Where ID='" & TAccount.Tag & "'", False)
+        Dim InvoiceValue As Decimal
+        InvoiceValue = Math.Round(CDec(NetAmountLBL.Text), 0)
+        Dim RoundOffValue As Decimal = InvoiceValue - CDec(NetAmountLBL.Text)
         If IsDBNull(TAccount.Tag) Then
             INVOICE_BILL.Account = 1
             TAccount.Tag = 1
         Else
-            INVOICE_BILL.Account = PayModeAccId
+            INVOICE_BILL.Account = AccountType
         End If
 
-        Dim contraacid As String
-        contraacid = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=16", False)
-        If CDbl(contraacid) = 0 Then contraacid = "Null"
+        Dim DiscountAccountID As String
+        DiscountAccountID = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=16", False)
+        If CDbl(DiscountAccountID) = 0 Then DiscountAccountID = "Null"
 
 
         If MAINFORM.GENERAL_OPTIONS_1("PURCHASECASHDIALOG") = 1 Then
-            Dim gotopageid As Integer
-            gotopageid = General_Class.SingleInteger("Select Accounttype From Master_Account Where ID=(Select Account From " & TABLE & "_Header Where VNO='" & TInvoice.Text & "')", False)
+            Dim SavedAccountType As Integer
+            SavedAccountType = General_Class.SingleInteger("Select Accounttype From Master_Account Where ID=(Select Account From " & TABLE & "_Header Where VNO='" & TInvoice.Text & "')", False)
 
-            If PayModeAccId = 1 Then
+            If AccountType = 1 Then
                 CashAcc = TAccount.Tag
                 CashRec = Math.Round(Val(NetAmountLBL.Text))
             Else
-                If gotopageid = 1 Then
+                If SavedAccountType = 1 Then
                     CashAcc = "Null"
                     CashRec = 0
                 Else
@@ -56,7 +56,7 @@ Partial Public Class Master_Purchase
                 End If
             End If
         Else
-            If PayModeAccId = 1 Then
+            If AccountType = 1 Then
                 CashAcc = TAccount.Tag
                 CashRec = Math.Round(Val(NetAmountLBL.Text))
 
@@ -70,7 +70,7 @@ Partial Public Class Master_Purchase
         Dim BillTime = CStr(Format(Now, "hh:mm:ss"))
         If General_Class.SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & TInvoice.Text & "'", False) = 0 Then
             PostString = "INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,ESTIMATEVALUE,RefVNo)" & _
-                                "VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & SalesType.Tag & " ," & TDoctor.Tag & " ," & TPatient.Tag & " ,'" & TPricelist.Text & "','" & InvDate & "' ,'" & BillTime & "' ,'" & QuantityLBL.Text & "','" & FreeQuantityLBL.Text & "','" & TotalItemLBL.Text & "','" & TaxLBL.Text & "','" & DiscountLBL.Text & "','" & DiscountLBL1.Text & "','" & NetAmountLBL.Text & "', " & TSalesman.Tag & ", '" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashRec & "','" & RoundOffValue & "','" & RoundedPaise & "','" & TTowardsvno.Text & "'," & contraacid & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(EstNetamountLBL.Text) & "','" & BTNGrnvoucher.Text & "')"
+                                "VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & SalesType.Tag & " ," & TDoctor.Tag & " ," & TPatient.Tag & " ,'" & TPricelist.Text & "','" & InvDate & "' ,'" & BillTime & "' ,'" & QuantityLBL.Text & "','" & FreeQuantityLBL.Text & "','" & TotalItemLBL.Text & "','" & TaxLBL.Text & "','" & DiscountLBL.Text & "','" & DiscountLBL1.Text & "','" & NetAmountLBL.Text & "', " & TSalesman.Tag & ", '" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashRec & "','" & RoundOffValue & "','" & InvoiceValue & "','" & TTowardsvno.Text & "'," & DiscountAccountID & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(EstNetamountLBL.Text) & "','" & BTNGrnvoucher.Text & "')"
             SaveStatus = General_Class.Cmd_Execute(PostString)
             If Not SaveStatus Then
                 MsgBox(TInvoice.Text & " storing failed, please check the error", MsgBoxStyle.OkOnly) : SaveHeader = False : Exit Function
@@ -82,7 +82,7 @@ Partial Public Class Master_Purchase
             If MAINFORM.GENERAL_OPTIONS_1("EDITCOMPANYUSER") = 1 Then
                 Userfields = ",Username='" & Val(BTN_Local_UserID.Tag) & "',Company='" & Val(BTN_Local_CompanyID.Tag) & "'"
             End If
-            PostString = "UPDATE " & TABLE & "_Header SET Account=" & TAccount.Tag & ",Contra=" & SalesType.Tag & ",Doctor=" & TDoctor.Tag & ",Patient=" & TPatient.Tag & ",Pricelist='" & TPricelist.Text & "',Date='" & InvDate & "',BillTime='" & BillTime & "',Quantity='" & QuantityLBL.Text & "',FreeProductQty='" & FreeQuantityLBL.Text & "',TotalItems='" & TotalItemLBL.Text & "',Tax='" & TaxLBL.Text & "',Discount='" & DiscountLBL.Text & "',Discount1='" & DiscountLBL1.Text & "',NetAmount='" & NetAmountLBL.Text & "',Salesman=" & TSalesman.Tag & ",Systemname='" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "'" & Userfields & ",Status=0,TowardsVNo='" & TTowardsvno.Text & "',DiscountID=" & contraacid & ",Gross='" & Val(GrossLBL.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',InvoiceValue='" & RoundedPaise & "',RoundedPaise='" & RoundOffValue & "',CashAccount=" & CashAcc & ",CashReceipt='" & CashRec & "',ESTIMATEVALUE='" & Val(EstNetamountLBL.Text) & "'  Where VNo='" & TInvoice.Text & "'"
+            PostString = "UPDATE " & TABLE & "_Header SET Account=" & TAccount.Tag & ",Contra=" & SalesType.Tag & ",Doctor=" & TDoctor.Tag & ",Patient=" & TPatient.Tag & ",Pricelist='" & TPricelist.Text & "',Date='" & InvDate & "',BillTime='" & BillTime & "',Quantity='" & QuantityLBL.Text & "',FreeProductQty='" & FreeQuantityLBL.Text & "',TotalItems='" & TotalItemLBL.Text & "',Tax='" & TaxLBL.Text & "',Discount='" & DiscountLBL.Text & "',Discount1='" & DiscountLBL1.Text & "',NetAmount='" & NetAmountLBL.Text & "',Salesman=" & TSalesman.Tag & ",Systemname='" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "'" & Userfields & ",Status=0,TowardsVNo='" & TTowardsvno.Text & "',DiscountID=" & DiscountAccountID & ",Gross='" & Val(GrossLBL.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',InvoiceValue='" & InvoiceValue & "',RoundedPaise='" & RoundOffValue & "',CashAccount=" & CashAcc & ",CashReceipt='" & CashRec & "',ESTIMATEVALUE='" & Val(EstNetamountLBL.Text) & "'  Where VNo='" & TInvoice.Text & "'"
             SaveStatus = General_Class.Cmd_Execute(PostString)
             If SaveStatus Then
                 General_Class.Cmd_Execute("Delete from " & TABLE & "_body where vno='" & TInvoice.Text & "'")
@@ -149,7 +149,7 @@ Partial Public Class Master_Purchase
                 End If
             Next
             If SaveStatus Then
-                Save_Netcharges(PayModeAccId)
+                Save_Netcharges(AccountType)
                 SaveHeader = True : Exit Function
             Else
                 MsgBox(TInvoice.Text & " failed, please check the error", MsgBoxStyle.OkOnly) : SaveHeader = False : Exit Function

@@ -23,8 +23,8 @@ Partial Public Class Master_Purchase
 
             For I As Integer = 0 To DT.Rows.Count - 1
                 Mode = "VIEW"
-                If DT.Rows.Count - 1 = I Then DataView = True
-                PGrid.Rows.Add() : DataView = False
+                If DT.Rows.Count - 1 = I Then AddingLastRow = True
+                PGrid.Rows.Add() : AddingLastRow = False
                 Grid_Row_Clear(I)
                 If I = 0 Then
                     Try
@@ -137,11 +137,11 @@ Partial Public Class Master_Purchase
                 Summations("View")
                 Try
                     If MAINFORM.GENERAL_OPTIONS_1("TEXTILES") = 1 Then
-                        Dim TPurchaseRate As New Decimal
+                        Dim SalesRateValue As New Decimal
                         Dim TMRPRate As New Decimal
-                        TPurchaseRate = Val(DT.Rows(I)("SalesRate")) * (1.0000000001)
+                        SalesRateValue = Val(DT.Rows(I)("SalesRate")) * (1.0000000001)
                         TMRPRate = Val(DT.Rows(I)("Comment1")) * (1.0000000001)
-                        PGrid.Rows(I).Cells("SalesRate").Value = Math.Round(TPurchaseRate, 2)
+                        PGrid.Rows(I).Cells("SalesRate").Value = Math.Round(SalesRateValue, 2)
                         PGrid.Rows(I).Cells("Remarks1").Value = Math.Round(TMRPRate, 2)
                     End If
                 Catch ex As Exception

@@ -3,7 +3,7 @@ Partial Public Class Master_Purchase_SUPERMART
 
     Private WithEvents LBalance As System.Windows.Forms.Label
 
-    Private Sub Master_Product_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Master_Purchase_SUPERMART_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             If TAB_Enter_By = False Then
                 If Not HeaderIn Then SendKeys.Send("{TAB }")
@@ -127,14 +127,14 @@ Partial Public Class Master_Purchase_SUPERMART
     End Sub
 
     Private Sub BTN_Refresh_Click(ByVal sender As System.Object, ByVal E As System.EventArgs) Handles BTN_Refresh.Click
-        Master_Sales_Load(sender, e)
+        Master_Purchase_SUPERMART_Load(sender, e)
     End Sub
     Private Sub BTNSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs, Optional ByVal Search As String = "")
         If PGrid.RowCount <> 1 Then MsgBox("Please Cancel/Save Records...") : Exit Sub
         Using frm As New SEARCHDIALOG
             frm.Table_Name = TABLE & "_HEADER"
             frm.Tag = "INVOICE"
-            Dim A As String = ""
+            Dim VNoFilter As String = ""
             If MAINFORM.GENERAL_OPTIONS_1("DATESEARCH") = 1 Then
                 If TInvoice.Tag Is Nothing Then
                     TInvoice.Tag = "" : If TInvoice.Text.Contains("PI") Then TInvoice.Tag = "PI"
@@ -147,16 +147,16 @@ Partial Public Class Master_Purchase_SUPERMART
 
 
                 If TInvoice.Tag <> "" Then
-                    A &= " AND VNO LIKE '" & TInvoice.Tag & "%'"
+                    VNoFilter &= " AND VNO LIKE '" & TInvoice.Tag & "%'"
                 Else
                     If TInvoice.Tag.Contains("PI") = True Then
-                        A &= " AND VNO LIKE 'PI%'"
+                        VNoFilter &= " AND VNO LIKE 'PI%'"
                     ElseIf TInvoice.Tag.Contains("EP") = True Then
-                        A &= " AND VNO LIKE 'EP%'"
+                        VNoFilter &= " AND VNO LIKE 'EP%'"
                     End If
                 End If
             End If
-            If MAINFORM.GENERAL_OPTIONS_1("DATESEARCH") = 1 Then frm.AccessibleDescription = " AND DATE='" & Format(DateValue, "MM/dd/yyyy") & "' " & A
+            If MAINFORM.GENERAL_OPTIONS_1("DATESEARCH") = 1 Then frm.AccessibleDescription = " AND DATE='" & Format(DateValue, "MM/dd/yyyy") & "' " & VNoFilter
             If frm.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Me.AccessibleName = "VIEW"
                 Mode = "VIEW"
@@ -188,7 +188,7 @@ Partial Public Class Master_Purchase_SUPERMART
     Private Sub PGrid_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles PGrid.UserDeletingRow
         If MsgBox("Confirm To Delete This Row?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then e.Cancel = True : Exit Sub
     End Sub
-    Private Sub Master_Purchase_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub Master_Purchase_SUPERMART_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         PGrid.Focus()
     End Sub
 

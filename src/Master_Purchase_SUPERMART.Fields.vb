@@ -22,8 +22,8 @@ Partial Public Class Master_Purchase_SUPERMART
 
     Dim PricelistS As String = "STANDARD"
     Dim HeaderIn As Boolean = False
-    Dim DataView As Boolean = False
-    Dim C_E_i_t As Integer = 0
+    Dim AddingLastRow As Boolean = False
+    Dim CellEditEnded As Integer = 0
     Dim TransactionType As String = ""
     ''' <summary>
     ''' The form starts in NEW mode, alongside the STANDARD price list set above.

@@ -20,7 +20,7 @@ Partial Public Class Master_Purchase_SUPERMART
     Private WithEvents CommodityCode As System.Windows.Forms.Label
     Public WithEvents Salestype As System.Windows.Forms.ToolStripMenuItem
 
-    Private Sub Master_Sales_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Master_Purchase_SUPERMART_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Non-admin users lose search only when the option equals 1. A failed lookup is
             ' swallowed and leaves search enabled.
@@ -84,21 +84,21 @@ Partial Public Class Master_Purchase_SUPERMART
         Catch ex As Exception
             headerfont = Nothing
         End Try
-        Dim tempfont As Font
+        Dim BodyFont As Font
         Try
             Dim Parts() As String = MAINFORM.GENERAL_OPTIONS_1("GRIDBODYFONT").ToString.Split(",")
             If Parts.Length = 3 Then
                 Dim FontFAMILY As String = Parts(0)
                 Dim FontSIZE As Single = Val(Parts(1))
                 Dim FontStyleValue As Integer = Val(Parts(2))
-                tempfont = New Font(FontFAMILY, FontSIZE, CType(FontStyleValue, FontStyle))
+                BodyFont = New Font(FontFAMILY, FontSIZE, CType(FontStyleValue, FontStyle))
             Else
-                tempfont = Nothing
+                BodyFont = Nothing
             End If
 
 
         Catch ex As Exception
-            tempfont = Nothing
+            BodyFont = Nothing
         End Try
 
         If headerfont Is Nothing = False Then
@@ -116,18 +116,18 @@ Partial Public Class Master_Purchase_SUPERMART
             CGrid.ColumnHeadersDefaultCellStyle.Font = headerfont
         End If
 
-        If tempfont Is Nothing = False Then
-            PGrid.DefaultCellStyle.Font = tempfont
-            PGrid.RowsDefaultCellStyle.Font = tempfont
+        If BodyFont Is Nothing = False Then
+            PGrid.DefaultCellStyle.Font = BodyFont
+            PGrid.RowsDefaultCellStyle.Font = BodyFont
             ' CGrid body text is one point smaller than PGrid, so 11 becomes 10.
-            tempfont = New Font(tempfont.Name, tempfont.Size - 1)
+            BodyFont = New Font(BodyFont.Name, BodyFont.Size - 1)
             Try
-                CGrid.RowsDefaultCellStyle.Font = tempfont
+                CGrid.RowsDefaultCellStyle.Font = BodyFont
 
             Catch ex As Exception
 
             End Try
-            CGrid.DefaultCellStyle.Font = tempfont
+            CGrid.DefaultCellStyle.Font = BodyFont
         End If
     End Sub
 
@@ -151,12 +151,12 @@ Partial Public Class Master_Purchase_SUPERMART
         End If
     End Sub
     Public Sub SetCurrentCell()
-        Dim PCI As Integer
-        Dim BI As Integer
-        PCI = PGrid.Columns("Product").DisplayIndex
-        BI = PGrid.Columns("BatchNO").DisplayIndex
+        Dim ProductIndex As Integer
+        Dim BatchIndex As Integer
+        ProductIndex = PGrid.Columns("Product").DisplayIndex
+        BatchIndex = PGrid.Columns("BatchNO").DisplayIndex
         ' Focus starts on whichever of Product or Batch is displayed first on screen.
-        If PCI <= BI Then
+        If ProductIndex <= BatchIndex Then
             PGrid.CurrentCell = PGrid.Rows(0).Cells("Product")
         Else
             PGrid.CurrentCell = PGrid.Rows(0).Cells("BatchNO")
@@ -252,20 +252,20 @@ Partial Public Class Master_Purchase_SUPERMART
     ''' zero-rate tax account (type 50) if one exists.
     ''' </summary>
     Public Sub ASSINGNULLVALUE(ByVal I As Integer, ByVal COLNAME As String)
-        Dim CONDITION As Boolean = False
-        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then CONDITION = True
-        If CONDITION = False Then
-            If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then CONDITION = True
+        Dim TagMissing As Boolean = False
+        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then TagMissing = True
+        If TagMissing = False Then
+            If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then TagMissing = True
         End If
-        If CONDITION = False Then
-            If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then CONDITION = True
+        If TagMissing = False Then
+            If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then TagMissing = True
         End If
 
-        If CONDITION Then
+        If TagMissing Then
             PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
             If COLNAME = "TAX" Then
-                Dim DEFULTTAX As Integer = SingleInteger("SELECT ID FROM MASTER_account WHERE accounttype=50 AND TAXRATE=0", False)
-                If DEFULTTAX = 0 Then
+                Dim DefaultTaxID As Integer = SingleInteger("SELECT ID FROM MASTER_account WHERE accounttype=50 AND TAXRATE=0", False)
+                If DefaultTaxID = 0 Then
                     PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
                 Else
                     PGrid.Rows(I).Cells(COLNAME).Tag = SingleInteger("SELECT ID FROM MASTER_account WHERE accounttype=50 AND TAXRATE=0", False)

@@ -79,7 +79,7 @@ Partial Public Class Master_Purchase_SUPERMART
     ''' and the totals are worked out again (an inclusive rate typed in Inclrate gives the rate).
     ''' </summary>
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
-        C_E_i_t = 1
+        CellEditEnded = 1
         HeaderIn = False
         Grid_Search_By = "Body"
         Dim Column As String = PGrid.Columns(e.ColumnIndex).Name
@@ -98,7 +98,7 @@ Partial Public Class Master_Purchase_SUPERMART
     ''' <summary>Enter in the lookup grid puts the row picked there into the item row.</summary>
     Private Sub CGrid_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         If e.KeyCode <> Keys.Enter Or Grid_Search_By <> "Body" Or CGrid.CurrentRow Is Nothing Or PGrid.CurrentRow Is Nothing Then Exit Sub
-        C_E_i_t = 0
+        CellEditEnded = 0
         TAB_Enter_By = True
         Select Case PGridSearch
             Case "Product"
@@ -172,7 +172,7 @@ Partial Public Class Master_Purchase_SUPERMART
         HeaderIn = False
         Grid_Search_By = "Body"
         TAB_Enter_By = True
-        If e.KeyCode = Keys.Enter And C_E_i_t = 1 Then SendKeys.Send("{Left}") : C_E_i_t = 0
+        If e.KeyCode = Keys.Enter And CellEditEnded = 1 Then SendKeys.Send("{Left}") : CellEditEnded = 0
     End Sub
 
     Private Sub PGrid_RowsRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsRemovedEventArgs) Handles PGrid.RowsRemoved

@@ -5,17 +5,17 @@ Partial Public Class Master_Purchase_SUPERMART
     Private Sub BTNGrnvoucher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label21.Click
         Dim NewVNo As String = InputBox("ENTER VNO:", "PURCHASE VNO", Me.RefVNO.Text)
         Me.RefVNO.Text = NewVNo
-        Using DAD As New DATESEARCH
+        Using RefDatePicker As New DATESEARCH
             Dim V() As String
             Try
                 ' The dd/MM/yyyy label text is reordered month-first for CDate. A blank or
                 ' malformed date is ignored, and the calendar keeps its default.
                 V = Me.RefDate.Text.Split("/")
-                DAD.MCalender.SetDate(CDate(V(1) & "/" & V(0) & "/" & V(2)))
+                RefDatePicker.MCalender.SetDate(CDate(V(1) & "/" & V(0) & "/" & V(2)))
             Catch ex As Exception
             End Try
-            If DAD.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Me.RefDate.Text = Format(DAD.MCalender.SelectionStart.Date, "dd/MM/yyyy")
+            If RefDatePicker.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Me.RefDate.Text = Format(RefDatePicker.MCalender.SelectionStart.Date, "dd/MM/yyyy")
             End If
         End Using
     End Sub
@@ -36,19 +36,19 @@ Partial Public Class Master_Purchase_SUPERMART
             ' Old adjustment rows for this voucher are deleted first, so saving again replaces
             ' them rather than duplicating them. If the delete fails, no dialog opens.
             If Cmd_Execute("DELETE FROM RETURNBILLADJUSTMENT_BODY WHERE VNO='" & Replace(VNO, "'", "''") & "'") Then
-                Using p As New MASTER_RETURNADJUSTMENTS
-                    p.TVNo.Text = VNO
-                    p.TBILLAMOUNT.Text = AMOUNT
-                    p.PARTICULAR = "PURCHASE"
-                    p.MODES = "DEBIT"
-                    If p.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Using AdjustmentDialog As New MASTER_RETURNADJUSTMENTS
+                    AdjustmentDialog.TVNo.Text = VNO
+                    AdjustmentDialog.TBILLAMOUNT.Text = AMOUNT
+                    AdjustmentDialog.PARTICULAR = "PURCHASE"
+                    AdjustmentDialog.MODES = "DEBIT"
+                    If AdjustmentDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                         Dim TVNO As String
                         Dim LineAmount As String
-                        For i As Integer = 0 To p.PGrid.Rows.Count - 1
-                            TVNO = p.PGrid.Rows(i).Cells("VNo").Value
+                        For i As Integer = 0 To AdjustmentDialog.PGrid.Rows.Count - 1
+                            TVNO = AdjustmentDialog.PGrid.Rows(i).Cells("VNo").Value
                             ' Val turns a blank or non-numeric cell into 0, and the check below
                             ' skips it.
-                            LineAmount = CStr(Val(p.PGrid.Rows(i).Cells("Amount").Value))
+                            LineAmount = CStr(Val(AdjustmentDialog.PGrid.Rows(i).Cells("Amount").Value))
                             If LineAmount <> 0 Then
                                 ' Account and date are read from the Purchasereturn_Header row
                                 ' with the same VNo, so that header must already be saved.

@@ -12,13 +12,13 @@ Partial Public Class Master_Purchase_SUPERMART
 
         Action = ""
 
-        Dim Cashaccframework As Integer = SingleInteger("Select AccountType From Master_Account Where ID='" & TAccount.Tag & "'", False)
+        Dim AccountType As Integer = SingleInteger("Select AccountType From Master_Account Where ID='" & TAccount.Tag & "'", False)
         Dim DISCOUNTID As String = CStr(SingleInteger("Select Min(ID) From Master_Account Where AccountType=16", False))
         If DISCOUNTID = 0 Then DISCOUNTID = "Null"
 
         Dim CashAcc As String = ""
         Dim CashRec As Decimal = 0
-        Dim DeleteBodyRows As Boolean = False
+        Dim Saved As Boolean = False
         Dim VNODate As String = Format(DateValue, "MM/dd/yyyy")
         Dim VNOTime As String = Format(Now, "hh:mm:ss")
         Dim RefAcc As String = ""
@@ -30,9 +30,9 @@ Partial Public Class Master_Purchase_SUPERMART
             INVOICE_BILL.Account = 1
             TAccount.Tag = 1
         Else
-            INVOICE_BILL.Account = Cashaccframework
+            INVOICE_BILL.Account = AccountType
         End If
-        If Cashaccframework = 1 Then
+        If AccountType = 1 Then
             CashAcc = TAccount.Tag
             CashRec = Math.Round(Val(NetAmountLBL.Text))
         Else
@@ -40,12 +40,12 @@ Partial Public Class Master_Purchase_SUPERMART
             CashRec = 0
         End If
         Dim Credaysatpurchase As Integer = 0
-        If Cashaccframework <> 1 Then
+        If AccountType <> 1 Then
             Credaysatpurchase = SingleInteger("select isnull(Duedays,0)  from Master_Account  Where ID='" & TAccount.Tag & "'", False)
         End If
         If SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & TInvoice.Text & "'", False) = 0 Then
-            DeleteBodyRows = Cmd_Execute("INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,NetAmount,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,ESTIMATEVALUE,RefVNo,Salesman,Message,Remarks6,RefDate,Remarks5)VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & Salestype.Tag & ",'STANDARD','" & VNODate & "' ,'" & VNOTime & "' ,'" & QuantityLBL.Text & "','" & FreeQuantityLBL.Text & "','" & PGrid.RowCount - 1 & "','" & TaxLBL.Text & "','" & DiscountLBL.Text & "','0','" & NetAmountLBL.Text & "','" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashRec & "','" & RndPaise & "','" & NetAmt & "',''," & DISCOUNTID & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(EstNetamountLBL.Text) & "','" & RefVNO.Text.Replace("'", "''") & "',Null,N'" & TMessage.Text.Replace("'", "''") & "','" & Val(Credaysatpurchase) & "','" & RefDate.Text.Replace("'", "''") & "',N'" & CommodityCode.Text.Replace("'", "''") & "')")
-            If DeleteBodyRows = False Then
+            Saved = Cmd_Execute("INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,NetAmount,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,ESTIMATEVALUE,RefVNo,Salesman,Message,Remarks6,RefDate,Remarks5)VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & Salestype.Tag & ",'STANDARD','" & VNODate & "' ,'" & VNOTime & "' ,'" & QuantityLBL.Text & "','" & FreeQuantityLBL.Text & "','" & PGrid.RowCount - 1 & "','" & TaxLBL.Text & "','" & DiscountLBL.Text & "','0','" & NetAmountLBL.Text & "','" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashRec & "','" & RndPaise & "','" & NetAmt & "',''," & DISCOUNTID & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(EstNetamountLBL.Text) & "','" & RefVNO.Text.Replace("'", "''") & "',Null,N'" & TMessage.Text.Replace("'", "''") & "','" & Val(Credaysatpurchase) & "','" & RefDate.Text.Replace("'", "''") & "',N'" & CommodityCode.Text.Replace("'", "''") & "')")
+            If Saved = False Then
                 MsgBox(TInvoice.Text & " storing failed, please check the error")
                 Return False
             End If
@@ -55,14 +55,14 @@ Partial Public Class Master_Purchase_SUPERMART
             If MAINFORM.GENERAL_OPTIONS_1("EDITCOMPANYUSER") = 1 Then
                 ForComPanyUser = ",Username='" & Val(BTN_Local_UserID.Tag) & "',Company='" & Val(BTN_Local_CompanyID.Tag) & "'"
             End If
-            DeleteBodyRows = Cmd_Execute("UPDATE " & TABLE & "_Header SET Account=" & TAccount.Tag & ",Contra=" & Salestype.Tag & ",Pricelist='STANDARD',Date='" & VNODate & "',BillTime='" & VNOTime & "',Quantity='" & QuantityLBL.Text & "',FreeProductQty='" & FreeQuantityLBL.Text & "',TotalItems='" & PGrid.RowCount - 1 & "',Tax='" & TaxLBL.Text & "',Discount='" & DiscountLBL.Text & "',Discount1='0',NetAmount='" & NetAmountLBL.Text & "',Systemname='" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "',Status=0,TowardsVNo='',DiscountID=" & DISCOUNTID & ",Gross='" & Val(GrossLBL.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',InvoiceValue='" & NetAmt & "',RoundedPaise='" & RndPaise & "',CashAccount=" & CashAcc & ",CashReceipt='" & CashRec & "',ESTIMATEVALUE='" & Val(EstNetamountLBL.Text) & "',Message=N'" & TMessage.Text.Replace("'", "''") & "',RefVNO=N'" & RefVNO.Text.Replace("'", "''") & "',RefDate=N'" & RefDate.Text.Replace("'", "''") & "',Remarks5=N'" & CommodityCode.Text.Replace("'", "''") & "'  Where VNo='" & TInvoice.Text & "'")
-            If DeleteBodyRows = True Then
+            Saved = Cmd_Execute("UPDATE " & TABLE & "_Header SET Account=" & TAccount.Tag & ",Contra=" & Salestype.Tag & ",Pricelist='STANDARD',Date='" & VNODate & "',BillTime='" & VNOTime & "',Quantity='" & QuantityLBL.Text & "',FreeProductQty='" & FreeQuantityLBL.Text & "',TotalItems='" & PGrid.RowCount - 1 & "',Tax='" & TaxLBL.Text & "',Discount='" & DiscountLBL.Text & "',Discount1='0',NetAmount='" & NetAmountLBL.Text & "',Systemname='" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "',Status=0,TowardsVNo='',DiscountID=" & DISCOUNTID & ",Gross='" & Val(GrossLBL.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',InvoiceValue='" & NetAmt & "',RoundedPaise='" & RndPaise & "',CashAccount=" & CashAcc & ",CashReceipt='" & CashRec & "',ESTIMATEVALUE='" & Val(EstNetamountLBL.Text) & "',Message=N'" & TMessage.Text.Replace("'", "''") & "',RefVNO=N'" & RefVNO.Text.Replace("'", "''") & "',RefDate=N'" & RefDate.Text.Replace("'", "''") & "',Remarks5=N'" & CommodityCode.Text.Replace("'", "''") & "'  Where VNo='" & TInvoice.Text & "'")
+            If Saved = True Then
                 Cmd_Execute("Delete from " & TABLE & "_body where vno='" & TInvoice.Text & "'")
             End If
             Action = "update"
         End If
 
-        If DeleteBodyRows = True Then
+        If Saved = True Then
             For i As Integer = 0 To PGrid.RowCount - 2
                 Call AssignInfo(i)
                 Dim COL_QUERY1 As String = " OrderNo,MaterialNo,DeliveryNo,"
@@ -107,7 +107,7 @@ Partial Public Class Master_Purchase_SUPERMART
                 Dim strInsert As String = "INSERT INTO " & TABLE & "_Body (VNo,Product,Package,BatchNo,SalesRate,MRPRate,Purchaserate,UnitPurchaserate,Gross,Quantity,Pricelist,UnitQty,Unit,FreeProduct,FreeProductQty,DiscountRate,DiscountAmount,Tax,TaxAmount,NetAmount," & COL_QUERY1 & " Variance,Weightscale,Weight,Inclrate,Company,Username,Systemname,Remarks2,othercostrate1,othercostrate2,othercostamount1,othercostamount2,deductionrate1,deductionamount1,Remarks3) VALUES ('" & TInvoice.Text & "','" & PGrid.Rows(i).Cells("Product").Tag & "','" & PGrid.Rows(i).Cells("Package").Value & "'," & PGrid.Rows(i).Cells("BatchNO").Tag & ",'" & PGrid.Rows(i).Cells("Salesrate").Value & "','" & PGrid.Rows(i).Cells("MRPRate").Value & "' ,'" & PGrid.Rows(i).Cells("Purchaserate").Value & "','" & Val(unitpurchaserate) & "','" & PGrid.Rows(i).Cells("Gross").Value & "','" & PGrid.Rows(i).Cells("Quantity").Value & "','" & PGrid.Rows(i).Cells("Pricelist").Value & "','" & PGrid.Rows(i).Cells("UnitQty").Value & "','" & PGrid.Rows(i).Cells("Unit").Tag & "'," & PGrid.Rows(i).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(i).Cells("FreeProductQty").Value) & "','" & Val(PGrid.Rows(i).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(i).Cells("DiscountAmount").Value) & "'," & PGrid.Rows(i).Cells("Tax").Tag & ",'" & PGrid.Rows(i).Cells("TaxAmount").Value & "','" & PGrid.Rows(i).Cells("NetAmount").Value & "'," & VAL_QUERY1 & " '" & Val(PGrid.Rows(i).Cells("Variance").Value) & "','" & PGrid.Rows(i).Cells("WeightScale").Value & "','" & Val(PGrid.Rows(i).Cells("Weight").Value) & "','" & Val(PGrid.Rows(i).Cells("inclrate").Value) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(BTN_Local_UserID.Tag) & "','" & MAINFORM.Systemname.Text & "','" & Val(PGrid.Rows(i).Cells("splinclrate").Value) & "','" & Val(PGrid.Rows(i).Cells("othercostrate1").Value) & "','" & Val(PGrid.Rows(i).Cells("othercostrate2").Value) & "','" & Val(PGrid.Rows(i).Cells("othercostamount1").Value) & "','" & Val(PGrid.Rows(i).Cells("othercostamount2").Value) & "','" & Val(PGrid.Rows(i).Cells("deductionrate1").Value) & "','" & Val(PGrid.Rows(i).Cells("deductionamount1").Value) & "','" & Val(PGrid.Rows(i).Cells(WeightPlusQty.Name).Value) & "')"
 
                 If Cmd_Execute(strInsert) = False Then
-                    DeleteBodyRows = Cmd_Execute("Delete from " & TABLE & "_header where vno='" & TInvoice.Text & "'")
+                    Saved = Cmd_Execute("Delete from " & TABLE & "_header where vno='" & TInvoice.Text & "'")
                     MsgBox(TInvoice.Text & " failed, please check the error")
                     Return False
                 End If
@@ -119,8 +119,8 @@ Partial Public Class Master_Purchase_SUPERMART
                 Catch ex As Exception
                 End Try
             Next
-            If DeleteBodyRows = True Then
-                Save_Netcharges(Cashaccframework)
+            If Saved = True Then
+                Save_Netcharges(AccountType)
                 Purchase_Return(TInvoice.Text, Val(LInvoicevalue.Text))
                 Return True
             Else

@@ -34,17 +34,17 @@ Partial Public Class Master_Purchase_SUPERMART
         End Try
     End Sub
     Public Sub RowSummations(ByVal RN As Integer, Optional ByVal Sender As String = "")
-        Dim AG_V As Decimal = 0, SPLIN_RATE As Decimal = 0, SPLQTY As Decimal = 0, SPLWT As Decimal = 0
+        Dim PreTaxDiscount As Decimal = 0, SPLIN_RATE As Decimal = 0, SPLQTY As Decimal = 0, SPLWT As Decimal = 0
         SPLIN_RATE = 0 : SPLQTY = 0 : SPLWT = 0
         Dim INCLDISC As Decimal = 0
         Dim INL_RATE As Decimal = 0, INL_QTY As Decimal = 0, INLWT As Decimal = 0
-        Dim AMT As Decimal = 0, DISC_AMT As Decimal = 0, T_DISC As Decimal = 0, PreviousTaxAmt As Decimal = 0
+        Dim AMT As Decimal = 0, DISC_AMT As Decimal = 0, PostTaxDiscount As Decimal = 0, PreviousTaxAmt As Decimal = 0
         Dim NetAmount As Decimal = 0, C_disc As Decimal = 0, GROSS_AMT As Decimal = 0
         Dim WtPlusQty As Decimal = 0
 
         GROSS_AMT = 0
         PreviousTaxAmt = 0
-        T_DISC = 0
+        PostTaxDiscount = 0
         NetAmount = 0
         C_disc = 0
         INL_RATE = 0
@@ -166,33 +166,33 @@ Partial Public Class Master_Purchase_SUPERMART
                 Dim Disc1 As Decimal = PGrid.Rows(RN).Cells("Deductionamount1").Value
                 Dim Disc2 As Decimal = PGrid.Rows(RN).Cells("Deductionamount2").Value
 
-                ' A GROSSVAT discount is taken off after tax (T_DISC); a GROSSLESSVAT one lowers
-                ' the taxable base (AG_V). With any other setting the discount does not reach the
+                ' A GROSSVAT discount is taken off after tax (PostTaxDiscount); a GROSSLESSVAT one lowers
+                ' the taxable base (PreTaxDiscount). With any other setting the discount does not reach the
                 ' net amount.
                 If MAINFORM.GENERAL_OPTIONS_1.Item("PURDISCOUNT1TYPE") = "GROSSVAT" Then
-                    T_DISC += C_disc
+                    PostTaxDiscount += C_disc
                 ElseIf MAINFORM.GENERAL_OPTIONS_1.Item("PURDISCOUNT1TYPE") = "GROSSLESSVAT" Then
-                    AG_V += C_disc
+                    PreTaxDiscount += C_disc
                 End If
                 If MAINFORM.GENERAL_OPTIONS_1.Item("PURDISCOUNT2TYPE") = "GROSSVAT" Then
-                    T_DISC += Disc1
+                    PostTaxDiscount += Disc1
                 ElseIf MAINFORM.GENERAL_OPTIONS_1.Item("PURDISCOUNT2TYPE") = "GROSSLESSVAT" Then
-                    AG_V += Disc1
+                    PreTaxDiscount += Disc1
                 End If
                 If MAINFORM.GENERAL_OPTIONS_1.Item("PURDISCOUNT3TYPE") = "GROSSVAT" Then
-                    T_DISC += Disc2
+                    PostTaxDiscount += Disc2
                 ElseIf MAINFORM.GENERAL_OPTIONS_1.Item("PURDISCOUNT3TYPE") = "GROSSLESSVAT" Then
-                    AG_V += Disc2
+                    PreTaxDiscount += Disc2
                 End If
 
 
                 ' Tax is charged only on the gross left after pre-tax discounts. For example,
                 ' gross 200 less 20 at 5% gives 9 tax; with a further 10 after tax, net is 200 + 9
                 ' - 20 - 10 = 179.
-                PGrid.Rows(RN).Cells("TAXAmount").Value = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag) / 100 * (GROSS_AMT - AG_V)
+                PGrid.Rows(RN).Cells("TAXAmount").Value = Val(PGrid.Rows(RN).Cells("TAXAmount").Tag) / 100 * (GROSS_AMT - PreTaxDiscount)
                 PreviousTaxAmt = PGrid.Rows(RN).Cells("TAXAmount").Value
 
-                NetAmount = ((GROSS_AMT + PreviousTaxAmt) - AG_V) - (T_DISC)
+                NetAmount = ((GROSS_AMT + PreviousTaxAmt) - PreTaxDiscount) - (PostTaxDiscount)
 
                 PGrid.Rows(RN).Cells("GROSS").Value = GROSS_AMT
                 PGrid.Rows(RN).Cells("NetAmount").Value = NetAmount
@@ -246,14 +246,14 @@ Partial Public Class Master_Purchase_SUPERMART
     End Function
     Public Sub Summations(Optional ByVal actionFrom As String = "")
 
-        Dim i As Integer = 0, TAX As Double = 0, NETAMT As Double = 0, fqty As Double = 0
+        Dim i As Integer = 0, GrossSum As Double = 0, NETAMT As Double = 0, fqty As Double = 0
         Dim TotalTaxAmount As Decimal = 0, TotalQty As Decimal = 0, TotFQty As Decimal = 0, TotalWT As Decimal = 0
         Dim T_DISC As Decimal = 0, C_DISC As Double = 0.0, TINVAMT As Decimal = 0, totUnitQty As Decimal = 0
         Try
             ' Stops one short of RowCount, so the last grid row never counts toward the totals.
             For i = 0 To PGrid.RowCount - 2
-                ' TAX totals the Gross column and feeds GrossLBL.
-                TAX += Val(PGrid.Rows(i).Cells("Gross").Value)
+                ' GrossSum totals the Gross column and feeds GrossLBL.
+                GrossSum += Val(PGrid.Rows(i).Cells("Gross").Value)
                 totUnitQty += Val(PGrid.Rows(i).Cells("UnitQty").Value)
                 TotalQty += Val(PGrid.Rows(i).Cells("Quantity").Value)
                 TotalWT += Val(PGrid.Rows(i).Cells("weight").Value)
@@ -269,7 +269,7 @@ Partial Public Class Master_Purchase_SUPERMART
                 ' Only the first deduction is totalled for C_Discount.
                 T_DISC += Val(PGrid.Rows(i).Cells("deductionamount1").Value)
             Next
-            GrossLBL.Text = TAX
+            GrossLBL.Text = GrossSum
             TaxLBL.Text = TotalTaxAmount
             QuantityLBL.Text = TotalQty
             FreeQuantityLBL.Text = fqty

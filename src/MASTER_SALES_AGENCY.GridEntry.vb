@@ -50,19 +50,19 @@ Partial Public Class MASTER_SALES_AGENCY
     ''' and a text nothing matches is cleared; then the line and the bill are worked out again.
     ''' </summary>
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
-        Dim DD As String = PGrid.Columns(e.ColumnIndex).Name
+        Dim ColumnName As String = PGrid.Columns(e.ColumnIndex).Name
         Clear_Un_Releted_GridValue(e.RowIndex, e.ColumnIndex, "E")
-        If Lookup_List(e.RowIndex, DD) Then
+        If Lookup_List(e.RowIndex, ColumnName) Then
             If CGrid.RowCount = 0 Then
-                If DD = "Product" Then Grid_Row_Clear(e.RowIndex)
-                PGrid.Rows(e.RowIndex).Cells(DD).Value = "" : PGrid.Rows(e.RowIndex).Cells(DD).Tag = ""
+                If ColumnName = "Product" Then Grid_Row_Clear(e.RowIndex)
+                PGrid.Rows(e.RowIndex).Cells(ColumnName).Value = "" : PGrid.Rows(e.RowIndex).Cells(ColumnName).Tag = ""
             Else
                 CGrid.CurrentCell = CGrid.Rows(0).Cells("Name")
                 CGrid_KeyDown(CGrid, New KeyEventArgs(Keys.Enter))
             End If
         End If
-        Grid_Row_Batch_Less(DD)
-        RowSummations(e.RowIndex, DD)
+        Grid_Row_Batch_Less(ColumnName)
+        RowSummations(e.RowIndex, ColumnName)
         Summations("")
         Check_Error_Grid(e.RowIndex)
     End Sub

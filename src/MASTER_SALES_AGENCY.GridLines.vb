@@ -42,7 +42,7 @@ Partial Public Class MASTER_SALES_AGENCY
     Private Sub CGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
-                C_E_i_t = 0
+                CellEditEnded = 0
                 If Grid_Search_By = "Body" Then
                     TAB_Enter_By = True
                     If CGrid IsNot Nothing Then
@@ -63,9 +63,9 @@ Partial Public Class MASTER_SALES_AGENCY
                                 ' Holds the product ID so it survives Grid_Row_Clear below.
                                 ' Clearing blanks the Product text but not its Tag. If Val fails,
                                 ' this stays 0.
-                                Dim PTAGG As Integer = 0
+                                Dim ProductID As Integer = 0
                                 Try
-                                    PTAGG = Val(PGrid.CurrentRow.Cells("Product").Tag)
+                                    ProductID = Val(PGrid.CurrentRow.Cells("Product").Tag)
                                 Catch ex As Exception
 
                                 End Try
@@ -78,7 +78,7 @@ Partial Public Class MASTER_SALES_AGENCY
 
 
                                     Grid_Row_Clear(PGrid.CurrentRow.Index)
-                                    Grid_Row_Product_Only(PGrid.CurrentRow.Index, "Grid", PTAGG)
+                                    Grid_Row_Product_Only(PGrid.CurrentRow.Index, "Grid", ProductID)
                                     Check_Error_Grid(PGrid.CurrentRow.Index)
 
 

@@ -42,22 +42,22 @@ Partial Public Class MASTER_SALES_AGENCY
         TAccount.Tag = "0"
     End Sub
     Private Sub SaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim Val As Boolean
-        Val = True
+        Dim AllSaved As Boolean
+        AllSaved = True
         ' All saved rows for this sale type are removed first, so the count check below finds zero
         ' and each column is inserted fresh with its current width, caption, visibility and
         ' position.
         Cmd_Execute("Delete From GridAdjustment Where GridName='" & SqlText(Salestype.Text) & "'")
         For i = 0 To PGrid.ColumnCount - 1
             If SingleInteger("Select Count(*) From GridAdjustment Where Field='" & SqlText(PGrid.Columns(i).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'", False) = 0 Then
-                Val = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SqlText(Salestype.Text) & "','" + SqlText(PGrid.Columns(i).Name) & "','" & PGrid.Columns(i).Width & "','" & SqlText(PGrid.Columns(i).HeaderText) & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "')") And Val
+                AllSaved = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SqlText(Salestype.Text) & "','" + SqlText(PGrid.Columns(i).Name) & "','" & PGrid.Columns(i).Width & "','" & SqlText(PGrid.Columns(i).HeaderText) & "','" & PGrid.Columns(i).Visible & "','" & PGrid.Columns(i).DisplayIndex & "')") And AllSaved
             Else
-                Val = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & SqlText(PGrid.Columns(i).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'") And Val
+                AllSaved = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(i).Width & "' Where Field='" & SqlText(PGrid.Columns(i).Name) & "' And GridName='" & SqlText(Salestype.Text) & "'") And AllSaved
             End If
         Next
-        ' Val is True only when every column's insert or update succeeded.
-        If Val = True Then
-            If Val = True Then MsgBox("Template Saved")
+        ' AllSaved is True only when every column's insert or update succeeded.
+        If AllSaved = True Then
+            If AllSaved = True Then MsgBox("Template Saved")
         Else
             MsgBox("Try Again! Failed")
         End If
@@ -105,7 +105,7 @@ Partial Public Class MASTER_SALES_AGENCY
         End If
     End Sub
 
-    Private Sub Master_Product_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub MASTER_SALES_AGENCY_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
         End If
         ' End saves and prints; Home saves without printing.
@@ -157,20 +157,20 @@ Partial Public Class MASTER_SALES_AGENCY
             If MAINFORM.Usertype.Text = "ADMIN" Then
                 ' Adds up (SalesRate - PurchaseRate) * Quantity only for rows sold above cost;
                 ' quantity 3 at 12 against cost 10 adds 6. Rows whose cells throw are skipped.
-                Dim LossQty As Decimal = 0.0
+                Dim TotalProfit As Decimal = 0.0
                 For ROW = 0 To PGrid.RowCount - 1
                     Try
                         Dim Qty As New Decimal(Val(PGrid.Rows(ROW).Cells("Quantity").Value))
                         If Val(PGrid.Rows(ROW).Cells("SalesRate").Value) > Val(PGrid.Rows(ROW).Cells("PurchaseRate").Value) Then
                             Dim Profit As New Decimal((Val(PGrid.Rows(ROW).Cells("SalesRate").Value) - Val(PGrid.Rows(ROW).Cells("PurchaseRate").Value)))
-                            LossQty += (Qty * Profit)
+                            TotalProfit += (Qty * Profit)
                         End If
                     Catch ex As Exception
 
                     End Try
 
                 Next
-                MsgBox(LossQty)
+                MsgBox(TotalProfit)
             End If
         End If
         If e.KeyCode = Keys.F7 Then
@@ -186,19 +186,19 @@ Partial Public Class MASTER_SALES_AGENCY
     End Sub
 
     Private Sub Creditaccount_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LAccount.Click
-        Using dummy = New SEARCHDIALOG()
-            dummy.Tag = "ACCOUNT"
-            dummy.TITLELabel.Text = "CREDIT CUSTOMER"
+        Using AccountSearch = New SEARCHDIALOG()
+            AccountSearch.Tag = "ACCOUNT"
+            AccountSearch.TITLELabel.Text = "CREDIT CUSTOMER"
             ' The search is limited to accounts of type 3.
-            dummy.AccessibleDescription = " AND accounttype IN (3)"
-            If dummy.ShowDialog() = DialogResult.OK Then
+            AccountSearch.AccessibleDescription = " AND accounttype IN (3)"
+            If AccountSearch.ShowDialog() = DialogResult.OK Then
                 ' A name with no matching account opens the account editor to create it as a type
                 ' 3 customer.
-                If SingleInteger("Select Id from Master_Account Where Name='" & SqlText(dummy.SEARCHTXT.Text) & "'", False) = 0 Then
-                    EDIT_ACCOUNT(TAccount, 0, "customer", 3, dummy.SEARCHTXT.Text)
+                If SingleInteger("Select Id from Master_Account Where Name='" & SqlText(AccountSearch.SEARCHTXT.Text) & "'", False) = 0 Then
+                    EDIT_ACCOUNT(TAccount, 0, "customer", 3, AccountSearch.SEARCHTXT.Text)
                 Else
-                    TAccount.Text = dummy.SEARCHTXT.Text
-                    TAccount.Tag = SingleInteger("Select Id from Master_Account Where Name='" & SqlText(dummy.SEARCHTXT.Text) & "'", False)
+                    TAccount.Text = AccountSearch.SEARCHTXT.Text
+                    TAccount.Tag = SingleInteger("Select Id from Master_Account Where Name='" & SqlText(AccountSearch.SEARCHTXT.Text) & "'", False)
                 End If
                 Call Accountinfo()
                 Call PRICELIST_DISCOUNT()
@@ -217,24 +217,24 @@ Partial Public Class MASTER_SALES_AGENCY
     End Sub
 
     Private Sub BTNNetcharges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNNetcharges.Click
-        Dim dummy As New MASTER_NETCHARGES()
-        dummy.TVNo.Text = TInvoice.Text
-        dummy.Tag = Salestype.Text
-        dummy.NetchargeLBL.AccessibleDescription = Load_Netcharges()
-        If dummy.ShowDialog() = DialogResult.OK Then
+        Dim ChargesDialog As New MASTER_NETCHARGES()
+        ChargesDialog.TVNo.Text = TInvoice.Text
+        ChargesDialog.Tag = Salestype.Text
+        ChargesDialog.NetchargeLBL.AccessibleDescription = Load_Netcharges()
+        If ChargesDialog.ShowDialog() = DialogResult.OK Then
             NetchargeLBL.AccessibleDescription = ""
             ' RowCount - 2 leaves out the grid's blank new-entry row.
-            For Roww = 0 To dummy.DGV.RowCount - 2
+            For Roww = 0 To ChargesDialog.DGV.RowCount - 2
                 ' Each charge is stored as backtick-separated fields in the order type, account,
                 ' amount and remarks, and each record ends with "~". Save_Netcharges and
                 ' Load_Netcharges read and write the same layout.
-                NetchargeLBL.AccessibleDescription &= dummy.DGV.Rows(Roww).Cells("type").Value & "`" & dummy.DGV.Rows(Roww).Cells("Account").Tag & "`" & dummy.DGV.Rows(Roww).Cells("Amount").Value & "`" & dummy.DGV.Rows(Roww).Cells("Remarks1").Value & "`" & dummy.DGV.Rows(Roww).Cells("Remarks2").Value & "`" & dummy.DGV.Rows(Roww).Cells("Remarks3").Value & "`" & dummy.DGV.Rows(Roww).Cells("Remarks4").Value & "`" & dummy.DGV.Rows(Roww).Cells("Remarks5").Value & "`" & dummy.DGV.Rows(Roww).Cells("Remarks5").Value & "~"
+                NetchargeLBL.AccessibleDescription &= ChargesDialog.DGV.Rows(Roww).Cells("type").Value & "`" & ChargesDialog.DGV.Rows(Roww).Cells("Account").Tag & "`" & ChargesDialog.DGV.Rows(Roww).Cells("Amount").Value & "`" & ChargesDialog.DGV.Rows(Roww).Cells("Remarks1").Value & "`" & ChargesDialog.DGV.Rows(Roww).Cells("Remarks2").Value & "`" & ChargesDialog.DGV.Rows(Roww).Cells("Remarks3").Value & "`" & ChargesDialog.DGV.Rows(Roww).Cells("Remarks4").Value & "`" & ChargesDialog.DGV.Rows(Roww).Cells("Remarks5").Value & "`" & ChargesDialog.DGV.Rows(Roww).Cells("Remarks5").Value & "~"
             Next
-            NetchargeLBL.Text = Val(dummy.NetchargeLBL.Text)
+            NetchargeLBL.Text = Val(ChargesDialog.NetchargeLBL.Text)
             Call Summations("")
         End If
-        dummy.Close()
-        dummy.Dispose()
+        ChargesDialog.Close()
+        ChargesDialog.Dispose()
     End Sub
     Sub Save_Netcharges(ByVal acttype As Integer)
         Try
@@ -315,7 +315,7 @@ Partial Public Class MASTER_SALES_AGENCY
     End Function
 
     Private Sub BTN_Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Refresh.Click
-        Master_Sales_Load(sender, e)
+        MASTER_SALES_AGENCY_Load(sender, e)
     End Sub
 
     Private Sub BTNSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal Search As String = "") Handles BTNSearch.Click
@@ -326,19 +326,19 @@ Partial Public Class MASTER_SALES_AGENCY
             Exit Sub
         End If
         Mode = "EDIT"
-        Using DUMMY = New SEARCHDIALOG
-            DUMMY.Table_Name = TABLE + "_HEADER"
-            DUMMY.Tag = "INVOICE"
+        Using InvoiceSearch = New SEARCHDIALOG
+            InvoiceSearch.Table_Name = TABLE + "_HEADER"
+            InvoiceSearch.Tag = "INVOICE"
             ' With the DATESEARCH option set to 1, the search is limited to invoices dated on the
             ' form's current date.
-            If MAINFORM.GENERAL_OPTIONS_1("DATESEARCH") = 1 Then DUMMY.AccessibleDescription = " AND DATE='" & Format(DateValue, "MM/dd/yyyy") & "'"
-            If DUMMY.ShowDialog = Windows.Forms.DialogResult.OK Then
+            If MAINFORM.GENERAL_OPTIONS_1("DATESEARCH") = 1 Then InvoiceSearch.AccessibleDescription = " AND DATE='" & Format(DateValue, "MM/dd/yyyy") & "'"
+            If InvoiceSearch.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' "VIEW" is set only while Goto_Edit loads the chosen invoice, and is cleared
                 ' afterwards.
                 Me.AccessibleName = "VIEW"
                 Mode = "VIEW"
-                Me.AccessibleDescription = DUMMY.SEARCHTXT.Text
-                TInvoice.Text = DUMMY.SEARCHTXT.Text
+                Me.AccessibleDescription = InvoiceSearch.SEARCHTXT.Text
+                TInvoice.Text = InvoiceSearch.SEARCHTXT.Text
                 Goto_Edit(sender, e)
                 BTNReprint.Visible = True
                 BTNDELETE.Visible = True
@@ -349,16 +349,16 @@ Partial Public Class MASTER_SALES_AGENCY
 
 
     Private Sub BTNBarcodePrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNBarcodePrint.Click
-        Using dummy = New BARCODE_PRINT
-            dummy.DGV = PGrid
-            dummy.TITLELabel.Text = Salestype.Text
-            If dummy.ShowDialog = Windows.Forms.DialogResult.OK Then
+        Using BarcodeDialog = New BARCODE_PRINT
+            BarcodeDialog.DGV = PGrid
+            BarcodeDialog.TITLELabel.Text = Salestype.Text
+            If BarcodeDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
             End If
         End Using
     End Sub
 
 
-    Private Sub Master_Purchase_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub MASTER_SALES_AGENCY_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         PGrid.Focus()
     End Sub
 

@@ -28,13 +28,13 @@ Partial Public Class MASTER_SALES_AGENCY
         End If
 
 
-        Dim AgentAccount As String = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=16", False)
-        If AgentAccount = 0 Then AgentAccount = "Null"
+        Dim DiscountAccountID As String = General_Class.SingleInteger("Select Min(ID) From Master_Account Where AccountType=16", False)
+        If DiscountAccountID = 0 Then DiscountAccountID = "Null"
 
         Dim LoyaltyCustomer As String = "Null"
 
         Dim Save As Boolean = False
-        Dim Category As String = Format(DateValue, "MM/dd/yyyy")
+        Dim VoucherDate As String = Format(DateValue, "MM/dd/yyyy")
         Dim TTime As String = Format(Now(), "hh:mm tt")
 
 
@@ -53,14 +53,14 @@ Partial Public Class MASTER_SALES_AGENCY
             '===================== Inserting the Header and Tin values.....
 
 
-            Save = General_Class.Cmd_Execute("INSERT INTO " & TABLE & "_Header" & "(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,PointDiscount,PointsCustomer,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,Remarks1,CashRefund,Billingtime,Message)" & "VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & Salestype.Tag & " ,NULL ,NULL ,'" & TPricelist.Text.Replace("'", "''") & "','" & Category & "' ,'" & TTime & "' ,'" & Val(LQty.Text) & "','" & Val(LFreeQty.Text) & "','" & Val(PGrid.RowCount) & "','" & Val(LTax.Text) & "','" & Val(LDiscount.Text) & "','" & Val(LDiscount_II.Text) & "'," & Val(Pointgenerated) & "," & LoyaltyCustomer & ",'" & Val(LNetAmount.Text) & "', " & Val(MAINFORM.Username.Tag) & ", '" & MAINFORM.Systemname.Text & "','" & Val(MAINFORM.Username.Tag) & "',1," & CashAccount & ",'" & CashReceipt & "','" & RoundOffPaise & "','" & InvoiceValue & "',''," & AgentAccount & ",'" & Val(LGross.Text) & "','" & Val(NetchargeLBL.Text) & "' ,'" & Val(MAINFORM.CompanyName.Tag) & "','','" & Val(LLastInvoice.Text) & "','" & Category & Format(Now(), " hh:mm:ss ttt") & "',N'" & TMessage.Text.Replace("'", "''") & "' )")
+            Save = General_Class.Cmd_Execute("INSERT INTO " & TABLE & "_Header" & "(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,PointDiscount,PointsCustomer,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,Remarks1,CashRefund,Billingtime,Message)" & "VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & Salestype.Tag & " ,NULL ,NULL ,'" & TPricelist.Text.Replace("'", "''") & "','" & VoucherDate & "' ,'" & TTime & "' ,'" & Val(LQty.Text) & "','" & Val(LFreeQty.Text) & "','" & Val(PGrid.RowCount) & "','" & Val(LTax.Text) & "','" & Val(LDiscount.Text) & "','" & Val(LDiscount_II.Text) & "'," & Val(Pointgenerated) & "," & LoyaltyCustomer & ",'" & Val(LNetAmount.Text) & "', " & Val(MAINFORM.Username.Tag) & ", '" & MAINFORM.Systemname.Text & "','" & Val(MAINFORM.Username.Tag) & "',1," & CashAccount & ",'" & CashReceipt & "','" & RoundOffPaise & "','" & InvoiceValue & "',''," & DiscountAccountID & ",'" & Val(LGross.Text) & "','" & Val(NetchargeLBL.Text) & "' ,'" & Val(MAINFORM.CompanyName.Tag) & "','','" & Val(LLastInvoice.Text) & "','" & VoucherDate & Format(Now(), " hh:mm:ss ttt") & "',N'" & TMessage.Text.Replace("'", "''") & "' )")
             If Not Save Then
                 MsgBox(TInvoice.Text & " storing failed, please check the error")
                 Return False
             End If
             Action = "insert"
         Else
-            Save = General_Class.Cmd_Execute(("UPDATE " & TABLE & "_Header SET Account=" & TAccount.Tag & ",Contra=1,Doctor=NULL,Patient=NULL,Pricelist='" & TPricelist.Text.Replace("'", "''") & "',Date='" & Category & "',BillTime='" & TTime & "',Quantity='" & Val(LQty.Text) & "',FreeProductQty='" & Val(LFreeQty.Text) & "',TotalItems='" & Val(PGrid.RowCount) & "',Tax='" & Val(LTax.Text) & "',Discount='" & Val(LDiscount.Text) & "',Discount1='" & Val(LDiscount_II.Text) & "',PointDiscount='" & Val(0) & "',PointsCustomer=" & LoyaltyCustomer & ",NetAmount='" & Val(LNetAmount.Text) & "',InvoiceValue='" & InvoiceValue & "',RoundedPaise='" & RoundOffPaise & "',Salesman=NULL,Systemname='" & MAINFORM.SERVERNAME.Text.Split("\"c)(0) & "',Status=0,TowardsVNo='',DiscountID=" & AgentAccount & ",Gross='" & Val(LGross.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',CashAccount=" & CashAccount & ",Remarks1='',CashReceipt='" & CashReceipt & "',CashRefund='" & Val(LLastInvoice.Text) & "',Message=N'" & TMessage.Text.Replace("'", "''") & "' Where VNo='" & TInvoice.Text & "'"))
+            Save = General_Class.Cmd_Execute(("UPDATE " & TABLE & "_Header SET Account=" & TAccount.Tag & ",Contra=1,Doctor=NULL,Patient=NULL,Pricelist='" & TPricelist.Text.Replace("'", "''") & "',Date='" & VoucherDate & "',BillTime='" & TTime & "',Quantity='" & Val(LQty.Text) & "',FreeProductQty='" & Val(LFreeQty.Text) & "',TotalItems='" & Val(PGrid.RowCount) & "',Tax='" & Val(LTax.Text) & "',Discount='" & Val(LDiscount.Text) & "',Discount1='" & Val(LDiscount_II.Text) & "',PointDiscount='" & Val(0) & "',PointsCustomer=" & LoyaltyCustomer & ",NetAmount='" & Val(LNetAmount.Text) & "',InvoiceValue='" & InvoiceValue & "',RoundedPaise='" & RoundOffPaise & "',Salesman=NULL,Systemname='" & MAINFORM.SERVERNAME.Text.Split("\"c)(0) & "',Status=0,TowardsVNo='',DiscountID=" & DiscountAccountID & ",Gross='" & Val(LGross.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',CashAccount=" & CashAccount & ",Remarks1='',CashReceipt='" & CashReceipt & "',CashRefund='" & Val(LLastInvoice.Text) & "',Message=N'" & TMessage.Text.Replace("'", "''") & "' Where VNo='" & TInvoice.Text & "'"))
             '========================= Deleting the Existing Body Values.....
             If Save Then
                 General_Class.Cmd_Execute("delete from " & TABLE & "_body where vno='" & TInvoice.Text & "'")

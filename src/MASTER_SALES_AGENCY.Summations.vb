@@ -49,11 +49,11 @@ Partial Public Class MASTER_SALES_AGENCY
         Dim TotalTax, Disc_1, Disc_2 As Decimal
         Dim ItemDiscount As Decimal
         Dim CDType1, CDType2 As Decimal
-        Dim TotalTaxCOST As Decimal
+        Dim TaxRate As Decimal
         Dim TotalWeight As Decimal
         Dim GrossTot As Decimal
         Dim TDisc, TNet, GrossLessVat, GrossTotvat As Decimal
-        Dim TaxPer As Decimal
+        Dim LineTax As Decimal
 
         TotalTax = 0
         TotalWeight = 0
@@ -104,42 +104,42 @@ Partial Public Class MASTER_SALES_AGENCY
 
             GrossTot = CDec(TotalQty * Disc_1)
 
-            TotalTaxCOST = CDec(Val(PGrid.Rows(RN).Cells("TAXAmount").Tag))
+            TaxRate = CDec(Val(PGrid.Rows(RN).Cells("TAXAmount").Tag))
 
             If MAINFORM.GENERAL_OPTIONS_1("DISCOUNT1TYPE") = "GROSSVAT" Then
                 ItemDiscount = (Val(PGrid.Rows(RN).Cells("DiscountRate").Value))
                 ' Tax and discount are both shares of the exclusive gross (net = gross + tax -
                 ' discount, as in the branch below), so they are worked back from the net.
-                If 100 + TotalTaxCOST - ItemDiscount <> 0 Then
-                    TDisc = CDec((GrossTot * ItemDiscount) / (100 + TotalTaxCOST - ItemDiscount))
-                    TaxPer = CDec((GrossTot * TotalTaxCOST) / (100 + TotalTaxCOST - ItemDiscount))
+                If 100 + TaxRate - ItemDiscount <> 0 Then
+                    TDisc = CDec((GrossTot * ItemDiscount) / (100 + TaxRate - ItemDiscount))
+                    LineTax = CDec((GrossTot * TaxRate) / (100 + TaxRate - ItemDiscount))
                 End If
 
             Else
                 ItemDiscount = (Val(PGrid.Rows(RN).Cells("DiscountRate").Value))
                 ' Tax is taken out of the inclusive gross: 118 at 18 percent gives 118 × 18 / 118
                 ' = 18.
-                TaxPer = CDec((GrossTot * TotalTaxCOST) / (100 + TotalTaxCOST))
+                LineTax = CDec((GrossTot * TaxRate) / (100 + TaxRate))
                 ' With tax inside the rate, the discount is grossed up so that taking ItemDiscount
                 ' percent off the pre-discount value leaves the taxable value: taxable 100 at 10
                 ' gives 100 × 10 / 90 = 11.11, and 111.11 less 10 percent is 100. A rate of 100
                 ' leaves the discount at 0.
                 If ItemDiscount <> 100 Then
-                    TDisc = CDec(((GrossTot - TaxPer) * ItemDiscount) / (100 - ItemDiscount))
+                    TDisc = CDec(((GrossTot - LineTax) * ItemDiscount) / (100 - ItemDiscount))
                 End If
             End If
 
 
             ' Rebuilds the value before tax and discount, so the GROSS and SalesRate cells below
             ' hold exclusive figures: 118 − 18 + 11.11 = 111.11.
-            TNet = GrossTot - TaxPer + TDisc
+            TNet = GrossTot - LineTax + TDisc
 
 
             ' In the inclusive branch the deduction amounts are used as they stand and are not
             ' recomputed from their rates.
             PGrid.Rows(RN).Cells("NetAmount").Value = GrossTot - Val(PGrid.Rows(RN).Cells("Deductionamount1").Value) - Val(PGrid.Rows(RN).Cells("Deductionamount2").Value)
 
-            PGrid.Rows(RN).Cells("TAXAmount").Value = TaxPer
+            PGrid.Rows(RN).Cells("TAXAmount").Value = LineTax
 
             PGrid.Rows(RN).Cells("DiscountAmount").Value = TDisc
 
@@ -221,8 +221,8 @@ Partial Public Class MASTER_SALES_AGENCY
                 PGrid.Rows(RN).Cells("TAXAmount").Value = (Val(PGrid.Rows(RN).Cells("TAXAmount").Tag) / 100) * (GrossTot - GrossLessVat)
 
 
-                TaxPer = CDec(PGrid.Rows(RN).Cells("TAXAmount").Value)
-                TNet = (GrossTot + TaxPer) - GrossLessVat - GrossTotvat
+                LineTax = CDec(PGrid.Rows(RN).Cells("TAXAmount").Value)
+                TNet = (GrossTot + LineTax) - GrossLessVat - GrossTotvat
 
                 PGrid.Rows(RN).Cells("GROSS").Value = GrossTot
                 PGrid.Rows(RN).Cells("NetAmount").Value = TNet
@@ -246,7 +246,7 @@ Partial Public Class MASTER_SALES_AGENCY
         Try
 
 
-            Dim TotalQty As Double
+            Dim GrossSum As Double
             Dim TotalTax As Decimal
             Dim totalsellableqty As Decimal
             Dim TotalFreeQty As Double
@@ -283,8 +283,8 @@ Partial Public Class MASTER_SALES_AGENCY
 
                 ' A row that throws partway keeps what it already added and skips the rest.
                 Try
-                    ' TotalQty sums the Gross column, not quantities.
-                    TotalQty += Val(PGrid.Rows(I).Cells("Gross").Value)
+                    ' GrossSum sums the Gross column, not quantities.
+                    GrossSum += Val(PGrid.Rows(I).Cells("Gross").Value)
 
 
                     ' Rows tagged 1 count units; other rows count quantity.
@@ -348,13 +348,13 @@ Partial Public Class MASTER_SALES_AGENCY
                 CDiscountII = Nothing
             End Try
 
-            CDiscountIIType1 = TotalQty
+            CDiscountIIType1 = GrossSum
 
             LTax.Text = TotalTax
             UnitqtyLBL.Text = NOUNIT
             LQty.Text = totalsellableqty
             LFreeQty.Text = TotalFreeQty
-            LGross.Text = TotalQty
+            LGross.Text = GrossSum
 
             ' Math.Round without a mode rounds midpoints to even.
             LDiscount.Text = Math.Round(TotalDisc, 2)

@@ -1,7 +1,7 @@
 Partial Public Class MASTER_SALES_AGENCY
     Inherits System.Windows.Forms.Form
 
-    Private Sub Master_Sales_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MASTER_SALES_AGENCY_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PGrid.AllowUserToAddRows = True : FRMCLOSED = False
         Template()
         PGrid.RowTemplate.Height = MAINFORM.GENERAL_OPTIONS_1("GRID_ROW_HEIGHT")

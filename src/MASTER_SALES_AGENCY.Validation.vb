@@ -26,7 +26,7 @@ Partial Public Class MASTER_SALES_AGENCY
     ''' is never checked.
     ''' </summary>
     Sub Check_Error_Grid(ByVal RowIndex As Integer)
-        Dim RowErrorS, ErrorMSG, I As String
+        Dim RowErrorS, ErrorMSG, ProductName As String
         Dim ERROR_FLAG As Boolean = False
         Dim ERROR_MESSG As String = ""
         If RowIndex = PGrid.NewRowIndex Then Exit Sub
@@ -119,8 +119,8 @@ Partial Public Class MASTER_SALES_AGENCY
 
         ' check Salesman
         If MAINFORM.GENERAL_OPTIONS_1("Petrolbunk") = 1 Then
-            I = Convert.ToString(PGrid.Rows(RowIndex).Cells("Product").Value).ToLower
-            If (I = "petrol" Or I = "diesel" Or I = "power") Then
+            ProductName = Convert.ToString(PGrid.Rows(RowIndex).Cells("Product").Value).ToLower
+            If (ProductName = "petrol" Or ProductName = "diesel" Or ProductName = "power") Then
                 If (Val(PGrid.Rows(RowIndex).Cells("Salesman").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Salesman").Value = "") Then
                     PGrid.Rows(RowIndex).Cells("Salesman").ErrorText = "Invalid " & PGrid.Columns("Salesman").HeaderText
                     ERROR_MESSG = ERROR_MESSG & PGrid.Columns("Salesman").HeaderText & ";"
@@ -324,15 +324,15 @@ Partial Public Class MASTER_SALES_AGENCY
     ''' is tested first because the later tests would act on it.
     ''' </summary>
     Sub ASSINGNULLVALUE(ByVal I As Integer, ByVal COLNAME As String)
-        Dim ISNULL As Boolean = False
-        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then ISNULL = True
-        If ISNULL = False Then
-            If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then ISNULL = True
+        Dim TagMissing As Boolean = False
+        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then TagMissing = True
+        If TagMissing = False Then
+            If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then TagMissing = True
         End If
-        If ISNULL = False Then
-            If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then ISNULL = True
+        If TagMissing = False Then
+            If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then TagMissing = True
         End If
-        If ISNULL Then PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
+        If TagMissing Then PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
 
     End Sub
 

@@ -10,12 +10,12 @@ Partial Public Class MASTER_SALES_AGENCY
 
     Sub VIEWRowAdd(ByVal TableName As String, ByVal VNo As String, Optional ByVal OrderNo As String = "")
         Try
-            Dim SubString As String, PBarcode As String
+            Dim LineFilter As String, BatchWeight As String
             PGrid.Rows.Clear()
-            SubString = ""
-            If OrderNo <> "" Then SubString = " And SB.ID In (Select ID From Orderreport Where VNo='" & VNo & "')"
-            If TableName = "HOLD" Then SubString = " And SH.Username='" & Val(MAINFORM.Username.Tag) & "' and Sb.Username='" & Val(MAINFORM.Username.Tag) & "' "
-            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,IsNull(Message,'') as Message,SB.ID,IsNull(SH.PointsCustomer,0) as PointsCustomer, SB.Product,IsNull(deductionrate1,0) As Deductionrate1,IsNull(deductionamount1,0) As deductionamount1 ,IsNull(deductionrate2,0) As Deductionrate2,IsNull(deductionamount2,0) As deductionamount2 ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName,SH.Discount1,SH.Netamount as TNetamount,IsNull(SH.CashRefund,0)+IsNull(Sh.Invoicevalue,0) as CashReceived From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo='" & VNo & "' " & SubString & " Order By sb.ID")
+            LineFilter = ""
+            If OrderNo <> "" Then LineFilter = " And SB.ID In (Select ID From Orderreport Where VNo='" & VNo & "')"
+            If TableName = "HOLD" Then LineFilter = " And SH.Username='" & Val(MAINFORM.Username.Tag) & "' and Sb.Username='" & Val(MAINFORM.Username.Tag) & "' "
+            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,IsNull(Message,'') as Message,SB.ID,IsNull(SH.PointsCustomer,0) as PointsCustomer, SB.Product,IsNull(deductionrate1,0) As Deductionrate1,IsNull(deductionamount1,0) As deductionamount1 ,IsNull(deductionrate2,0) As Deductionrate2,IsNull(deductionamount2,0) As deductionamount2 ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName,SH.Discount1,SH.Netamount as TNetamount,IsNull(SH.CashRefund,0)+IsNull(Sh.Invoicevalue,0) as CashReceived From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo='" & VNo & "' " & LineFilter & " Order By sb.ID")
             If DT.Rows.Count = 0 Then ViewData = True : Exit Sub
             For I = 0 To DT.Rows.Count - 1
                 PGrid.Rows.Add()
@@ -35,11 +35,11 @@ Partial Public Class MASTER_SALES_AGENCY
 
 
                     Try
-                        Dim P1, P2, DISCOUNT_II As Decimal
-                        P1 = Val(DT.Rows(I)("TNetamount"))
-                        P2 = Val(DT.Rows(I)("Discount1"))
+                        Dim NetBeforeDiscount, HeaderDiscount, DISCOUNT_II As Decimal
+                        NetBeforeDiscount = Val(DT.Rows(I)("TNetamount"))
+                        HeaderDiscount = Val(DT.Rows(I)("Discount1"))
 
-                        DISCOUNT_II = (100 * P2) / Val(P1)
+                        DISCOUNT_II = (100 * HeaderDiscount) / Val(NetBeforeDiscount)
                         LDiscount_II.Tag = DISCOUNT_II
                         TMessage.Text = DT.Rows(I)("Message")
                     Catch ex As Exception
@@ -106,9 +106,9 @@ Partial Public Class MASTER_SALES_AGENCY
                 PGrid.Rows(I).Cells("Pricelist").Value = DT.Rows(I)("BPricelist")
 
                 If TableName.ToLower.Contains("salesorder") = True Or TableName.ToLower.Contains("deliverynote") = True Then
-                    Dim OrProduct As Decimal
-                    OrProduct = SingleDecimal("Select Quantity From Orderreport Where VNo='" & VNo & "'" & " And ID='" & DT.Rows(I)("ID") & "'")
-                    PGrid.Rows(I).Cells("Quantity").Value = OrProduct
+                    Dim OrderQty As Decimal
+                    OrderQty = SingleDecimal("Select Quantity From Orderreport Where VNo='" & VNo & "'" & " And ID='" & DT.Rows(I)("ID") & "'")
+                    PGrid.Rows(I).Cells("Quantity").Value = OrderQty
                     PGrid.Rows(I).Cells("OrderDeliveryVNo").Value = VNo
                     TInvoice.Text = General_Class.InvoiceID(Salestype.Text, TABLE & "_Header", Val(MAINFORM.Username.Tag), "", Val(TAccount.Tag), Format(DateValue, "dd/MM/yy"), TInvoice.Tag)
                 End If
@@ -170,12 +170,12 @@ Partial Public Class MASTER_SALES_AGENCY
                 Catch ex As Exception
 
                 End Try
-                PBarcode = ""
+                BatchWeight = ""
                 Try
-                    PBarcode = SingleString("Select BWeight From Master_BatchList where ID='" & DT.Rows(I)("BatchID") & "'")
+                    BatchWeight = SingleString("Select BWeight From Master_BatchList where ID='" & DT.Rows(I)("BatchID") & "'")
                 Catch ex As Exception
                 End Try
-                PGrid.Rows(I).Cells("Description").Value = SingleString("Select Description From Master_Product Where ID='" & DT.Rows(I)("Product") & "'") + PBarcode
+                PGrid.Rows(I).Cells("Description").Value = SingleString("Select Description From Master_Product Where ID='" & DT.Rows(I)("Product") & "'") + BatchWeight
 
                 If TableName.ToLower.Contains("salesorder") = True Or TableName.ToLower.Contains("deliverynote") = True Then
                     RowSummations(I, "")

@@ -27,12 +27,12 @@ Partial Public Class MASTER_SALES_AGENCY
 
     Dim PricelistS As String = "STANDARD"
     Dim HeaderIn As Boolean = False
-    Dim DataView As Boolean = False
+    Dim AddingLastRow As Boolean = False
     ''' <summary>
     ''' Decimal keeps cash amounts exact in base ten, unlike Double.
     ''' </summary>
     Dim TCashreceipt As Decimal = 0
-    Dim C_E_i_t As Integer = 0
+    Dim CellEditEnded As Integer = 0
     Dim TransactionType As String = ""
     Dim Mode As String = "NEW"
     Dim Action As String = ""

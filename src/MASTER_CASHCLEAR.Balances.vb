@@ -7,7 +7,7 @@ Partial Public Class MASTER_CASHCLEAR
     Public WithEvents PGrid As MyDataGridView
 
     Public Sub Clear(Optional ByVal Str As String = "")
-        Dim Val As Integer = 0
+        Dim CashierPreset As Integer = 0
         TVNo.Text = General_Class.InvoiceID("BILLAMOUNT_31", "CASH_HEADER")
         If MAINFORM.Usertype.Text = "CREDITCASHIER" Then
             If Str = "CC" Then
@@ -15,10 +15,10 @@ Partial Public Class MASTER_CASHCLEAR
                 ' only happens when the user is a credit cashier and Clear was called with "CC".
                 TAccount.Tag = General_Class.SingleInteger("Select MIN(id) From Master_Account Where AccountType=3 And NAME='CREDITCASHIER'")
                 TAccount.Text = General_Class.SingleString("Select Name From Master_Account Where ID='" & TAccount.Tag & "'")
-                Val = 1
+                CashierPreset = 1
             End If
         End If
-        If Val = 0 Then
+        If CashierPreset = 0 Then
             TAccount.Tag = 0
             TAccount.Text = "Search Account"
         End If
@@ -38,7 +38,7 @@ Partial Public Class MASTER_CASHCLEAR
         Me.DateValue = Now.Date
         ' Only the credit-cashier preset loads the outstanding vouchers straight away. Otherwise
         ' the account stays at "Search Account" with an empty grid.
-        If Val = 1 Then
+        If CashierPreset = 1 Then
             SetBalanceInfo()
         Else
             ' SalesType.Tag holds the account-type list placed inside IN (...). The first matching
@@ -97,19 +97,19 @@ Partial Public Class MASTER_CASHCLEAR
     End Sub
     Public Sub Setfont()
         Dim TFont As Font
-        Dim Font As String()
-        Dim Add As String
+        Dim FontParts As String()
+        Dim FontName As String
         Dim Size As Single
         Dim Style As FontStyle
         Try
-            Font = (MAINFORM.GENERAL_OPTIONS_1.Item("GRIDBODYFONT").ToString).Split(",")
+            FontParts = (MAINFORM.GENERAL_OPTIONS_1.Item("GRIDBODYFONT").ToString).Split(",")
             ' The setting must be "name,size,style", where style is the integer value of the
             ' FontStyle flags. Any other shape, or a failure, leaves the grid font unchanged.
-            If Font.Length = 3 Then
-                Add = Font(0)
-                Size = Val(Font(1))
-                Style = CInt(Val(Font(2)))
-                TFont = New Font(Add, Size, Style)
+            If FontParts.Length = 3 Then
+                FontName = FontParts(0)
+                Size = Val(FontParts(1))
+                Style = CInt(Val(FontParts(2)))
+                TFont = New Font(FontName, Size, Style)
             Else
                 TFont = Nothing
             End If
@@ -124,13 +124,13 @@ Partial Public Class MASTER_CASHCLEAR
     End Sub
     Public Sub SetBalanceInfo()
         Dim Rs2 As DataTable
-        Dim Tag As Object = TAccount.Tag
-        Dim Text As Object = TAccount.Text
+        Dim SavedTag As Object = TAccount.Tag
+        Dim SavedText As Object = TAccount.Text
         ' Clear() resets TAccount, so its tag and text are saved first and restored after. Clear()
         ' is called without "CC" here, so it does not call back into this method.
         Clear()
-        TAccount.Tag = Tag
-        TAccount.Text = Text
+        TAccount.Tag = SavedTag
+        TAccount.Text = SavedText
         Rs2 = New DataTable
         PGrid.Rows.Clear()
         Dim AccountName As String = Replace(TAccount.Text, "'", "''")

@@ -193,7 +193,7 @@ Partial Public Class MASTER_CASHCLEAR
         End If
     End Sub
 
-    Private Sub MASTER_BILLCLEAR_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub MASTER_CASHCLEAR_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         TBatchNo.Focus()
     End Sub
 
@@ -201,25 +201,25 @@ Partial Public Class MASTER_CASHCLEAR
         If Not PGrid.RowCount = 0 Then
             Dim Value As String = InputBox("Enter Value", "Bulk Value")
             Dim Narration As String = InputBox("Enter Narrations", "Bulk Narrations")
-            Dim NValue As Decimal = Val(Value)
-            Dim MNvalue As Decimal
+            Dim Remaining As Decimal = Val(Value)
+            Dim OpenBalance As Decimal
             Dim DT As String = ""
             For n As Integer = 0 To PGrid.RowCount - 1
                 ' The outstanding balance is read from the cell's Tag, not its displayed value.
                 ' Rows whose balance is zero are left untouched.
-                MNvalue = Val(PGrid.Rows(n).Cells("BALANCE").Tag)
-                If Not MNvalue = 0 Then
+                OpenBalance = Val(PGrid.Rows(n).Cells("BALANCE").Tag)
+                If Not OpenBalance = 0 Then
                     ' Bills are filled in grid order until the entered amount runs out. For
                     ' example, 1000 against balances 600, 300 and 500 gives 600, 300 and 100.
                     ' Later rows then get 0.
-                    If Val(MNvalue) >= NValue Then
-                        PGrid.Rows(n).Cells("NETAMOUNT").Value = NValue
+                    If Val(OpenBalance) >= Remaining Then
+                        PGrid.Rows(n).Cells("NETAMOUNT").Value = Remaining
                         PGrid.Rows(n).Cells("COMMENT1").Value = Narration
-                        NValue = 0
-                    ElseIf Val(MNvalue) < NValue Then
-                        PGrid.Rows(n).Cells("NETAMOUNT").Value = MNvalue
+                        Remaining = 0
+                    ElseIf Val(OpenBalance) < Remaining Then
+                        PGrid.Rows(n).Cells("NETAMOUNT").Value = OpenBalance
                         PGrid.Rows(n).Cells("COMMENT1").Value = Narration
-                        NValue = NValue - MNvalue
+                        Remaining = Remaining - OpenBalance
                     End If
                     Call Rowsummary(n)
                 End If

@@ -236,8 +236,8 @@ Partial Public Class MASTER_CASHCLEAR
             ' amount. For example, with an amount of 1000 and 600 paid, entering 500 gives 1100,
             ' so the cell is reset to 0 and the row is flagged.
             Dim CNet As Decimal = Val(PGrid.Rows(e.RowIndex).Cells("Netamount").Value) + Val(PGrid.Rows(e.RowIndex).Cells("Paid").Value)
-            Dim BAL As Decimal = Val(PGrid.Rows(e.RowIndex).Cells("amount").Value)
-            If CNet > BAL Or CNet < 0 Then
+            Dim InvoiceAmount As Decimal = Val(PGrid.Rows(e.RowIndex).Cells("amount").Value)
+            If CNet > InvoiceAmount Or CNet < 0 Then
                 PGrid.Rows(e.RowIndex).Cells("netamount").Value = 0
                 PGrid.Rows(e.RowIndex).ErrorText = "Amount Exceeded Balance "
             Else
@@ -248,7 +248,7 @@ Partial Public Class MASTER_CASHCLEAR
         End If
     End Sub
 
-    Private Sub MASTER_BILLCLEAR_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub MASTER_CASHCLEAR_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' Ctrl shortcuts are checked first. Function keys are checked separately, so they act
         ' whether Ctrl is held or not.
         If My.Computer.Keyboard.CtrlKeyDown Then
@@ -285,7 +285,7 @@ Partial Public Class MASTER_CASHCLEAR
     End Sub
 
 
-    Private Sub MASTER_BILLCLEAR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MASTER_CASHCLEAR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Search is disabled only for non-admin users when the option equals 1.
         If MAINFORM.Usertype.Text <> "ADMIN" Then
             If MAINFORM.GENERAL_OPTIONS_1.Item("DISABLE_SEARCH_EXCEPT_ADMIN") = 1 Then

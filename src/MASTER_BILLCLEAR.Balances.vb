@@ -11,7 +11,7 @@ Partial Public Class MASTER_BILLCLEAR
 
 
     Public Sub Clear(Optional ByVal Str As String = "")
-        Dim Flag As Integer = 0
+        Dim CashierPreset As Integer = 0
         Dim I As Integer
         EditMode = "NEW"
         TVNo.Text = Global.cynetra.General_Class.InvoiceID("BILLAMOUNT_31", "CASH_HEADER", "", "", 0, "", "")
@@ -20,10 +20,10 @@ Partial Public Class MASTER_BILLCLEAR
                 ' If several accounts match, MIN(id) picks the lowest ID.
                 TAccount.Tag = Global.cynetra.General_Class.SingleInteger("Select MIN(id) From Master_Account Where AccountType=3 And NAME='CREDITCASHIER'", False)
                 TAccount.Text = General_Class.SingleString("Select Name From Master_Account Where ID='" & TAccount.Tag & "'")
-                Flag = 1
+                CashierPreset = 1
             End If
         End If
-        If Flag = 0 Then
+        If CashierPreset = 0 Then
             TAccount.Tag = 0
             TAccount.Text = "Search Account"
         End If
@@ -40,7 +40,7 @@ Partial Public Class MASTER_BILLCLEAR
         Accountxt.Text = ""
         TDate.Text = Format(Now.Date, "dd/MM/yyyy")
         DateValue = Now.Date
-        If Flag = 1 Then
+        If CashierPreset = 1 Then
             SetBalanceInfo()
         Else
             ' SalesType.Tag is placed directly inside IN (...), so it must hold a comma-separated
@@ -74,33 +74,33 @@ Partial Public Class MASTER_BILLCLEAR
 
 
     Public Sub Summary()
-        Dim B, A, C, TNET, PAID, CASH, BANK As Decimal
+        Dim TotalBalance, TotalDebit, TotalCredit, TNET, TotalPaid, CASH, BANK As Decimal
         Dim I As Integer
-        A = 0
-        B = 0
-        C = 0
+        TotalDebit = 0
+        TotalBalance = 0
+        TotalCredit = 0
         TNET = 0
-        PAID = 0
+        TotalPaid = 0
         For I = 0 To PGrid.Rows.Count - 1
             TNET = TNET + Val(PGrid.Rows(I).Cells("NETAMOUNT").Value)
-            B = B + Val(PGrid.Rows(I).Cells("BALANCE").Value)
-            PAID = PAID + Val(PGrid.Rows(I).Cells("PAID").Value)
+            TotalBalance = TotalBalance + Val(PGrid.Rows(I).Cells("BALANCE").Value)
+            TotalPaid = TotalPaid + Val(PGrid.Rows(I).Cells("PAID").Value)
             ' The mode check ignores case. Credit rows add their net amount to the credit total,
             ' and all other rows add it to the debit total.
             If PGrid.Rows(I).Cells("MODE").Value.ToString.ToLower = "credit" Then
-                C = C + Val(PGrid.Rows(I).Cells("NETAMOUNT").Value)
+                TotalCredit = TotalCredit + Val(PGrid.Rows(I).Cells("NETAMOUNT").Value)
             Else
-                A = A + Val(PGrid.Rows(I).Cells("NETAMOUNT").Value)
+                TotalDebit = TotalDebit + Val(PGrid.Rows(I).Cells("NETAMOUNT").Value)
             End If
         Next
         LNetAmount.Text = TNET
         LCash.Text = CASH
         LBank.Text = BANK
-        LCredit.Text = C
-        LDebit.Text = A
-        LBalance.Text = B
+        LCredit.Text = TotalCredit
+        LDebit.Text = TotalDebit
+        LBalance.Text = TotalBalance
 
-        LPaid.Text = PAID
+        LPaid.Text = TotalPaid
 
     End Sub
 
@@ -138,7 +138,7 @@ Partial Public Class MASTER_BILLCLEAR
 
     Sub SetBalanceInfo()
         Dim DX As DataTable
-        Dim vAVNO As String
+        Dim BillDate As String
         Dim TAccountTAG, TAccountText As Object
         ' Clear resets TAccount to 0 and "Search Account", so its tag and text are kept here and
         ' put back after the call.
@@ -176,17 +176,17 @@ Partial Public Class MASTER_BILLCLEAR
                 PGrid.Rows(I).Cells("Account").Tag = DX.Rows(I).Item("Account")
                 PGrid.Rows(I).Cells("Account").Value = General_Class.SingleString("Select Name from Master_Account Where ID='" & SqlLiteral(DX.Rows(I).Item("Account")) & "'")
             End If
-            vAVNO = ""
+            BillDate = ""
             Try
                 ' Takes the earliest date among process 1 or 6 entries for this voucher. If that
                 ' lookup fails, the date part stays empty.
-                vAVNO = Format((General_Class.Get_Datatable("Select Min(Date) from balancevoucher Where Process in (1,6) And VNo='" & SqlLiteral(DX.Rows(I).Item("VNo")) & "'")).Rows(0).Item(0), "d/M/yy")
+                BillDate = Format((General_Class.Get_Datatable("Select Min(Date) from balancevoucher Where Process in (1,6) And VNo='" & SqlLiteral(DX.Rows(I).Item("VNo")) & "'")).Rows(0).Item(0), "d/M/yy")
             Catch ex As Exception
             End Try
 
             ' Description reads as the account name, then the voucher number and date in brackets,
             ' separated by a dot.
-            PGrid.Rows(I).Cells("Description").Value = General_Class.SingleString("Select Name from Master_Account Where ID='" & SqlLiteral(DX.Rows(I).Item("Account")) & "'") & "(" & DX.Rows(I).Item("VNo") & "." & vAVNO & ")"
+            PGrid.Rows(I).Cells("Description").Value = General_Class.SingleString("Select Name from Master_Account Where ID='" & SqlLiteral(DX.Rows(I).Item("Account")) & "'") & "(" & DX.Rows(I).Item("VNo") & "." & BillDate & ")"
             PGrid.Rows(I).Cells("VNO").Value = DX.Rows(I).Item("VNo")
 
 

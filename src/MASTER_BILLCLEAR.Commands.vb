@@ -12,10 +12,10 @@ Partial Public Class MASTER_BILLCLEAR
         If Val(LNetAmount.Text) = 0 Then
             Exit Sub
         End If
-        For Pint As Integer = 0 To PGrid.Rows.Count - 1
+        For RowIndex As Integer = 0 To PGrid.Rows.Count - 1
             ' A row carrying error text stops the save before the deletes run, so a stored voucher
             ' stays as it was. Row numbers in the message start at 1.
-            If PGrid.Rows(Pint).ErrorText <> "" Then MsgBox("Check " + PGrid.Rows(Pint).ErrorText + " In Row Number " + CStr(Pint + 1)) : Exit Sub
+            If PGrid.Rows(RowIndex).ErrorText <> "" Then MsgBox("Check " + PGrid.Rows(RowIndex).ErrorText + " In Row Number " + CStr(RowIndex + 1)) : Exit Sub
         Next
         ' Any stored voucher with this number is removed first, body then header, so a re-save
         ' replaces its lines instead of adding to them.
@@ -23,14 +23,14 @@ Partial Public Class MASTER_BILLCLEAR
         FLAG = General_Class.Cmd_Execute("Delete  From Cash_Header Where VNO='" + Replace(TVNo.Text, "'", "''") + "'")
         FLAG = General_Class.Cmd_Execute("INSERT INTO Cash_Header(Date,Type,VNo,Account,Contra,AccountType,NetAmount,Remarks,Username,Company)VALUES ('" + TDATEINFO + "','" + Replace(SalesType.Text, "'", "''") + "','" + Replace(TVNo.Text, "'", "''") + "','" & Replace(TAccount.Tag & "", "'", "''") & "','" & Replace(Accountxt.Tag & "", "'", "''") & "',1,'" & Val(LNetAmount.Text) & "','','" & Val(MAINFORM.Username.Tag) & "','" & Val(MAINFORM.CompanyName.Tag) & "')")
         If FLAG = True Then
-            For Pint As Integer = 0 To PGrid.Rows.Count - 1
+            For RowIndex As Integer = 0 To PGrid.Rows.Count - 1
                 ' Only rows with an allocated amount become body lines.
-                If Val(PGrid.Rows(Pint).Cells("Netamount").Value) = 0 Then Continue For
-                Taccountid = Val(PGrid.Rows(Pint).Cells("Account").Tag)
-                Tcontraid = Val(PGrid.Rows(Pint).Cells("Contra").Tag)
+                If Val(PGrid.Rows(RowIndex).Cells("Netamount").Value) = 0 Then Continue For
+                Taccountid = Val(PGrid.Rows(RowIndex).Cells("Account").Tag)
+                Tcontraid = Val(PGrid.Rows(RowIndex).Cells("Contra").Tag)
                 ' Amount and NetAmount get the same row value. Billingtime joins the voucher date
                 ' with the current clock time.
-                FLAG = General_Class.Cmd_Execute("INSERT INTO Cash_Body(VNo,Date,Type,TowardsVNo,Account,Contra,Amount,NetAmount,Comment1 ,Comment2,Comment3,Billingtime,Username )VALUES ('" + Replace(TVNo.Text, "'", "''") + "','" + TDATEINFO + "','" + Replace(SalesType.Text, "'", "''") + "','" & Replace(PGrid.Rows(Pint).Cells("VNO").Value & "", "'", "''") & "'," & Taccountid & "," & Tcontraid & ",'" & Val(PGrid.Rows(Pint).Cells("Netamount").Value) & "','" & Val(PGrid.Rows(Pint).Cells("Netamount").Value) & "','" & Replace(PGrid.Rows(Pint).Cells("Comment1").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(Pint).Cells("Comment2").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(Pint).Cells("Mode").Value & "", "'", "''") & "','" & TDATEINFO & Format(Now, " hh:mm:ss ttt") & "','" & Val(MAINFORM.Username.Tag) & "')")
+                FLAG = General_Class.Cmd_Execute("INSERT INTO Cash_Body(VNo,Date,Type,TowardsVNo,Account,Contra,Amount,NetAmount,Comment1 ,Comment2,Comment3,Billingtime,Username )VALUES ('" + Replace(TVNo.Text, "'", "''") + "','" + TDATEINFO + "','" + Replace(SalesType.Text, "'", "''") + "','" & Replace(PGrid.Rows(RowIndex).Cells("VNO").Value & "", "'", "''") & "'," & Taccountid & "," & Tcontraid & ",'" & Val(PGrid.Rows(RowIndex).Cells("Netamount").Value) & "','" & Val(PGrid.Rows(RowIndex).Cells("Netamount").Value) & "','" & Replace(PGrid.Rows(RowIndex).Cells("Comment1").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(RowIndex).Cells("Comment2").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(RowIndex).Cells("Mode").Value & "", "'", "''") & "','" & TDATEINFO & Format(Now, " hh:mm:ss ttt") & "','" & Val(MAINFORM.Username.Tag) & "')")
                 If FLAG = False Then Exit For
             Next
         End If
@@ -49,13 +49,13 @@ Partial Public Class MASTER_BILLCLEAR
     End Sub
     Private Sub BTNSaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
         Dim FLAG As Boolean = True
-        For Pint As Integer = 0 To PGrid.ColumnCount - 1
+        For ColumnIndex As Integer = 0 To PGrid.ColumnCount - 1
             ' A new field gets a full row. An existing one has only its width updated, so label,
             ' visibility and order stay as first saved.
-            If General_Class.SingleInteger("Select Count(*) From GridAdjustment Where Field='" + Replace(PGrid.Columns(Pint).Name, "'", "''") + "' And GridName='" + Replace(SalesType.Text, "'", "''") + "'", False) = 0 Then
-                FLAG = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" + Replace(SalesType.Text, "'", "''") + "','" + Replace(PGrid.Columns(Pint).Name, "'", "''") + "','" & PGrid.Columns(Pint).Width & "','" + Replace(PGrid.Columns(Pint).HeaderText, "'", "''") + "','" & PGrid.Columns(Pint).Visible & "','" & PGrid.Columns(Pint).DisplayIndex & "')") And FLAG
+            If General_Class.SingleInteger("Select Count(*) From GridAdjustment Where Field='" + Replace(PGrid.Columns(ColumnIndex).Name, "'", "''") + "' And GridName='" + Replace(SalesType.Text, "'", "''") + "'", False) = 0 Then
+                FLAG = General_Class.Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" + Replace(SalesType.Text, "'", "''") + "','" + Replace(PGrid.Columns(ColumnIndex).Name, "'", "''") + "','" & PGrid.Columns(ColumnIndex).Width & "','" + Replace(PGrid.Columns(ColumnIndex).HeaderText, "'", "''") + "','" & PGrid.Columns(ColumnIndex).Visible & "','" & PGrid.Columns(ColumnIndex).DisplayIndex & "')") And FLAG
             Else
-                FLAG = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(Pint).Width & "' Where Field='" + Replace(PGrid.Columns(Pint).Name, "'", "''") + "' And GridName='" + Replace(SalesType.Text, "'", "''") + "'") And FLAG
+                FLAG = General_Class.Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(ColumnIndex).Width & "' Where Field='" + Replace(PGrid.Columns(ColumnIndex).Name, "'", "''") + "' And GridName='" + Replace(SalesType.Text, "'", "''") + "'") And FLAG
             End If
         Next
         If FLAG = True Then
@@ -66,24 +66,24 @@ Partial Public Class MASTER_BILLCLEAR
     End Sub
     Public Sub Template()
         ' Every column is hidden first, so only fields listed in GridAdjustment show.
-        For Pint As Integer = 0 To PGrid.ColumnCount - 1
-            PGrid.Columns(Pint).Visible = False
+        For ColumnIndex As Integer = 0 To PGrid.ColumnCount - 1
+            PGrid.Columns(ColumnIndex).Visible = False
         Next
         Dim Mtable As New DataTable, dtable As New DataTable
         PGrid.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         ' A missing visibility counts as visible. Rows come ordered by Display_At, so display
         ' indexes are set in rising order.
         Mtable = General_Class.Get_Datatable("Select Field,Width,ISNull(Visiblity,'True') As Visiblity,LabelName,Display_At From GridAdjustment Where GridName='" + Replace(SalesType.Text, "'", "''") + "' Order By Display_At")
-        For PINT As Integer = 0 To Mtable.Rows.Count - 1
+        For RowIndex As Integer = 0 To Mtable.Rows.Count - 1
             ' A field with no matching column, or a bad value, is skipped and that column stays
             ' hidden.
             Try
                 ' In Fill mode the stored width acts as a relative fill weight, not pixels.
-                PGrid.Columns.Item(Mtable.Rows(PINT).Item(0)).FillWeight = Val(Mtable.Rows(PINT).Item(1))
-                PGrid.Columns.Item(Mtable.Rows(PINT).Item(0)).Visible = Mtable.Rows(PINT).Item(2)
-                PGrid.Columns.Item(Mtable.Rows(PINT).Item(0)).HeaderText = Mtable.Rows(PINT).Item(3)
-                PGrid.Columns.Item(Mtable.Rows(PINT).Item(0)).DisplayIndex = Val(Mtable.Rows(PINT).Item(4))
-                PGrid.Columns.Item(Mtable.Rows(PINT).Item(0)).SortMode = DataGridViewColumnSortMode.NotSortable
+                PGrid.Columns.Item(Mtable.Rows(RowIndex).Item(0)).FillWeight = Val(Mtable.Rows(RowIndex).Item(1))
+                PGrid.Columns.Item(Mtable.Rows(RowIndex).Item(0)).Visible = Mtable.Rows(RowIndex).Item(2)
+                PGrid.Columns.Item(Mtable.Rows(RowIndex).Item(0)).HeaderText = Mtable.Rows(RowIndex).Item(3)
+                PGrid.Columns.Item(Mtable.Rows(RowIndex).Item(0)).DisplayIndex = Val(Mtable.Rows(RowIndex).Item(4))
+                PGrid.Columns.Item(Mtable.Rows(RowIndex).Item(0)).SortMode = DataGridViewColumnSortMode.NotSortable
             Catch ex As Exception
             End Try
         Next

@@ -11,7 +11,7 @@ Partial Public Class MASTER_AGENCYCLEAR
     Public WithEvents PGrid As cynetra.MyDataGridView
 
     Public Sub Clear(Optional ByVal Str As String = "")
-        Dim Cash As Integer = 0
+        Dim CashierPreset As Integer = 0
         TVNo.Text = InvoiceID("BILLAMOUNT_31", "CASH_HEADER")
 
 
@@ -20,10 +20,10 @@ Partial Public Class MASTER_AGENCYCLEAR
                 ' If several accounts share this name, MIN picks the lowest ID.
                 TAccount.Tag = SingleInteger("Select MIN(id) From Master_Account Where AccountType=3 And NAME='CREDITCASHIER'")
                 TAccount.Text = SingleString("Select Name From Master_Account Where ID='" & TAccount.Tag & "'")
-                Cash = 1
+                CashierPreset = 1
             End If
         End If
-        If Cash = 0 Then
+        If CashierPreset = 0 Then
             TAccount.Tag = 0
             TAccount.Text = "Search Account"
         End If
@@ -40,14 +40,14 @@ Partial Public Class MASTER_AGENCYCLEAR
 
             TDate.Text = Format(Now.Date, "dd/MM/yyyy")
         Me.DateValue = Now.Date
-        If Cash = 1 Then
+        If CashierPreset = 1 Then
             SetBalanceInfo()
         Else
-            Dim tmpINT As Integer
+            Dim DefaultContraID As Integer
             ' SalesType.Tag is placed straight inside IN (...), so it must be a comma-separated
             ' list of account types.
-            tmpINT = SingleInteger("Select Min(ID) From Master_Account Where  AccountType IN (" & SalesType.Tag & ") ")
-            set_accounttxt(tmpINT)
+            DefaultContraID = SingleInteger("Select Min(ID) From Master_Account Where  AccountType IN (" & SalesType.Tag & ") ")
+            set_accounttxt(DefaultContraID)
         End If
     End Sub
     Sub set_accounttxt(ByVal id As Integer)
@@ -99,7 +99,7 @@ Partial Public Class MASTER_AGENCYCLEAR
         LPaid.Text = TPAID
     End Sub
     Sub Setfont()
-        Dim fNT As Font
+        Dim GridFont As Font
         Try
 
             Dim tmpstring() As String
@@ -108,18 +108,18 @@ Partial Public Class MASTER_AGENCYCLEAR
             ' FontStyle flags value (1 is bold). Any other shape, or a failure, leaves the grid
             ' font unchanged.
             If tmpstring.Length = 3 Then
-                fNT = New Font(tmpstring(0), CSng(Val(tmpstring(1))), CType(Val(tmpstring(2)), FontStyle))
+                GridFont = New Font(tmpstring(0), CSng(Val(tmpstring(1))), CType(Val(tmpstring(2)), FontStyle))
             Else
-                fNT = Nothing
+                GridFont = Nothing
             End If
         Catch ex As Exception
-            fNT = Nothing
+            GridFont = Nothing
         End Try
-        If Not fNT Is Nothing Then
-            PGrid.DefaultCellStyle.Font = fNT
+        If Not GridFont Is Nothing Then
+            PGrid.DefaultCellStyle.Font = GridFont
 
-            Description.DefaultCellStyle.Font = fNT
-            PGrid.RowsDefaultCellStyle.Font = fNT
+            Description.DefaultCellStyle.Font = GridFont
+            PGrid.RowsDefaultCellStyle.Font = GridFont
 
         End If
     End Sub
@@ -129,12 +129,12 @@ Partial Public Class MASTER_AGENCYCLEAR
     ''' TAccount, which is why TAccount is saved first and restored after.
     ''' </summary>
     Sub SetBalanceInfo()
-        Dim TmpID, TmpName
-        TmpID = TAccount.Tag : TmpName = TAccount.Text
+        Dim SavedTag, SavedText
+        SavedTag = TAccount.Tag : SavedText = TAccount.Text
         ' This also sets Accountxt.Tag to the lowest account ID of the SalesType types. The loop
         ' below uses that ID as the other side of every row.
         Clear()
-        TAccount.Tag = TmpID : TAccount.Text = TmpName
+        TAccount.Tag = SavedTag : TAccount.Text = SavedText
 
 
         Dim TDtTable As New DataTable

@@ -24,7 +24,7 @@ Partial Public Class MASTER_AGENCYCLEAR
     Private Sub BTNSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs, Optional ByVal PRINT As String = "") Handles BTNSave.Click
         Dim RESULT As Boolean = False
         Dim DATES As String = Format(DateValue, "MM/dd/yyyy")
-        Dim Account As String = "Null", Contra As String = "Null"
+        Dim RowAccountID As String = "Null", RowContraID As String = "Null"
         If Val(LNetAmount.Text) = 0 Then Exit Sub
         For ROWS As Integer = 0 To PGrid.Rows.Count - 1
             If PGrid.Rows(ROWS).ErrorText <> "" Then MsgBox("Check " & PGrid.Rows(ROWS).ErrorText & " In Row Number " & ROWS + 1) : Exit Sub
@@ -39,11 +39,11 @@ Partial Public Class MASTER_AGENCYCLEAR
         If RESULT = True Then
             For ROWS As Integer = 0 To PGrid.Rows.Count - 1
                 If Val(PGrid.Rows(ROWS).Cells("Netamount").Value) = 0 Then Continue For
-                Account = Val(PGrid.Rows(ROWS).Cells("Account").Tag)
-                Contra = Val(PGrid.Rows(ROWS).Cells("Contra").Tag)
+                RowAccountID = Val(PGrid.Rows(ROWS).Cells("Account").Tag)
+                RowContraID = Val(PGrid.Rows(ROWS).Cells("Contra").Tag)
                 RESULT = General_Class.Cmd_Execute("INSERT INTO Cash_Body" &
          "(VNo,Date,Type,TowardsVNo,Account,Contra,Amount,NetAmount,Comment1 ,Comment2,Comment3,Billingtime,Username )" &
-                 "VALUES ('" & Replace(TVNo.Text, "'", "''") & "','" & DATES & "','" & Replace(SalesType.Text, "'", "''") & "','" & Replace(PGrid.Rows(ROWS).Cells("VNO").Value & "", "'", "''") & "'," & Account & "," & Contra & ",'" & Val(PGrid.Rows(ROWS).Cells("Netamount").Value) & "','" & Val(PGrid.Rows(ROWS).Cells("Netamount").Value) & "','" & Replace(PGrid.Rows(ROWS).Cells("Comment1").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(ROWS).Cells("Comment2").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(ROWS).Cells("Mode").Value & "", "'", "''") & "','" & DATES & Format(Now, " hh:mm:ss ttt") & "','" & Val(MAINFORM.Username.Tag) & "')")
+                 "VALUES ('" & Replace(TVNo.Text, "'", "''") & "','" & DATES & "','" & Replace(SalesType.Text, "'", "''") & "','" & Replace(PGrid.Rows(ROWS).Cells("VNO").Value & "", "'", "''") & "'," & RowAccountID & "," & RowContraID & ",'" & Val(PGrid.Rows(ROWS).Cells("Netamount").Value) & "','" & Val(PGrid.Rows(ROWS).Cells("Netamount").Value) & "','" & Replace(PGrid.Rows(ROWS).Cells("Comment1").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(ROWS).Cells("Comment2").Value & "", "'", "''") & "','" & Replace(PGrid.Rows(ROWS).Cells("Mode").Value & "", "'", "''") & "','" & DATES & Format(Now, " hh:mm:ss ttt") & "','" & Val(MAINFORM.Username.Tag) & "')")
                 If RESULT = False Then Exit For
             Next
         End If
@@ -161,7 +161,7 @@ Partial Public Class MASTER_AGENCYCLEAR
                 sender.Text = ""
         End Select
     End Sub
-    Private Sub MASTER_BILLCLEAR_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub MASTER_AGENCYCLEAR_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         TBatchNo.Focus()
     End Sub
     Private Sub BTN_Bulkamount_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTN_Bulkamount.Click

@@ -38,15 +38,15 @@ Partial Public Class MASTER_AGENCYCLEAR
                 PGrid.Rows(i).Cells("Account").Tag = DT.Rows(i)("Account")
                 PGrid.Rows(i).Cells("Account").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(i)("Account")) & "'")
             End If
-            Dim TDate As String = ""
+            Dim BillDate As String = ""
             Try
                 ' Uses the earliest date among process 1 and 6 entries. If the lookup fails, the
                 ' date stays blank, and the description reads like "Name(V12.)" instead of
                 ' "Name(V12.5/3/24)".
-                TDate = Format(Get_Datatable("Select Min(Date) from balancevoucher Where Process in (1,6) And VNo='" & SqlText(DT.Rows(i)("VNo")) & "'").Rows(0).Item(0), "d/M/yy")
+                BillDate = Format(Get_Datatable("Select Min(Date) from balancevoucher Where Process in (1,6) And VNo='" & SqlText(DT.Rows(i)("VNo")) & "'").Rows(0).Item(0), "d/M/yy")
             Catch ex As Exception
             End Try
-            PGrid.Rows(i).Cells("Description").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(i)("Account")) & "'") & "(" & DT.Rows(i)("VNo") & "." & TDate & ")"
+            PGrid.Rows(i).Cells("Description").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(i)("Account")) & "'") & "(" & DT.Rows(i)("VNo") & "." & BillDate & ")"
             PGrid.Rows(i).Cells("VNO").Value = DT.Rows(i)("VNo")
             PGrid.Rows(i).Cells("AMOUNT").Value = DT.Rows(i)("InvoiceValue")
             PGrid.Rows(i).Cells("PAID").Value = DT.Rows(i)("PAID")
@@ -69,39 +69,39 @@ Partial Public Class MASTER_AGENCYCLEAR
         Dim DT As New DataTable
         DT = Get_Datatable("Select Mode,VNo,Account,(Select Name from Master_account where id=bv.Account) as Accountname,Sum(InvoiceValue) as Invoicevalue,Sum(Paid) as Paid,Sum(Balance) As Balance FROM Balancevoucher bv where account in (Select Id from master_account where name='" & Replace(data, "'", "''") & "' )  " & _
         "Group by Mode,Account,VNo Having Sum(Balance)<>0 Order By (Select isnull(LineSNo,0) from Master_account where id=bv.Account),Account,Min(Date),VNo")
-        Dim kl As Integer = 0
-        ' kl indexes the query result, and i is the position each new row takes after the
+        Dim BillIndex As Integer = 0
+        ' BillIndex indexes the query result, and i is the position each new row takes after the
         ' existing ones.
-        For kl = 0 To DT.Rows.Count - 1
-            If Checkvno(DT.Rows(kl)("VNo")) = 1 Then
+        For BillIndex = 0 To DT.Rows.Count - 1
+            If Checkvno(DT.Rows(BillIndex)("VNo")) = 1 Then
                 GoTo line
 
             End If
             Dim i As Integer = PGrid.Rows.Add()
-            PGrid.Rows(i).Cells("MODE").Value = DT.Rows(kl)("MODE")
+            PGrid.Rows(i).Cells("MODE").Value = DT.Rows(BillIndex)("MODE")
             If PGrid.Rows(i).Cells("MODE").Value.ToString.ToLower = "credit" Then
-                PGrid.Rows(i).Cells("Contra").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(kl)("Account")) & "'")
-                PGrid.Rows(i).Cells("Contra").Tag = DT.Rows(kl)("Account")
+                PGrid.Rows(i).Cells("Contra").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(BillIndex)("Account")) & "'")
+                PGrid.Rows(i).Cells("Contra").Tag = DT.Rows(BillIndex)("Account")
                 PGrid.Rows(i).Cells("Account").Tag = Accountxt.Tag
                 PGrid.Rows(i).Cells("Account").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(Accountxt.Tag) & "'")
             Else
                 PGrid.Rows(i).Cells("Contra").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(Accountxt.Tag) & "'")
                 PGrid.Rows(i).Cells("Contra").Tag = Accountxt.Tag
-                PGrid.Rows(i).Cells("Account").Tag = DT.Rows(kl)("Account")
-                PGrid.Rows(i).Cells("Account").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(kl)("Account")) & "'")
+                PGrid.Rows(i).Cells("Account").Tag = DT.Rows(BillIndex)("Account")
+                PGrid.Rows(i).Cells("Account").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(BillIndex)("Account")) & "'")
             End If
-            Dim TDate As String = ""
+            Dim BillDate As String = ""
             Try
-                TDate = Format(Get_Datatable("Select Min(Date) from balancevoucher Where Process in (1,6) And  VNo='" & SqlText(DT.Rows(kl)("VNo")) & "'").Rows(0).Item(0), "d/M/yy")
+                BillDate = Format(Get_Datatable("Select Min(Date) from balancevoucher Where Process in (1,6) And  VNo='" & SqlText(DT.Rows(BillIndex)("VNo")) & "'").Rows(0).Item(0), "d/M/yy")
             Catch ex As Exception
             End Try
-            PGrid.Rows(i).Cells("Description").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(kl)("Account")) & "'") & "(" & DT.Rows(kl)("VNo") & "." & TDate & ")"
+            PGrid.Rows(i).Cells("Description").Value = SingleString("Select Name from Master_Account Where ID='" & SqlText(DT.Rows(BillIndex)("Account")) & "'") & "(" & DT.Rows(BillIndex)("VNo") & "." & BillDate & ")"
 
-            PGrid.Rows(i).Cells("VNO").Value = DT.Rows(kl)("VNo")
-            PGrid.Rows(i).Cells("AMOUNT").Value = DT.Rows(kl)("InvoiceValue")
-            PGrid.Rows(i).Cells("PAID").Value = DT.Rows(kl)("PAID")
+            PGrid.Rows(i).Cells("VNO").Value = DT.Rows(BillIndex)("VNo")
+            PGrid.Rows(i).Cells("AMOUNT").Value = DT.Rows(BillIndex)("InvoiceValue")
+            PGrid.Rows(i).Cells("PAID").Value = DT.Rows(BillIndex)("PAID")
 
-            PGrid.Rows(i).Cells("BALANCE").Tag = DT.Rows(kl)("BALANCE")
+            PGrid.Rows(i).Cells("BALANCE").Tag = DT.Rows(BillIndex)("BALANCE")
 
             Rowsummary(i, "NO")
 line:
@@ -201,7 +201,7 @@ line:
                 SetBalanceInfo()
             End If
         Finally
-            If Not f2 Is Nothing Then CType(f2, IDisposable).Dispose()
+            If Not f2 Is Nothing Then f2.Dispose()
         End Try
     End Sub
     Private Sub TAccount_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TAccount.KeyDown
@@ -211,13 +211,13 @@ line:
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
         Dim value As Object = PGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
         If PGrid.Columns(e.ColumnIndex).Name.ToLower = "netamount" Then
-            Dim Tag1, tag2 As Decimal
+            Dim InvoiceAmount, PaidTotal As Decimal
             ' A row is valid only while this payment plus what was already paid lies between 0 and
             ' AMOUNT. For example, amount 1000 with 400 paid accepts up to 600; entering 700 gives
             ' 1100, so the cell is reset to 0. Val turns non-numeric text into 0.
-            tag2 = Val(PGrid.Rows(e.RowIndex).Cells("Netamount").Value) + Val(PGrid.Rows(e.RowIndex).Cells("Paid").Value)
-            Tag1 = Val(PGrid.Rows(e.RowIndex).Cells("amount").Value)
-            If tag2 > Tag1 Or tag2 < 0 Then
+            PaidTotal = Val(PGrid.Rows(e.RowIndex).Cells("Netamount").Value) + Val(PGrid.Rows(e.RowIndex).Cells("Paid").Value)
+            InvoiceAmount = Val(PGrid.Rows(e.RowIndex).Cells("amount").Value)
+            If PaidTotal > InvoiceAmount Or PaidTotal < 0 Then
                 PGrid.Rows(e.RowIndex).Cells("netamount").Value = 0
                 PGrid.Rows(e.RowIndex).ErrorText = "Amount Exceeded Balance "
             Else
@@ -228,7 +228,7 @@ line:
         End If
 
     End Sub
-    Private Sub MASTER_BILLCLEAR_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub MASTER_AGENCYCLEAR_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If My.Computer.Keyboard.CtrlKeyDown Then
             If e.KeyCode = Keys.N Then
                 BTNNew_Click(sender, e)
@@ -267,7 +267,7 @@ line:
         End If
 
     End Sub
-    Private Sub MASTER_BILLCLEAR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MASTER_AGENCYCLEAR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Non-admin users lose the search button when this option is 1.
         If MAINFORM.Usertype.Text <> "ADMIN" Then If MAINFORM.GENERAL_OPTIONS_1("DISABLE_SEARCH_EXCEPT_ADMIN") = 1 Then BTNSearch.Enabled = False
         Template()
@@ -288,7 +288,7 @@ line:
             ' unchanged.
             If F2.ShowDialog = Windows.Forms.DialogResult.OK Then Setgetinfo(F2.SEARCHTXT.Text) : Me.AccessibleName = ""
         Finally
-            If Not F2 Is Nothing Then CType(F2, IDisposable).Dispose()
+            If Not F2 Is Nothing Then F2.Dispose()
         End Try
     End Sub
 

@@ -44,11 +44,11 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
     End Function
     Private Sub BTNSaveTemplate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
         Dim SAVERECORD As Boolean = False, ALLSAVED As Boolean = True
-        For Each I As DataGridViewColumn In PGrid.Columns
-            If SingleInteger("Select Count(*) From GridAdjustment Where Field='" & PGrid.Columns(I.Index).Name & "' And GridName='" & SalesType.Text & "'", False) = 0 Then
-                SAVERECORD = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SalesType.Text & "','" & PGrid.Columns(I.Index).Name & "','" & PGrid.Columns(I.Index).Width & "','" & PGrid.Columns(I.Index).HeaderText & "','" & PGrid.Columns(I.Index).Visible & "','" & PGrid.Columns(I.Index).DisplayIndex & "')")
+        For Each Column As DataGridViewColumn In PGrid.Columns
+            If SingleInteger("Select Count(*) From GridAdjustment Where Field='" & PGrid.Columns(Column.Index).Name & "' And GridName='" & SalesType.Text & "'", False) = 0 Then
+                SAVERECORD = Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & SalesType.Text & "','" & PGrid.Columns(Column.Index).Name & "','" & PGrid.Columns(Column.Index).Width & "','" & PGrid.Columns(Column.Index).HeaderText & "','" & PGrid.Columns(Column.Index).Visible & "','" & PGrid.Columns(Column.Index).DisplayIndex & "')")
             Else
-                SAVERECORD = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(I.Index).Width & "' Where Field='" & PGrid.Columns(I.Index).Name & "' And GridName='" & SalesType.Text & "'")
+                SAVERECORD = Cmd_Execute("Update GridAdjustment Set Width='" & PGrid.Columns(Column.Index).Width & "' Where Field='" & PGrid.Columns(Column.Index).Name & "' And GridName='" & SalesType.Text & "'")
             End If
             ALLSAVED = ALLSAVED And SAVERECORD
         Next
@@ -114,31 +114,31 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
         End Try
     End Sub
     Private Sub TDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TDate.Click, Label12.Click
-        Dim DB As New DATESEARCH
-        If DB.ShowDialog = Windows.Forms.DialogResult.OK Then TDate.Text = Format(DB.MCalender.SelectionStart.Date, "dd/MM/yyyy") : DateValue = DB.MCalender.SelectionStart.Date
-        DB.Dispose()
+        Dim DateDialog As New DATESEARCH
+        If DateDialog.ShowDialog = Windows.Forms.DialogResult.OK Then TDate.Text = Format(DateDialog.MCalender.SelectionStart.Date, "dd/MM/yyyy") : DateValue = DateDialog.MCalender.SelectionStart.Date
+        DateDialog.Dispose()
     End Sub
-    Private Sub MASTER_BILLCLEAR_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
+    Private Sub MASTER_AGENCYCASHCLEAR_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         PGrid.Focus()
     End Sub
     Private Sub BTN_Bulkamount_Click(sender As System.Object, e As System.EventArgs) Handles BTN_Bulkamount.Click
-        Dim COMMENT1 As String, N_AMNT As Decimal, N_Value As String, BULKAMOUNT As String
+        Dim COMMENT1 As String, Remaining As Decimal, AmountText As String, Narration As String
         If PGrid.RowCount = 0 Then Exit Sub
-        N_Value = InputBox("Enter Value", "Bulk Value")
-        BULKAMOUNT = InputBox("Enter Narrations", "Bulk Narrations")
-        N_AMNT = Val(N_Value)
+        AmountText = InputBox("Enter Value", "Bulk Value")
+        Narration = InputBox("Enter Narrations", "Bulk Narrations")
+        Remaining = Val(AmountText)
         COMMENT1 = ""
         For J As Integer = 0 To PGrid.RowCount - 1
             Dim BALAMOUNT As Decimal = Val(PGrid.Rows(J).Cells("BALANCE").Tag)
             If BALAMOUNT <> 0 Then
-                If Val(BALAMOUNT) >= N_AMNT Then
-                    PGrid.Rows(J).Cells("NETAMOUNT").Value = N_AMNT
-                    PGrid.Rows(J).Cells("COMMENT1").Value = BULKAMOUNT
-                    N_AMNT = 0
-                ElseIf Val(BALAMOUNT) < N_AMNT Then
+                If Val(BALAMOUNT) >= Remaining Then
+                    PGrid.Rows(J).Cells("NETAMOUNT").Value = Remaining
+                    PGrid.Rows(J).Cells("COMMENT1").Value = Narration
+                    Remaining = 0
+                ElseIf Val(BALAMOUNT) < Remaining Then
                     PGrid.Rows(J).Cells("NETAMOUNT").Value = BALAMOUNT
-                    PGrid.Rows(J).Cells("COMMENT1").Value = BULKAMOUNT
-                    N_AMNT = N_AMNT - BALAMOUNT
+                    PGrid.Rows(J).Cells("COMMENT1").Value = Narration
+                    Remaining = Remaining - BALAMOUNT
                 End If
                 Rowsummary(J, "")
             End If
@@ -155,18 +155,18 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
         Dim Searchcmd As String
         If SingleInteger("Select Count(*) from Cash_Body bv where vno='" & QuoteText(TVNo.Text) & "'", False) <> 0 Then
             Try
-                Dim ITEMSEARCH As New SEARCHDIALOG
+                Dim AccountSearch As New SEARCHDIALOG
                 Try
-                    ITEMSEARCH.Tag = "ACCOUNT"
+                    AccountSearch.Tag = "ACCOUNT"
                     Dim cashsearch$ = CStr(MAINFORM.GENERAL_OPTIONS_1("Usercashsearch" + MAINFORM.Username.Tag.ToString))
                     Searchcmd = "  (accounttype in(3,4,6) OR LOWER(ROOT) IN ('customer','supplier'))"
                     If cashsearch = "Customer" Then Searchcmd = " accounttype in(3)" Else If cashsearch = "Supplier" Then Searchcmd = " accounttype in(4)"
-                    ITEMSEARCH.AccessibleDescription = " And " + Searchcmd
-                    If ITEMSEARCH.ShowDialog = DialogResult.OK Then
-                        Set_addBalance_Info(ITEMSEARCH.SEARCHTXT.Text)
+                    AccountSearch.AccessibleDescription = " And " + Searchcmd
+                    If AccountSearch.ShowDialog = DialogResult.OK Then
+                        Set_addBalance_Info(AccountSearch.SEARCHTXT.Text)
                     End If
                 Finally
-                    If ITEMSEARCH IsNot Nothing Then ITEMSEARCH.Dispose()
+                    If AccountSearch IsNot Nothing Then AccountSearch.Dispose()
                 End Try
             Catch ex As Exception
                 MsgBox(ex.Message)

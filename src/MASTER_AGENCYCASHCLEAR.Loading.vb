@@ -203,9 +203,9 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
             ' Deleting needs the password of an ADMIN user; a wrong one also resets the screen.
             If Val(C_String(Get_Datatable("select Count(*) from Master_User Where UserType ='ADMIN' And Password=@password", "@password", PASSWORDFORM.TextBox1.Text.ToUpper).Rows(0)(0))) <> 0 Then
                 If MsgBox("Confirm To Delete This Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                    Dim boal As Boolean = Cmd_Execute("Delete From Cash_Body Where VNo=@vno", "@vno", TVNo.Text)
-                    If boal Then boal = Cmd_Execute("Delete From Cash_Header Where VNo=@vno", "@vno", TVNo.Text)
-                    If Not boal Then MsgBox("Try Again! Failed") : Exit Sub
+                    Dim Deleted As Boolean = Cmd_Execute("Delete From Cash_Body Where VNo=@vno", "@vno", TVNo.Text)
+                    If Deleted Then Deleted = Cmd_Execute("Delete From Cash_Header Where VNo=@vno", "@vno", TVNo.Text)
+                    If Not Deleted Then MsgBox("Try Again! Failed") : Exit Sub
                     MsgBox("Deleted Successfully")
                     BTNNew_Click(sender, e)
                 End If

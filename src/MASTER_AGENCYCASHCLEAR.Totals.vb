@@ -6,7 +6,7 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
     Public WithEvents PGrid As MyDataGridView
 
     Public Sub Clear(Optional ByVal Str As String = "")
-        Dim Flag As Integer = 0
+        Dim CashierPreset As Integer = 0
         TVNo.Text = General_Class.InvoiceID("BILLAMOUNT_31", "CASH_HEADER", "", "", 0, "", "")
         If MAINFORM.Usertype.Text = "CREDITCASHIER" Then
             ' The credit cashier account is preselected only when the caller passes "CC". Every
@@ -14,10 +14,10 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
             If Str = "CC" Then
                 TAccount.Tag = General_Class.SingleInteger("Select MIN(id) From Master_Account Where AccountType=3 And NAME='CREDITCASHIER'", False)
                 TAccount.Text = General_Class.SingleString("Select Name From Master_Account Where ID='" & TAccount.Tag & "'")
-                Flag = 1
+                CashierPreset = 1
             End If
         End If
-        If Flag = 0 Then
+        If CashierPreset = 0 Then
             TAccount.Tag = 0
             TAccount.Text = "Search Account"
         End If
@@ -32,7 +32,7 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
         TDate.Text = Format(Now.Date, "dd/MM/yyyy")
         ' DateValue is set together with TDate so the shown date and the stored date match.
         DateValue = Now.Date
-        If Flag = 1 Then
+        If CashierPreset = 1 Then
 
             SetBalanceInfo()
 
@@ -171,30 +171,30 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
         End Try
     End Sub
     Public Sub Setfont()
-        Dim Ci As System.Drawing.Font
+        Dim GridFont As System.Drawing.Font
 
         Try
             ' The setting is read as "family,size,style", with style as a FontStyle number. For
             ' example, "Arial,9,1" gives Arial 9 pt bold.
             Dim str() As String = MAINFORM.GENERAL_OPTIONS_1.Item("GRIDBODYFONT").ToString.Split(",")
             If str.Length = 3 Then
-                Dim v1 As String = str(0)
-                Dim v2 As Single = Val(str(1))
-                Dim v3 As FontStyle = Val(str(2))
-                Ci = New System.Drawing.Font(v1, v2, v3)
+                Dim FontName As String = str(0)
+                Dim FontSize As Single = Val(str(1))
+                Dim Style As FontStyle = Val(str(2))
+                GridFont = New System.Drawing.Font(FontName, FontSize, Style)
             Else
-                Ci = Nothing
+                GridFont = Nothing
             End If
 
         Catch ex As Exception
-            Ci = Nothing
+            GridFont = Nothing
         End Try
         ' With any other setting, or when the font cannot be built, the grid keeps its current
         ' fonts.
-        If Ci IsNot Nothing Then
-            PGrid.DefaultCellStyle.Font = Ci
-            Description.DefaultCellStyle.Font = Ci
-            PGrid.RowsDefaultCellStyle.Font = Ci
+        If GridFont IsNot Nothing Then
+            PGrid.DefaultCellStyle.Font = GridFont
+            Description.DefaultCellStyle.Font = GridFont
+            PGrid.RowsDefaultCellStyle.Font = GridFont
         End If
     End Sub
 

@@ -105,7 +105,7 @@ Partial Public Class Master_Physicalstock
     ''' </summary>
     Private Sub CGrid_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         If e.KeyCode = Keys.Enter Then
-            C_E_i_t = 0
+            CellEditEnded = 0
             If Grid_Search_By = "Body" Then
                 TAB_Enter_By = True
                 If CGrid Is Nothing = False Then
@@ -118,10 +118,10 @@ Partial Public Class Master_Physicalstock
                         ElseIf PGridSearch = "Product" Then
                             PGrid.CurrentRow.Cells("Product").Tag = CGrid.CurrentRow.Cells("ID").Value
                             PGrid.CurrentRow.Cells("Product").Value = CGrid.CurrentRow.Cells("Name").Value
-                            Dim A As Integer = 0
+                            Dim ProductID As Integer = 0
                             Try
                                 ' Val turns an empty or non-numeric Tag into 0.
-                                A = Val(PGrid.CurrentRow.Cells("Product").Tag)
+                                ProductID = Val(PGrid.CurrentRow.Cells("Product").Tag)
                             Catch ex As Exception
 
                             End Try
@@ -138,7 +138,7 @@ Partial Public Class Master_Physicalstock
                                 ' Tag is 0.
                                 PGrid.CurrentRow.Tag = SingleInteger("Select Batch From Master_Product Where ID='" & Val(PGrid.CurrentRow.Cells("Product").Tag) & "'", False)
                                 Grid_Row_Clear(PGrid.CurrentRow.Index)
-                                Grid_Row_Product_Only(PGrid.CurrentRow.Index, "Grid", A)
+                                Grid_Row_Product_Only(PGrid.CurrentRow.Index, "Grid", ProductID)
                                 Check_Error_Grid(PGrid.CurrentRow.Index)
                             End If
                         ElseIf PGridSearch = "FreeProduct" Then
@@ -185,7 +185,7 @@ Partial Public Class Master_Physicalstock
     End Sub
 
 
-#Region "piedotme"
+#Region "Rate and amount pairs"
 
     ''' <summary>
     ''' Keeps each rate/amount pair on the current row consistent with the column just edited.
@@ -236,16 +236,16 @@ Partial Public Class Master_Physicalstock
                 PGrid.CurrentRow.Cells("deductionrate1").Value = deductionrate1
                 ' The deduction is a percentage of ShortCalculation for the row, not of rate times
                 ' quantity as the other costs are.
-                Dim detection As Decimal = ShortCalculation(PGrid.CurrentRow.Index)
-                deductionamount1 = detection * (deductionrate1 / 100)
+                Dim DeductionBase As Decimal = ShortCalculation(PGrid.CurrentRow.Index)
+                deductionamount1 = DeductionBase * (deductionrate1 / 100)
                 PGrid.CurrentRow.Cells("deductionamount1").Value = deductionamount1
             ElseIf ColumnName = "deductionamount1" Then
                 Dim deductionrate1 As Decimal
                 Dim deductionamount1 As Decimal
                 deductionamount1 = Val(PGrid.CurrentRow.Cells("deductionamount1").Value)
                 PGrid.CurrentRow.Cells("deductionamount1").Value = deductionamount1
-                Dim detection As Decimal = ShortCalculation(PGrid.CurrentRow.Index)
-                deductionrate1 = (deductionamount1 * 100) / detection
+                Dim DeductionBase As Decimal = ShortCalculation(PGrid.CurrentRow.Index)
+                deductionrate1 = (deductionamount1 * 100) / DeductionBase
                 PGrid.CurrentRow.Cells("deductionrate1").Value = deductionrate1
             ElseIf ColumnName = "othercostrate1" Then
                 Dim othercostrate1 As Decimal
@@ -325,8 +325,8 @@ Partial Public Class Master_Physicalstock
             PGrid.CurrentRow.Cells("deductionrate1").Value = deductionrate1
             ' ShortCalculation is called again because the row may have changed since the
             ' deduction amount was last set.
-            Dim detection As Decimal = ShortCalculation(PGrid.CurrentRow.Index)
-            deductionamount1 = detection * (deductionrate1 / 100)
+            Dim DeductionBase As Decimal = ShortCalculation(PGrid.CurrentRow.Index)
+            deductionamount1 = DeductionBase * (deductionrate1 / 100)
             PGrid.CurrentRow.Cells("deductionamount1").Value = deductionamount1
 
         Catch ex As Exception

@@ -204,7 +204,7 @@ Partial Public Class Master_Physicalstock
     End Sub
 
 
-    Private Sub Master_Product_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub Master_Physicalstock_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then
             If TAB_Enter_By = False Then
                 If HeaderIn = False Then
@@ -288,6 +288,6 @@ Partial Public Class Master_Physicalstock
     End Function
 
     Private Sub BTN_Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Refresh.Click
-        Master_Sales_Load(sender, e)
+        Master_Physicalstock_Load(sender, e)
     End Sub
 End Class

@@ -63,7 +63,7 @@ Partial Public Class Master_Physicalstock
         End If
     End Sub
 
-    Private Sub Master_Purchase_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
+    Private Sub Master_Physicalstock_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         PGrid.Focus()
     End Sub
 

@@ -7,7 +7,7 @@ Partial Public Class Master_Physicalstock
     Public WithEvents Salestype As System.Windows.Forms.Label
 
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
-        C_E_i_t = 1
+        CellEditEnded = 1
         Dim ENTERTF As Boolean = False
         HeaderIn = False
         Grid_Search_By = "Body"
@@ -85,7 +85,7 @@ Partial Public Class Master_Physicalstock
             Catch ex As Exception
             End Try
         End If
-        If e.KeyCode = Keys.Enter Then If C_E_i_t = 1 Then Call SendKeys.Send("{Left}") : C_E_i_t = 0
+        If e.KeyCode = Keys.Enter Then If CellEditEnded = 1 Then Call SendKeys.Send("{Left}") : CellEditEnded = 0
         If e.KeyCode = Keys.Enter Then
             Try
                 If PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name.ToLower = "barcode" Or PGrid.Columns(PGrid.CurrentCell.ColumnIndex).Name.ToLower = "product" Then
@@ -105,7 +105,7 @@ Partial Public Class Master_Physicalstock
     End Sub
     Private Sub PGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles PGrid.RowsAdded
         HeaderIn = False
-        If DataView = True Then
+        If AddingLastLoadedRow = True Then
             For I As Integer = 0 To PGrid.Rows.Count - 1
                 PGrid.Rows(I).HeaderCell.Value = (I + 1).ToString
             Next
@@ -120,7 +120,7 @@ Partial Public Class Master_Physicalstock
         Next
     End Sub
 
-    Private Sub Master_Sales_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Master_Physicalstock_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If PGrid.RowCount = 1 Then
             FRMCLOSED = True
         Else
@@ -130,7 +130,7 @@ Partial Public Class Master_Physicalstock
         End If
     End Sub
 
-    Private Sub Master_Sales_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Master_Physicalstock_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             If MAINFORM.Usertype.Text <> "ADMIN" Then
                 If MAINFORM.GENERAL_OPTIONS_1("DISABLE_SEARCH_EXCEPT_ADMIN") = 1 Then BTNSearch.Enabled = False
@@ -253,11 +253,11 @@ Partial Public Class Master_Physicalstock
         Return True
     End Function
     Sub ASSINGNULLVALUE(ByVal I As Integer, ByVal COLNAME As String)
-        Dim Value As Boolean = False
-        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then Value = True
-        If Value = False Then If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then Value = True
-        If Value = False Then If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then Value = True
-        If Value = True Then
+        Dim TagIsEmpty As Boolean = False
+        If PGrid.Rows(I).Cells(COLNAME).Tag Is Nothing Then TagIsEmpty = True
+        If TagIsEmpty = False Then If IsDBNull(PGrid.Rows(I).Cells(COLNAME).Tag) Then TagIsEmpty = True
+        If TagIsEmpty = False Then If Val(PGrid.Rows(I).Cells(COLNAME).Tag) = 0 Then TagIsEmpty = True
+        If TagIsEmpty = True Then
             PGrid.Rows(I).Cells(COLNAME).Tag = "Null"
             If COLNAME = "TAX" Then
                 Dim TAXID As Integer = SingleInteger("SELECT ID FROM MASTER_account WHERE accounttype=50 AND TAXRATE=0", False)

@@ -91,8 +91,8 @@ Partial Public Class Master_Physicalstock
             ' Spreads the inclusive cost, plus both other costs, minus the deduction, over paid
             ' and free quantity. With 9.45 x 3, 2 of other cost, and 1 free unit, this gives
             ' (28.35 + 2) / 4 = 7.5875.
-            Dim DUm As Decimal = (((Inclrate * Actual_Qty) + (Deduction_Amount)) / (Avl_Free + Actual_Qty))
-            PGrid.Rows(RN).Cells("splInclrate").Value = DUm
+            Dim SpecialInclRate As Decimal = (((Inclrate * Actual_Qty) + (Deduction_Amount)) / (Avl_Free + Actual_Qty))
+            PGrid.Rows(RN).Cells("splInclrate").Value = SpecialInclRate
             ' NetAmount adds othercostamount1 and subtracts deductionamount1. othercostamount2 is
             ' taken out again, so it reaches only splInclrate.
             PGrid.Rows(RN).Cells("NetAmount").Value = (netamount12 + (Deduction_Amount)) - Val(PGrid.Rows(RN).Cells("othercostamount2").Value)
@@ -146,7 +146,7 @@ Partial Public Class Master_Physicalstock
         Dim NetAmt As Decimal = 0
         Dim DisRte As Decimal = 0
         Dim Avl_QUNT As Decimal = 0
-        Dim Avl_Free As Decimal = 0
+        Dim TotalQuantity As Decimal = 0
         Dim LineValue As Decimal = 0
         Dim TaxAmount As Decimal = 0
         Dim LGross As Decimal = 0
@@ -157,12 +157,12 @@ Partial Public Class Master_Physicalstock
             ' rows.
             For i As Integer = 0 To PGrid.RowCount - 2
                 Avl_QUNT += Val(PGrid.Rows(i).Cells("UnitQty").Value)
-                Avl_Free += Val(PGrid.Rows(i).Cells("Quantity").Value)
+                TotalQuantity += Val(PGrid.Rows(i).Cells("Quantity").Value)
                 TWT += Val(PGrid.Rows(i).Cells("weight").Value)
                 NetAmt = Val(NetAmt) + Val(PGrid.Rows(i).Cells("NetAmount").Value)
             Next
             ' Shows the summed Quantity column, not UnitQty.
-            QuantityLBL.Text = Avl_Free
+            QuantityLBL.Text = TotalQuantity
             InvoiceValueLBL.Text = NetAmt
         Catch ex As Exception
         End Try
@@ -173,14 +173,14 @@ Partial Public Class Master_Physicalstock
     ''' Qty;Product;".
     ''' </summary>
     Public Sub Check_Error_Grid(ByVal RowIndex As Integer)
-        Dim ENABLE As Boolean = False
+        Dim HasError As Boolean = False
         Dim DESC As String = ""
 
         ' Val gives 0 for blank or non-numeric text, so these also count as invalid.
         If Val(PGrid.Rows(RowIndex).Cells("Quantity").Value) = 0 Then
             PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = "Invalid Quantity"
             DESC = "Qty;"
-            ENABLE = True
+            HasError = True
         Else
             PGrid.Rows(RowIndex).Cells("Quantity").ErrorText = ""
         End If
@@ -188,7 +188,7 @@ Partial Public Class Master_Physicalstock
         If Val(PGrid.Rows(RowIndex).Cells("Product").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Product").Value = "" Then
             PGrid.Rows(RowIndex).Cells("Product").ErrorText = "Invalid Product"
             DESC = DESC & "Product;"
-            ENABLE = True
+            HasError = True
         Else
             PGrid.Rows(RowIndex).Cells("Product").ErrorText = ""
         End If
@@ -197,7 +197,7 @@ Partial Public Class Master_Physicalstock
             If Convert.ToString(PGrid.Rows(RowIndex).Cells("BatchNO").Value) = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = "Invalid BatchNO"
                 DESC = DESC & "BatchNO;"
-                ENABLE = True
+                HasError = True
             Else
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = ""
             End If
@@ -210,7 +210,7 @@ Partial Public Class Master_Physicalstock
             If 0 >= Val(PGrid.Rows(RowIndex).Cells("weight").Value) Then
                 PGrid.Rows(RowIndex).Cells("weight").ErrorText = "Invalid Unit"
                 DESC = DESC & "weight;"
-                ENABLE = True
+                HasError = True
             Else
                 PGrid.Rows(RowIndex).Cells("weight").ErrorText = ""
             End If
@@ -220,16 +220,16 @@ Partial Public Class Master_Physicalstock
         If Val(PGrid.Rows(RowIndex).Cells("Unit").Tag) = 0 Or PGrid.Rows(RowIndex).Cells("Unit").Value = "" Then
             PGrid.Rows(RowIndex).Cells("Unit").ErrorText = "Invalid Unit"
             DESC = DESC & "Unit;"
-            ENABLE = True
+            HasError = True
         Else
             PGrid.Rows(RowIndex).Cells("Unit").ErrorText = ""
         End If
-        If ENABLE = True Then
+        If HasError = True Then
             PGrid.Rows(RowIndex).ErrorText = "Error: " & DESC
         Else
             PGrid.Rows(RowIndex).ErrorText = ""
         End If
-        If ENABLE = True Then
+        If HasError = True Then
             PGrid.Rows(RowIndex).ErrorText = "Error: " & DESC
         Else
             PGrid.Rows(RowIndex).ErrorText = ""

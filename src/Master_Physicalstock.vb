@@ -168,7 +168,7 @@ Partial Public Class Master_Physicalstock
     Dim DateValue As Date
 
     Dim HeaderIn As Boolean = False
-    Dim DataView As Boolean = False
+    Dim AddingLastLoadedRow As Boolean = False
     ''' <summary>
     ''' Decimal keeps amounts as exact base-ten values. For example, 0.1 + 0.2 gives exactly 0.3,
     ''' which matters when totals are compared or rounded.
@@ -177,11 +177,11 @@ Partial Public Class Master_Physicalstock
     Dim LNetamount As Decimal = 0
     Dim LRoundedof As Decimal = 0
     ''' <summary>
-    ''' BeforeDelete and C_E_i_t default to 0, and FRMCLOSED defaults to False. Code reading them
-    ''' before assignment sees those values.
+    ''' BeforeDelete and CellEditEnded default to 0, and FRMCLOSED defaults to False. Code reading
+    ''' them before assignment sees those values.
     ''' </summary>
     Dim BeforeDelete As Integer
-    Dim C_E_i_t As Integer = 0
+    Dim CellEditEnded As Integer = 0
     Dim FRMCLOSED As Boolean
     Dim TransactionType As String = ""
     ''' <summary>

@@ -56,19 +56,19 @@ Partial Public Class Master_Manufacture_II
             ' The row Tag stores the product's Batch flag, and PGrid_RowSummations reads it to
             ' decide which quantity the net amount uses.
             PGrid.Rows(RowIndex).Tag = SingleInteger("Select Batch From Master_Product Where ID='" & DT.Rows(0).Item("Product") & "'", False)
-            Dim productid, minunitqty As Integer
-            Dim unitidstring As String
+            Dim MinUnitQty, UnitID As Integer
+            Dim UnitName As String
             'FromUnit
-            productid = SingleInteger("Select MIN(Qty) From  Master_Pricelist Where ProductName ='" & PGrid.Rows(RowIndex).Cells("PProduct").Tag & "'", False)
-            minunitqty = SingleInteger("Select MIN(Unit) From  Master_Pricelist Where ProductName ='" & PGrid.Rows(RowIndex).Cells("PProduct").Tag & "' And Qty='" & productid & "'", False)
-            unitidstring = SingleString("Select Name From Master_Unit Where ID ='" & minunitqty & "'")
-            Dim unitidint As Integer
-            unitidint = SingleInteger("Select ID From  Master_Pricelist Where ProductName ='" & PGrid.Rows(RowIndex).Cells("PProduct").Tag & "' And Unit='" & minunitqty & "'", False)
-            PGrid.Rows(RowIndex).Cells("PUnit").Tag = unitidint
-            PGrid.Rows(RowIndex).Cells("PUnit").Value = unitidstring
+            MinUnitQty = SingleInteger("Select MIN(Qty) From  Master_Pricelist Where ProductName ='" & PGrid.Rows(RowIndex).Cells("PProduct").Tag & "'", False)
+            UnitID = SingleInteger("Select MIN(Unit) From  Master_Pricelist Where ProductName ='" & PGrid.Rows(RowIndex).Cells("PProduct").Tag & "' And Qty='" & MinUnitQty & "'", False)
+            UnitName = SingleString("Select Name From Master_Unit Where ID ='" & UnitID & "'")
+            Dim PriceListID As Integer
+            PriceListID = SingleInteger("Select ID From  Master_Pricelist Where ProductName ='" & PGrid.Rows(RowIndex).Cells("PProduct").Tag & "' And Unit='" & UnitID & "'", False)
+            PGrid.Rows(RowIndex).Cells("PUnit").Tag = PriceListID
+            PGrid.Rows(RowIndex).Cells("PUnit").Value = UnitName
             'FromUnitQty
-            PGrid.Rows(RowIndex).Cells("PUnitQty").Value = productid
-            PGrid.Rows(RowIndex).Cells("PUnitQty").Tag = productid
+            PGrid.Rows(RowIndex).Cells("PUnitQty").Value = MinUnitQty
+            PGrid.Rows(RowIndex).Cells("PUnitQty").Tag = MinUnitQty
             'FromBaseQty
             PGrid.Rows(RowIndex).Cells("PQuantity").Value = qty
             'FromMRP
@@ -123,8 +123,8 @@ Partial Public Class Master_Manufacture_II
             PGrid.Rows(I).Cells("PProduct").Value = DT.Rows(0).Item("Name")
             PGrid.Rows(I).Cells("PPackageName").Value = DT.Rows(0).Item("Package")
 
-            Dim b As Integer
-            Dim productunits As DataTable
+            Dim PriceListID As Integer
+            Dim UnitRates As DataTable
             PGrid.Rows(I).Tag = SingleInteger("Select  Batch From Master_Product Where ID='" & DT.Rows(0).Item("Product") & "'", False)
             ' A Batch value of 0 marks a product without batches. Its batch cell reads "BASE",
             ' which ErrorCheck accepts in place of a batch number.
@@ -141,27 +141,27 @@ Partial Public Class Master_Manufacture_II
 
             End Try
             PGrid.Rows(I).Cells("PUnitQty").Value = PGrid.Rows(I).Cells("PQuantity").Value * PGrid.Rows(I).Cells("PUnitQty").Tag
-            b = SingleInteger("Select DefaultUnit from Master_Product Where ID ='" & DT.Rows(0).Item("Product") & "'", False)
+            PriceListID = SingleInteger("Select DefaultUnit from Master_Product Where ID ='" & DT.Rows(0).Item("Product") & "'", False)
             ' Unit fallback order is the product's DefaultUnit, then the price list row with Qty
             ' 1, then the lowest price list ID. An Integer of 0 equals Nothing here.
-            If b = Nothing Then
-                b = SingleInteger("Select ID From Master_Pricelist where ProductName='" & DT.Rows(0).Item("Product") & "' And Qty=1", False)
+            If PriceListID = Nothing Then
+                PriceListID = SingleInteger("Select ID From Master_Pricelist where ProductName='" & DT.Rows(0).Item("Product") & "' And Qty=1", False)
             End If
-            If b = Nothing Then
-                b = SingleInteger("Select Min(ID) From Master_Pricelist where ProductName='" & DT.Rows(0).Item("Product") & "'", False)
+            If PriceListID = Nothing Then
+                PriceListID = SingleInteger("Select Min(ID) From Master_Pricelist where ProductName='" & DT.Rows(0).Item("Product") & "'", False)
             End If
-            productunits = New DataTable
+            UnitRates = New DataTable
 
             'FromUnit
-            PGrid.Rows(I).Cells("PUnit").Value = SingleString("Select (Select NAME From Master_Unit Where ID=P.Unit) from  Master_Pricelist P Where  ID=" & b)
-            PGrid.Rows(I).Cells("PUnit").Tag = b
-            productunits = Get_Datatable("Select IsNull(SalesRate,0) As SalesRate,IsNull(SalesRate1,0) as SalesRate1,IsNull(SalesRate2,0) As SalesRate2,IsNull(SalesRate3,0) As SalesRate3,IsNull(PurchaseRate,0) As PurchaseRate,IsNull(MRPRate,0) AS MRPRate,IsNull(DiscountRate,0) AS DiscountRate,IsNull(Freeproduct,0) AS Freeproduct,IsNull(Freeproductqty,0) AS Freeproductqty  From Master_PriceList Where ID='" & b & "'")
-            ' When no price list row has ID b, the rate cells keep whatever values they held
-            ' before.
-            For k As Integer = 0 To productunits.Rows.Count - 1
-                PGrid.Rows(I).Cells("PSalesRate").Value = Decimal.Round(CDec(Val(productunits.Rows(0).Item("SalesRate"))), 2)
-                PGrid.Rows(I).Cells("PMRPRate").Value = Decimal.Round(CDec(Val(productunits.Rows(0).Item("MRPRate"))), 2)
-                PGrid.Rows(I).Cells("PPurchaseRate").Value = Decimal.Round(CDec(Val(productunits.Rows(0).Item("PurchaseRate"))), 2)
+            PGrid.Rows(I).Cells("PUnit").Value = SingleString("Select (Select NAME From Master_Unit Where ID=P.Unit) from  Master_Pricelist P Where  ID=" & PriceListID)
+            PGrid.Rows(I).Cells("PUnit").Tag = PriceListID
+            UnitRates = Get_Datatable("Select IsNull(SalesRate,0) As SalesRate,IsNull(SalesRate1,0) as SalesRate1,IsNull(SalesRate2,0) As SalesRate2,IsNull(SalesRate3,0) As SalesRate3,IsNull(PurchaseRate,0) As PurchaseRate,IsNull(MRPRate,0) AS MRPRate,IsNull(DiscountRate,0) AS DiscountRate,IsNull(Freeproduct,0) AS Freeproduct,IsNull(Freeproductqty,0) AS Freeproductqty  From Master_PriceList Where ID='" & PriceListID & "'")
+            ' When no price list row has ID PriceListID, the rate cells keep whatever values they
+            ' held before.
+            For k As Integer = 0 To UnitRates.Rows.Count - 1
+                PGrid.Rows(I).Cells("PSalesRate").Value = Decimal.Round(CDec(Val(UnitRates.Rows(0).Item("SalesRate"))), 2)
+                PGrid.Rows(I).Cells("PMRPRate").Value = Decimal.Round(CDec(Val(UnitRates.Rows(0).Item("MRPRate"))), 2)
+                PGrid.Rows(I).Cells("PPurchaseRate").Value = Decimal.Round(CDec(Val(UnitRates.Rows(0).Item("PurchaseRate"))), 2)
             Next
             PGrid_RowSummations(PGrid.Rows(I).Index)
         Catch ex As Exception

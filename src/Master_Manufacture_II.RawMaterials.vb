@@ -2,7 +2,7 @@ Partial Public Class Master_Manufacture_II
     Inherits System.Windows.Forms.Form
 
     ' Set when a PGrid cell is edited; the next Enter on the grid then moves back one cell.
-    Dim p_C_E_i_t As Integer = 0
+    Dim CellEditEnded As Integer = 0
     ' The PGrid cell last highlighted, whose colour is restored when another cell is entered.
     Dim p_OPRIndex, p_OPCIndex As Integer
     ' The date of the loaded voucher.

@@ -52,7 +52,7 @@ Partial Public Class Master_Manufacture_II
             e.Cancel = True
         End If
     End Sub
-    Private Sub Master_Sales_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Master_Manufacture_II_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is cancelled while either grid holds a line besides its entry row that is not a
         ' saved voucher shown in READ MODE.
         If (PGrid.RowCount <= 1 And RGrid.RowCount <= 1) Or lstatus.Text = "READ MODE" Then

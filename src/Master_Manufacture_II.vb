@@ -26,19 +26,19 @@ Partial Public Class Master_Manufacture_II
             Catch ex As Exception
             End Try
             RGrid.Rows(I).Cells("RUnitQty").Value = RGrid.Rows(I).Cells("RQuantity").Value * RGrid.Rows(I).Cells("RUnitQty").Tag
-            Dim AID As Integer
+            Dim PriceListID As Integer
             ' The unit is chosen in this order: the product's DefaultUnit, then its price-list
-            ' entry with Qty=1, then its lowest price-list ID. A zero at every step leaves AID at
-            ' 0.
-            AID = SingleInteger("Select DefaultUnit from Master_Product Where ID ='" & DT.Rows(0).Item("Product") & "'", False)
-            If AID = 0 Then AID = SingleInteger("Select ID From Master_Pricelist where ProductName='" & DT.Rows(0).Item("Product") & "' And Qty=1", False)
-            If AID = 0 Then AID = SingleInteger("Select Min(ID) From Master_Pricelist where ProductName='" & DT.Rows(0).Item("Product") & "'", False)
+            ' entry with Qty=1, then its lowest price-list ID. A zero at every step leaves
+            ' PriceListID at 0.
+            PriceListID = SingleInteger("Select DefaultUnit from Master_Product Where ID ='" & DT.Rows(0).Item("Product") & "'", False)
+            If PriceListID = 0 Then PriceListID = SingleInteger("Select ID From Master_Pricelist where ProductName='" & DT.Rows(0).Item("Product") & "' And Qty=1", False)
+            If PriceListID = 0 Then PriceListID = SingleInteger("Select Min(ID) From Master_Pricelist where ProductName='" & DT.Rows(0).Item("Product") & "'", False)
             Dim DT2 As New DataTable
-            RGrid.Rows(I).Cells("RUnit").Value = SingleString("Select (Select NAME From Master_Unit Where ID=P.Unit) from  Master_Pricelist P Where  ID=" & AID)
-            RGrid.Rows(I).Cells("RUnit").Tag = AID
+            RGrid.Rows(I).Cells("RUnit").Value = SingleString("Select (Select NAME From Master_Unit Where ID=P.Unit) from  Master_Pricelist P Where  ID=" & PriceListID)
+            RGrid.Rows(I).Cells("RUnit").Tag = PriceListID
             ' Rates come from the chosen price-list unit, not from the Master_Product columns read
             ' above.
-            DT2 = Get_Datatable("Select IsNull(SalesRate,0) As SalesRate,IsNull(SalesRate1,0) as SalesRate1,IsNull(SalesRate2,0) As SalesRate2,IsNull(SalesRate3,0) As SalesRate3,IsNull(PurchaseRate,0) As PurchaseRate,IsNull(MRPRate,0) AS MRPRate,IsNull(DiscountRate,0) AS DiscountRate,IsNull(Freeproduct,0) AS Freeproduct,IsNull(Freeproductqty,0) AS Freeproductqty  From Master_PriceList Where ID='" & AID & "'")
+            DT2 = Get_Datatable("Select IsNull(SalesRate,0) As SalesRate,IsNull(SalesRate1,0) as SalesRate1,IsNull(SalesRate2,0) As SalesRate2,IsNull(SalesRate3,0) As SalesRate3,IsNull(PurchaseRate,0) As PurchaseRate,IsNull(MRPRate,0) AS MRPRate,IsNull(DiscountRate,0) AS DiscountRate,IsNull(Freeproduct,0) AS Freeproduct,IsNull(Freeproductqty,0) AS Freeproductqty  From Master_PriceList Where ID='" & PriceListID & "'")
             For h As Integer = 0 To DT2.Rows.Count - 1
                 ' Math.Round uses banker's rounding by default, so 2.345 becomes 2.34.
                 RGrid.Rows(I).Cells("RSalesRate").Value = Math.Round(CDec(Val(DT2.Rows(0).Item("SalesRate"))), 2)
@@ -91,7 +91,7 @@ Partial Public Class Master_Manufacture_II
         End Try
     End Sub
     Public Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
-        p_C_E_i_t = 1
+        CellEditEnded = 1
         Select Case PGrid.Columns(e.ColumnIndex).Name
             Case "PQuantity", "PPurchaseRate", "PNetAmount"
                 PGrid_RowSummations(e.RowIndex, "")
@@ -149,7 +149,7 @@ Partial Public Class Master_Manufacture_II
                         ' check below does not send a second {Left}.
                         If PGrid.CurrentCell.Value = "" Then
                             SendKeys.Send("{Left}")
-                            p_C_E_i_t = 0
+                            CellEditEnded = 0
                             Exit Sub
                         End If
                 End Select
@@ -160,10 +160,10 @@ Partial Public Class Master_Manufacture_II
         If e.KeyCode = Keys.Enter Then
 
             ' The flag is used once: one {Left} is sent, then it is cleared.
-            If p_C_E_i_t = 1 Then
+            If CellEditEnded = 1 Then
 
                 SendKeys.Send("{Left}")
-                p_C_E_i_t = 0
+                CellEditEnded = 0
             End If
         End If
 
@@ -174,26 +174,26 @@ Partial Public Class Master_Manufacture_II
     ''' </summary>
     Public Function ALTERNATEBARCODE_PRODUCTSEARCH(ByVal SearchPID As String, ByVal Barcode As String, ByVal INDEXFROM As String, ByVal r As Integer) As Boolean
         Dim PName As String = SingleString("Select Name from master_product where id='" & SearchPID & "'")
-        Dim S As New MASTER_BATCH
-        S.CompanyID = Val(MAINFORM.CompanyName.Tag)
-        S.UserID = Val(MAINFORM.Username.Tag)
-        S.VNo = TInvoice.Text
-        S.GridName = "MASTERBATCH_PURCHASE"
-        S.AccessibleDescription = "NEW"
-        S.Tag = SearchPID
-        S.AccessibleName = PName
-        S.AccessibleDefaultActionDescription = Barcode
+        Dim BatchDialog As New MASTER_BATCH
+        BatchDialog.CompanyID = Val(MAINFORM.CompanyName.Tag)
+        BatchDialog.UserID = Val(MAINFORM.Username.Tag)
+        BatchDialog.VNo = TInvoice.Text
+        BatchDialog.GridName = "MASTERBATCH_PURCHASE"
+        BatchDialog.AccessibleDescription = "NEW"
+        BatchDialog.Tag = SearchPID
+        BatchDialog.AccessibleName = PName
+        BatchDialog.AccessibleDefaultActionDescription = Barcode
 
-        S.DUPLICATEBATCH = True
-        S.BARCODESTRING = Barcode
+        BatchDialog.DUPLICATEBATCH = True
+        BatchDialog.BARCODESTRING = Barcode
         If SingleInteger("Select Batch From Master_Product Where ID='" & SearchPID & "'", False) = 1 Then
-            If S.ShowDialog = Windows.Forms.DialogResult.OK Then
+            If BatchDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                 Dim Qty As Decimal = 0
                 Try
-                    Qty = Val(S.DGV.Rows(0).Cells("BQty").Value)
+                    Qty = Val(BatchDialog.DGV.Rows(0).Cells("BQty").Value)
                 Catch ex As Exception
                 End Try
-                PGrid_Row_BatchAdd_Only(S.BATCHTXT.Tag, INDEXFROM, r, Qty)
+                PGrid_Row_BatchAdd_Only(BatchDialog.BATCHTXT.Tag, INDEXFROM, r, Qty)
             Else
                 Return False
             End If
@@ -279,46 +279,46 @@ Partial Public Class Master_Manufacture_II
     End Function
 
     Public Function rPRODUCTSEARCH(ByVal BARCODE As String, ByVal INDEXFROM As String, ByVal r As Integer) As Boolean
-        Using SELECTNAME As New SEARCHDIALOG
-        SELECTNAME.Tag = "PRODUCT"
-        SELECTNAME.AccessibleDescription = "STOPENTER"
-        SELECTNAME.TITLELabel.Text = "PRODUCT NAME"
-        If SELECTNAME.ShowDialog = Windows.Forms.DialogResult.OK Then
+        Using ProductSearch As New SEARCHDIALOG
+        ProductSearch.Tag = "PRODUCT"
+        ProductSearch.AccessibleDescription = "STOPENTER"
+        ProductSearch.TITLELabel.Text = "PRODUCT NAME"
+        If ProductSearch.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' '#' is stripped from the typed name before any lookup.
-            SELECTNAME.SEARCHTXT.Text = SELECTNAME.SEARCHTXT.Text.Replace("#", "")
+            ProductSearch.SEARCHTXT.Text = ProductSearch.SEARCHTXT.Text.Replace("#", "")
             ' No match in Master_Product and no ID picked opens EDIT_PRODUCT. The new product's ID
             ' is then found by the returned name.
-            If SingleInteger("Select ID From Master_Product Where Name='" & SELECTNAME.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 And Val(SELECTNAME.SEARCHTXT.Tag) = 0 Then
+            If SingleInteger("Select ID From Master_Product Where Name='" & ProductSearch.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 And Val(ProductSearch.SEARCHTXT.Tag) = 0 Then
                 Dim NAME As String
-                NAME = EDIT_PRODUCT(0, SELECTNAME.SEARCHTXT.Text)
-                SELECTNAME.SEARCHTXT.Text = NAME
-                SELECTNAME.SEARCHTXT.Tag = SingleInteger("Select Id from Master_product where name='" & SELECTNAME.SEARCHTXT.Text.Replace("'", "''") & "'", False)
+                NAME = EDIT_PRODUCT(0, ProductSearch.SEARCHTXT.Text)
+                ProductSearch.SEARCHTXT.Text = NAME
+                ProductSearch.SEARCHTXT.Tag = SingleInteger("Select Id from Master_product where name='" & ProductSearch.SEARCHTXT.Text.Replace("'", "''") & "'", False)
                 ' With no ID found, the search still ends with True and the grid is left
                 ' unchanged.
-                If Val(SELECTNAME.SEARCHTXT.Tag) <> 0 Then GoTo LINE1 Else Return True
+                If Val(ProductSearch.SEARCHTXT.Tag) <> 0 Then GoTo LINE1 Else Return True
             End If
 LINE1:
-            Dim INT As Integer = SELECTNAME.SEARCHTXT.Tag
-            Dim S As New MASTER_BATCH
-            S.CompanyID = Val(MAINFORM.CompanyName.Tag)
-            S.UserID = Val(MAINFORM.Username.Tag)
-            S.VNo = TInvoice.Text
-            S.GridName = "MASTERBATCH_PURCHASE"
+            Dim ProductID As Integer = ProductSearch.SEARCHTXT.Tag
+            Dim BatchDialog As New MASTER_BATCH
+            BatchDialog.CompanyID = Val(MAINFORM.CompanyName.Tag)
+            BatchDialog.UserID = Val(MAINFORM.Username.Tag)
+            BatchDialog.VNo = TInvoice.Text
+            BatchDialog.GridName = "MASTERBATCH_PURCHASE"
             ' The receipt grid opens batches in SELECT mode, while the purchase-grid version opens
             ' them in NEW mode.
-            S.AccessibleDescription = "SELECT"
-            S.Tag = INT
-            S.AccessibleName = SELECTNAME.SEARCHTXT.Text
-            S.AccessibleDefaultActionDescription = BARCODE
+            BatchDialog.AccessibleDescription = "SELECT"
+            BatchDialog.Tag = ProductID
+            BatchDialog.AccessibleName = ProductSearch.SEARCHTXT.Text
+            BatchDialog.AccessibleDefaultActionDescription = BARCODE
 
-            If SingleInteger("Select Batch From Master_Product Where ID='" & INT & "'", False) = 1 Then
-                If S.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    RGrid_Row_BatchAdd_Only(S.BATCHTXT.Tag, INDEXFROM, r, 0D)
+            If SingleInteger("Select Batch From Master_Product Where ID='" & ProductID & "'", False) = 1 Then
+                If BatchDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+                    RGrid_Row_BatchAdd_Only(BatchDialog.BATCHTXT.Tag, INDEXFROM, r, 0D)
                 Else
                     Return False
                 End If
             Else
-                rGrid_Row_Product_Only(RGrid.CurrentRow.Index, INDEXFROM, INT)
+                rGrid_Row_Product_Only(RGrid.CurrentRow.Index, INDEXFROM, ProductID)
 
             End If
         Else
@@ -329,39 +329,39 @@ LINE1:
     End Function
 
     Public Function pPRODUCTSEARCH(ByVal BARCODE As String, ByVal INDEXFROM As String, ByVal r As Integer) As Boolean
-        Using SELECTNAME As New SEARCHDIALOG
-        SELECTNAME.Tag = "PRODUCT"
-        SELECTNAME.AccessibleDescription = "STOPENTER"
-        SELECTNAME.TITLELabel.Text = "PRODUCT NAME"
-        If SELECTNAME.ShowDialog = Windows.Forms.DialogResult.OK Then
-            SELECTNAME.SEARCHTXT.Text = SELECTNAME.SEARCHTXT.Text.Replace("#", "")
-            If SingleInteger("Select ID From Master_Product Where Name='" & SELECTNAME.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 And Val(SELECTNAME.SEARCHTXT.Tag) = 0 Then
+        Using ProductSearch As New SEARCHDIALOG
+        ProductSearch.Tag = "PRODUCT"
+        ProductSearch.AccessibleDescription = "STOPENTER"
+        ProductSearch.TITLELabel.Text = "PRODUCT NAME"
+        If ProductSearch.ShowDialog = Windows.Forms.DialogResult.OK Then
+            ProductSearch.SEARCHTXT.Text = ProductSearch.SEARCHTXT.Text.Replace("#", "")
+            If SingleInteger("Select ID From Master_Product Where Name='" & ProductSearch.SEARCHTXT.Text.Replace("'", "''") & "'", False) = 0 And Val(ProductSearch.SEARCHTXT.Tag) = 0 Then
                 Dim NAME As String
-                NAME = EDIT_PRODUCT(0, SELECTNAME.SEARCHTXT.Text)
-                SELECTNAME.SEARCHTXT.Text = NAME
-                SELECTNAME.SEARCHTXT.Tag = SingleInteger("Select Id from Master_product where name='" & SELECTNAME.SEARCHTXT.Text.Replace("'", "''") & "'", False)
-                If Val(SELECTNAME.SEARCHTXT.Tag) <> 0 Then GoTo LINE1 Else Return True
+                NAME = EDIT_PRODUCT(0, ProductSearch.SEARCHTXT.Text)
+                ProductSearch.SEARCHTXT.Text = NAME
+                ProductSearch.SEARCHTXT.Tag = SingleInteger("Select Id from Master_product where name='" & ProductSearch.SEARCHTXT.Text.Replace("'", "''") & "'", False)
+                If Val(ProductSearch.SEARCHTXT.Tag) <> 0 Then GoTo LINE1 Else Return True
             End If
 LINE1:
-            Dim INT As Integer = SELECTNAME.SEARCHTXT.Tag
-            Dim S As New MASTER_BATCH
-            S.CompanyID = Val(MAINFORM.CompanyName.Tag)
-            S.UserID = Val(MAINFORM.Username.Tag)
-            S.VNo = TInvoice.Text
-            S.GridName = "MASTERBATCH_PURCHASE"
-            S.AccessibleDescription = "NEW"
-            S.Tag = INT
-            S.AccessibleName = SELECTNAME.SEARCHTXT.Text
-            S.AccessibleDefaultActionDescription = BARCODE
+            Dim ProductID As Integer = ProductSearch.SEARCHTXT.Tag
+            Dim BatchDialog As New MASTER_BATCH
+            BatchDialog.CompanyID = Val(MAINFORM.CompanyName.Tag)
+            BatchDialog.UserID = Val(MAINFORM.Username.Tag)
+            BatchDialog.VNo = TInvoice.Text
+            BatchDialog.GridName = "MASTERBATCH_PURCHASE"
+            BatchDialog.AccessibleDescription = "NEW"
+            BatchDialog.Tag = ProductID
+            BatchDialog.AccessibleName = ProductSearch.SEARCHTXT.Text
+            BatchDialog.AccessibleDefaultActionDescription = BARCODE
 
-            If SingleInteger("Select Batch From Master_Product Where ID='" & INT & "'", False) = 1 Then
-                If S.ShowDialog = Windows.Forms.DialogResult.OK Then
-                    PGrid_Row_BatchAdd_Only(S.BATCHTXT.Tag, INDEXFROM, r, 0D)
+            If SingleInteger("Select Batch From Master_Product Where ID='" & ProductID & "'", False) = 1 Then
+                If BatchDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
+                    PGrid_Row_BatchAdd_Only(BatchDialog.BATCHTXT.Tag, INDEXFROM, r, 0D)
                 Else
                     Return False
                 End If
             Else
-                PGrid_Row_Product_Only(PGrid.CurrentRow.Index, INDEXFROM, INT)
+                PGrid_Row_Product_Only(PGrid.CurrentRow.Index, INDEXFROM, ProductID)
 
             End If
         Else
@@ -387,12 +387,12 @@ LINE1:
 
     End Function
     Public Function pBATCHSEARCH(ByVal AccessDesc As String, ByVal ProductID As Integer, ByVal Indexfrom As String, ByVal r As Integer) As Boolean
-        Dim SELECTNAME As New MASTER_BATCH
-        SELECTNAME.AccessibleDescription = AccessDesc
-        SELECTNAME.GridName = "MASTERBATCH_PURCHASE"
-        SELECTNAME.Tag = ProductID
-        SELECTNAME.FirstStop = True
-        SELECTNAME.AccessibleName = SingleString("SELECT NAME FROM MASTER_PRODUCT WHERE ID='" & ProductID & "'")
+        Dim BatchDialog As New MASTER_BATCH
+        BatchDialog.AccessibleDescription = AccessDesc
+        BatchDialog.GridName = "MASTERBATCH_PURCHASE"
+        BatchDialog.Tag = ProductID
+        BatchDialog.FirstStop = True
+        BatchDialog.AccessibleName = SingleString("SELECT NAME FROM MASTER_PRODUCT WHERE ID='" & ProductID & "'")
         ' Returns False before showing the dialog when the product has no batches.
         If SingleInteger("Select Count(*) From Master_BatchList Where Product='" & ProductID & "'", False) = 0 Then
 
@@ -400,12 +400,12 @@ LINE1:
 
         End If
         Try
-            If SELECTNAME.ShowDialog = Windows.Forms.DialogResult.OK Then
+            If BatchDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                 ' The chosen batch ID is checked again before the row is filled.
-                If SingleInteger("Select Count(*) From Master_BatchList Where ID='" & SELECTNAME.BATCHTXT.Tag & "'", False) = 0 Then
+                If SingleInteger("Select Count(*) From Master_BatchList Where ID='" & BatchDialog.BATCHTXT.Tag & "'", False) = 0 Then
                     Return False
                 End If
-                PGrid_Row_BatchAdd_Only(SELECTNAME.BATCHTXT.Tag, Indexfrom, r, 0D)
+                PGrid_Row_BatchAdd_Only(BatchDialog.BATCHTXT.Tag, Indexfrom, r, 0D)
                 If Indexfrom = "Grid" Then PGrid.Focus()
                 Return True
             Else

@@ -21,10 +21,10 @@ Public Class MASTER_CASH
     Public TAB_Enter_By As Boolean = True
     Dim HeaderKeyDown As Boolean = False
     Public Grid_Field As String = " Top(100) ID,Name"
-    Dim C_E_i_t As Integer = 0
+    Dim CellEditEnded As Integer = 0
     Dim OPENING_ID As Integer = 0
     Dim OPENING_NAME As String = "OPENINGBALANCE"
-    Dim DataView As Boolean = False
+    Dim AddingLastLoadedRow As Boolean = False
     Dim DateValue As Date
     Dim BeforeDelete As Integer
 
@@ -36,7 +36,7 @@ Public Class MASTER_CASH
     Private Sub CGrid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CGrid.KeyDown
         Try
             If e.KeyCode = Keys.Enter Then
-                C_E_i_t = 0
+                CellEditEnded = 0
                 If Grid_Search_By = "Body" Then
                     TAB_Enter_By = True
                     Try
@@ -95,9 +95,9 @@ Public Class MASTER_CASH
             End If
             For count = 0 To DT.Rows.Count - 1
 
-                If DT.Rows.Count - 1 = count Then DataView = True
+                If DT.Rows.Count - 1 = count Then AddingLastLoadedRow = True
                 PGrid.Rows.Add()
-                DataView = False
+                AddingLastLoadedRow = False
 
                 TVNo.Text = DT.Rows(count)("VNo")
                 If DT.Rows(count)("ACCOUNTTYPE") = "+" Then
@@ -144,18 +144,18 @@ Public Class MASTER_CASH
 
     End Function
     Sub RowSummations(ByVal RN As Integer, Optional ByVal Op As Boolean = False)
-        Dim RowAmount, OpenBalanceAmt, pos_Op_Amount, pos_Op_Balance, neg_Op_Amount, neg_Op_Balance As Decimal
+        Dim RowAmount, OpenBalanceAmt, pos_LedgerBalance, pos_RowAmount, neg_LedgerBalance, neg_RowAmount As Decimal
         Try
             RowAmount = Val(PGrid.Rows(RN).Cells("AMOUNT").Value)
             PGrid.Rows(RN).Cells("NetAmount").Value = RowAmount
             If Balanceamt.Visible Then
                 If BTN_Type.Text = "CASHRECEIPT" Or BTN_Type.Text = "BANKRECEIPT" Or BTN_Type.Text = "CREDITBALANCE" Then
                     If Op Then
-                        pos_Op_Amount = Val(PGrid.Rows(RN).Cells(Balanceamt.Name).Tag)
-                        pos_Op_Balance = Val(PGrid.Rows(RN).Cells(AMOUNT.Name).Value)
-                        OpenBalanceAmt = pos_Op_Amount + pos_Op_Balance
+                        pos_LedgerBalance = Val(PGrid.Rows(RN).Cells(Balanceamt.Name).Tag)
+                        pos_RowAmount = Val(PGrid.Rows(RN).Cells(AMOUNT.Name).Value)
+                        OpenBalanceAmt = pos_LedgerBalance + pos_RowAmount
                         PGrid.Rows(RN).Cells(OPENINGBALANCEAMT.Name).Tag = OpenBalanceAmt
-                        PGrid.Rows(RN).Cells(Balanceamt.Name).ToolTipText = OpenBalanceAmt - pos_Op_Balance
+                        PGrid.Rows(RN).Cells(Balanceamt.Name).ToolTipText = OpenBalanceAmt - pos_RowAmount
                     Else
                         PGrid.Rows(RN).Cells(OPENINGBALANCEAMT.Name).Tag = Val(PGrid.Rows(RN).Cells(Balanceamt.Name).Tag) + Val(PGrid.Rows(RN).Cells(AMOUNT.Name).Tag)
                         PGrid.Rows(RN).Cells(Balanceamt.Name).ToolTipText = Val(PGrid.Rows(RN).Cells(OPENINGBALANCEAMT.Name).Tag) - Val(PGrid.Rows(RN).Cells(AMOUNT.Name).Value)
@@ -163,11 +163,11 @@ Public Class MASTER_CASH
 
                 ElseIf BTN_Type.Text = "CASHPAYMENT" Or BTN_Type.Text = "BANKPAYMENT" Or BTN_Type.Text = "DEBITBALANCE" Then
                     If Op Then
-                        neg_Op_Amount = Val(PGrid.Rows(RN).Cells(Balanceamt.Name).Tag)
-                        neg_Op_Balance = Val(PGrid.Rows(RN).Cells(AMOUNT.Name).Value)
-                        OpenBalanceAmt = neg_Op_Amount - neg_Op_Balance
+                        neg_LedgerBalance = Val(PGrid.Rows(RN).Cells(Balanceamt.Name).Tag)
+                        neg_RowAmount = Val(PGrid.Rows(RN).Cells(AMOUNT.Name).Value)
+                        OpenBalanceAmt = neg_LedgerBalance - neg_RowAmount
                         PGrid.Rows(RN).Cells(OPENINGBALANCEAMT.Name).Tag = OpenBalanceAmt
-                        PGrid.Rows(RN).Cells(Balanceamt.Name).ToolTipText = OpenBalanceAmt + neg_Op_Balance
+                        PGrid.Rows(RN).Cells(Balanceamt.Name).ToolTipText = OpenBalanceAmt + neg_RowAmount
                     Else
                         PGrid.Rows(RN).Cells(OPENINGBALANCEAMT.Name).Tag = Val(PGrid.Rows(RN).Cells(Balanceamt.Name).Tag) - Val(PGrid.Rows(RN).Cells(AMOUNT.Name).Tag)
                         PGrid.Rows(RN).Cells(Balanceamt.Name).ToolTipText = Val(PGrid.Rows(RN).Cells(OPENINGBALANCEAMT.Name).Tag) + Val(PGrid.Rows(RN).Cells(AMOUNT.Name).Value)
@@ -265,7 +265,7 @@ Public Class MASTER_CASH
     Private Sub PGrid_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles PGrid.CellEndEdit
         Grid_Search_By = "Body"
         Dim FieldName As String = PGrid.Columns(e.ColumnIndex).Name.ToLower
-        C_E_i_t = 1
+        CellEditEnded = 1
         If FieldName = "account" Or FieldName = "contra" Then
             PGrid_CellENTER(sender, e)
             Grid_Row_Clear(PGrid.CurrentRow.Index, FieldName)
@@ -297,14 +297,14 @@ Public Class MASTER_CASH
 
 
         If e.KeyCode = Keys.Enter Then
-            If C_E_i_t = 1 Then
+            If CellEditEnded = 1 Then
                 SendKeys.Send("{Left}")
-                C_E_i_t = 0
+                CellEditEnded = 0
             End If
         End If
     End Sub
 
-    Private Sub Master_Sales_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub MASTER_CASH_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         FRMCLOSED = True
 
     End Sub
@@ -318,7 +318,7 @@ Public Class MASTER_CASH
         TAccount.Enabled = True
         PGrid.Enabled = True
     End Sub
-    Private Sub Master_Sales_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MASTER_CASH_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Not MAINFORM.Usertype.Text = "ADMIN" Then
             If MAINFORM.GENERAL_OPTIONS_1("DISABLE_SEARCH_EXCEPT_ADMIN") = 1 Then BTNSearch.Enabled = False
         End If
@@ -493,7 +493,7 @@ Public Class MASTER_CASH
     Private Sub SaveToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNSave.Click
 
         Dim AccountType As String = ""
-        Dim REPPWEB As String = ""
+        Dim SmsAction As String = ""
         If PGrid.ReadOnly = True Then Exit Sub
         If CInt(PGrid.RowCount - 1) = 0 Then
             MsgBox("Invalid Invoice...")
@@ -532,7 +532,7 @@ Public Class MASTER_CASH
                 Exit Sub
             End If
         End If
-        Dim Edit As Boolean = False
+        Dim Saved As Boolean = False
         If PGrid.RowCount = 0 Then Exit Sub
 
         Dim CompanyUser As String = ""
@@ -540,7 +540,7 @@ Public Class MASTER_CASH
 
         If SingleInteger("Select Count(*) From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'", False) <> 0 Then
             If MsgBox("Want You Update Details?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                Edit = Cmd_Execute("UPDATE Cash_Header " & _
+                Saved = Cmd_Execute("UPDATE Cash_Header " & _
                                 " SET Contra='" & BTN_Type.Tag & "',Date='" & DateRPT & _
                                 "',Type='" & BTN_Type.Text & _
                                 "',AccountType='" & AccountType & _
@@ -548,14 +548,14 @@ Public Class MASTER_CASH
                                 "',Account='" & TAccount.Tag & _
                                 "',NetAmount='" & LNetAmount.Text & _
                                 "',Remarks='" & "' " & CompanyUser & " WHERE VNO='" & SqlText(TVNo.Text) & "'")
-                If Edit Then Edit = Cmd_Execute("Delete  From Cash_Body Where VNO='" & SqlText(TVNo.Text) & "'")
-                REPPWEB = "update"
-                If Edit Then GoTo EndSave
+                If Saved Then Saved = Cmd_Execute("Delete  From Cash_Body Where VNO='" & SqlText(TVNo.Text) & "'")
+                SmsAction = "update"
+                If Saved Then GoTo EndSave
             Else
                 Exit Sub
             End If
         Else
-            Edit = Cmd_Execute("INSERT INTO Cash_Header" & _
+            Saved = Cmd_Execute("INSERT INTO Cash_Header" & _
                               "(" & _
                               "Date,Type," & _
                               "VNo," & _
@@ -572,9 +572,9 @@ Public Class MASTER_CASH
                               TAccount.Tag & "','" & _
                               AccountType & "','" & _
                               Val(LNetAmount.Text) & "','','" & Val(MAINFORM.Username.Tag) & "','" & Val(MAINFORM.CompanyName.Tag) & "')")
-            REPPWEB = "insert"
+            SmsAction = "insert"
         End If
-        If Edit Then
+        If Saved Then
 EndSave:
             '*************************************
             ' Cash Body
@@ -621,7 +621,7 @@ EndSave:
                               SqlText(PGrid.Rows(i).Cells("Comment1").Value) & "','" & _
                               SqlText(PGrid.Rows(i).Cells("Comment2").Value) & "','" & _
                               SqlText(PGrid.Rows(i).Cells("Comment3").Value) & "','" & Val(MAINFORM.Username.Tag) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & DateRPT & "','" & DateRPT & Format(Now, " hh:mm:ss ttt") & "' )") Then
-                    If REPPWEB = "insert" Then Edit = Cmd_Execute("Delete From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'")
+                    If SmsAction = "insert" Then Saved = Cmd_Execute("Delete From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'")
                     MsgBox("Invalid Details,Check Data File ")
                     Exit Sub
                 End If
@@ -631,8 +631,8 @@ EndSave:
         Else
             MsgBox("Invalid Details,Check Header File")
         End If
-        If Edit Then
-            Send_sms(TSType.Text, REPPWEB, TVNo.Text)
+        If Saved Then
+            Send_sms(TSType.Text, SmsAction, TVNo.Text)
             ENABLE("NEW")
             Mode = "NEW"
             Clear()
@@ -676,14 +676,14 @@ EndSave:
 
     Private Sub BTNDELETE_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNDELETE.Click
 
-        Dim ERROR_FOUND As Boolean = False
+        Dim Deleted As Boolean = False
         If PASSWORDFORM.ShowDialog = Windows.Forms.DialogResult.OK Then
             If Not SingleInteger("select Count(*) from Master_User Where UserType ='ADMIN' And Password='" & PASSWORDFORM.TextBox1.Text.ToUpper.Replace("'", "''") & "'", False) = 0 Then
                 If MsgBox("Confirm To Delete This " & TVNo.Text & " Voucher?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
-                    ERROR_FOUND = Cmd_Execute("Delete From Cash_Body Where VNo='" & SqlText(TVNo.Text) & "'")
-                    If ERROR_FOUND Then ERROR_FOUND = Cmd_Execute("Delete From Cash_Header Where VNo='" & SqlText(TVNo.Text) & "'")
-                    If ERROR_FOUND Then
+                    Deleted = Cmd_Execute("Delete From Cash_Body Where VNo='" & SqlText(TVNo.Text) & "'")
+                    If Deleted Then Deleted = Cmd_Execute("Delete From Cash_Header Where VNo='" & SqlText(TVNo.Text) & "'")
+                    If Deleted Then
                         MsgBox("Deleted Successfully")
                     Else
                         MsgBox("Try Again! Failed")
@@ -726,7 +726,7 @@ EndSave:
 
     Private Sub PGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles PGrid.RowsAdded
         Try
-            If DataView Then
+            If AddingLastLoadedRow Then
                 For count As Integer = 0 To PGrid.Rows.Count - 1
                     PGrid.Rows(count).HeaderCell.Value = (count + 1).ToString()
 
@@ -772,7 +772,7 @@ EndSave:
     End Sub
 
     Dim WEditMode As Boolean = False
-    Private Sub Master_Product_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub MASTER_CASH_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 
         WEditMode = False
         If e.KeyCode = Keys.Enter Then
@@ -816,12 +816,12 @@ EndSave:
 
     End Sub
     Private Sub BTNSaveTemplate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BTNSaveTemplate.Click
-        Dim ERR_FOUND As Boolean = True
+        Dim AllSaved As Boolean = True
         Cmd_Execute("Delete From GridAdjustment Where GridName='" & TSType.Text & "'")
         For I As Integer = 0 To PGrid.ColumnCount - 1
-            If Not Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & TSType.Text & "','" & PGrid.Columns(I).Name & "','" & PGrid.Columns(I).Width & "','" & PGrid.Columns(I).HeaderText & "','" & PGrid.Columns(I).Visible & "','" & PGrid.Columns(I).DisplayIndex & "')") Then ERR_FOUND = False
+            If Not Cmd_Execute("Insert Into GridAdjustment(GridName,Field,Width,LabelName,Visiblity,Display_at)Values('" & TSType.Text & "','" & PGrid.Columns(I).Name & "','" & PGrid.Columns(I).Width & "','" & PGrid.Columns(I).HeaderText & "','" & PGrid.Columns(I).Visible & "','" & PGrid.Columns(I).DisplayIndex & "')") Then AllSaved = False
         Next
-        If ERR_FOUND Then
+        If AllSaved Then
             MsgBox("Template Saved")
         Else
             MsgBox("Try Again! Failed")

@@ -209,8 +209,8 @@ Partial Module General_Class
     ''' of its 9 points wide; the width is in hundredths of an inch.
     ''' </summary>
     Private Function Bill_Line(ByVal width As Single, ByVal cells As String()) As String
-        Dim description As Integer = Math.Max(CInt(Int(width / (9 * 0.6 * 100 / 72))) - 36, 8)
-        Return cells(0).PadRight(4) & Left(cells(1), description - 1).PadRight(description) & cells(2).PadLeft(10) & cells(3).PadLeft(10) & cells(4).PadLeft(12)
+        Dim descriptionWidth As Integer = Math.Max(CInt(Int(width / (9 * 0.6 * 100 / 72))) - 36, 8)
+        Return cells(0).PadRight(4) & Left(cells(1), descriptionWidth - 1).PadRight(descriptionWidth) & cells(2).PadLeft(10) & cells(3).PadLeft(10) & cells(4).PadLeft(12)
     End Function
 
 End Module

@@ -281,8 +281,8 @@ Public NotInheritable Class TSql
                     expectType = Not (IsWord(t, "PRIMARY") OrElse IsWord(t, "CONSTRAINT") OrElse IsWord(t, "UNIQUE"))
                 ElseIf expectType Then
                     expectType = False
-                    Dim size As Integer = NextSolid(tokens, i + 1)
-                    Dim hasSize As Boolean = size >= 0 AndAlso tokens(size).Value = "("
+                    Dim sizeOpen As Integer = NextSolid(tokens, i + 1)
+                    Dim hasSize As Boolean = sizeOpen >= 0 AndAlso tokens(sizeOpen).Value = "("
                     Dim pgType As String = Nothing
                     Select Case t.Value.ToLowerInvariant()
                         Case "nvarchar", "varchar", "nchar", "char", "ntext", "text", "sysname"
@@ -299,7 +299,7 @@ Public NotInheritable Class TSql
                             pgType = "smallint"
                     End Select
                     If pgType IsNot Nothing Then
-                        If hasSize AndAlso pgType <> "boolean" Then tokens.RemoveRange(i + 1, Closing(tokens, size) - i)
+                        If hasSize AndAlso pgType <> "boolean" Then tokens.RemoveRange(i + 1, Closing(tokens, sizeOpen) - i)
                         tokens(i) = New Token(Kind.Name, pgType)
                     End If
                 ElseIf IsWord(t, "IDENTITY") Then

@@ -42,7 +42,7 @@ Partial Public Class MASTER_INVENTORY
         End Try
     End Sub
     Private Sub BTN_Refresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Refresh.Click
-        Form_Load(sender, e)
+        MASTER_INVENTORY_Load(sender, e)
     End Sub
     Private Sub BTNSearch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTNSearch.Click
         Using p = New SEARCHDIALOG
@@ -248,7 +248,7 @@ Partial Public Class MASTER_INVENTORY
     Private Sub BTN_PointsIssue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
-    Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub MASTER_INVENTORY_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         DateChangeAllowed = False
         Set_accFOCUS("TDate", False)
     End Sub

@@ -8,7 +8,7 @@ Partial Public Class MASTER_INVENTORY
     ' The date the voucher keeps while dates are locked (see TDate_ValueChanged).
     Private Voucher_Date As Date = Today
 
-    Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MASTER_INVENTORY_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If MAINFORM.Usertype.Text <> "ADMIN" And Val(MAINFORM.GENERAL_OPTIONS_1("DISABLE_SEARCH_EXCEPT_ADMIN") & "") = 1 Then BTNSearch.Enabled = False
         BTN_Local_UserID.Tag = Val(MAINFORM.Username.Tag) : BTN_Local_UserID.Text = MAINFORM.Username.Text
         PGrid.AllowUserToAddRows = True : FRMCLOSED = False
@@ -30,7 +30,7 @@ Partial Public Class MASTER_INVENTORY
         Goto_Edit(sender, e)
     End Sub
 
-    Private Sub Form_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub MASTER_INVENTORY_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If PGrid.RowCount = 1 Then
             FRMCLOSED = True
         Else

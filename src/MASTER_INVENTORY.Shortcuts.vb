@@ -44,7 +44,7 @@ Partial Public Class MASTER_INVENTORY
         Return Convert.ToString(value).Replace("'", "''")
     End Function
 
-    Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub MASTER_INVENTORY_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         WEditMode = False
         If e.KeyCode = Keys.Enter Then If Not TAB_Enter_By Then If Not HeaderIn Then SendKeys.Send("{TAB }")
         Dim CTRL As Boolean = False : CTRL = My.Computer.Keyboard.CtrlKeyDown

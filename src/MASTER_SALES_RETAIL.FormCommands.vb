@@ -1,7 +1,7 @@
 Partial Public Class MASTER_SALES_RETAIL
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MASTER_SALES_RETAIL_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PGrid.AllowUserToAddRows = True : FRMCLOSED = False
         DateValue = Now : TDate.Text = Format(DateValue, "dddd, dd,MMMM,yyyy")
         Template()
@@ -10,12 +10,12 @@ Partial Public Class MASTER_SALES_RETAIL
         Goto_Edit(sender, e)
     End Sub
 
-    Private Sub Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub MASTER_SALES_RETAIL_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         PGrid.Focus()
     End Sub
 
     ''' <summary>Enter goes to the grid; Ctrl+N starts a new bill, F7 picks the customer, F9 the invoice discount.</summary>
-    Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub MASTER_SALES_RETAIL_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Enter Then PGrid.Focus()
         If My.Computer.Keyboard.CtrlKeyDown And e.KeyCode = Keys.N Then BTNNew_Click(sender, e)
         If e.KeyCode = Keys.F7 Then Creditaccount_Click(sender, e)

@@ -297,7 +297,7 @@ Partial Public Class MASTER_SALES_RETAIL
             CGrid.Rows(i).HeaderCell.Value = (i + 1).ToString()
         Next
     End Sub
-    Private Sub Form_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub MASTER_SALES_RETAIL_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' A count of one is taken as only the empty new row remaining. Any other count blocks
         ' closing until the grid is cleared.
         If PGrid.RowCount = 1 Then

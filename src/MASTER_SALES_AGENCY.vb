@@ -27,7 +27,7 @@ Partial Public Class MASTER_SALES_AGENCY
 
     Dim PricelistS As String = "STANDARD"
     Dim HeaderIn As Boolean = False
-    Dim AddingLastRow As Boolean = False
+    Dim AddingLastLoadedRow As Boolean = False
     ''' <summary>
     ''' Decimal keeps cash amounts exact in base ten, unlike Double.
     ''' </summary>

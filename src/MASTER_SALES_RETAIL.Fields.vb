@@ -27,7 +27,7 @@ Partial Public Class MASTER_SALES_RETAIL
     Dim PricelistS As String = "STANDARD"
 
     Dim HeaderIn As Boolean = False
-    Dim LoadingLastRow As Boolean = False
+    Dim AddingLastLoadedRow As Boolean = False
     Private CashReceived As Decimal = 0
     Private CellEditEnded As Integer = 0
 

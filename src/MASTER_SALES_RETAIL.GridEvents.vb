@@ -279,7 +279,7 @@ Partial Public Class MASTER_SALES_RETAIL
     Private Sub PGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles PGrid.RowsAdded
         HeaderIn = False
         ''---------------creating serial no -----------------------
-        If LoadingLastRow = True Then
+        If AddingLastLoadedRow = True Then
             Dim i As Integer
             For i = 0 To PGrid.Rows.Count - 1
                 PGrid.Rows(i).HeaderCell.Value = (i + 1).ToString()

@@ -32,7 +32,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Private LastBill As String = ""
     Private HeaderIn As Boolean = False
     Private cgridoff As Integer = 0
-    Private BulkLoading As Boolean = False
+    Private AddingLastLoadedRow As Boolean = False
     Private CellEditEnded As Integer = 0
     Private P_Enter As Boolean = False
     Private TransactionType As String = ""

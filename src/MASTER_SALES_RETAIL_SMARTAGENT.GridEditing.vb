@@ -301,7 +301,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
     Private Sub PGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles PGrid.RowsAdded
         HeaderIn = False
         ' During a bulk load, all headers are renumbered in one pass.
-        If BulkLoading = True Then
+        If AddingLastLoadedRow = True Then
             For i As Integer = 0 To (PGrid.Rows.Count - 1)
                 PGrid.Rows(i).HeaderCell.Value = (i + 1).ToString
             Next

@@ -19,7 +19,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     Public AFTER_SALES_HEADER_CLEAR As Integer = 0
     Dim PricelistS As String = "STANDARD"
     Dim HeaderIn As Boolean = False
-    Dim BulkLoading As Boolean = False
+    Dim AddingLastLoadedRow As Boolean = False
     Dim TCashreceipt As Decimal = 0
     Dim CellEditEnded As Integer = 0
     Dim TransactionType As String = ""

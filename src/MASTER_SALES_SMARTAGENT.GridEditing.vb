@@ -245,9 +245,9 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     End Sub
     Private Sub PGrid_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles PGrid.RowsAdded
         HeaderIn = False
-        ' When BulkLoading is set, every row is renumbered. Otherwise only the added row and the
+        ' When AddingLastLoadedRow is set, every row is renumbered. Otherwise only the added row and the
         ' placeholder row get numbers.
-        If BulkLoading = True Then
+        If AddingLastLoadedRow = True Then
             For i As Integer = 0 To PGrid.Rows.Count - 1
                 PGrid.Rows(i).HeaderCell.Value = (i + 1).ToString
             Next

@@ -18,7 +18,7 @@ Partial Public Class Master_Purchase
     Public DIRECT_GRID_FOCUS As Integer = 0
     Public AFTER_SALES_HEADER_CLEAR As Integer = 0
     Dim HeaderIn As Boolean = False
-    Dim AddingLastRow As Boolean = False
+    Dim AddingLastLoadedRow As Boolean = False
     Dim CellEditEnded As Integer = 0
     Dim Mode As String = "NEW"
     Dim Action As String = ""

@@ -23,8 +23,8 @@ Partial Public Class Master_Purchase
 
             For I As Integer = 0 To DT.Rows.Count - 1
                 Mode = "VIEW"
-                If DT.Rows.Count - 1 = I Then AddingLastRow = True
-                PGrid.Rows.Add() : AddingLastRow = False
+                If DT.Rows.Count - 1 = I Then AddingLastLoadedRow = True
+                PGrid.Rows.Add() : AddingLastLoadedRow = False
                 Grid_Row_Clear(I)
                 If I = 0 Then
                     Try

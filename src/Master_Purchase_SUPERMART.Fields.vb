@@ -22,7 +22,7 @@ Partial Public Class Master_Purchase_SUPERMART
 
     Dim PricelistS As String = "STANDARD"
     Dim HeaderIn As Boolean = False
-    Dim AddingLastRow As Boolean = False
+    Dim AddingLastLoadedRow As Boolean = False
     Dim CellEditEnded As Integer = 0
     Dim TransactionType As String = ""
     ''' <summary>

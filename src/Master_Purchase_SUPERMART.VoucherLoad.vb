@@ -25,11 +25,11 @@ Partial Public Class Master_Purchase_SUPERMART
             End If
             For Line As Integer = 0 To DT.Rows.Count - 1
                 Mode = "VIEW"
-                ' AddingLastRow is True only while the last row is being added, and is reset straight
+                ' AddingLastLoadedRow is True only while the last row is being added, and is reset straight
                 ' after the Add.
-                If DT.Rows.Count - 1 = Line Then AddingLastRow = True
+                If DT.Rows.Count - 1 = Line Then AddingLastLoadedRow = True
                 PGrid.Rows.Add()
-                AddingLastRow = False
+                AddingLastLoadedRow = False
                 Grid_Row_Clear(Line)
                 ' Header values repeat on every joined row, so they are read from the first row
                 ' only.

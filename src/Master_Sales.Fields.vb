@@ -19,7 +19,7 @@ Partial Public Class Master_Sales
     Public BENEFIT_SEARCH As Integer = 0
     Public AFTER_SALES_HEADER_CLEAR As Integer = 0
     Dim HeaderIn As Boolean = False
-    Dim AddingLastRow As Boolean = False
+    Dim AddingLastLoadedRow As Boolean = False
     Dim Stop_TC As Boolean = False
     Dim Ac_balance As Decimal = 0
     Dim Ac_creditlimit As Decimal = 0

@@ -24,9 +24,9 @@ Partial Public Class Master_Sales
             End If
 
             For I As Integer = 0 To DT.Rows.Count - 1
-                If DT.Rows.Count - 1 = I Then AddingLastRow = True
+                If DT.Rows.Count - 1 = I Then AddingLastLoadedRow = True
                 PGrid.Rows.Add()
-                AddingLastRow = False
+                AddingLastLoadedRow = False
                 Grid_Row_Clear(I)
                 TDate.Value = DT.Rows(I).Item("Date")
                 TAccount.Tag = DT.Rows(I).Item("Account")

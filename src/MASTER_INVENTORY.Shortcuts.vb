@@ -54,6 +54,7 @@ Partial Public Class MASTER_INVENTORY
                 BTN_Local_UserID.Text = UserSearch.SEARCHTXT.Text
                 BTN_Local_UserID.Tag = SingleInteger("select id from Master_User where name='" & SqlQuote(UserSearch.SEARCHTXT.Text) & "'", False)
             End If
+            UserSearch.Dispose()
         End If
         If e.KeyCode = Keys.S And CTRL Then sender.Name = "BTNSave" : BTNSave_Click(sender, e)
         If e.KeyCode = Keys.I And CTRL Then

@@ -221,6 +221,7 @@ Partial Public Class Master_Physicalstock
                 BTN_Local_UserID.Text = f.SEARCHTXT.Text
                 BTN_Local_UserID.Tag = SingleInteger("select id from Master_User where name='" & f.SEARCHTXT.Text.Replace("'", "''") & "'", False)
             End If
+            f.Dispose()
         End If
         If e.KeyCode = Keys.K And ctrl Then
             Dim F2 = New Logon_Search
@@ -229,6 +230,7 @@ Partial Public Class Master_Physicalstock
                 BTN_Local_CompanyID.Text = F2.SEARCHTXT.Text
                 BTN_Local_CompanyID.Tag = SingleInteger("select id from Master_Company where name='" & F2.SEARCHTXT.Text.Replace("'", "''") & "'", False)
             End If
+            F2.Dispose()
         End If
 
 

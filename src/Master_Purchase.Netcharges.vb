@@ -106,6 +106,7 @@ Partial Public Class Master_Purchase
                 BTN_Local_UserID.Text = UserSearch.SEARCHTXT.Text
                 BTN_Local_UserID.Tag = SingleInteger("select id from Master_User where name='" & SqlText(UserSearch.SEARCHTXT.Text) & "'", False)
             End If
+            UserSearch.Dispose()
         End If
 
         If e.KeyCode = Keys.K And CTRL Then
@@ -114,6 +115,7 @@ Partial Public Class Master_Purchase
                 BTN_Local_CompanyID.Text = CompanySearch.SEARCHTXT.Text
                 BTN_Local_CompanyID.Tag = SingleInteger("select id from Master_Company where name='" & SqlText(CompanySearch.SEARCHTXT.Text) & "'", False)
             End If
+            CompanySearch.Dispose()
         End If
 
         ' sender is this form (Handles Me.KeyDown), so its Name is overwritten before

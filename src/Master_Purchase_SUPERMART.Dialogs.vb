@@ -18,6 +18,7 @@ Partial Public Class Master_Purchase_SUPERMART
                 BTN_Local_UserID.Text = ufrm.SEARCHTXT.Text
                 BTN_Local_UserID.Tag = General_Class.SingleInteger("select id from Master_User where name='" & ufrm.SEARCHTXT.Text & "'", False)
             End If
+            ufrm.Dispose()
         End If
         If e.KeyCode = Keys.K And Ctrl Then
             Dim ufrm As New Logon_Search
@@ -26,6 +27,7 @@ Partial Public Class Master_Purchase_SUPERMART
                 BTN_Local_CompanyID.Text = ufrm.SEARCHTXT.Text
                 BTN_Local_CompanyID.Tag = General_Class.SingleInteger("select id from Master_Company where name='" & ufrm.SEARCHTXT.Text & "'", False)
             End If
+            ufrm.Dispose()
         End If
         If e.KeyCode = Keys.S And Ctrl Then sender.Name = "BTNSave" : BTNSave_Click(sender, e)
         If e.KeyCode = Keys.P And Ctrl Or MAINFORM.GENERAL_OPTIONS_1("PRINTKEY").ToString.ToUpper = e.KeyCode.ToString.ToUpper Then sender.Name = "BTNPrint" : BTNSave_Click(sender, e)

@@ -103,6 +103,7 @@ Partial Public Class Master_Sales
 
             Dim Frm As New Logon_Search : Frm.Tag = "Username"
             If Frm.ShowDialog = Windows.Forms.DialogResult.OK Then BTN_Local_UserID.Text = Frm.SEARCHTXT.Text : BTN_Local_UserID.Tag = General_Class.SingleInteger("select id from Master_User where name='" & Frm.SEARCHTXT.Text.Replace("'", "''") & "'", False)
+            Frm.Dispose()
         End If
         If e.KeyCode = Keys.S And CtrlDown Then sender.Name = "BTNSave" : BTNSave_Click(sender, e)
         If e.KeyCode = Keys.I And CtrlDown Then

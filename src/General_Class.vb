@@ -138,6 +138,20 @@ Public Module General_Class
     End Function
 
     ''' <summary>
+    ''' A tax-inclusive line's rate: the one kept in its Inclrate tooltip, or, when none is kept, the
+    ''' SalesRate typed, which is then kept there. The inclusive paths rewrite SalesRate as the
+    ''' tax-free rate, so reading it again on the next recalculation would take the tax out twice.
+    ''' </summary>
+    Public Function Inclusive_Rate(ByVal Row As DataGridViewRow) As Decimal
+        Dim Rate As Decimal = Val(Row.Cells("Inclrate").ToolTipText)
+        If Rate = 0 Then
+            Rate = Val(Row.Cells("SalesRate").Value)
+            Row.Cells("Inclrate").ToolTipText = CStr(Rate)
+        End If
+        Return Rate
+    End Function
+
+    ''' <summary>
     ''' The value of an arithmetic text such as "2*1.5+0.25", as typed in the weight-scale cell;
     ''' 0 when it is empty or not arithmetic.
     ''' </summary>

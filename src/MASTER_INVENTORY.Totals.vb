@@ -92,8 +92,7 @@ Partial Public Class MASTER_INVENTORY
                 Else
                     ' A rate kept in the ToolTipText is used first. SalesRate is the fallback when
                     ' that is zero or empty.
-                    VSALESRATE = Val(PGrid.Rows(RN).Cells("Inclrate").ToolTipText)
-                    If VSALESRATE = 0 Then VSALESRATE = PGrid.Rows(RN).Cells("SalesRate").Value
+                    VSALESRATE = Inclusive_Rate(PGrid.Rows(RN))
                 End If
                 If PGrid.Rows(RN).Tag = 1 Then
                     QT = Val(PGrid.Rows(RN).Cells("UnitQty").Value)

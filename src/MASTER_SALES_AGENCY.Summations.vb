@@ -78,10 +78,7 @@ Partial Public Class MASTER_SALES_AGENCY
                 ' An empty or non-numeric cell reads as 0.
                 Disc_1 = CDec(Val(PGrid.Rows(RN).Cells("Inclrate").Value))
             Else
-                Disc_1 = Val(PGrid.Rows(RN).Cells("Inclrate").ToolTipText)
-                If Disc_1 = 0 Then
-                    Disc_1 = PGrid.Rows(RN).Cells("SalesRate").Value
-                End If
+                Disc_1 = Inclusive_Rate(PGrid.Rows(RN))
             End If
 
             TotalQty = Val(PGrid.Rows(RN).Cells("Quantity").Value)

@@ -70,8 +70,7 @@ Partial Public Class MASTER_SALES_RETAIL
                     ' Uses the edited cell; an empty cell or text that is not numeric reads as 0.
                     InclusiveRate = CellValue(PGrid.Rows.Item(RN).Cells("Inclrate").Value)
                 Else
-                    InclusiveRate = Val(PGrid.Rows.Item(RN).Cells("Inclrate").ToolTipText)
-                    If InclusiveRate = 0 Then InclusiveRate = PGrid.Rows.Item(RN).Cells("SalesRate").Value
+                    InclusiveRate = Inclusive_Rate(PGrid.Rows.Item(RN))
                 End If
 
                 ''''TAKE UPTP PRODUCT QTY.

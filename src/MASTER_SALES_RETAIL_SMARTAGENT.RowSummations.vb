@@ -75,13 +75,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         If Val(PGrid.Rows(RN).Cells("Inclrate").Tag) = 1 Then
             ' The inclusive rate comes from the tooltip text. When that is blank or zero,
             ' SalesRate is used instead.
-            Netrate = Val(PGrid.Rows(RN).Cells(Inclrate.Name).ToolTipText)
-            If Netrate = 0 Then
-                Netrate = Val(PGrid.Rows(RN).Cells("SalesRate").Value)
-                ' SalesRate is rewritten below as the tax-free rate, so the inclusive rate is kept
-                ' in the tooltip for the next recalculation, as a product load does.
-                PGrid.Rows(RN).Cells(Inclrate.Name).ToolTipText = CStr(Netrate)
-            End If
+            Netrate = Inclusive_Rate(PGrid.Rows(RN))
             ItemQty = Val(PGrid.Rows(RN).Cells("Quantity").Value)
             FreeQty = Val(PGrid.Rows(RN).Cells(FreeProductQty.Name).Value)
             ' A row with no quantity and no free quantity is set to 1 so that gross is not zero. A

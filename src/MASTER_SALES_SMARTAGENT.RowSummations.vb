@@ -87,14 +87,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         PGrid.Rows.Item(RN).Cells("UnitQty").Value = Val(PGrid.Rows.Item(RN).Cells("Quantity").Value) * Val(PGrid.Rows.Item(RN).Cells("UnitQty").Tag)
 
         If Val(PGrid.Rows.Item(RN).Cells("Inclrate").Tag) = 1 Then
-            PRDRATE = Val(PGrid.Rows.Item(RN).Cells(Inclrate.Name).ToolTipText)
-
-            If PRDRATE = 0 Then
-                PRDRATE = Val(PGrid.Rows.Item(RN).Cells("SalesRate").Value)
-                ' SalesRate is rewritten below as the tax-exclusive rate, so the inclusive rate is
-                ' kept in the tooltip for the next recalculation, as a product load does.
-                PGrid.Rows.Item(RN).Cells(Inclrate.Name).ToolTipText = CStr(PRDRATE)
-            End If
+            PRDRATE = Inclusive_Rate(PGrid.Rows.Item(RN))
             ProductQty = Val(PGrid.Rows.Item(RN).Cells("Quantity").Value)
             FreeQty = Val(PGrid.Rows.Item(RN).Cells(FreeProductQty.Name).Value)
 

@@ -28,10 +28,7 @@ Partial Public Class MASTER_SALES_SUPERMART
             Else
                 ' A rate kept in the tooltip takes priority; the sales rate is only a fallback
                 ' when it is zero.
-                Rate = Val(PGrid.Rows(RN).Cells("Inclrate").ToolTipText)
-                If Rate = 0 Then
-                    Rate = PGrid.Rows(RN).Cells("SalesRate").Value
-                End If
+                Rate = Inclusive_Rate(PGrid.Rows(RN))
             End If
 
             ' A row tagged 1 is priced by its converted unit quantity, other rows by the entered

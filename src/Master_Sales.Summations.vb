@@ -96,8 +96,7 @@ Partial Public Class Master_Sales
             Else
                 ' The ToolTipText holds a stored inclusive rate. A missing or zero value falls
                 ' back to SalesRate.
-                SaleAmount = Val(PGrid.Rows(RN).Cells("Inclrate").ToolTipText)
-                If SaleAmount = 0 Then SaleAmount = PGrid.Rows(RN).Cells("SalesRate").Value
+                SaleAmount = Inclusive_Rate(PGrid.Rows(RN))
             End If
 
             If PGrid.Rows(RN).Tag = 1 Then 'UNIT PURCHASE

@@ -137,6 +137,15 @@ Public Module General_Class
         Return value.ToString()
     End Function
 
+    ''' <summary>The fields of a saved grid layout that are marked read-only (Readonlyfield true or 1).</summary>
+    Public Function ReadOnly_Fields(ByVal GridName As String) As HashSet(Of String)
+        Dim Fields As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        For Each R As DataRow In Get_Datatable("Select Field,Readonlyfield From GridAdjustment Where GridName=@grid", "@grid", GridName).Rows
+            If R("Readonlyfield").ToString.ToLower = "true" Or R("Readonlyfield").ToString.ToLower = "1" Then Fields.Add(R("Field").ToString)
+        Next
+        Return Fields
+    End Function
+
     ''' <summary>
     ''' A tax-inclusive line's rate: the one kept in its Inclrate tooltip, or, when none is kept, the
     ''' SalesRate typed, which is then kept there. The inclusive paths rewrite SalesRate as the

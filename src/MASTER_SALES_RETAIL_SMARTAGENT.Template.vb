@@ -29,10 +29,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
         Dim Inserted As Boolean = True
         ' The read-only marks saved for this sales type are kept, as the rows are rewritten below.
         ' The grid's own ReadOnly is not used: while a saved bill is shown, every column reports it.
-        Dim ReadOnlyFields As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
-        For Each R As DataRow In General_Class.Get_Datatable("Select Field,Readonlyfield From GridAdjustment Where GridName=@grid", "@grid", Salestype.Text).Rows
-            If R("Readonlyfield").ToString.ToLower = "true" Or R("Readonlyfield").ToString.ToLower = "1" Then ReadOnlyFields.Add(R("Field").ToString)
-        Next
+        Dim ReadOnlyFields As HashSet(Of String) = General_Class.ReadOnly_Fields(Salestype.Text)
         ' Every saved row for this sales type is removed first, so the layout is rebuilt from the
         ' grid as it stands now. Quotes are doubled so a name containing ' stays literal inside
         ' the SQL text.

@@ -32,10 +32,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
         Dim Inserted As Boolean = True
         ' The read-only marks saved for this sales type are kept, as the rows are rewritten below.
         ' The grid's own ReadOnly is not used: while a saved bill is shown, every column reports it.
-        Dim ReadOnlyFields As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
-        For Each R As DataRow In General_Class.Get_Datatable("Select Field,Readonlyfield From GridAdjustment Where GridName=@grid", "@grid", Salestype.Text).Rows
-            If R("Readonlyfield").ToString.ToLower = "true" Or R("Readonlyfield").ToString.ToLower = "1" Then ReadOnlyFields.Add(R("Field").ToString)
-        Next
+        Dim ReadOnlyFields As HashSet(Of String) = General_Class.ReadOnly_Fields(Salestype.Text)
         ' The layout is stored per sales type, so every row for this type is removed and rewritten
         ' from the current grid.
         General_Class.Cmd_Execute("Delete From GridAdjustment Where GridName='" & EscapeSql(Salestype.Text) & "'")

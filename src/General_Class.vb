@@ -9,6 +9,12 @@ Imports System.Data.Common
 ''' </summary>
 Public Module General_Class
 
+    ''' <summary>
+    ''' The transaction that every statement runs in from Begin_Save to End_Save, on its one open
+    ''' connection; else Nothing, and each statement opens and closes its own connection.
+    ''' </summary>
+    Private Saving As DbTransaction
+
     Friend Function Connect() As DbConnection
         Dim setting As ConnectionStringSettings = ConfigurationManager.ConnectionStrings("cynetra")
         Dim cn As DbConnection = DbProviderFactories.GetFactory(setting.ProviderName).CreateConnection()
@@ -17,10 +23,14 @@ Public Module General_Class
         Return cn
     End Function
 
-    ''' <summary>A command on an open connection, with the values of its @name parameters.</summary>
+    ''' <summary>
+    ''' A command on an open connection (the save's when cn is Nothing), with the values of its
+    ''' @name parameters.
+    ''' </summary>
     Private Function Command(ByVal cn As DbConnection, ByVal sql As String, ByVal values As Object()) As DbCommand
-        Dim cmd As DbCommand = cn.CreateCommand()
+        Dim cmd As DbCommand = If(cn, Saving.Connection).CreateCommand()
         cmd.CommandText = sql
+        cmd.Transaction = Saving
         For i As Integer = 0 To values.Length - 2 Step 2
             Dim p As DbParameter = cmd.CreateParameter()
             p.ParameterName = CStr(values(i))
@@ -37,7 +47,7 @@ Public Module General_Class
     ''' <summary>The first value of the first row, or Nothing when there is none or the query fails.</summary>
     Private Function Scalar(ByVal sql As String, ByVal ParamArray values As Object()) As Object
         Try
-            Using cn As DbConnection = Connect(), cmd As DbCommand = Command(cn, sql, values)
+            Using cn As DbConnection = If(Saving Is Nothing, Connect(), Nothing), cmd As DbCommand = Command(cn, sql, values)
                 Dim value As Object = cmd.ExecuteScalar()
                 If IsDBNull(value) Then Return Nothing
                 Return value
@@ -59,19 +69,24 @@ Public Module General_Class
     ''' passes False as the second argument; nothing here depends on it.
     ''' </summary>
     Public Function SingleInteger(ByVal sql As String, Optional ByVal flag As Boolean = False) As Integer
-        Dim value As Object = Scalar(sql)
+        Return SingleInteger(sql, flag, New Object() {})
+    End Function
+
+    ''' <summary>SingleInteger with values for @name parameters, as name, value pairs.</summary>
+    Public Function SingleInteger(ByVal sql As String, ByVal flag As Boolean, ByVal ParamArray values As Object()) As Integer
+        Dim value As Object = Scalar(sql, values)
         If value Is Nothing OrElse Not IsNumeric(value) Then Return 0
         Return CInt(Fix(CDec(value)))
     End Function
 
-    Public Function SingleDecimal(ByVal sql As String) As Decimal
-        Dim value As Object = Scalar(sql)
+    Public Function SingleDecimal(ByVal sql As String, ByVal ParamArray values As Object()) As Decimal
+        Dim value As Object = Scalar(sql, values)
         If value Is Nothing OrElse Not IsNumeric(value) Then Return 0
         Return CDec(value)
     End Function
 
-    Public Function SingleDouble(ByVal sql As String) As Double
-        Dim value As Object = Scalar(sql)
+    Public Function SingleDouble(ByVal sql As String, ByVal ParamArray values As Object()) As Double
+        Dim value As Object = Scalar(sql, values)
         If value Is Nothing OrElse Not IsNumeric(value) Then Return 0
         Return CDbl(value)
     End Function
@@ -82,7 +97,7 @@ Public Module General_Class
     ''' </summary>
     Public Function Cmd_Execute(ByVal sql As String, ByVal ParamArray values As Object()) As Boolean
         Try
-            Using cn As DbConnection = Connect(), cmd As DbCommand = Command(cn, sql, values)
+            Using cn As DbConnection = If(Saving Is Nothing, Connect(), Nothing), cmd As DbCommand = Command(cn, sql, values)
                 cmd.ExecuteNonQuery()
             End Using
             Return True
@@ -100,7 +115,7 @@ Public Module General_Class
         Dim dt As New DataTable
         Try
             Dim setting As ConnectionStringSettings = ConfigurationManager.ConnectionStrings("cynetra")
-            Using cn As DbConnection = Connect(), cmd As DbCommand = Command(cn, sql, values), adapter As DbDataAdapter = DbProviderFactories.GetFactory(setting.ProviderName).CreateDataAdapter()
+            Using cn As DbConnection = If(Saving Is Nothing, Connect(), Nothing), cmd As DbCommand = Command(cn, sql, values), adapter As DbDataAdapter = DbProviderFactories.GetFactory(setting.ProviderName).CreateDataAdapter()
                 adapter.SelectCommand = cmd
                 adapter.Fill(dt)
             End Using
@@ -108,6 +123,34 @@ Public Module General_Class
             Report(ex, sql)
         End Try
         Return dt
+    End Function
+
+    ''' <summary>
+    ''' Starts a save that must stand or fall whole: the statements up to End_Save run in one
+    ''' transaction, so a voucher replaced by deleting and inserting its rows is not lost when one
+    ''' of the inserts fails.
+    ''' </summary>
+    Public Sub Begin_Save()
+        Saving = Connect().BeginTransaction()
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the save's statements when saved is True, else undoes them; True when kept. Without a
+    ''' Begin_Save before it, it gives saved back.
+    ''' </summary>
+    Public Function End_Save(ByVal saved As Boolean) As Boolean
+        If Saving Is Nothing Then Return saved
+        Dim cn As DbConnection = Saving.Connection
+        Try
+            If saved Then Saving.Commit() Else Saving.Rollback()
+        Catch ex As Exception
+            Report(ex, If(saved, "COMMIT", "ROLLBACK"))
+            saved = False
+        Finally
+            Saving = Nothing
+            cn.Dispose()
+        End Try
+        Return saved
     End Function
 
     ''' <summary>

@@ -51,6 +51,8 @@ Partial Public Class MASTER_CASHCLEAR
 
         ' Remove any stored copy of this voucher number first, so saving an existing voucher
         ' replaces it instead of adding a second set of rows. Body rows go before the header.
+        ' The deletes and inserts run as one save, so a failed insert leaves the stored copy.
+        Begin_Save()
         BOOLResult = Cmd_Execute("Delete  From Cash_Body Where VNO='" & SqlText(TVNo.Text) & "'")
         BOOLResult = Cmd_Execute("Delete  From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'")
 
@@ -72,12 +74,13 @@ Partial Public Class MASTER_CASHCLEAR
         End If
 
         ' BOOLResult holds the outcome of the most recent insert. If that failed, both tables are
-        ' cleared for this voucher number.
+        ' cleared for this voucher number and the save is undone, which brings back a stored copy.
         If BOOLResult = False Then
             BOOLResult = Cmd_Execute("Delete  From Cash_Body Where VNO='" & SqlText(TVNo.Text) & "'")
             BOOLResult = Cmd_Execute("Delete  From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'")
+            End_Save(False)
             MsgBox(TVNo.Text & " storing failed, please check the error")
-        ElseIf BOOLResult = True Then
+        ElseIf End_Save(BOOLResult) Then
             ' Printing happens only after the save succeeded.
             If PRINT = "PRINT" Then Call Set_PrintInfo(SalesType.Text, TVNo.Text)
             MsgBox("Stored successfully")

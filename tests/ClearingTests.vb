@@ -269,6 +269,13 @@ Public Class ClearingTests
                      End Try
                      Assert.Equal(#3/5/2025#, CDate(Get_Datatable("Select Date From Cash_Header Where VNo=@vno", "@vno", first).Rows(0)(0)))
                      Assert.Equal({"CRS-1:" & shop & ":" & Cash() & ":400:Debit"}, Lines(first))
+                     ' Saved again with a line the database refuses, it fails and stays as stored.
+                     AnswerSearch(first)
+                     Desk.Click(screen.BTNSearch)
+                     screen.PGrid.Rows(0).Cells("Comment1").Value = "REFUSED"
+                     Refusing("Cash_Body", Sub() Desk.Click(screen.BTNSave))
+                     Assert.Contains(first & " storing failed, please check the error", Desk.Messages)
+                     Assert.Equal({"CRS-1:" & shop & ":" & Cash() & ":400:Debit"}, Lines(first))
                      screen.Close()
 
                      ' A screen given Searchvno opens with that voucher.

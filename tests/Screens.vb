@@ -248,6 +248,19 @@ Public Module Screens
         Return Get_Datatable("Select " & columns & " From " & table & "_Body Where VNo=@vno Order By ID", "@vno", vno)
     End Function
 
+    ''' <summary>
+    ''' Runs body while the database refuses a line of table whose column (Comment1 unless named) is REFUSED, as
+    ''' it refuses any insert that breaks a rule of the table.
+    ''' </summary>
+    Public Sub Refusing(ByVal table As String, ByVal body As Action, Optional ByVal column As String = "Comment1")
+        Assert.True(Cmd_Execute("Alter Table " & table & " Add Constraint Refused Check (" & column & " <> 'REFUSED')"))
+        Try
+            body()
+        Finally
+            Cmd_Execute("Alter Table " & table & " Drop Constraint Refused")
+        End Try
+    End Sub
+
     ''' <summary>Runs body with an option of GENERAL_OPTIONS_1 set, then sets it back.</summary>
     Public Sub WithOption(ByVal key As String, ByVal value As String, ByVal body As Action)
         WithOptions(body, key, value)

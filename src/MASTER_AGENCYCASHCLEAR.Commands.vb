@@ -9,6 +9,7 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
             If PGrid.Rows(RowIndex).ErrorText <> "" Then MsgBox("Check " & PGrid.Rows(RowIndex).ErrorText & " In Row Number " & RowIndex + 1) : Exit Sub
         Next
 
+        Begin_Save()
         SAVERECORD = Cmd_Execute("Delete  From Cash_Body Where VNO='" & QuoteText(TVNo.Text) & "'")
         SAVERECORD = Cmd_Execute("Delete  From Cash_Header Where VNO='" & QuoteText(TVNo.Text) & "'")
 
@@ -30,11 +31,12 @@ Partial Public Class MASTER_AGENCYCASHCLEAR
         If SAVERECORD = False Then
             SAVERECORD = Cmd_Execute("Delete  From Cash_Body Where VNO='" & QuoteText(TVNo.Text) & "'")
             SAVERECORD = Cmd_Execute("Delete  From Cash_Header Where VNO='" & QuoteText(TVNo.Text) & "'")
+            End_Save(False)
             MsgBox(TVNo.Text & " storing failed, please check the error")
             Exit Sub
         End If
 
-        If SAVERECORD = True Then
+        If End_Save(SAVERECORD) Then
             If PRINT = "PRINT" Then Set_PrintInfo(SalesType.Text, TVNo.Text, False)
             Clear("CC")
         End If

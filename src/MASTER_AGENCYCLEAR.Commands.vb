@@ -30,6 +30,7 @@ Partial Public Class MASTER_AGENCYCLEAR
             If PGrid.Rows(ROWS).ErrorText <> "" Then MsgBox("Check " & PGrid.Rows(ROWS).ErrorText & " In Row Number " & ROWS + 1) : Exit Sub
         Next
 
+        General_Class.Begin_Save()
         RESULT = General_Class.Cmd_Execute("Delete  From Cash_Body Where VNO='" & Replace(TVNo.Text, "'", "''") & "'")
         RESULT = General_Class.Cmd_Execute("Delete  From Cash_Header Where VNO='" & Replace(TVNo.Text, "'", "''") & "'")
 
@@ -50,10 +51,11 @@ Partial Public Class MASTER_AGENCYCLEAR
         If RESULT = False Then
             RESULT = General_Class.Cmd_Execute("Delete  From Cash_Body Where VNO='" & Replace(TVNo.Text, "'", "''") & "'")
             RESULT = General_Class.Cmd_Execute("Delete  From Cash_Header Where VNO='" & Replace(TVNo.Text, "'", "''") & "'")
+            General_Class.End_Save(False)
             MsgBox(TVNo.Text & " storing failed, please check the error")
             Exit Sub
         End If
-        If RESULT = True Then
+        If General_Class.End_Save(RESULT) Then
             If PRINT = "PRINT" Then General_Class.Set_PrintInfo(SalesType.Text, TVNo.Text, False)
             MsgBox("Stored successfully")
             Clear("CC")

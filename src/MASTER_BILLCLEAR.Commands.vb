@@ -19,6 +19,7 @@ Partial Public Class MASTER_BILLCLEAR
         Next
         ' Any stored voucher with this number is removed first, body then header, so a re-save
         ' replaces its lines instead of adding to them.
+        General_Class.Begin_Save()
         FLAG = General_Class.Cmd_Execute("Delete  From Cash_Body Where VNO='" + Replace(TVNo.Text, "'", "''") + "'")
         FLAG = General_Class.Cmd_Execute("Delete  From Cash_Header Where VNO='" + Replace(TVNo.Text, "'", "''") + "'")
         FLAG = General_Class.Cmd_Execute("INSERT INTO Cash_Header(Date,Type,VNo,Account,Contra,AccountType,NetAmount,Remarks,Username,Company)VALUES ('" + TDATEINFO + "','" + Replace(SalesType.Text, "'", "''") + "','" + Replace(TVNo.Text, "'", "''") + "','" & Replace(TAccount.Tag & "", "'", "''") & "','" & Replace(Accountxt.Tag & "", "'", "''") & "',1,'" & Val(LNetAmount.Text) & "','','" & Val(MAINFORM.Username.Tag) & "','" & Val(MAINFORM.CompanyName.Tag) & "')")
@@ -34,12 +35,14 @@ Partial Public Class MASTER_BILLCLEAR
                 If FLAG = False Then Exit For
             Next
         End If
-        ' Both tables are cleared for this number, so a failed save leaves no half-stored voucher.
+        ' Both tables are cleared for this number and the save is undone, so a failed save leaves
+        ' no half-stored voucher and brings back a stored one.
         If FLAG = False Then
             FLAG = General_Class.Cmd_Execute("Delete  From Cash_Body Where VNO='" + Replace(TVNo.Text, "'", "''") + "'")
             FLAG = General_Class.Cmd_Execute("Delete  From Cash_Header Where VNO='" + Replace(TVNo.Text, "'", "''") + "'")
+            General_Class.End_Save(False)
             MsgBox(TVNo.Text + " storing failed, please check the error")
-        ElseIf FLAG = True Then
+        ElseIf General_Class.End_Save(FLAG) Then
             ' Printing happens only when called from the print button, and only after the voucher
             ' is stored.
             If PRINT = "PRINT" Then General_Class.Set_PrintInfo(SalesType.Text, TVNo.Text, False)

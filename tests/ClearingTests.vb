@@ -374,6 +374,13 @@ Public Class ClearingTests
                      Assert.Equal({"BCS-1:" & shop & ":" & Cash() & ":400:Debit", "BCS-2:" & shop & ":" & Cash() & ":150:Debit"}, Lines(saved))
                      Assert.Equal(1D, SingleDecimal("Select NetAmount From Cash_Header Where VNo='" & shown & "'"))
                      Assert.Empty(Lines(shown))
+                     ' Saved again with a line the database refuses, it fails and stays as stored.
+                     AnswerSearch(saved)
+                     Desk.Click(screen.BTNSearch)
+                     screen.PGrid.Rows(0).Cells("Comment1").Value = "REFUSED"
+                     Refusing("Cash_Body", Sub() Desk.Click(screen.BTNSave))
+                     Assert.Contains(saved & " storing failed, please check the error", Desk.Messages)
+                     Assert.Equal({"BCS-1:" & shop & ":" & Cash() & ":400:Debit", "BCS-2:" & shop & ":" & Cash() & ":150:Debit"}, Lines(saved))
                      screen.Close()
                  End Sub)
     End Sub
@@ -402,6 +409,11 @@ Public Class ClearingTests
                      AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
                      Assert.Equal({"AGZ-1:200:0", "AGA-1:300:0"}, Rows(screen.PGrid))
+                     ' Saved again with a line the database refuses, it fails and stays as stored.
+                     screen.PGrid.Rows(0).Cells("Comment1").Value = "REFUSED"
+                     Refusing("Cash_Body", Sub() Desk.Click(screen.BTNSave))
+                     Assert.Contains(vno & " storing failed, please check the error", Desk.Messages)
+                     Assert.Equal({"AGA-1:" & alpha & ":" & Cash() & ":300:Debit", "AGZ-1:" & zeta & ":" & Cash() & ":200:Debit"}, Lines(vno))
                      AnswerSearch("AG ZETA")
                      screen.BTNData.PerformClick()
                      Assert.Equal({"AGZ-1:200:0", "AGA-1:300:0", "AGZ-2:0:100"}, Rows(screen.PGrid))
@@ -521,6 +533,13 @@ Public Class ClearingTests
                      Desk.Click(screen.BTNSave)
                      Assert.Equal({"ADO-1:" & one & ":" & Cash() & ":60:Debit", "ADT-1:" & two & ":" & Cash() & ":50:Debit"}, Lines(vno))
                      Assert.Equal(#3/6/2025#, CDate(Get_Datatable("Select Date From Cash_Header Where VNo=@vno", "@vno", vno).Rows(0)(0)))
+                     ' Saved again with a line the database refuses, it fails and stays as stored.
+                     AnswerSearch(vno)
+                     Desk.Click(screen.BTNSearch)
+                     screen.PGrid.Rows(1).Cells("Comment1").Value = "REFUSED"
+                     Refusing("Cash_Body", Sub() Desk.Click(screen.BTNSave))
+                     Assert.Contains(vno & " storing failed, please check the error", Desk.Messages)
+                     Assert.Equal({"ADO-1:" & one & ":" & Cash() & ":60:Debit", "ADT-1:" & two & ":" & Cash() & ":50:Debit"}, Lines(vno))
                      screen.Close()
 
                      ' A screen given Searchvno opens with that voucher.

@@ -93,6 +93,15 @@ Public Class ClearingTests
         Assert.Equal(1, SingleInteger("Select Count(*) From GridAdjustment Where GridName='" & grid & "' And Field='Account' And Visiblity=0"))
     End Sub
 
+    ''' <summary>Saving vno again with a line the database refuses fails, and vno stays as stored.</summary>
+    Private Shared Sub Refused_Resave(ByVal screen As Form, ByVal grid As DataGridView, ByVal vno As String, ByVal row As Integer)
+        Dim stored As String() = Lines(vno)
+        grid.Rows(row).Cells("Comment1").Value = "REFUSED"
+        Refusing("Cash_Body", Sub() Press(screen, "BTNSave"))
+        Assert.Contains(vno & " storing failed, please check the error", Desk.Messages)
+        Assert.Equal(stored, Lines(vno))
+    End Sub
+
     ''' <summary>The grid's rows as "VNO:Netamount:BALANCE".</summary>
     Private Shared Function Rows(ByVal grid As DataGridView) As String()
         Return grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) C_String(r.Cells("VNO").Value) & ":" & Val(C_String(r.Cells("Netamount").Value)) & ":" & Val(C_String(r.Cells("BALANCE").Value))).ToArray
@@ -272,10 +281,7 @@ Public Class ClearingTests
                      ' Saved again with a line the database refuses, it fails and stays as stored.
                      AnswerSearch(first)
                      Desk.Click(screen.BTNSearch)
-                     screen.PGrid.Rows(0).Cells("Comment1").Value = "REFUSED"
-                     Refusing("Cash_Body", Sub() Desk.Click(screen.BTNSave))
-                     Assert.Contains(first & " storing failed, please check the error", Desk.Messages)
-                     Assert.Equal({"CRS-1:" & shop & ":" & Cash() & ":400:Debit"}, Lines(first))
+                     Refused_Resave(screen, screen.PGrid, first, 0)
                      screen.Close()
 
                      ' A screen given Searchvno opens with that voucher.
@@ -377,10 +383,7 @@ Public Class ClearingTests
                      ' Saved again with a line the database refuses, it fails and stays as stored.
                      AnswerSearch(saved)
                      Desk.Click(screen.BTNSearch)
-                     screen.PGrid.Rows(0).Cells("Comment1").Value = "REFUSED"
-                     Refusing("Cash_Body", Sub() Desk.Click(screen.BTNSave))
-                     Assert.Contains(saved & " storing failed, please check the error", Desk.Messages)
-                     Assert.Equal({"BCS-1:" & shop & ":" & Cash() & ":400:Debit", "BCS-2:" & shop & ":" & Cash() & ":150:Debit"}, Lines(saved))
+                     Refused_Resave(screen, screen.PGrid, saved, 0)
                      screen.Close()
                  End Sub)
     End Sub
@@ -410,10 +413,7 @@ Public Class ClearingTests
                      Desk.Click(screen.BTNSearch)
                      Assert.Equal({"AGZ-1:200:0", "AGA-1:300:0"}, Rows(screen.PGrid))
                      ' Saved again with a line the database refuses, it fails and stays as stored.
-                     screen.PGrid.Rows(0).Cells("Comment1").Value = "REFUSED"
-                     Refusing("Cash_Body", Sub() Desk.Click(screen.BTNSave))
-                     Assert.Contains(vno & " storing failed, please check the error", Desk.Messages)
-                     Assert.Equal({"AGA-1:" & alpha & ":" & Cash() & ":300:Debit", "AGZ-1:" & zeta & ":" & Cash() & ":200:Debit"}, Lines(vno))
+                     Refused_Resave(screen, screen.PGrid, vno, 0)
                      AnswerSearch("AG ZETA")
                      screen.BTNData.PerformClick()
                      Assert.Equal({"AGZ-1:200:0", "AGA-1:300:0", "AGZ-2:0:100"}, Rows(screen.PGrid))
@@ -536,10 +536,7 @@ Public Class ClearingTests
                      ' Saved again with a line the database refuses, it fails and stays as stored.
                      AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
-                     screen.PGrid.Rows(1).Cells("Comment1").Value = "REFUSED"
-                     Refusing("Cash_Body", Sub() Desk.Click(screen.BTNSave))
-                     Assert.Contains(vno & " storing failed, please check the error", Desk.Messages)
-                     Assert.Equal({"ADO-1:" & one & ":" & Cash() & ":60:Debit", "ADT-1:" & two & ":" & Cash() & ":50:Debit"}, Lines(vno))
+                     Refused_Resave(screen, screen.PGrid, vno, 1)
                      screen.Close()
 
                      ' A screen given Searchvno opens with that voucher.

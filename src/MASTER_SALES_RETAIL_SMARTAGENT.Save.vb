@@ -173,6 +173,8 @@ UpdateHeader:
             Dim BankAccount As String : BankAccount = ""
             If Val(BankA) = 0 Then BankAccount = "NULL" Else BankAccount = Val(BankA)
 
+            ' The update, its lines' delete and their inserts run as one save, so a failed insert leaves the stored bill.
+            Begin_Save()
             Responce_Value = Cmd_Execute("UPDATE " & TABLE & "_Header SET TERM='" & Replace(Me.LTERM.Text, "'", "''") & "',TaxType=N'" & Replace(Me.LTaxType.Text, "'", "''") & "',BankAccount=" & BankAccount & ",BankReceipt=" & Val(BankR) & ",Remarks2='" & Replace(CName, "'", "''") & "',Remarks3='" & Replace(CAddres, "'", "''") & "',GSTNo='" & Replace(cgstno, "'", "''") & "',Remarks5='" & Replace(CPlace, "'", "''") & "',Remarks6='" & Replace(CPhone, "'", "''") & "',Remarks4=N'" & Val(LAdditional.Text) & "',Account=" & (TAccount.Tag) & ",Contra=1,Doctor=" & AManIDStr & ",Patient=NULL,Pricelist='" & Replace(TPricelist.Text, "'", "''") & "',Date='" & BillDate & "',BillTime='" & Billtime & "',Quantity='" & Val(LQty.Text) & "',FreeProductQty='" & Val(LFreeQty.Text) & "',TotalItems='" & Val(PGrid.RowCount) & "',Tax='" & Val(LTax.Text) & "',Salesman=" & (Salesman) & ",Discount='" & Val(LDiscount.Text) & "',Discount1='" & Val(LDiscount_II.Text) & "',PointDiscount='" & Val(PointsDiscount) & "',PointsCustomer=" & PCustomer & ",NetAmount='" & Val(LNetAmount.Text) & "',InvoiceValue='" & RoundApart & "',RoundedPaise='" & RoundedPaise & "',Systemname='" & Replace(MAINFORM.SERVERNAME.Text.Split("\")(0), "'", "''") & "',Status=0,TowardsVNo='',DiscountID=" & DiscA & ",Gross='" & Val(LGross.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',CashAccount=" & (CashA) & ",Remarks1='',CashReceipt='" & (CashR) & "',CashRefund='" & Val(LRefund.Text) & "',Message=N'" & Replace(TMessage.Text, "'", "''") & "' Where VNo='" & Replace(TInvoice.Text, "'", "''") & "'")
 
             If Responce_Value = True Then
@@ -202,11 +204,12 @@ SaveBody:
                 If Cmd_Execute(BodyInsertSql) = False Then
                     Responce_Value = Cmd_Execute("Delete from " & TABLE & "_Body where vno='" & Replace(TInvoice.Text, "'", "''") & "'")
                     Responce_Value = Cmd_Execute("Delete from " & TABLE & "_header where vno='" & Replace(TInvoice.Text, "'", "''") & "'")
+                    End_Save(False)
                     MsgBox(TInvoice.Text & " failed, please check the error") : LStatus.Text = "Please Check Line No " & RowNo + 1 : Exit Function
                 End If
             Next
 
-            If Responce_Value = True Then
+            If End_Save(Responce_Value) = True Then
                 LastBill = TInvoice.Text : Save_Netcharges(BType) : Sales_Return(TInvoice.Text, Val(LInvoicevalue.Text))
                 If Pointscustomer.Visible = True Then
                     Try
@@ -229,6 +232,7 @@ SaveBody:
                 MsgBox(TInvoice.Text & " Detailed Information,Can't Store,Check Your System Settings") : SaveHeader = False
             End If
         Else
+            End_Save(False)
             MsgBox(TInvoice.Text & " Header Information,Can't Store,Check Your System Settings") : SaveHeader = False
         End If
     End Function

@@ -551,6 +551,15 @@ Public Class RetailSmartagentTests
                      CtrlKey(screen, Keys.D)
                      Assert.Equal({"Wrong Password! Can't Delete It"}, Desk.Messages)
                      Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
+                     ' Saved again with a line the database refuses, it fails and the stored bill keeps its line.
+                     AnswerSearch(vno)
+                     Desk.Click(screen.BTNSearch)
+                     screen.PGrid.Rows(0).Cells("Remarks2").Value = "REFUSED"
+                     Refusing("Sales_Body", Sub() CtrlKey(screen, Keys.S), "Remarks2")
+                     Assert.Contains(vno & " failed, please check the error", Desk.Messages)
+                     Assert.Equal(1000D, CDec(HeaderRow(vno)("InvoiceValue")))
+                     Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
+                     Desk.Click(screen.BTNCancel)
                      AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
                      AnswerPassword("ADMIN", True)

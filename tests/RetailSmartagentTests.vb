@@ -567,6 +567,23 @@ Public Class RetailSmartagentTests
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
                      Assert.Equal(1, screen.PGrid.RowCount)
+                     ' A number typed with a quote in the search starts that series; its bill saves and loads back.
+                     AnswerSearch("O'1")
+                     CtrlKey(screen, Keys.H)
+                     Dim quoted As String = Part(screen, "TInvoice").Text
+                     Assert.StartsWith("O'1-", quoted)
+                     Type(screen.PGrid, 0, "Barcode", "RSA-905")
+                     Part(screen, "TCashreceipt").Text = "500"
+                     CtrlKey(screen, Keys.S)
+                     Assert.Equal(500D, CDec(HeaderRow(quoted)("InvoiceValue")))
+                     AnswerSearch(quoted)
+                     CtrlKey(screen, Keys.H)
+                     Assert.Equal(quoted, Part(screen, "TInvoice").Text)
+                     Assert.Equal("RSA BAT", screen.PGrid.Rows(0).Cells("Product").Value)
+                     Assert.Equal("500", Part(screen, "TCashreceipt").Text)
+                     AnswerPassword("ADMIN", True)
+                     Desk.Click(screen.BTNDELETE)
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Header Where VNo=@vno", False, "@vno", quoted))
                      Done(screen)
                  End Sub)
     End Sub

@@ -169,7 +169,7 @@ Partial Public Class MASTER_BILLCLEAR
             If e.KeyCode = Keys.N Then
                 BTNNew_Click(sender, e)
 
-            ElseIf e.KeyCode = Keys.H Then
+            ElseIf e.KeyCode = Keys.H And BTNSearch.Enabled Then
                 BTNSearch_Click(sender, e)
 
             ElseIf e.KeyCode = Keys.S Then

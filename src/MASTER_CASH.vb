@@ -805,7 +805,7 @@ EndSave:
                 EditToolStripButton_Click(sender, e)
             End If
             If e.KeyCode = Keys.D Then BTNDELETE_Click(sender, e)
-            If e.KeyCode = Keys.H Then BTNSearch_Click(sender, e)
+            If e.KeyCode = Keys.H And BTNSearch.Enabled Then BTNSearch_Click(sender, e)
 
             If e.KeyCode = Keys.T Then TDate_Click(sender, e)
         End If

@@ -254,7 +254,7 @@ Partial Public Class MASTER_CASHCLEAR
         If My.Computer.Keyboard.CtrlKeyDown Then
             If e.KeyCode = Keys.N Then
                 BTNNew_Click(sender, e)
-            ElseIf e.KeyCode = Keys.H Then
+            ElseIf e.KeyCode = Keys.H And BTNSearch.Enabled Then
                 BTNSearch_Click(sender, e)
             ElseIf e.KeyCode = Keys.S Then
                 BTNSave_Click(sender, e, "")

@@ -69,7 +69,7 @@ Partial Public Class MASTER_SALES_RETAIL_SMARTAGENT
                 End If
             End If
 
-            If e.KeyCode = Keys.H Then BTNSearch_Click(sender, e, "")
+            If e.KeyCode = Keys.H And BTNSearch.Enabled Then BTNSearch_Click(sender, e, "")
         End If
 
         If My.Computer.Keyboard.CtrlKeyDown Then

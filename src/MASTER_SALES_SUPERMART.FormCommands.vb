@@ -70,7 +70,7 @@ Partial Public Class MASTER_SALES_SUPERMART
             If e.KeyCode = Keys.D Then DELETEStripButton1_Click(sender, e)
             If e.KeyCode = Keys.R Then BTNReprint_Click(sender, e)
             If e.KeyCode = Keys.L Then BTNCancel_Click(sender, e)
-            If e.KeyCode = Keys.H Then BTNSearch_Click(sender, e)
+            If e.KeyCode = Keys.H And BTNSearch.Enabled Then BTNSearch_Click(sender, e)
         End If
         If e.KeyCode = Keys.F1 Then LPoint1_Click(sender, e)
         If e.KeyCode = Keys.F2 Then TDate_Click(sender, e)

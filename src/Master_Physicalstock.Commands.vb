@@ -251,7 +251,7 @@ Partial Public Class Master_Physicalstock
         If e.KeyCode = Keys.D And ctrl Then
             DELETEStripButton1_Click(sender, e)
         End If
-        If e.KeyCode = Keys.H And ctrl Then
+        If e.KeyCode = Keys.H And ctrl And BTNSearch.Enabled Then
             BTNSearch_Click(sender, e, "")
         End If
         If e.KeyCode = Keys.T And ctrl Then

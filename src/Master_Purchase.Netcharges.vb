@@ -131,7 +131,7 @@ Partial Public Class Master_Purchase
         If (e.KeyCode = Keys.N Or e.KeyCode = Keys.U Or e.KeyCode = Keys.K) And CTRL Then NewSales_Click(sender, e, True, False)
         If e.KeyCode = Keys.E And CTRL Then EditToolStripButton_Click(sender, e)
         If e.KeyCode = Keys.D And CTRL Then DELETEStripButton1_Click(sender, e)
-        If e.KeyCode = Keys.H And CTRL Then BTNSearch_Click(sender, e, "")
+        If e.KeyCode = Keys.H And CTRL And BTNSearch.Enabled Then BTNSearch_Click(sender, e, "")
         If e.KeyCode = Keys.T And CTRL Then SaveTemplate_Click(sender, e)
         If e.KeyCode = Keys.X And CTRL Then BTNOrder_Click(sender, e, "order")
         If e.KeyCode = Keys.Y And CTRL Then BTNOrder_Click(sender, e, "delivery")

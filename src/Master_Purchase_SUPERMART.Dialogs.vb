@@ -34,7 +34,7 @@ Partial Public Class Master_Purchase_SUPERMART
         If e.KeyCode = Keys.R And Ctrl Then RePrintToolStripButton1_Click(sender, e)
         If (e.KeyCode = Keys.N Or e.KeyCode = Keys.U Or e.KeyCode = Keys.K) And Ctrl = True Then NewSales_Click(sender, e, True, False)
         If e.KeyCode = Keys.D And Ctrl Then DELETEStripButton1_Click(sender, e)
-        If e.KeyCode = Keys.H And Ctrl Then BTNSearch_Click(sender, e)
+        If e.KeyCode = Keys.H And Ctrl And BTNSearch.Enabled Then BTNSearch_Click(sender, e)
         If e.KeyCode = Keys.T And Ctrl Then SaveTemplate_Click(sender, e)
         If e.KeyCode = Keys.F1 Then TAccount_Click(sender, e)
         If e.KeyCode = Keys.F9 Then TDate_Click(sender, e)

@@ -129,7 +129,7 @@ Partial Public Class Master_Sales
         If (e.KeyCode = Keys.N Or e.KeyCode = Keys.U) And CtrlDown Then NewSales_Click(sender, e, True)
         If e.KeyCode = Keys.E And CtrlDown Then WEditMode = True : EditToolStripButton_Click(Nothing, Nothing)
         ''SearchInvoice
-        If e.KeyCode = Keys.H And CtrlDown Then BTNSearch_Click(sender, e)
+        If e.KeyCode = Keys.H And CtrlDown And BTNSearch.Enabled Then BTNSearch_Click(sender, e)
         ''DELETE
         If e.KeyCode = Keys.D And CtrlDown Then DELETEStripButton1_Click(sender, e)
 

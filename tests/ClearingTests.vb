@@ -385,6 +385,18 @@ Public Class ClearingTests
                      Desk.Click(screen.BTNSearch)
                      Refused_Resave(screen, screen.PGrid, saved, 0)
                      screen.Close()
+                     ' Where search is for ADMIN only, a cashier's Ctrl+H opens no search either.
+                     Main.Usertype.Text = "CASHIER"
+                     Try
+                         WithOption("DISABLE_SEARCH_EXCEPT_ADMIN", "1", Sub()
+                                                                           Dim locked = Open(Of MASTER_BILLCLEAR)(Main.BillClearMenu)
+                                                                           Desk.CtrlKey(locked, Keys.H)
+                                                                           Assert.DoesNotContain("Unanswered SEARCHDIALOG", Desk.Messages)
+                                                                           locked.Close()
+                                                                       End Sub)
+                     Finally
+                         Main.Usertype.Text = "ADMIN"
+                     End Try
                  End Sub)
     End Sub
 

@@ -10,13 +10,13 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             PGrid.Rows.Clear()
             Dim Where As String = ""
             If OrderNo <> "" Then
-                Where = " And SB.ID In (Select ID From Orderreport Where VNo='" & VNo & "')"
+                Where = " And SB.ID In (Select ID From Orderreport Where VNo=@vno)"
 
             End If
             If TableName = "HOLD" Then
                 Where = " And SH.Username='" & Val(My.Forms.MAINFORM.Username.Tag) & "' and Sb.Username='" & Val(My.Forms.MAINFORM.Username.Tag) & "' "
             End If
-            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,IsNull(Inc_GrossRate,0) as Inc_GrossRate, IsNull(Inc_GrossDiscount,0) as Inc_GrossDiscount ,IsNull(Inc_Rate,0) as Inc_Rate,IsNull(SB.Remarks2,'') as Remarks2,IsNull(SB.Remarks3,'') as Remarks3,IsNull(SH.Remarks4,'') as Remarks4,IsNull(Message,'') as Message,SB.ID,IsNull(SH.PointsCustomer,0) as PointsCustomer, SB.Product,IsNull(deductionrate1,0) As Deductionrate1,IsNull(deductionamount1,0) As deductionamount1 ,IsNull(deductionrate2,0) As Deductionrate2,IsNull(deductionamount2,0) As deductionamount2 ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select BarCode From Master_Product Where ID=SB.Product) As BarCode,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,(Select Name From Master_Account Where ID=SH.Salesman) As HSalesmanName,SH.Salesman as HSaleman,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName,SH.Discount1,SH.Netamount as TNetamount,IsNull(SH.CashRefund,0)+IsNull(Sh.Invoicevalue,0) as CashReceived From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo='" & VNo & "' " & Where & " Order By sb.ID")
+            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,IsNull(Inc_GrossRate,0) as Inc_GrossRate, IsNull(Inc_GrossDiscount,0) as Inc_GrossDiscount ,IsNull(Inc_Rate,0) as Inc_Rate,IsNull(SB.Remarks2,'') as Remarks2,IsNull(SB.Remarks3,'') as Remarks3,IsNull(SH.Remarks4,'') as Remarks4,IsNull(Message,'') as Message,SB.ID,IsNull(SH.PointsCustomer,0) as PointsCustomer, SB.Product,IsNull(deductionrate1,0) As Deductionrate1,IsNull(deductionamount1,0) As deductionamount1 ,IsNull(deductionrate2,0) As Deductionrate2,IsNull(deductionamount2,0) As deductionamount2 ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select BarCode From Master_Product Where ID=SB.Product) As BarCode,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,(Select Name From Master_Account Where ID=SH.Salesman) As HSalesmanName,SH.Salesman as HSaleman,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName,SH.Discount1,SH.Netamount as TNetamount,IsNull(SH.CashRefund,0)+IsNull(Sh.Invoicevalue,0) as CashReceived From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo=@vno " & Where & " Order By sb.ID", "@vno", VNo)
             If DT.Rows.Count = 0 Then ViewData = True : Exit Sub
             Dim I, AccountType As Integer
             For I = 0 To DT.Rows.Count - 1
@@ -26,7 +26,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                     DateValue = DT.Rows(I)("Date")
                     TDate.Text = Format(DateValue, "dddd, dd,MMMM,yyyy")
                     TAccount.Tag = DT.Rows(I)("Account")
-                    NetchargeLBL.Text = SingleDouble("Select IsNull(Netcharges,0) From  " & TABLE & "_Header Where VNO='" & TInvoice.Text & "'")
+                    NetchargeLBL.Text = SingleDouble("Select IsNull(Netcharges,0) From  " & TABLE & "_Header Where VNO=@vno", "@vno", TInvoice.Text)
                     TAccount.Text = SingleString("Select Name From Master_Account Where ID='" & DT.Rows(I)("Account") & "'")
                     Try
                         LSalesman.Tag = DT.Rows(I)("HSaleman")
@@ -38,7 +38,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                     If AccountType = 1 Then
                         TCashreceipt = Val(DT.Rows(I)("CashReceived"))
                     Else
-                        TCashreceipt = Val(SingleDecimal("Select CashReceipt From Sales_Header Where VNo='" & TInvoice.Text & "'"))
+                        TCashreceipt = Val(SingleDecimal("Select CashReceipt From Sales_Header Where VNo=@vno", "@vno", TInvoice.Text))
                     End If
                     Dim BillDiscount, BillNetAmount, BillDiscountPercent As Decimal
                     Try
@@ -132,7 +132,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                 PGrid.Rows(I).Cells("Quantity").Value = Val(Math.Round(CDec(DT.Rows(I)("Quantity")), 4))
                 PGrid.Rows(I).Cells("Pricelist").Value = DT.Rows(I)("BPricelist")
                 If TableName.ToLower.Contains("salesorder") Or TableName.ToLower.Contains("deliverynote") Then
-                    Dim OrderQty As Decimal = SingleDecimal("Select Quantity From Orderreport Where VNo='" & VNo & "' And ID='" & DT.Rows(I)("ID") & "'")
+                    Dim OrderQty As Decimal = SingleDecimal("Select Quantity From Orderreport Where VNo=@vno And ID='" & DT.Rows(I)("ID") & "'", "@vno", VNo)
                     PGrid.Rows(I).Cells("Quantity").Value = OrderQty
                     PGrid.Rows(I).Cells("OrderDeliveryVNo").Value = VNo
 

@@ -271,6 +271,23 @@ Public Class SalesSmartagentTests
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
                      Assert.Equal(1, screen.PGrid.RowCount)
+                     ' A bill numbered in a series whose prefix has a quote, with a quote in a line's remarks,
+                     ' saves, loads back and saves again.
+                     screen.TInvoice.Tag = "O'"
+                     Desk.CtrlKey(screen, Keys.N)
+                     Type(screen.PGrid, 0, "Barcode", "SA-701")
+                     screen.PGrid.Rows(0).Cells("Remarks2").Value = "it's"
+                     vno = Part(screen, "TInvoice").Text
+                     Assert.Equal("O'-1", vno)
+                     Desk.CtrlKey(screen, Keys.S)
+                     Assert.Equal(500D, CDec(HeaderRow(vno)("InvoiceValue")))
+                     AnswerSearch(vno)
+                     Desk.CtrlKey(screen, Keys.H)
+                     Assert.Equal({vno, "SA BAT", "it's"}, {Part(screen, "TInvoice").Text, screen.PGrid.Rows(0).Cells("Product").Value, screen.PGrid.Rows(0).Cells("Remarks2").Value})
+                     Type(screen.PGrid, 0, "Quantity", "2")
+                     Desk.CtrlKey(screen, Keys.S)
+                     Assert.Equal(1000D, CDec(HeaderRow(vno)("InvoiceValue")))
+                     Assert.Equal({"it's:2"}, Lines(vno, "Remarks2, Quantity").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & Val(r(1))))
                      Done(screen)
                  End Sub)
     End Sub

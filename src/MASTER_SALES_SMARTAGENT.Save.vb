@@ -86,6 +86,9 @@ ReInsert:
                 Action = "insert"
             End If
         ElseIf Me.Mode = "VIEW" Then
+            ' The update, the old lines' delete and the lines' inserts run as one save, so a failed
+            ' insert leaves the stored bill as it was.
+            General_Class.Begin_Save()
             Saved = General_Class.Cmd_Execute("UPDATE " & TABLE & "_Header SET Remarks4=N'" & Val(LAdditional.Text) & "',Account=" & TAccount.Tag & ",Contra=1,Doctor=NULL,Patient=NULL,Pricelist='" & TPricelist.Text & "',Date='" & TransactionDate & "',BillTime='" & Tym & "',Quantity='" & Val(LQty.Text) & "',FreeProductQty='" & Val(LFreeQty.Text) & "',TotalItems='" & Val(PGrid.RowCount) & "',Tax='" & Val(LTax.Text) & "',Salesman=" & Salesman & ",Discount='" & Val(LDiscount.Text) & "',Discount1='" & Val(LDiscount_II.Text) & "',PointDiscount='" & Val(PointDisc) & "',PointsCustomer=" & PointsAccount & ",NetAmount='" & Val(LNetAmount.Text) & "',InvoiceValue='" & InvAmt & "',RoundedPaise='" & RoundedPaise & "',Systemname='" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "',Status=0,TowardsVNo='',DiscountID=" & DiscID & ",Gross='" & Val(LGross.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',CashAccount=" & CashAccount & ",Remarks1='',CashReceipt='" & CashReceipt & "',CashRefund='0',Message=N'" & TMessage.Text.Replace("'", "''") & "' Where VNo=@vno", "@vno", TInvoice.Text)
             If Saved = True Then
                 General_Class.Cmd_Execute("Delete from " & Me.TABLE & "_body where vno=@vno", "@vno", Me.TInvoice.Text)
@@ -109,11 +112,13 @@ ReInsert:
                 If General_Class.Cmd_Execute(BodyInsertSql, "@vno", TInvoice.Text, "@package", Convert.ToString(PGrid.Rows(j).Cells("Package").Value), "@pricelist", Convert.ToString(PGrid.Rows(j).Cells("Pricelist").Value), "@weightscale", Convert.ToString(PGrid.Rows(j).Cells("WeightScale").Value), "@remarks2", Convert.ToString(PGrid.Rows(j).Cells(Remarks2.Name).Value)) = False Then
                     Saved = General_Class.Cmd_Execute("Delete from " & Me.TABLE & "_Body where vno=@vno", "@vno", Me.TInvoice.Text)
                     Saved = General_Class.Cmd_Execute("Delete from " & Me.TABLE & "_header where vno=@vno", "@vno", Me.TInvoice.Text)
+                    General_Class.End_Save(False)
                     MsgBox(TInvoice.Text & " failed, please check the error")
                     LStatus.Text = "Please Check Line No " & j + 1
                     Return False
                 End If
             Next
+            Saved = General_Class.End_Save(Saved)
 
             If Saved = True Then
                 Save_Netcharges(AccountType)
@@ -143,6 +148,7 @@ ReInsert:
                 Return False
             End If
         Else
+            General_Class.End_Save(False)
             MsgBox(TInvoice.Text & " Header Information,Can't Store,Check Your System Settings")
             Return False
         End If

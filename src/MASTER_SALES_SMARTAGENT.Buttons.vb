@@ -30,7 +30,7 @@ Partial Public Class MASTER_SALES_SMARTAGENT
             If e.KeyCode = Keys.D Then BTNDELETE_Click(sender, e)
             If e.KeyCode = Keys.R Then BTNReprint_Click(sender, e)
             If e.KeyCode = Keys.L Then BTNCancel_Click(sender, e)
-            If e.KeyCode = Keys.H Then BTNSearch_Click(sender, e)
+            If e.KeyCode = Keys.H And BTNSearch.Enabled Then BTNSearch_Click(sender, e)
             If e.KeyCode = Keys.U Then Loadinfo()
         End If
         If My.Computer.Keyboard.AltKeyDown Then If e.KeyCode = Keys.R Then BTN_Refresh_Click(sender, e)

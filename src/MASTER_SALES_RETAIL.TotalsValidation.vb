@@ -132,7 +132,7 @@ Partial Public Class MASTER_SALES_RETAIL
         End If
         ' Only rows tagged 1 need a real batch. Other rows are overwritten with "BASE".
         If Val(PGrid.Rows(RowIndex).Tag) = 1 Then
-            If PGrid.Rows(RowIndex).Cells("BatchNO").Value.ToString() = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
+            If Convert.ToString(PGrid.Rows(RowIndex).Cells("BatchNO").Value) = "" Or Val(PGrid.Rows(RowIndex).Cells("BatchNO").Tag) = 0 Then
                 PGrid.Rows(RowIndex).Cells("BatchNO").ErrorText = "Invalid BatchNO"
                 FailedFields = FailedFields & "BatchNO;"
                 IsError = True

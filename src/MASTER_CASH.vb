@@ -540,6 +540,8 @@ Public Class MASTER_CASH
 
         If SingleInteger("Select Count(*) From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'", False) <> 0 Then
             If MsgBox("Want You Update Details?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                ' The update, the old lines' delete and the lines' inserts run as one save, so a failed insert leaves the stored voucher.
+                Begin_Save()
                 Saved = Cmd_Execute("UPDATE Cash_Header " & _
                                 " SET Contra='" & BTN_Type.Tag & "',Date='" & DateRPT & _
                                 "',Type='" & BTN_Type.Text & _
@@ -555,6 +557,7 @@ Public Class MASTER_CASH
                 Exit Sub
             End If
         Else
+            Begin_Save()
             Saved = Cmd_Execute("INSERT INTO Cash_Header" & _
                               "(" & _
                               "Date,Type," & _
@@ -622,13 +625,16 @@ EndSave:
                               SqlText(PGrid.Rows(i).Cells("Comment2").Value) & "','" & _
                               SqlText(PGrid.Rows(i).Cells("Comment3").Value) & "','" & Val(MAINFORM.Username.Tag) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & DateRPT & "','" & DateRPT & Format(Now, " hh:mm:ss ttt") & "' )") Then
                     If SmsAction = "insert" Then Saved = Cmd_Execute("Delete From Cash_Header Where VNO='" & SqlText(TVNo.Text) & "'")
+                    End_Save(False)
                     MsgBox("Invalid Details,Check Data File ")
                     Exit Sub
                 End If
             Next
+            If Not End_Save(Saved) Then MsgBox("Invalid Details,Check Data File ") : Exit Sub
             Saved_VNo = TVNo.Text
             MsgBox("Voucher No:" & TVNo.Text & " Stored")
         Else
+            End_Save(False)
             MsgBox("Invalid Details,Check Header File")
         End If
         If Saved Then

@@ -40,10 +40,13 @@ Partial Public Class Master_Physicalstock
         End If
         Dim Payauto As Integer = 0
         If Not CntAcc = 1 Then Payauto = SingleInteger("select isnull(Duedays,0)  from Master_Account  Where ID='" & TAccount.Tag & "'", False)
+        ' The header's insert or update, the old lines' delete and the lines' inserts run as one save, so a failed insert leaves the stored voucher as it was.
+        Begin_Save()
         If SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & SqlText(TInvoice.Text) & "'", False) = 0 Then
             SaveHeader = Cmd_Execute("INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,NetAmount,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,RefVNo,Salesman,Message,Remarks6)" & _
                                            "VALUES ('" & SqlText(TInvoice.Text) & "' ," & TAccount.Tag & " ," & Salestype.Tag & ",'STANDARD','" & InvDate & "' ,'" & InvTime & "' ,'" & QuantityLBL.Text & "','" & 0 & "','" & PGrid.RowCount - 1 & "','" & 0 & "','" & 0 & "','0','" & Val(InvoiceValueLBL.Text) & "','" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashReceipt & "','" & ActualRoundedValue & "','" & RoundedOffValue & "','',Null,'" & Val(0) & "','" & Val(0) & "','" & Val(BTN_Local_CompanyID.Tag) & "','',Null,N'','')")
             If SaveHeader = False Then
+                End_Save(False)
                 MsgBox(TInvoice.Text & " storing failed, please check the error")
                 Return False
             End If
@@ -106,6 +109,7 @@ Partial Public Class Master_Physicalstock
                                        " VALUES ('" & SqlText(TInvoice.Text) & "','" & PGrid.Rows(i).Cells("Product").Tag & "','" & SqlText(PGrid.Rows(i).Cells("Package").Value) & "'," & PGrid.Rows(i).Cells("BatchNO").Tag & ",'" & SqlText(PGrid.Rows(i).Cells("Salesrate").Value) & "','" & SqlText(PGrid.Rows(i).Cells("MRPRate").Value) & "' ,'" & SqlText(PGrid.Rows(i).Cells("Purchaserate").Value) & "','" & SqlText(PGrid.Rows(i).Cells("Gross").Value) & "','" & SqlText(PGrid.Rows(i).Cells("Quantity").Value) & "','" & SqlText(PGrid.Rows(i).Cells("Pricelist").Value) & "','" & SqlText(PGrid.Rows(i).Cells("UnitQty").Value) & "','" & PGrid.Rows(i).Cells("Unit").Tag & "'," & PGrid.Rows(i).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(i).Cells("FreeProductQty").Value) & "','" & Val(PGrid.Rows(i).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(i).Cells("DiscountAmount").Value) & "'," & PGrid.Rows(i).Cells("Tax").Tag & ",'" & SqlText(PGrid.Rows(i).Cells("TaxAmount").Value) & "','" & SqlText(PGrid.Rows(i).Cells("NetAmount").Value) & "'," & OrderDelvalues & " '" & Val(PGrid.Rows(i).Cells("Variance").Value) & "','" & SqlText(PGrid.Rows(i).Cells("WeightScale").Value) & "','" & Val(PGrid.Rows(i).Cells("Weight").Value) & "','" & Val(PGrid.Rows(i).Cells("inclrate").Value) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(BTN_Local_UserID.Tag) & "','" & MAINFORM.Systemname.Text & "','" & Val(PGrid.Rows(i).Cells("splinclrate").Value) & "','" & Val(PGrid.Rows(i).Cells("othercostrate1").Value) & "','" & Val(PGrid.Rows(i).Cells("othercostrate2").Value) & "','" & Val(PGrid.Rows(i).Cells("othercostamount1").Value) & "','" & Val(PGrid.Rows(i).Cells("othercostamount2").Value) & "','" & Val(PGrid.Rows(i).Cells("deductionrate1").Value) & "','" & Val(PGrid.Rows(i).Cells("deductionamount1").Value) & "')"
                 If Cmd_Execute(ExeQry) = False Then
                     SaveHeader = Cmd_Execute("Delete from " & TABLE & "_header where vno='" & SqlText(TInvoice.Text) & "'")
+                    End_Save(False)
                     MsgBox(TInvoice.Text & " failed, please check the error") : Return False
                 End If
                 Try
@@ -114,8 +118,9 @@ Partial Public Class Master_Physicalstock
                 End Try
 
             Next
-            If SaveHeader = True Then Return True Else MsgBox(TInvoice.Text & " failed, please check the error") : Return False
+            If End_Save(SaveHeader) = True Then Return True Else MsgBox(TInvoice.Text & " failed, please check the error") : Return False
         Else
+            End_Save(False)
             MsgBox(TInvoice.Text & " failed, please check the error") : Return False
         End If
     End Function

@@ -181,6 +181,16 @@ Public Class PhysicalstockTests
                      Desk.Click(screen.BTNSave)
                      Assert.Equal(120D, SingleDecimal("Select NetAmount From PhysicalStock_Header Where VNo='" & vno & "'"))
                      Assert.Equal(3D, SingleDecimal("Select Quantity From PhysicalStock_Body Where VNo='" & vno & "'"))
+                     ' Saved again with a line the database refuses, it fails and keeps its header and line.
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
+                     Fill(screen.PGrid, 0, "Quantity", "4")
+                     screen.PGrid.Rows(0).Cells("Package").Value = "REFUSED"
+                     Refusing("PhysicalStock_Body", Sub() Desk.Click(screen.BTNSave), "Package")
+                     Assert.Equal({vno & " failed, please check the error"}, Desk.Messages)
+                     Assert.Equal(120D, SingleDecimal("Select NetAmount From PhysicalStock_Header Where VNo='" & vno & "'"))
+                     Assert.Equal(3D, SingleDecimal("Select Quantity From PhysicalStock_Body Where VNo='" & vno & "'"))
+                     Desk.Click(screen.BTNCancel)
+                     Desk.Messages.Clear()
 
                      AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                      Assert.Contains("No: " & vno, Text(Printed(Sub() Desk.Click(screen.BTNReprint))))

@@ -53,11 +53,15 @@ Partial Public Class Master_Sales
       Else
          If AccountType% = 1 Then CASHACCOUNT$ = TAccount.Tag : CASHRECEIPT = Math.Round(Val(NetAmountLBL.Text)) Else CASHACCOUNT$ = "Null" : CASHRECEIPT = 0
       End If
+      ' The header, the old lines' delete and the lines run as one save, so a failed line leaves no
+      ' part of a new bill and leaves a stored bill as it was.
+      General_Class.Begin_Save()
       If General_Class.SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & SqlLiteral(TInvoice.Text) & "'", False) = 0 Then
 
          TrRan = General_Class.Cmd_Execute("INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,PointDiscount,PointsCustomer,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,Remarks1)" _
                 & "VALUES ('" & SqlLiteral(TInvoice.Text) & "' ," & TAccount.Tag & " ," & SalesType.Tag & " ," & TDoctor.Tag & " ," & TPatient.Tag & " ,'" & SqlLiteral(TPricelist.Text) & "','" & TDtTmPicker$ & "' ,'" & TNow$ & "' ,'" & SqlLiteral(QuantityLBL.Text) & "','" & SqlLiteral(FreeQuantityLBL.Text) & "','" & SqlLiteral(TotalItemLBL.Text) & "','" & SqlLiteral(TaxLBL.Text) & "','" & Val(DiscountLBL.Text) & "','" & Val(DiscountLBL1.Text) & "'," & Val(PointDiscountLBL.Text) & "," & PID$ & ",'" & SqlLiteral(NetAmountLBL.Text) & "', " & TSalesman.Tag & ", '" & SqlLiteral(MAINFORM.Systemname.Text) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CASHACCOUNT$ & ",'" & CASHRECEIPT & "','" & RoundedPaise & "','" & InvoiceValue & "','" & TTowardsvno.Text.Replace("'", "''") & "'," & DiscountAccountID$ & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "' ,'" & Val(MAINFORM.CompanyName.Tag) & "','" & PRESCRITIONNO$.Replace("'", "''") & "' )")
          If TrRan = False Then
+            General_Class.End_Save(False)
             MsgBox(TInvoice.Text & " storing failed, please check the error") : Return False
          End If
          Action = "insert"
@@ -92,10 +96,11 @@ Partial Public Class Master_Sales
                            SOMRSF$ & " Variance,Weightscale,Weight,Inclrate,Company,Systemname,Username,Remarks1) VALUES ('" &
             SqlLiteral(TInvoice.Text) & "','" & SqlLiteral(PGrid.Rows(I).Cells("Product").Tag) & "','" & SqlLiteral(PGrid.Rows(I).Cells("Package").Value) & "'," & PGrid.Rows(I).Cells("BatchNO").Tag & ",'" & SqlLiteral(PGrid.Rows(I).Cells("Salesrate").Value) & "','" & SqlLiteral(PGrid.Rows(I).Cells("MRPRate").Value) & "' ,'" & SqlLiteral(PGrid.Rows(I).Cells("Purchaserate").Value) & "','" & SqlLiteral(PGrid.Rows(I).Cells("Gross").Value) & "','" & SqlLiteral(PGrid.Rows(I).Cells("Quantity").Value) & "','" & SqlLiteral(PGrid.Rows(I).Cells("Pricelist").Value) & "','" & SqlLiteral(PGrid.Rows(I).Cells("UnitQty").Value) & "','" & SqlLiteral(PGrid.Rows(I).Cells("Unit").Tag) & "'," & PGrid.Rows(I).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(I).Cells("FreeProductQty").Value) & "'," & PGrid.Rows(I).Cells("Salesman").Tag & ",'" & Val(PGrid.Rows(I).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(I).Cells("DiscountAmount").Value) & "','" & SqlLiteral(PGrid.Rows(I).Cells("Tax").Tag) & "','" & SqlLiteral(PGrid.Rows(I).Cells("TaxAmount").Value) & "','" & SqlLiteral(PGrid.Rows(I).Cells("NetAmount").Value) & "'," & SOMRSFV$ & " '" & Val(PGrid.Rows(I).Cells("Variance").Value) & "','" & SqlLiteral(PGrid.Rows(I).Cells("WeightScale").Value) & "','" & Val(PGrid.Rows(I).Cells("Weight").Value) & "','" & Val(PGrid.Rows(I).Cells("inclrate").Value) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & Val(MAINFORM.Systemname.Text) & "','" & Val(BTN_Local_UserID.Tag) & "','" & Val(PGrid.Rows(I).Cells("Remarks1").Value) & "')"
 
-            If General_Class.Cmd_Execute(VariableSTR$) = False Then TrRan = General_Class.Cmd_Execute("Delete from " & TABLE & "_header where vno='" & SqlLiteral(TInvoice.Text) & "'") : MsgBox(TInvoice.Text & " failed, please check the error") : Return False
+            If General_Class.Cmd_Execute(VariableSTR$) = False Then TrRan = General_Class.Cmd_Execute("Delete from " & TABLE & "_header where vno='" & SqlLiteral(TInvoice.Text) & "'") : General_Class.End_Save(False) : MsgBox(TInvoice.Text & " failed, please check the error") : Return False
 
-         Next : If TrRan = True Then Save_Netcharges(AccountType%) : Return True Else MsgBox(TInvoice.Text & " failed, please check the error") : Return False
+         Next : If General_Class.End_Save(TrRan) = True Then Save_Netcharges(AccountType%) : Return True Else MsgBox(TInvoice.Text & " failed, please check the error") : Return False
       Else
+         General_Class.End_Save(False)
          MsgBox(TInvoice.Text & " failed, please check the error")
          Return False
       End If

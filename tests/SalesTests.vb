@@ -278,6 +278,15 @@ Public Class SalesTests
                      Type(screen.PGrid, 0, "Quantity", "3")
                      screen.BTNSave.PerformClick()
                      Assert.Equal({CObj(150D), 3D}, {Header(vno, "NetAmount")(0), Lines(vno, "Quantity").Rows.Cast(Of DataRow).Single()(0)})
+                     ' Saved again with a line the database refuses, it fails and keeps its header and line.
+                     AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
+                     AnswerPassword("ADMIN", True)
+                     screen.BTNEdit.PerformClick()
+                     Type(screen.PGrid, 0, "Quantity", "4")
+                     screen.PGrid.Rows(0).Cells("Package").Value = "REFUSED"
+                     Refusing("Sales_Body", Sub() screen.BTNSave.PerformClick(), "Package")
+                     Assert.Contains(vno & " failed, please check the error", Desk.Messages)
+                     Assert.Equal({CObj(150D), 3D}, {Header(vno, "NetAmount")(0), Lines(vno, "Quantity").Rows.Cast(Of DataRow).Single()(0)})
 
                      ' The number typed in the number box, and Enter.
                      screen.TInvoice.Text = vno

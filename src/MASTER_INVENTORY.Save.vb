@@ -130,6 +130,8 @@ Partial Public Class MASTER_INVENTORY
         ElseIf Old.Rows.Count > 0 And Val(MAINFORM.GENERAL_OPTIONS_1("SALESCASHDIALOG") & "") = 1 Then
             CashAccount = Old.Rows(0)("CashAccount") : CashReceipt = CDec(Val(Old.Rows(0)("CashReceipt") & ""))
         End If
+        ' The deletes and the inserts run as one save, so a failed insert leaves the stored voucher.
+        Begin_Save()
         For Each Part As String In {"_Body", "_Header"}
             Cmd_Execute("Delete From " & TABLE & Part & " Where VNo=@vno", "@vno", TInvoice.Text)
         Next
@@ -140,7 +142,7 @@ Partial Public Class MASTER_INVENTORY
             {"Discount", Val(DiscountLBL.Text)}, {"Discount1", Val(DiscountLBL1.Text)}, {"PointDiscount", Val(PointDiscountLBL.Text)}, {"PointsCustomer", CInt(Val(PointsIDLbl.Tag & ""))},
             {"Netcharges", Val(NetchargeLBL.Text)}, {"NetAmount", Net}, {"InvoiceValue", Invoice}, {"RoundedPaise", Invoice - Net}, {"CashAccount", CashAccount}, {"CashReceipt", CashReceipt},
             {"Systemname", MAINFORM.Systemname.Text}, {"Username", CInt(Val(BTN_Local_UserID.Tag & ""))}, {"Company", CInt(Val(MAINFORM.CompanyName.Tag & ""))}, {"Status", If(Action = "insert", 1, 0)}}
-        If Not Insert_Row(TABLE & "_Header", Header) Then MsgBox(TInvoice.Text & " storing failed, please check the error") : Return False
+        If Not Insert_Row(TABLE & "_Header", Header) Then End_Save(False) : MsgBox(TInvoice.Text & " storing failed, please check the error") : Return False
         For I As Integer = 0 To PGrid.RowCount - 2
             Dim R As DataGridViewRow = PGrid.Rows(I)
             ' A line pulled from a sales order, material request or delivery note keeps its number.
@@ -156,10 +158,12 @@ Partial Public Class MASTER_INVENTORY
             Next
             If Not Insert_Row(TABLE & "_Body", Line) Then
                 Cmd_Execute("Delete From " & TABLE & "_Header Where VNo=@vno", "@vno", TInvoice.Text)
+                End_Save(False)
                 MsgBox(TInvoice.Text & " failed, please check the error")
                 Return False
             End If
         Next
+        If Not End_Save(True) Then MsgBox(TInvoice.Text & " failed, please check the error") : Return False
         Save_Netcharges(PartyType)
         Return True
     End Function

@@ -292,6 +292,17 @@ Public Class InventoryTests
                      Assert.Equal({CObj(165D), 15D, ID("Master_Account", "IV EDIT MAN")}, Header(vno, "NetAmount, Netcharges, Salesman"))
                      Assert.Equal({CObj(15D), "FREIGHT"}, Get_Datatable("Select Amount, Remarks6 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows.Cast(Of DataRow).Single().ItemArray)
                      Assert.Equal({CObj(3D), ID("Master_Account", "IV LINEMAN")}, Lines(vno, "Quantity, Salesman").Rows.Cast(Of DataRow).Single().ItemArray)
+                     ' Saved again with a line the database refuses, it fails and keeps its header and line.
+                     AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
+                     AnswerPassword("ADMIN", True)
+                     screen.BTNEdit.PerformClick()
+                     Fill(screen.PGrid, 0, "Quantity", "4")
+                     screen.PGrid.Rows(0).Cells("Package").Value = "REFUSED"
+                     Refusing("Sales_Body", Sub() screen.BTNSave.PerformClick(), "Package")
+                     Assert.Contains(vno & " failed, please check the error", Desk.Messages)
+                     Assert.Equal({CObj(165D), 15D, ID("Master_Account", "IV EDIT MAN")}, Header(vno, "NetAmount, Netcharges, Salesman"))
+                     Assert.Equal({CObj(3D), ID("Master_Account", "IV LINEMAN")}, Lines(vno, "Quantity, Salesman").Rows.Cast(Of DataRow).Single().ItemArray)
+                     screen.BTNCancel.PerformClick()
                      screen.Close()
                  End Sub)
     End Sub

@@ -59,13 +59,16 @@ Partial Public Class MASTER_SALES_SUPERMART
         Dim Duedays As Integer = 0
         If Accounttype <> 1 Then Duedays = General_Class.SingleInteger("select isnull(Duedays,0)  from Master_Account  Where ID='" & TAccount.Tag & "'", False)
 
+        ' The header, the old lines' delete and the lines run as one save, so a failed line leaves no part
+        ' of a new bill and leaves a stored bill as it was.
+        General_Class.Begin_Save()
         If General_Class.SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & SqlText(TInvoice.Text) & "' " & SearchStr, False) = 0 Then
             Stored = General_Class.Cmd_Execute("INSERT INTO " & TABLE & "_Header" & _
                         "(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,PointDiscount,PointsCustomer,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,Remarks1,CashRefund,Billingtime,Remarks6)" & _
                         "VALUES ('" & SqlText(TInvoice.Text) & "' ," & TAccount.Tag & " ," & Salestype.Tag & " ,NULL ,NULL ,'" & SqlText(TPricelist.Text) & "','" & Dateissue & "' ,'" & Timeissue & "' ,'" & Val(LQty.Text) & "','" & Val(LFreeQty.Text) & "','" & Val(PGrid.RowCount) & "','" & Val(LTax.Text) & "','" & Val(LDiscount.Text) & "','" & Val(LDiscount_II.Text) & "'," & Val(Points) & "," & PointsCustomerID & ",'" & Val(LNetamount.Text) & "', " & Val(MAINFORM.Username.Tag) & ", '" & SqlText(MAINFORM.Systemname.Text) & "','" & Val(MAINFORM.Username.Tag) & "',1," & Cash_Account & ",'" & Cashreceipt & "','" & RoundingPaise & "','" & InvoiceValue & "',''," & DiscountAccount & ",'" & Val(Grossamount) & "','" & 0 & "' ,'" & Val(MAINFORM.CompanyName.Tag) & "','','" & Val(LRefund.Text) & "','" & Dateissue & Format(Now, " hh:mm:ss ttt") & "','" & Val(Duedays) & "' )")
 
 
-            If Stored = False Then MsgBox(TInvoice.Text & " storing failed, please check the error") : Return Stored
+            If Stored = False Then General_Class.End_Save(False) : MsgBox(TInvoice.Text & " storing failed, please check the error") : Return Stored
             Action = "insert"
         Else
             Stored = General_Class.Cmd_Execute("UPDATE " & TABLE & "_Header SET " & _
@@ -90,13 +93,14 @@ Partial Public Class MASTER_SALES_SUPERMART
                         "VALUES ('" & SqlText(TInvoice.Text) & "','" & SqlText(PGrid.Rows(p).Cells("Product").Tag) & "','" & SqlText(PGrid.Rows(p).Cells("Package").Value) & "'," & PGrid.Rows(p).Cells("BatchNO").Tag & ",'" & SqlText(PGrid.Rows(p).Cells("Salesrate").Value) & "','" & SqlText(PGrid.Rows(p).Cells("MRPRate").Value) & "' ,'" & SqlText(PGrid.Rows(p).Cells("Purchaserate").Value) & "','" & Val(PGrid.Rows(p).Cells("Gross").Value) & "','" & Val(PGrid.Rows(p).Cells("Quantity").Value) & "','" & SqlText(PGrid.Rows(p).Cells("Pricelist").Value) & "','" & SqlText(PGrid.Rows(p).Cells("UnitQty").Value) & "','" & SqlText(PGrid.Rows(p).Cells("Unit").Tag) & "'," & PGrid.Rows(p).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(p).Cells("FreeProductQty").Value) & "'," & PGrid.Rows(p).Cells("Salesman").Tag & ",'" & Val(PGrid.Rows(p).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(p).Cells("DiscountAmount").Value) & "'," & PGrid.Rows(p).Cells("Tax").Tag & ",'" & Val(PGrid.Rows(p).Cells("TaxAmount").Value) & "','" & Val(PGrid.Rows(p).Cells("NetAmount").Value) & "','" & Val(PGrid.Rows(p).Cells("Variance").Value) & "','" & SqlText(PGrid.Rows(p).Cells("WeightScale").Value) & "','" & Val(PGrid.Rows(p).Cells("Weight").Value) & "','" & Val(PGrid.Rows(p).Cells("inclrate").Value) & "','" & Val(MAINFORM.CompanyName.Tag) & "','" & Val(MAINFORM.Systemname.Text) & "','" & Val(MAINFORM.Username.Tag) & "','" & Val(PGrid.Rows(p).Cells("Remarks1").Value) & "')"
                 If General_Class.Cmd_Execute(insert) = False Then
                     Stored = General_Class.Cmd_Execute("Delete from " & TABLE & "_header where vno='" & SqlText(TInvoice.Text) & "'")
+                    General_Class.End_Save(False)
                     MsgBox(TInvoice.Text & " failed, please check the error") : LStatus.Text = "Please Check Line No " & p + 1
                     Return False
                 End If
             Next
         End If
 
-        If Stored Then
+        If General_Class.End_Save(Stored) Then
 
             Try
                 If Val(LPointsCustomer.Tag) <> 0 Then General_Class.Cmd_Execute("update master_account set pointscredit=" & Val(LBalancepoint.Text) & " Where Id='" & Val(LPointsCustomer.Tag) & "'")

@@ -358,6 +358,24 @@ Public Class SalesSupermartTests
                      Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
                      Assert.Equal("520.00", Header(vno, "InvoiceValue"))
                      Assert.Equal(2, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
+                     ' Saved again with a line the database refuses, it fails and keeps its header and lines.
+                     AnswerSearch(vno)
+                     Desk.Click(screen.BTNSearch)
+                     screen.PGrid.Rows(1).Cells("Package").Value = "REFUSED"
+                     Pay(screen, "520")
+                     Refusing("Sales_Body", Sub() Desk.Key(screen.TCashreceipt, Keys.Enter), "Package")
+                     Assert.Contains(vno & " failed, please check the error", Desk.Messages)
+                     Assert.Equal("520.00", Header(vno, "InvoiceValue"))
+                     Assert.Equal(2, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
+                     ' A new bill whose second line the database refuses leaves none of its lines stored.
+                     Desk.Click(screen.BTNCancel)
+                     Scan(screen.TBatchNo, "SH-XL")
+                     Scan(screen.TBatchNo, "SM SEARCH GHEE")
+                     screen.PGrid.Rows(1).Cells("Package").Value = "REFUSED"
+                     Refusing("Sales_Body", Sub() Pay(screen, "410"), "Package")
+                     Dim refused As String = Part(screen, "TInvoice").Text
+                     Assert.Contains(refused & " failed, please check the error", Desk.Messages)
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Body Where VNo=@vno", False, "@vno", refused))
                      Done(screen)
                  End Sub)
     End Sub

@@ -10,14 +10,14 @@ Partial Public Class MASTER_SALES_SUPERMART
 
             Dim ExtraFilter As String = ""
             If OrderNo <> "" Then
-                ExtraFilter = " And SB.ID In (Select ID From Orderreport Where VNo='" & VNo & "')"
+                ExtraFilter = " And SB.ID In (Select ID From Orderreport Where VNo=@vno)"
             End If
 
             If TableName = "HOLD" Then
                 ExtraFilter = " And SH.Username='" & Val(MAINFORM.Username.Tag) & "' and Sb.Username='" & Val(MAINFORM.Username.Tag) & "' "
             End If
 
-            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,SB.ID,IsNull(SH.PointsCustomer,0) as PointsCustomer, SB.Product ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName,SH.Discount1,SH.Netamount as TNetamount,IsNull(SH.CashRefund,0)+IsNull(Sh.Invoicevalue,0) as CashReceived From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo='" & VNo & "' " & ExtraFilter & " Order By sb.ID")
+            DT = Get_Datatable("Select IsNull(SB.Remarks1,'') as Remarks1,SB.ID,IsNull(SH.PointsCustomer,0) as PointsCustomer, SB.Product ,sb.inclrate,Sb.Weightscale,sb.weight,SH.TowardsVNo,SH.Pricelist,SB.Pricelist as BPriceList,IsNull(SB.Gross,0) As Gross,SB.Package,SB.BatchNo as BatchID,(Select BatchNo From Master_BatchList Where ID=SB.BatchNo) as BatchNo,IsNull(SB.DiscountRate,0) As DiscountRate,IsNull(SB.DiscountAmount,0)  As DiscountAmount,IsNull(SB.PurchaseRate,0)  As PurchaseRate,IsNull(SB.MRPRate,0)  As  MRPRate,IsNull(SB.SalesRate,0)  As SalesRate,IsNull(SB.Quantity,0)  As Quantity,SB.Unit,IsNull(SB.UnitQty,0)  As  UnitQty,(Select Name From Master_Product Where ID=SB.FreeProduct) As FreeProductName,IsNull((Select Name From Master_Size Where ID=(Select Min(Size) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BSize,IsNull((Select Name From Master_Pattern Where ID=(Select Min(Pattern) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BPattern,IsNull((Select Name From Master_Style Where ID=(Select Min(Style) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BStyle,IsNull((Select Name From Master_Color Where ID=(Select Min(Color) From Master_BatchList  Where SB.BatchNo =ID)),'') AS BColor,(Select Name From Master_Account Where ID=SB.Salesman) As SalesmanName,SB.FreeProduct,SB.Salesman,IsNull(SB.FreeProductQty,0)  As FreeProductQty ,SB.TAX,IsNull(SB.TAXAmount,0)  As TAXAmount,IsNull(SB.NetAmount,0) As NetAmount,SH.Account,SH.Salesman,SH.Doctor,SH.Patient ,SH.Date,isnull(sb.othercostrate1,0) as othercostrate1,isnull(sb.othercostrate2,0) as othercostrate2,isnull(sb.othercostamount1,0) as othercostamount1,isnull(sb.othercostamount2,0) as othercostamount2,IsNull(sh.UserName,0) as UserName,SH.Discount1,SH.Netamount as TNetamount,IsNull(SH.CashRefund,0)+IsNull(Sh.Invoicevalue,0) as CashReceived From " & TableName & "_Header SH Right Join " & TableName & "_Body SB On SH.VNo =SB.VNo Where SH.VNo=@vno " & ExtraFilter & " Order By sb.ID", "@vno", VNo)
             If DT.Rows.Count = 0 Then VIEWDATA = True : Exit Sub
             For I As Integer = 0 To DT.Rows.Count - 1 Step +1
 
@@ -38,7 +38,7 @@ Partial Public Class MASTER_SALES_SUPERMART
                     If AccountType = 1 Then
                         TCashreceipt.Text = Val(DT.Rows(I).Item("CashReceived"))
                     Else
-                        TCashreceipt.Text = Val(SingleDecimal("Select CashReceipt From " & TableName & "_Header Where VNo='" & TInvoice.Text & "'"))
+                        TCashreceipt.Text = Val(SingleDecimal("Select CashReceipt From " & TableName & "_Header Where VNo=@vno", "@vno", TInvoice.Text))
                     End If
                     TCashreceipt.Tag = "old"
 
@@ -120,7 +120,7 @@ Partial Public Class MASTER_SALES_SUPERMART
                 PGrid.Rows(I).Cells("Pricelist").Value = DT.Rows(I).Item("BPricelist")
                 If TableName.ToLower.Contains("salesorder") Or TableName.ToLower.Contains("deliverynote") Then
                     Dim Qty As New Decimal
-                    Qty = SingleDecimal("Select Quantity From Orderreport Where VNo='" & VNo & "' And ID='" & DT.Rows(I).Item("ID") & "'")
+                    Qty = SingleDecimal("Select Quantity From Orderreport Where VNo=@vno And ID='" & DT.Rows(I).Item("ID") & "'", "@vno", VNo)
                     PGrid.Rows(I).Cells("Quantity").Value = Qty
                     PGrid.Rows(I).Cells("OrderDeliveryVNo").Value = VNo
 

@@ -68,11 +68,15 @@ Partial Public Class Master_Purchase
         End If
         Dim InvDate = CStr(Format(TDate.Value, "MM/dd/yyyy"))
         Dim BillTime = CStr(Format(Now, "hh:mm:ss"))
+        ' The header, the old lines' delete and the lines run as one save, so a failed line leaves no
+        ' part of a new voucher and leaves a stored voucher as it was.
+        General_Class.Begin_Save()
         If General_Class.SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & TInvoice.Text & "'", False) = 0 Then
             PostString = "INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,ESTIMATEVALUE,RefVNo)" & _
                                 "VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & SalesType.Tag & " ," & TDoctor.Tag & " ," & TPatient.Tag & " ,'" & TPricelist.Text & "','" & InvDate & "' ,'" & BillTime & "' ,'" & QuantityLBL.Text & "','" & FreeQuantityLBL.Text & "','" & TotalItemLBL.Text & "','" & TaxLBL.Text & "','" & DiscountLBL.Text & "','" & DiscountLBL1.Text & "','" & NetAmountLBL.Text & "', " & TSalesman.Tag & ", '" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashRec & "','" & RoundOffValue & "','" & InvoiceValue & "','" & TTowardsvno.Text & "'," & DiscountAccountID & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(EstNetamountLBL.Text) & "','" & BTNGrnvoucher.Text & "')"
             SaveStatus = General_Class.Cmd_Execute(PostString)
             If Not SaveStatus Then
+                General_Class.End_Save(False)
                 MsgBox(TInvoice.Text & " storing failed, please check the error", MsgBoxStyle.OkOnly) : SaveHeader = False : Exit Function
             End If
 
@@ -145,16 +149,18 @@ Partial Public Class Master_Purchase
 
                 If Not General_Class.Cmd_Execute(PostString) Then
                     SaveStatus = General_Class.Cmd_Execute("Delete from " & TABLE & "_header where vno='" & TInvoice.Text & "'")
+                    General_Class.End_Save(False)
                     MsgBox(TInvoice.Text & " failed, please check the error", MsgBoxStyle.OkOnly) : SaveHeader = False : Exit Function
                 End If
             Next
-            If SaveStatus Then
+            If General_Class.End_Save(SaveStatus) Then
                 Save_Netcharges(AccountType)
                 SaveHeader = True : Exit Function
             Else
                 MsgBox(TInvoice.Text & " failed, please check the error", MsgBoxStyle.OkOnly) : SaveHeader = False : Exit Function
             End If
         Else
+            General_Class.End_Save(False)
             MsgBox(TInvoice.Text & " failed, please check the error", MsgBoxStyle.OkOnly) : SaveHeader = False : Exit Function
 
         End If

@@ -285,6 +285,16 @@ Public Class PurchaseTests
                      Fill(screen.PGrid, 0, "Quantity", "3")
                      screen.BTNSave.PerformClick()
                      Assert.Equal({CObj(120D), 3D}, {Header(vno, "NetAmount", "PURCHASE")(0), Lines(vno, "Quantity", "PURCHASE").Rows.Cast(Of DataRow).Single()(0)})
+                     ' Saved again with a line the database refuses, it fails and keeps its header and line.
+                     AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
+                     screen.BTNEdit.PerformClick()
+                     Fill(screen.PGrid, 0, "Quantity", "5")
+                     screen.PGrid.Rows(0).Cells("Package").Value = "REFUSED"
+                     Refusing("Purchase_Body", Sub() screen.BTNSave.PerformClick(), "Package")
+                     Assert.Equal({vno & " failed, please check the error"}, Desk.Messages)
+                     Assert.Equal({CObj(120D), 3D}, {Header(vno, "NetAmount", "PURCHASE")(0), Lines(vno, "Quantity", "PURCHASE").Rows.Cast(Of DataRow).Single()(0)})
+                     screen.BTNCancel.PerformClick()
+                     Desk.Messages.Clear()
 
                      AnswerSearch(vno, Sub() Desk.CtrlKey(screen, Keys.H))
                      Assert.Contains("No: " & vno, Text(Printed(Sub() screen.BTNReprint.PerformClick())))

@@ -36,7 +36,7 @@ Partial Public Class Master_Purchase
 
         If MAINFORM.GENERAL_OPTIONS_1("PURCHASECASHDIALOG") = 1 Then
             Dim SavedAccountType As Integer
-            SavedAccountType = General_Class.SingleInteger("Select Accounttype From Master_Account Where ID=(Select Account From " & TABLE & "_Header Where VNO='" & TInvoice.Text & "')", False)
+            SavedAccountType = General_Class.SingleInteger("Select Accounttype From Master_Account Where ID=(Select Account From " & TABLE & "_Header Where VNO=@vno)", False, "@vno", TInvoice.Text)
 
             If AccountType = 1 Then
                 CashAcc = TAccount.Tag
@@ -46,8 +46,8 @@ Partial Public Class Master_Purchase
                     CashAcc = "Null"
                     CashRec = 0
                 Else
-                    CashAcc = General_Class.SingleInteger("Select Cashaccount From " & TABLE & "_Header Where VNO='" & TInvoice.Text & "'", False)
-                    CashRec = General_Class.SingleInteger("Select CashReceipt From " & TABLE & "_Header Where VNO='" & TInvoice.Text & "'", False)
+                    CashAcc = General_Class.SingleInteger("Select Cashaccount From " & TABLE & "_Header Where VNO=@vno", False, "@vno", TInvoice.Text)
+                    CashRec = General_Class.SingleInteger("Select CashReceipt From " & TABLE & "_Header Where VNO=@vno", False, "@vno", TInvoice.Text)
 
                     If CDbl(CashAcc) = 0 Then
                         CashAcc = "Null"
@@ -71,10 +71,10 @@ Partial Public Class Master_Purchase
         ' The header, the old lines' delete and the lines run as one save, so a failed line leaves no
         ' part of a new voucher and leaves a stored voucher as it was.
         General_Class.Begin_Save()
-        If General_Class.SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & TInvoice.Text & "'", False) = 0 Then
+        If General_Class.SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO=@vno", False, "@vno", TInvoice.Text) = 0 Then
             PostString = "INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Doctor,Patient,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,NetAmount,Salesman,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,ESTIMATEVALUE,RefVNo)" & _
-                                "VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & SalesType.Tag & " ," & TDoctor.Tag & " ," & TPatient.Tag & " ,'" & TPricelist.Text & "','" & InvDate & "' ,'" & BillTime & "' ,'" & QuantityLBL.Text & "','" & FreeQuantityLBL.Text & "','" & TotalItemLBL.Text & "','" & TaxLBL.Text & "','" & DiscountLBL.Text & "','" & DiscountLBL1.Text & "','" & NetAmountLBL.Text & "', " & TSalesman.Tag & ", '" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashRec & "','" & RoundOffValue & "','" & InvoiceValue & "','" & TTowardsvno.Text & "'," & DiscountAccountID & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(EstNetamountLBL.Text) & "','" & BTNGrnvoucher.Text & "')"
-            SaveStatus = General_Class.Cmd_Execute(PostString)
+                                "VALUES (@vno ," & TAccount.Tag & " ," & SalesType.Tag & " ," & TDoctor.Tag & " ," & TPatient.Tag & " ,'" & TPricelist.Text & "','" & InvDate & "' ,'" & BillTime & "' ,'" & QuantityLBL.Text & "','" & FreeQuantityLBL.Text & "','" & TotalItemLBL.Text & "','" & TaxLBL.Text & "','" & DiscountLBL.Text & "','" & DiscountLBL1.Text & "','" & NetAmountLBL.Text & "', " & TSalesman.Tag & ", '" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashRec & "','" & RoundOffValue & "','" & InvoiceValue & "','" & TTowardsvno.Text & "'," & DiscountAccountID & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(EstNetamountLBL.Text) & "','" & BTNGrnvoucher.Text & "')"
+            SaveStatus = General_Class.Cmd_Execute(PostString, "@vno", TInvoice.Text)
             If Not SaveStatus Then
                 General_Class.End_Save(False)
                 MsgBox(TInvoice.Text & " storing failed, please check the error", MsgBoxStyle.OkOnly) : SaveHeader = False : Exit Function
@@ -86,10 +86,10 @@ Partial Public Class Master_Purchase
             If MAINFORM.GENERAL_OPTIONS_1("EDITCOMPANYUSER") = 1 Then
                 Userfields = ",Username='" & Val(BTN_Local_UserID.Tag) & "',Company='" & Val(BTN_Local_CompanyID.Tag) & "'"
             End If
-            PostString = "UPDATE " & TABLE & "_Header SET Account=" & TAccount.Tag & ",Contra=" & SalesType.Tag & ",Doctor=" & TDoctor.Tag & ",Patient=" & TPatient.Tag & ",Pricelist='" & TPricelist.Text & "',Date='" & InvDate & "',BillTime='" & BillTime & "',Quantity='" & QuantityLBL.Text & "',FreeProductQty='" & FreeQuantityLBL.Text & "',TotalItems='" & TotalItemLBL.Text & "',Tax='" & TaxLBL.Text & "',Discount='" & DiscountLBL.Text & "',Discount1='" & DiscountLBL1.Text & "',NetAmount='" & NetAmountLBL.Text & "',Salesman=" & TSalesman.Tag & ",Systemname='" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "'" & Userfields & ",Status=0,TowardsVNo='" & TTowardsvno.Text & "',DiscountID=" & DiscountAccountID & ",Gross='" & Val(GrossLBL.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',InvoiceValue='" & InvoiceValue & "',RoundedPaise='" & RoundOffValue & "',CashAccount=" & CashAcc & ",CashReceipt='" & CashRec & "',ESTIMATEVALUE='" & Val(EstNetamountLBL.Text) & "'  Where VNo='" & TInvoice.Text & "'"
-            SaveStatus = General_Class.Cmd_Execute(PostString)
+            PostString = "UPDATE " & TABLE & "_Header SET Account=" & TAccount.Tag & ",Contra=" & SalesType.Tag & ",Doctor=" & TDoctor.Tag & ",Patient=" & TPatient.Tag & ",Pricelist='" & TPricelist.Text & "',Date='" & InvDate & "',BillTime='" & BillTime & "',Quantity='" & QuantityLBL.Text & "',FreeProductQty='" & FreeQuantityLBL.Text & "',TotalItems='" & TotalItemLBL.Text & "',Tax='" & TaxLBL.Text & "',Discount='" & DiscountLBL.Text & "',Discount1='" & DiscountLBL1.Text & "',NetAmount='" & NetAmountLBL.Text & "',Salesman=" & TSalesman.Tag & ",Systemname='" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "'" & Userfields & ",Status=0,TowardsVNo='" & TTowardsvno.Text & "',DiscountID=" & DiscountAccountID & ",Gross='" & Val(GrossLBL.Text) & "',Netcharges='" & Val(NetchargeLBL.Text) & "',InvoiceValue='" & InvoiceValue & "',RoundedPaise='" & RoundOffValue & "',CashAccount=" & CashAcc & ",CashReceipt='" & CashRec & "',ESTIMATEVALUE='" & Val(EstNetamountLBL.Text) & "'  Where VNo=@vno"
+            SaveStatus = General_Class.Cmd_Execute(PostString, "@vno", TInvoice.Text)
             If SaveStatus Then
-                General_Class.Cmd_Execute("Delete from " & TABLE & "_body where vno='" & TInvoice.Text & "'")
+                General_Class.Cmd_Execute("Delete from " & TABLE & "_body where vno=@vno", "@vno", TInvoice.Text)
             End If
             Action = "update"
         End If
@@ -145,10 +145,10 @@ Partial Public Class Master_Purchase
                 Catch ex As Exception
 
                 End Try
-                PostString = "INSERT INTO " & TABLE & "_Body (VNo,Product,Package,BatchNo,SalesRate,MRPRate,Purchaserate,UnitPurchaserate,Gross,Quantity,Pricelist,UnitQty,Unit,FreeProduct,FreeProductQty,DiscountRate,DiscountAmount,Tax,TaxAmount,NetAmount," & fileds & " Variance,Weightscale,Weight,Inclrate,Company,Username,Systemname) VALUES ('" & TInvoice.Text & "','" & PGrid.Rows(i).Cells("Product").Tag & "','" & PGrid.Rows(i).Cells("Package").Value & "'," & PGrid.Rows(i).Cells("BatchNO").Tag & ",'" & PGrid.Rows(i).Cells("Salesrate").Value & "','" & PGrid.Rows(i).Cells("MRPRate").Value & "' ,'" & PGrid.Rows(i).Cells("Purchaserate").Value & "','" & Val(rateGr) & "','" & PGrid.Rows(i).Cells("Gross").Value & "','" & PGrid.Rows(i).Cells("Quantity").Value & "','" & PGrid.Rows(i).Cells("Pricelist").Value & "','" & PGrid.Rows(i).Cells("UnitQty").Value & "','" & PGrid.Rows(i).Cells("Unit").Tag & "'," & PGrid.Rows(i).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(i).Cells("FreeProductQty").Value) & "','" & Val(PGrid.Rows(i).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(i).Cells("DiscountAmount").Value) & "','" & PGrid.Rows(i).Cells("Tax").Tag & "','" & PGrid.Rows(i).Cells("TaxAmount").Value & "','" & PGrid.Rows(i).Cells("NetAmount").Value & "'," & values & " '" & Val(PGrid.Rows(i).Cells("Variance").Value) & "','" & PGrid.Rows(i).Cells("WeightScale").Value & "','" & Val(PGrid.Rows(i).Cells("Weight").Value) & "','" & Val(PGrid.Rows(i).Cells("inclrate").Value) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(BTN_Local_UserID.Tag) & "','" & MAINFORM.Systemname.Text & "')"
+                PostString = "INSERT INTO " & TABLE & "_Body (VNo,Product,Package,BatchNo,SalesRate,MRPRate,Purchaserate,UnitPurchaserate,Gross,Quantity,Pricelist,UnitQty,Unit,FreeProduct,FreeProductQty,DiscountRate,DiscountAmount,Tax,TaxAmount,NetAmount," & fileds & " Variance,Weightscale,Weight,Inclrate,Company,Username,Systemname) VALUES (@vno,'" & PGrid.Rows(i).Cells("Product").Tag & "','" & PGrid.Rows(i).Cells("Package").Value & "'," & PGrid.Rows(i).Cells("BatchNO").Tag & ",'" & PGrid.Rows(i).Cells("Salesrate").Value & "','" & PGrid.Rows(i).Cells("MRPRate").Value & "' ,'" & PGrid.Rows(i).Cells("Purchaserate").Value & "','" & Val(rateGr) & "','" & PGrid.Rows(i).Cells("Gross").Value & "','" & PGrid.Rows(i).Cells("Quantity").Value & "','" & PGrid.Rows(i).Cells("Pricelist").Value & "','" & PGrid.Rows(i).Cells("UnitQty").Value & "','" & PGrid.Rows(i).Cells("Unit").Tag & "'," & PGrid.Rows(i).Cells("FreeProduct").Tag & ",'" & Val(PGrid.Rows(i).Cells("FreeProductQty").Value) & "','" & Val(PGrid.Rows(i).Cells("DiscountRate").Value) & "','" & Val(PGrid.Rows(i).Cells("DiscountAmount").Value) & "','" & PGrid.Rows(i).Cells("Tax").Tag & "','" & PGrid.Rows(i).Cells("TaxAmount").Value & "','" & PGrid.Rows(i).Cells("NetAmount").Value & "'," & values & " '" & Val(PGrid.Rows(i).Cells("Variance").Value) & "','" & PGrid.Rows(i).Cells("WeightScale").Value & "','" & Val(PGrid.Rows(i).Cells("Weight").Value) & "','" & Val(PGrid.Rows(i).Cells("inclrate").Value) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(BTN_Local_UserID.Tag) & "','" & MAINFORM.Systemname.Text & "')"
 
-                If Not General_Class.Cmd_Execute(PostString) Then
-                    SaveStatus = General_Class.Cmd_Execute("Delete from " & TABLE & "_header where vno='" & TInvoice.Text & "'")
+                If Not General_Class.Cmd_Execute(PostString, "@vno", TInvoice.Text) Then
+                    SaveStatus = General_Class.Cmd_Execute("Delete from " & TABLE & "_header where vno=@vno", "@vno", TInvoice.Text)
                     General_Class.End_Save(False)
                     MsgBox(TInvoice.Text & " failed, please check the error", MsgBoxStyle.OkOnly) : SaveHeader = False : Exit Function
                 End If

@@ -306,6 +306,19 @@ Public Class PurchaseTests
                      Assert.Equal({"Wrong Password! Can't Delete It", "Confirm To Delete This " & vno & " Voucher?", "Deleted Successfully"}, Desk.Messages)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Purchase_Header Where VNo='" & vno & "'") + SingleInteger("Select Count(*) From Purchase_Body Where VNo='" & vno & "'"))
                      Assert.Equal(1, screen.PGrid.RowCount)
+                     ' A number typed with a quote saves and loads back.
+                     WithOption("PURCHASE_MANUAL_VNO", "1",
+                                Sub()
+                                    screen.BTNNew.PerformClick()
+                                    screen.TInvoice.Text = "O'1"
+                                    Pick(screen.TAccount, "PV SOAP SUPPLIER")
+                                    Fill(screen.PGrid, 0, "Product", "PV SOAP")
+                                    screen.BTNSave.PerformClick()
+                                    Assert.Equal(40D, CDec(Header("O'1", "NetAmount", "PURCHASE")(0)))
+                                    AnswerSearch("O'1", Sub() screen.BTNSearch.PerformClick())
+                                    Assert.Equal({"O'1", "PV SOAP", "PV SOAP SUPPLIER"}, {screen.TInvoice.Text, screen.PGrid.Rows(0).Cells("Product").Value, screen.TAccount.Text})
+                                    screen.BTNCancel.PerformClick()
+                                End Sub)
                      screen.Close()
                  End Sub)
     End Sub

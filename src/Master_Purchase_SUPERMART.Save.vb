@@ -43,9 +43,13 @@ Partial Public Class Master_Purchase_SUPERMART
         If AccountType <> 1 Then
             Credaysatpurchase = SingleInteger("select isnull(Duedays,0)  from Master_Account  Where ID='" & TAccount.Tag & "'", False)
         End If
+        ' The header, the old lines' delete and the lines run as one save, so a failed line leaves no
+        ' part of a new voucher and leaves a stored voucher as it was.
+        Begin_Save()
         If SingleInteger("Select Count(*) From " & TABLE & "_Header Where VNO='" & TInvoice.Text & "'", False) = 0 Then
             Saved = Cmd_Execute("INSERT INTO " & TABLE & "_Header(VNo, Account,Contra,Pricelist,Date,BillTime,Quantity,FreeProductQty,TotalItems,Tax,Discount,Discount1,NetAmount,Systemname,Username,Status,CashAccount,CashReceipt,RoundedPaise,InvoiceValue,TowardsVNo,DiscountID,Gross,Netcharges,Company,ESTIMATEVALUE,RefVNo,Salesman,Message,Remarks6,RefDate,Remarks5)VALUES ('" & TInvoice.Text & "' ," & TAccount.Tag & " ," & Salestype.Tag & ",'STANDARD','" & VNODate & "' ,'" & VNOTime & "' ,'" & QuantityLBL.Text & "','" & FreeQuantityLBL.Text & "','" & PGrid.RowCount - 1 & "','" & TaxLBL.Text & "','" & DiscountLBL.Text & "','0','" & NetAmountLBL.Text & "','" & MAINFORM.SERVERNAME.Text.Split("\")(0) & "','" & Val(BTN_Local_UserID.Tag) & "',1," & CashAcc & ",'" & CashRec & "','" & RndPaise & "','" & NetAmt & "',''," & DISCOUNTID & ",'" & Val(GrossLBL.Text) & "','" & Val(NetchargeLBL.Text) & "','" & Val(BTN_Local_CompanyID.Tag) & "','" & Val(EstNetamountLBL.Text) & "','" & RefVNO.Text.Replace("'", "''") & "',Null,N'" & TMessage.Text.Replace("'", "''") & "','" & Val(Credaysatpurchase) & "','" & RefDate.Text.Replace("'", "''") & "',N'" & CommodityCode.Text.Replace("'", "''") & "')")
             If Saved = False Then
+                End_Save(False)
                 MsgBox(TInvoice.Text & " storing failed, please check the error")
                 Return False
             End If
@@ -108,6 +112,7 @@ Partial Public Class Master_Purchase_SUPERMART
 
                 If Cmd_Execute(strInsert) = False Then
                     Saved = Cmd_Execute("Delete from " & TABLE & "_header where vno='" & TInvoice.Text & "'")
+                    End_Save(False)
                     MsgBox(TInvoice.Text & " failed, please check the error")
                     Return False
                 End If
@@ -119,7 +124,7 @@ Partial Public Class Master_Purchase_SUPERMART
                 Catch ex As Exception
                 End Try
             Next
-            If Saved = True Then
+            If End_Save(Saved) = True Then
                 Save_Netcharges(AccountType)
                 Purchase_Return(TInvoice.Text, Val(LInvoicevalue.Text))
                 Return True
@@ -128,6 +133,7 @@ Partial Public Class Master_Purchase_SUPERMART
                 Return False
             End If
         Else
+            End_Save(False)
             MsgBox(TInvoice.Text & " failed, please check the error")
             Return False
         End If

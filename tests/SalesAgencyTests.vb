@@ -264,22 +264,22 @@ Public Class SalesAgencyTests
                      Assert.Equal(2, Lines(vno, "Product").Rows.Count)
                      Desk.CtrlKey(screen, Keys.L)
                      ' A number typed with a quote, and a package with an apostrophe, save and load back.
-                     AnswerSearch("O'1", Sub() Desk.Click(Part(screen, "BTNSearch")))
+                     AnswerSearch("A'1", Sub() Desk.Click(Part(screen, "BTNSearch")))
                      Fill(screen.PGrid, 0, "Product", "AGY PLATE")
                      screen.PGrid.Rows(0).Cells("Package").Value = "BOX'S"
                      Desk.Key(screen, Keys.Home)
-                     Assert.Equal(50D, CDec(Header("O'1", "InvoiceValue")(0)))
-                     AnswerSearch("O'1", Sub() Desk.Click(Part(screen, "BTNSearch")))
-                     Assert.Equal({"O'1", "50", "AGY PLATE", "BOX'S"}, {Part(screen, "TInvoice").Text, Part(screen, "LInvoicevalue").Text, CellText(screen.PGrid, 0, "Product"), CellText(screen.PGrid, 0, "Package")})
+                     Assert.Equal(50D, CDec(Header("A'1", "InvoiceValue")(0)))
+                     AnswerSearch("A'1", Sub() Desk.Click(Part(screen, "BTNSearch")))
+                     Assert.Equal({"A'1", "50", "AGY PLATE", "BOX'S"}, {Part(screen, "TInvoice").Text, Part(screen, "LInvoicevalue").Text, CellText(screen.PGrid, 0, "Product"), CellText(screen.PGrid, 0, "Package")})
                      ' A new bill whose second line the database refuses leaves none of its lines stored.
                      Desk.CtrlKey(screen, Keys.L)
-                     AnswerSearch("R1", Sub() Desk.Click(Part(screen, "BTNSearch")))
+                     AnswerSearch("AR1", Sub() Desk.Click(Part(screen, "BTNSearch")))
                      Fill(screen.PGrid, 0, "Product", "AGY PLATE")
                      Fill(screen.PGrid, 1, "Product", "AGY PLATE")
                      screen.PGrid.Rows(1).Cells("Package").Value = "REFUSED"
                      Refusing("Sales_Body", Sub() Desk.Key(screen, Keys.Home), "Package")
-                     Assert.Contains("R1 failed, please check the error", Desk.Messages)
-                     Assert.Equal(0, Lines("R1", "Product").Rows.Count)
+                     Assert.Contains("AR1 failed, please check the error", Desk.Messages)
+                     Assert.Equal(0, Lines("AR1", "Product").Rows.Count)
                      Done(screen, Keys.L)
                  End Sub)
     End Sub

@@ -378,11 +378,11 @@ Public Class SalesSupermartTests
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Body Where VNo=@vno", False, "@vno", refused))
                      ' A bill whose number, typed on another sales screen, holds a quote loads when that number is typed.
                      Desk.Click(screen.BTNCancel)
-                     Assert.True(Cmd_Execute("Update Sales_Body Set VNo='O''1' Where VNo=@vno", "@vno", vno))
-                     Assert.True(Cmd_Execute("Update Sales_Header Set VNo='O''1' Where VNo=@vno", "@vno", vno))
-                     AnswerSearch("O'1")
+                     Assert.True(Cmd_Execute("Update Sales_Body Set VNo='S''1' Where VNo=@vno", "@vno", vno))
+                     Assert.True(Cmd_Execute("Update Sales_Header Set VNo='S''1' Where VNo=@vno", "@vno", vno))
+                     AnswerSearch("S'1")
                      Desk.Click(screen.BTNSearch)
-                     Assert.Equal({"O'1", "520"}, {Part(screen, "TInvoice").Text, Part(screen, "LInvoicevalue").Text})
+                     Assert.Equal({"S'1", "520"}, {Part(screen, "TInvoice").Text, Part(screen, "LInvoicevalue").Text})
                      Done(screen)
                  End Sub)
     End Sub

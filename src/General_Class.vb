@@ -128,9 +128,11 @@ Public Module General_Class
     ''' <summary>
     ''' Starts a save that must stand or fall whole: the statements up to End_Save run in one
     ''' transaction, so a voucher replaced by deleting and inserting its rows is not lost when one
-    ''' of the inserts fails.
+    ''' of the inserts fails. A save that an error stopped before its End_Save is undone first, so
+    ''' that its open transaction does not hold up this one.
     ''' </summary>
     Public Sub Begin_Save()
+        End_Save(False)
         Saving = Connect().BeginTransaction()
     End Sub
 

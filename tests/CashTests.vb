@@ -236,9 +236,8 @@ Public Class CashTests
                      AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                      Desk.Click(screen.BTNEdit)
                      Type(screen.PGrid, 0, "AMOUNT", "70")
-                     screen.PGrid.Rows(1).Cells("COMMENT1").Value = "REFUSED"
                      Desk.Reply(DialogResult.Yes)
-                     Refusing("Cash_Body", Sub() Desk.Click(screen.BTNSave))
+                     Refusing("Cash_Body", screen.PGrid.Rows(1).Cells("COMMENT1"), Sub() Desk.Click(screen.BTNSave))
                      Assert.Contains("Invalid Details,Check Data File ", Desk.Messages)
                      Assert.Equal({75D, 1}, Get_Datatable("Select NetAmount, Company From Cash_Header Where VNo = @vno", "@vno", vno).Rows(0).ItemArray)
                      Assert.Equal({60D, 15D}, Get_Datatable("Select Amount From Cash_Body Where VNo = @vno Order By ID", "@vno", vno).Rows.Cast(Of DataRow).Select(Function(r) r(0)))

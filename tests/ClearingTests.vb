@@ -96,8 +96,7 @@ Public Class ClearingTests
     ''' <summary>Saving vno again with a line the database refuses fails, and vno stays as stored.</summary>
     Private Shared Sub Refused_Resave(ByVal screen As Form, ByVal grid As DataGridView, ByVal vno As String, ByVal row As Integer)
         Dim stored As String() = Lines(vno)
-        grid.Rows(row).Cells("Comment1").Value = "REFUSED"
-        Refusing("Cash_Body", Sub() Press(screen, "BTNSave"))
+        Refusing("Cash_Body", grid.Rows(row).Cells("Comment1"), Sub() Press(screen, "BTNSave"))
         Assert.Contains(vno & " storing failed, please check the error", Desk.Messages)
         Assert.Equal(stored, Lines(vno))
     End Sub

@@ -297,8 +297,7 @@ Public Class InventoryTests
                      AnswerPassword("ADMIN", True)
                      screen.BTNEdit.PerformClick()
                      Fill(screen.PGrid, 0, "Quantity", "4")
-                     screen.PGrid.Rows(0).Cells("Package").Value = "REFUSED"
-                     Refusing("Sales_Body", Sub() screen.BTNSave.PerformClick(), "Package")
+                     Refusing("Sales_Body", screen.PGrid.Rows(0).Cells("Package"), Sub() screen.BTNSave.PerformClick())
                      Assert.Contains(vno & " failed, please check the error", Desk.Messages)
                      Assert.Equal({CObj(165D), 15D, ID("Master_Account", "IV EDIT MAN")}, Header(vno, "NetAmount, Netcharges, Salesman"))
                      Assert.Equal({CObj(3D), ID("Master_Account", "IV LINEMAN")}, Lines(vno, "Quantity, Salesman").Rows.Cast(Of DataRow).Single().ItemArray)

@@ -184,8 +184,7 @@ Public Class PhysicalstockTests
                      ' Saved again with a line the database refuses, it fails and keeps its header and line.
                      AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                      Fill(screen.PGrid, 0, "Quantity", "4")
-                     screen.PGrid.Rows(0).Cells("Package").Value = "REFUSED"
-                     Refusing("PhysicalStock_Body", Sub() Desk.Click(screen.BTNSave), "Package")
+                     Refusing("PhysicalStock_Body", screen.PGrid.Rows(0).Cells("Package"), Sub() Desk.Click(screen.BTNSave))
                      Assert.Equal({vno & " failed, please check the error"}, Desk.Messages)
                      Assert.Equal(120D, SingleDecimal("Select NetAmount From PhysicalStock_Header Where VNo='" & vno & "'"))
                      Assert.Equal(3D, SingleDecimal("Select Quantity From PhysicalStock_Body Where VNo='" & vno & "'"))

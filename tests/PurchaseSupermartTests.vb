@@ -188,8 +188,7 @@ Public Class PurchaseSupermartTests
                      ' Saved again with a line the database refuses, it fails and keeps its header and line.
                      AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
                      Fill(screen.PGrid, 0, "Quantity", "5")
-                     screen.PGrid.Rows(0).Cells("Package").Value = "REFUSED"
-                     Refusing("PurchaseReturn_Body", Sub() Desk.Click(screen.BTNSave), "Package")
+                     Refusing("PurchaseReturn_Body", screen.PGrid.Rows(0).Cells("Package"), Sub() Desk.Click(screen.BTNSave))
                      Assert.Equal({vno & " failed, please check the error"}, Desk.Messages)
                      Assert.Equal({CObj(120D), 3D}, {Header(vno, "NetAmount", "PURCHASERETURN")(0), Lines(vno, "Quantity", "PURCHASERETURN").Rows.Cast(Of DataRow).Single()(0)})
                      Desk.Click(screen.BTNCancel)

@@ -289,8 +289,7 @@ Public Class PurchaseTests
                      AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
                      screen.BTNEdit.PerformClick()
                      Fill(screen.PGrid, 0, "Quantity", "5")
-                     screen.PGrid.Rows(0).Cells("Package").Value = "REFUSED"
-                     Refusing("Purchase_Body", Sub() screen.BTNSave.PerformClick(), "Package")
+                     Refusing("Purchase_Body", screen.PGrid.Rows(0).Cells("Package"), Sub() screen.BTNSave.PerformClick())
                      Assert.Equal({vno & " failed, please check the error"}, Desk.Messages)
                      Assert.Equal({CObj(120D), 3D}, {Header(vno, "NetAmount", "PURCHASE")(0), Lines(vno, "Quantity", "PURCHASE").Rows.Cast(Of DataRow).Single()(0)})
                      screen.BTNCancel.PerformClick()

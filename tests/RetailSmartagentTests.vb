@@ -554,8 +554,7 @@ Public Class RetailSmartagentTests
                      ' Saved again with a line the database refuses, it fails and the stored bill keeps its line.
                      AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
-                     screen.PGrid.Rows(0).Cells("Remarks2").Value = "REFUSED"
-                     Refusing("Sales_Body", Sub() CtrlKey(screen, Keys.S), "Remarks2")
+                     Refusing("Sales_Body", screen.PGrid.Rows(0).Cells("Remarks2"), Sub() CtrlKey(screen, Keys.S))
                      Assert.Contains(vno & " failed, please check the error", Desk.Messages)
                      Assert.Equal(1000D, CDec(HeaderRow(vno)("InvoiceValue")))
                      Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))

@@ -257,8 +257,7 @@ Public Class SalesAgencyTests
                      Assert.Equal(2, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
                      ' Saved again with a line the database refuses, it fails and stays as stored.
                      AnswerSearch(vno, Sub() Desk.Click(Part(screen, "BTNSearch")))
-                     screen.PGrid.Rows(1).Cells("Package").Value = "REFUSED"
-                     Refusing("Sales_Body", Sub() Desk.Key(screen, Keys.Home), "Package")
+                     Refusing("Sales_Body", screen.PGrid.Rows(1).Cells("Package"), Sub() Desk.Key(screen, Keys.Home))
                      Assert.Contains(vno & " failed, please check the error", Desk.Messages)
                      Assert.Equal(150D, CDec(Header(vno, "InvoiceValue")(0)))
                      Assert.Equal(2, Lines(vno, "Product").Rows.Count)
@@ -276,8 +275,7 @@ Public Class SalesAgencyTests
                      AnswerSearch("AR1", Sub() Desk.Click(Part(screen, "BTNSearch")))
                      Fill(screen.PGrid, 0, "Product", "AGY PLATE")
                      Fill(screen.PGrid, 1, "Product", "AGY PLATE")
-                     screen.PGrid.Rows(1).Cells("Package").Value = "REFUSED"
-                     Refusing("Sales_Body", Sub() Desk.Key(screen, Keys.Home), "Package")
+                     Refusing("Sales_Body", screen.PGrid.Rows(1).Cells("Package"), Sub() Desk.Key(screen, Keys.Home))
                      Assert.Contains("AR1 failed, please check the error", Desk.Messages)
                      Assert.Equal(0, Lines("AR1", "Product").Rows.Count)
                      Done(screen, Keys.L)

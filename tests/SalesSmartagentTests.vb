@@ -292,8 +292,7 @@ Public Class SalesSmartagentTests
                      AnswerSearch(vno)
                      Desk.CtrlKey(screen, Keys.H)
                      Type(screen.PGrid, 0, "Quantity", "3")
-                     screen.PGrid.Rows(0).Cells("Remarks2").Value = "REFUSED"
-                     Refusing("Sales_Body", Sub() Desk.CtrlKey(screen, Keys.S), "Remarks2")
+                     Refusing("Sales_Body", screen.PGrid.Rows(0).Cells("Remarks2"), Sub() Desk.CtrlKey(screen, Keys.S))
                      Assert.Contains(vno & " failed, please check the error", Desk.Messages)
                      Assert.Equal(1000D, CDec(HeaderRow(vno)("InvoiceValue")))
                      Assert.Equal({"it's:2"}, Lines(vno, "Remarks2, Quantity").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & Val(r(1))))

@@ -361,9 +361,8 @@ Public Class SalesSupermartTests
                      ' Saved again with a line the database refuses, it fails and keeps its header and lines.
                      AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
-                     screen.PGrid.Rows(1).Cells("Package").Value = "REFUSED"
                      Pay(screen, "520")
-                     Refusing("Sales_Body", Sub() Desk.Key(screen.TCashreceipt, Keys.Enter), "Package")
+                     Refusing("Sales_Body", screen.PGrid.Rows(1).Cells("Package"), Sub() Desk.Key(screen.TCashreceipt, Keys.Enter))
                      Assert.Contains(vno & " failed, please check the error", Desk.Messages)
                      Assert.Equal("520.00", Header(vno, "InvoiceValue"))
                      Assert.Equal(2, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
@@ -371,8 +370,7 @@ Public Class SalesSupermartTests
                      Desk.Click(screen.BTNCancel)
                      Scan(screen.TBatchNo, "SH-XL")
                      Scan(screen.TBatchNo, "SM SEARCH GHEE")
-                     screen.PGrid.Rows(1).Cells("Package").Value = "REFUSED"
-                     Refusing("Sales_Body", Sub() Pay(screen, "410"), "Package")
+                     Refusing("Sales_Body", screen.PGrid.Rows(1).Cells("Package"), Sub() Pay(screen, "410"))
                      Dim refused As String = Part(screen, "TInvoice").Text
                      Assert.Contains(refused & " failed, please check the error", Desk.Messages)
                      Assert.Equal(0, SingleInteger("Select Count(*) From Sales_Body Where VNo=@vno", False, "@vno", refused))

@@ -283,8 +283,7 @@ Public Class SalesTests
                      AnswerPassword("ADMIN", True)
                      screen.BTNEdit.PerformClick()
                      Type(screen.PGrid, 0, "Quantity", "4")
-                     screen.PGrid.Rows(0).Cells("Package").Value = "REFUSED"
-                     Refusing("Sales_Body", Sub() screen.BTNSave.PerformClick(), "Package")
+                     Refusing("Sales_Body", screen.PGrid.Rows(0).Cells("Package"), Sub() screen.BTNSave.PerformClick())
                      Assert.Contains(vno & " failed, please check the error", Desk.Messages)
                      Assert.Equal({CObj(150D), 3D}, {Header(vno, "NetAmount")(0), Lines(vno, "Quantity").Rows.Cast(Of DataRow).Single()(0)})
 

@@ -249,10 +249,12 @@ Public Module Screens
     End Function
 
     ''' <summary>
-    ''' Runs body while the database refuses a line of table whose column (Comment1 unless named) is REFUSED, as
-    ''' it refuses any insert that breaks a rule of the table.
+    ''' Puts REFUSED into cell and runs body while the database refuses a line of table whose
+    ''' column of that name is REFUSED, as it refuses any insert that breaks a rule of the table.
     ''' </summary>
-    Public Sub Refusing(ByVal table As String, ByVal body As Action, Optional ByVal column As String = "Comment1")
+    Public Sub Refusing(ByVal table As String, ByVal cell As DataGridViewCell, ByVal body As Action)
+        Dim column As String = cell.OwningColumn.Name
+        cell.Value = "REFUSED"
         Assert.True(Cmd_Execute("Alter Table " & table & " Add Constraint Refused Check (" & column & " <> 'REFUSED')"))
         Try
             body()

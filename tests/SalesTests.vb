@@ -287,7 +287,8 @@ Public Class SalesTests
                      Assert.Contains(vno & " failed, please check the error", Desk.Messages)
                      Assert.Equal({CObj(150D), 3D}, {Header(vno, "NetAmount")(0), Lines(vno, "Quantity").Rows.Cast(Of DataRow).Single()(0)})
 
-                     ' The number typed in the number box, and Enter.
+                     ' The number typed in the number box, and Enter; a line stored without a tax loads.
+                     Assert.True(Cmd_Execute("Update Sales_Body Set Tax=Null Where VNo=@vno", "@vno", vno))
                      screen.TInvoice.Text = vno
                      Desk.Key(screen.TInvoice, Keys.Enter)
                      Assert.Equal({"SV SOAP", "3", "True"}, {screen.PGrid.Rows(0).Cells("Product").Value, CStr(Cell(screen.PGrid, 0, "Quantity")), screen.BTNEdit.Visible.ToString})

@@ -151,7 +151,7 @@ Public Class MAINFORM
     ''' <summary>
     ''' The fullest retail bill, for sales (TABLE SALES) or sales returns (SALESRETURN): its voucher
     ''' type names its number series, grid layout and print layout; the Tag is the bills' counter
-    ''' account (Contra), 1 as the update of a saved bill writes it.
+    ''' account (Contra), 1.
     ''' </summary>
     Private Sub RetailSmartagentMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RetailSmartagentMenu.Click, RetailSmartagentReturnMenu.Click
         Dim screen As New MASTER_SALES_RETAIL_SMARTAGENT
@@ -165,7 +165,7 @@ Public Class MAINFORM
     ''' <summary>
     ''' The smart-agent bill, for sales (TABLE SALES, numbers SA-n) or sales returns (SALESRETURN,
     ''' SAR-n): its voucher type names its number series, grid layout and print layout; the Tag is
-    ''' the bills' counter account (Contra), 1 as the update of a saved bill writes it.
+    ''' the bills' counter account (Contra), 1.
     ''' </summary>
     Private Sub SmartagentMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SmartagentMenu.Click, SmartagentReturnMenu.Click
         Dim screen As New MASTER_SALES_SMARTAGENT
@@ -278,7 +278,7 @@ Public Class MAINFORM
     ''' <summary>
     ''' The agency sales bill (MASTER_SALES_AGENCY) on the table SALES, numbered in the series of its
     ''' voucher type SALES_AGENCY (AG-n), which also names its grid and print layout; the Tag is the
-    ''' bills' counter account (Contra), 1 as the update of a saved bill writes it.
+    ''' bills' counter account (Contra), 1.
     ''' </summary>
     Private Sub AgencyMenu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AgencyMenu.Click
         Dim screen As New MASTER_SALES_AGENCY

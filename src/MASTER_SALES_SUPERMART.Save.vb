@@ -72,7 +72,7 @@ Partial Public Class MASTER_SALES_SUPERMART
             Action = "insert"
         Else
             Stored = General_Class.Cmd_Execute("UPDATE " & TABLE & "_Header SET " & _
-                                    "Account=" & TAccount.Tag & ",Contra=1,Doctor=NULL,Patient=NULL,Pricelist='" & SqlText(TPricelist.Text) & "'," & _
+                                    "Account=" & TAccount.Tag & ",Contra=" & Salestype.Tag & ",Doctor=NULL,Patient=NULL,Pricelist='" & SqlText(TPricelist.Text) & "'," & _
                                     "Date='" & Dateissue & "',BillTime='" & Timeissue & "',Quantity='" & Val(LQty.Text) & "'," & _
                                     "FreeProductQty='" & Val(LFreeQty.Text) & "',TotalItems='" & Val(PGrid.RowCount) & "'," & _
                                     "Tax='" & Val(LTax.Text) & "',Discount='" & Val(LDiscount.Text) & "',Discount1='" & Val(LDiscount_II.Text) & "'," & _

@@ -255,6 +255,14 @@ Public Class SalesAgencyTests
                      Desk.Key(screen, Keys.Home)
                      Assert.Equal(150D, CDec(Header(vno, "InvoiceValue")(0)))
                      Assert.Equal(2, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
+                     ' Lines stored without a tax load whole, and saving again keeps the bill's sales account and salesman.
+                     Dim kept As Object() = Header(vno, "Contra, Salesman")
+                     Assert.True(Cmd_Execute("Update Sales_Body Set Tax=Null Where VNo=@vno", "@vno", vno))
+                     AnswerSearch(vno, Sub() Desk.Click(Part(screen, "BTNSearch")))
+                     Assert.Equal({"AGY PLATE", "AGY DISH"}, {CellText(screen.PGrid, 0, "Product"), CellText(screen.PGrid, 1, "Product")})
+                     Desk.Key(screen, Keys.Home)
+                     Assert.Equal(kept, Header(vno, "Contra, Salesman"))
+                     Assert.Equal(2, Lines(vno, "Product").Rows.Count)
                      ' Saved again with a line the database refuses, it fails and stays as stored.
                      AnswerSearch(vno, Sub() Desk.Click(Part(screen, "BTNSearch")))
                      Refusing("Sales_Body", screen.PGrid.Rows(1).Cells("Package"), Sub() Desk.Key(screen, Keys.Home))

@@ -27,7 +27,7 @@ Partial Public Class MASTER_INVENTORY
                 VQTY = 0
                 ' The entered quantity is used only when the quantity box is hidden and non-zero.
                 ' Otherwise the line starts at 1.
-                If Val(TQuantity.Text) = 0 Or TQuantity.Visible = True Then VQTY = 1 Else VQTY = Val(TQuantity.Text)
+                If Val(TQuantity.Text) = 0 Or TQuantity.Visible = False Then VQTY = 1 Else VQTY = Val(TQuantity.Text)
                 PGrid.Rows(INS).Cells("Quantity").Value = BATCHEXIST(CInt(DT.Rows(0).Item("BatchID")), VQTY, "Qty")
                 ' The free quantity is rewritten in DT here, so this must run before the
                 ' FreeProductQty cells are filled from DT further down.
@@ -36,7 +36,7 @@ Partial Public Class MASTER_INVENTORY
                 ' From the grid the current row is overwritten in place, and any earlier quantity
                 ' on it is replaced.
                 INS = PGrid.CurrentRow.Index
-                If Val(TQuantity.Text) = 0 Or TQuantity.Visible = True Then PGrid.Rows(INS).Cells("Quantity").Value = 1 Else PGrid.Rows(INS).Cells("Quantity").Value = Val(TQuantity.Text)
+                If Val(TQuantity.Text) = 0 Or TQuantity.Visible = False Then PGrid.Rows(INS).Cells("Quantity").Value = 1 Else PGrid.Rows(INS).Cells("Quantity").Value = Val(TQuantity.Text)
             End If
             PGrid.Rows(INS).Cells("Product").Tag = DT.Rows(0).Item("Product")
             PGrid.CurrentCell = PGrid.Rows(INS).Cells("Product")

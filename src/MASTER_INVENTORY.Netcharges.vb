@@ -126,17 +126,20 @@ Partial Public Class MASTER_INVENTORY
         Return Replace(Value, "'", "''")
     End Function
     Sub Save_Netcharges(ByVal acttype As Integer)
+        Dim Saved As Boolean = True
         Try
+            ' Points and charges are stored whole or not at all: a refused line keeps what was stored.
+            Begin_Save()
             ' The row is deleted and then inserted, so saving again still leaves one PointsIssue
             ' row per invoice number.
-            If Val(PointsIDLbl.Tag) <> 0 Then
+            If Val(PointsIDLbl.Tag.ToString) <> 0 Then
                 Cmd_Execute("Delete From PointsIssue Where VNo='" & SqlText(TInvoice.Text) & "'")
-                Cmd_Execute("Insert into PointsIssue(VNo,Date,PointsCustomer,Type,Credit,Debit,Amount,Comments )" & _
+                Saved = Cmd_Execute("Insert into PointsIssue(VNo,Date,PointsCustomer,Type,Credit,Debit,Amount,Comments )" & _
                         "Values('" & SqlText(TInvoice.Text) & "','" & Format(TDate.Value, "MM/dd/yyyy") & "','" & SqlText(Convert.ToString(PointsIDLbl.Tag)) & "','Sales','" & Val(CPointLbl.Text) & "','" & Val(IPointLbl.Text) & "' ,'" & Val(PointDiscountLBL.Text) & "' ,'' )")
             End If
 
-            ' Stored charge lines are replaced only when this string holds something. An empty
-            ' string leaves the Netcharges_Body rows for this invoice untouched.
+            ' Stored charge lines are replaced by this string's (VIEWRowAdd loads the stored ones).
+            ' An empty string, every line taken out in the dialog, removes them.
             If NetchargeLBL.AccessibleDescription <> "" Then
 
                 Cmd_Execute("Delete from Netcharges_Body Where VNo='" & SqlText(TInvoice.Text) & "'")
@@ -202,14 +205,17 @@ Partial Public Class MASTER_INVENTORY
                     For Counter = 3 To Fields.Length - 1
                         ValuesSql = ValuesSql & ",'" & SqlText(Fields(Counter)) & "'"
                     Next
-                    Dim Success As Boolean = Cmd_Execute(SQL & ValuesSql & ")")
+                    Saved = Cmd_Execute(SQL & ValuesSql & ")") And Saved
                 Next
-
+            Else
+                Cmd_Execute("Delete from Netcharges_Body Where VNo=@vno", "@vno", TInvoice.Text)
             End If
-            ' Clearing the string here means a later save without new edits will not rewrite the
-            ' charge lines. An exception skips this line, so the string is kept.
+            ' A failed store, or an exception, keeps the string for the next save.
+            If Not End_Save(Saved) Then MsgBox(TInvoice.Text & " net charges storing failed, please check the error") : Exit Sub
             NetchargeLBL.AccessibleDescription = ""
         Catch ex As Exception
+            End_Save(False)
+            MsgBox(TInvoice.Text & " net charges storing failed, please check the error")
 
         Finally
 
@@ -225,9 +231,8 @@ Partial Public Class MASTER_INVENTORY
             Dim x As Integer
             For ROWE = 0 To Charges.Rows.Count - 1
                 For x = 0 To Charges.Columns.Count - 1
-                    ' Every field ends with "`", so splitting a row gives an extra empty last
-                    ' piece.
-                    STR = STR & Charges.Rows(ROWE).Item(x) & "`"
+                    ' Fields are split by "`", in the form Save_Netcharges reads back.
+                    STR = STR & Charges.Rows(ROWE).Item(x) & If(x = Charges.Columns.Count - 1, "", "`")
                 Next
                 STR = STR & "~"
             Next

@@ -9,7 +9,7 @@ Partial Public Class MASTER_INVENTORY
                                              "IsNull(InclRate,0) As InclRate ,IsNull(Weightscale,0) As Weightscale,DiscountRate,MRP,SalesRate ," &
                                              "Tax,PurchaseRate ,0 as Code," &
                                              "IsNull((Select Freeproductqty from Master_PriceList Where ID=MP.DefaultUnit),0) As Freeproductqty," &
-                                             "Description from Master_Product mp Where ID='" & Replace(ProductID, "'", "''") & "' ")
+                                             "Description from Master_Product mp Where ID='" & Replace(If(Indexfrom = "Grid" And ProductID = "", PGrid.Rows(I).Cells("Product").Tag & "", ProductID), "'", "''") & "' ")
             If DT.Rows.Count = 0 Then Exit Sub
             If Indexfrom = "Textbox" And ProductID <> "" And I = 0 Then
                 If NEGATIVESTOCK("MASTER_PRODUCT", ProductID) = False Then Exit Sub
@@ -20,7 +20,7 @@ Partial Public Class MASTER_INVENTORY
                 If I = 10001 Then PGrid.Rows.Add() : I = PGrid.Rows.Count - 2
                 TBatchNo.Clear()
                 Dim D As Double = 0
-                If Val(TQuantity.Text) = 0 Or TQuantity.Visible = True Then
+                If Val(TQuantity.Text) = 0 Or TQuantity.Visible = False Then
                     D = General_Class.SingleDouble("Select DefaultQty from Master_Product Where ID ='" & DT.Rows(0)("Product") & "'")
                 Else
                     D = Val(TQuantity.Text)

@@ -108,6 +108,10 @@ Public Class InventoryTests
                      Assert.Equal({"IV COFFEE", "IVC-1"}, {screen.PGrid.Rows(1).Cells("Product").Value, screen.PGrid.Rows(1).Cells("BatchNO").Value})
                      Pick(screen.TQuantity, "4")
                      Assert.Equal({4D, 200D, 300D}, {Cell(screen.PGrid, 1, "Quantity"), Cell(screen.PGrid, 1, "NetAmount"), CDec(Val(screen.NetAmountLBL.Text))})
+                     ' A quantity typed before the code is the quantity the code adds.
+                     screen.TQuantity.Text = "3"
+                     Pick(screen.TBatchNo, "IV SUGAR")
+                     Assert.Equal(5D, Cell(screen.PGrid, 0, "Quantity"))
                      screen.BTNCancel.PerformClick()
                      Assert.Equal(1, screen.PGrid.RowCount)
                      screen.Close()
@@ -226,8 +230,11 @@ Public Class InventoryTests
                          AnswerSearch(no, Sub() If kind = "SalesOrder" Then screen.BTNOrder.PerformClick() Else screen.BTNDelivery.PerformClick())
                          Assert.Equal({"IV CUMIN", "5", no, "IV ORDERS MAN"}, {screen.PGrid.Rows(0).Cells("Product").Value, CStr(Cell(screen.PGrid, 0, "Quantity")), screen.PGrid.Rows(0).Cells("OrderDeliveryVNo").Value, screen.TSalesman.Text})
                          Fill(screen.PGrid, 0, "Quantity", "2")
+                         AnswerCharges()
+                         screen.BTNNetcharges.PerformClick()
                          Dim vno As String = screen.TInvoice.Text
                          screen.BTNSave.PerformClick()
+                         Assert.Equal(1, SingleInteger("Select Count(*) From Netcharges_Body Where VNo='" & vno & "'"))
                          Assert.Equal({CObj(no.ToLower), 2D}, Lines(vno, If(kind = "SalesOrder", "OrderNo", "DeliveryNo") & ", Quantity").Rows(0).ItemArray)
                          Assert.Equal(3.0, Val(Get_Datatable("Select Quantity From Orderreport Where VNo=@vno", "@vno", no).Rows(0)(0) & ""))
                          Customer(screen, "IV ORDERS " & kind)
@@ -259,6 +266,26 @@ Public Class InventoryTests
                                                        End Sub)
                      Desk.CtrlKey(screen, Keys.G)
                      Assert.Equal({"Add", "CASH", "15.00", "FREIGHT"}, shown)
+                     screen.BTNCancel.PerformClick()
+                     ' Edited and saved again its charge stays; a charge the database refuses keeps it and
+                     ' says so; every charge taken out in the dialog takes it away.
+                     Dim Edit = Sub(charges As Action)
+                                    AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
+                                    AnswerPassword("ADMIN", True)
+                                    screen.BTNEdit.PerformClick()
+                                    If charges IsNot Nothing Then charges() : Desk.CtrlKey(screen, Keys.G)
+                                    screen.BTNSave.PerformClick()
+                                End Sub
+                     Edit(Nothing)
+                     Assert.Equal(1, SingleInteger("Select Count(*) From Netcharges_Body Where VNo='" & vno & "'"))
+                     Edit(Sub() AnswerCharges("Amount", "15/-"))
+                     Assert.Contains(vno & " net charges storing failed, please check the error", Desk.Messages)
+                     Assert.Equal(1, SingleInteger("Select Count(*) From Netcharges_Body Where VNo='" & vno & "'"))
+                     Edit(Sub() Desk.Answer(Of MASTER_NETCHARGES)(Sub(f)
+                                                                      f.DGV.Rows.Clear()
+                                                                      f.BTNOK.PerformClick()
+                                                                  End Sub))
+                     Assert.Equal(0, SingleInteger("Select Count(*) From Netcharges_Body Where VNo='" & vno & "'"))
                      screen.BTNCancel.PerformClick()
                      screen.Close()
                  End Sub)
@@ -315,6 +342,8 @@ Public Class InventoryTests
                      Fill(screen.PGrid, 0, "Product", "IV WAX")
                      Dim vno As String = screen.TInvoice.Text
                      screen.BTNSave.PerformClick()
+                     ' A line stored without a tax loads, with no error.
+                     Assert.True(Cmd_Execute("Update Sales_Body Set Tax=Null Where VNo=@vno", "@vno", vno))
                      AnswerSearch(vno, Sub() Desk.CtrlKey(screen, Keys.H))
                      Assert.Contains("(DUPLICATE)", Text(Printed(Sub() screen.BTNReprint.PerformClick())))
                      Desk.Answer(Of Form)(Sub(dialog) dialog.DialogResult = DialogResult.OK)

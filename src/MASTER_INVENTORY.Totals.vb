@@ -111,7 +111,7 @@ Partial Public Class MASTER_INVENTORY
                     TaxAmt = (NetAmt * TaxRate) / (100 + TaxRate - DiscRate)
                 Else
                     TaxAmt = ((NetAmt) * TaxRate) / (100 + TaxRate)
-                    DiscAmt = ((NetAmt - TaxAmt) * DiscRate) / (100 - DiscRate)
+                    If DiscRate <> 100 Then DiscAmt = ((NetAmt - TaxAmt) * DiscRate) / (100 - DiscRate)
                 End If
                 ' This branch has no Try, so the SalesRate step below is only run for a nonzero
                 ' quantity.

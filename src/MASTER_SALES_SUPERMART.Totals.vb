@@ -52,8 +52,8 @@ Partial Public Class MASTER_SALES_SUPERMART
                 TaxAmr = (NetAmr * TaxPerc) / (100D + TaxPerc)
                 ' The discount is grossed up so it equals the rate applied to the pre-discount
                 ' amount. For example, 100 left after tax at 20% gives 100*20/80 = 25, and 25 is
-                ' 20% of 125. A rate of 100 makes the divisor zero.
-                DisAmr = ((NetAmr - TaxAmr) * DisPercTemp) / (100D - DisPercTemp)
+                ' 20% of 125. A rate of 100 has no such amount and leaves the discount at 0.
+                If DisPercTemp <> 100D Then DisAmr = ((NetAmr - TaxAmr) * DisPercTemp) / (100D - DisPercTemp)
             End If
             GrossAmt = NetAmr - TaxAmr + DisAmr
 

@@ -116,7 +116,7 @@ Partial Public Class Master_Sales
                 Taxamount = Net * Taxrate / (100 + Taxrate - DiscountRate)
             Else
                 Taxamount = Net * Taxrate / (100 + Taxrate)
-                DiscountAmount = (Net - Taxamount) * DiscountRate / (100 - DiscountRate)
+                If DiscountRate <> 100 Then DiscountAmount = (Net - Taxamount) * DiscountRate / (100 - DiscountRate)
             End If
             Gross = Net - Taxamount + DiscountAmount
             PGrid.Rows(RN).Cells("NetAmount").Value = Net

@@ -107,6 +107,11 @@ Public Class SalesSupermartTests
                      Scan(screen.TBatchNo, "NO SUCH CODE")
                      Assert.Equal(4, screen.PGrid.RowCount)
                      Assert.Equal("No Product Or Batch NO SUCH CODE", screen.LStatus.Text)
+                     ' A tax-inclusive product sold at all its price off is still added with net tax.
+                     Dim free As Integer = Product("SM LINE FREE", 110, inclusive:=1)
+                     Assert.True(Cmd_Execute("Update Master_Pricelist Set DiscountRate=100 Where ProductName=@id", "@id", free))
+                     WithOption("VATTYPE", "NET", Sub() Scan(screen.TBatchNo, "SM LINE FREE"))
+                     Assert.Equal("SM LINE FREE", screen.PGrid.Rows(4).Cells("Product").Value)
                      Done(screen)
                  End Sub)
     End Sub
@@ -358,9 +363,13 @@ Public Class SalesSupermartTests
                      Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Header Where VNo='" & vno & "'"))
                      Assert.Equal("520.00", Header(vno, "InvoiceValue"))
                      Assert.Equal(2, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
+                     Assert.Equal(SingleString("Select ID From Master_Account Where Name='SALES'"), Header(vno, "Contra"))
                      ' Saved again with a line the database refuses, it fails and keeps its header and lines.
+                     ' Lines stored without a tax load whole.
+                     Assert.True(Cmd_Execute("Update Sales_Body Set Tax=Null Where VNo=@vno", "@vno", vno))
                      AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
+                     Assert.Equal(2, screen.PGrid.RowCount)
                      Pay(screen, "520")
                      Refusing("Sales_Body", screen.PGrid.Rows(1).Cells("Package"), Sub() Desk.Key(screen.TCashreceipt, Keys.Enter))
                      Assert.Contains(vno & " failed, please check the error", Desk.Messages)

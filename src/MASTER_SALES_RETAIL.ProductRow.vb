@@ -9,7 +9,7 @@ Partial Public Class MASTER_SALES_RETAIL
         Try
             ' Quotes in ProductID are doubled before it goes into the SQL text. If no product
             ' matches, the row is left as it was.
-            DT = Get_Datatable("Select ID as Product,Name,Parent,Package ,IsNull(InclRate,0) As InclRate ,IsNull(Weightscale,0) As Weightscale,DiscountRate,MRP,SalesRate ,Tax,PurchaseRate ,0 as Code,IsNull((Select Freeproductqty from Master_PriceList Where ID=MP.DefaultUnit),0) As Freeproductqty from Master_Product mp Where ID='" & Replace(ProductID, "'", "''") & "' ")
+            DT = Get_Datatable("Select ID as Product,Name,Parent,Package ,IsNull(InclRate,0) As InclRate ,IsNull(Weightscale,0) As Weightscale,DiscountRate,MRP,SalesRate ,Tax,PurchaseRate ,0 as Code,IsNull((Select Freeproductqty from Master_PriceList Where ID=MP.DefaultUnit),0) As Freeproductqty from Master_Product mp Where ID='" & Replace(If(Indexfrom = "Grid" And ProductID = "", PGrid.Rows(I).Cells("Product").Tag & "", ProductID), "'", "''") & "' ")
             If DT.Rows.Count = 0 Then Exit Sub
             If Indexfrom = "Grid" And ProductID = "" Then
                 ProductID = PGrid.Rows(I).Cells("Product").Tag

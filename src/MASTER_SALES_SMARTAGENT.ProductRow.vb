@@ -24,10 +24,11 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     Public Sub Grid_Row_Product_Only(ByVal I As Integer, Optional ByVal Indexfrom As String = "", Optional ByVal ProductID As String = "")
         Try
 
-            ' The product is looked up by the ProductID argument before the grid cases below run.
+            ' The product is looked up by the ProductID argument (from the grid with none, by the Product
+            ' cell's Tag) before the grid cases below run.
             ' If no product matches, the sub exits with the row unchanged. Quotes are doubled so
             ' an ID containing an apostrophe stays one SQL literal.
-            DT = General_Class.Get_Datatable("Select ID as Product,Name,Parent,Package,IsNull(Barcode,'') as Barcode ,IsNull(InclRate,0) As InclRate ,IsNull(Weightscale,0) As Weightscale,DiscountRate,MRP,SalesRate ,Tax,PurchaseRate ,0 as Code,IsNull((Select Freeproductqty from Master_PriceList Where ID=MP.DefaultUnit),0) As Freeproductqty from Master_Product mp Where ID='" & Replace(ProductID, "'", "''") & "' ")
+            DT = General_Class.Get_Datatable("Select ID as Product,Name,Parent,Package,IsNull(Barcode,'') as Barcode ,IsNull(InclRate,0) As InclRate ,IsNull(Weightscale,0) As Weightscale,DiscountRate,MRP,SalesRate ,Tax,PurchaseRate ,0 as Code,IsNull((Select Freeproductqty from Master_PriceList Where ID=MP.DefaultUnit),0) As Freeproductqty from Master_Product mp Where ID='" & Replace(If(Indexfrom = "Grid" And ProductID = "", PGrid.Rows(I).Cells("Product").Tag & "", ProductID), "'", "''") & "' ")
             If DT.Rows.Count = 0 Then Exit Sub
 
             ' From the grid with no ID, the ID is read from the Product cell's Tag. A failed stock

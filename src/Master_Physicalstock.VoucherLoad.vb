@@ -69,7 +69,7 @@ Partial Public Class Master_Physicalstock
                 ' For sales orders and delivery notes, the saved quantity is replaced by the
                 ' still-open quantity, matched on VNo, product and batch ID. The table name check
                 ' ignores case.
-                If TableName.ToLower.Contains("salesorder") Or TableName.ToLower.Contains("deliverynote") Then Dim OpenQuantity As Decimal : OpenQuantity = SingleInteger("Select Quantity From Sales_OrderReceipt Where VNo='" & Replace(VNo, "'", "''") & "' And Product='" & SqlLiteral(DT.Rows(n).Item("PRODUCT")) & "' And BatchNo='" & SqlLiteral(PGrid.Rows(n).Cells("BatchNO").Tag) & "' ", False) : PGrid.Rows(n).Cells("Quantity").Value = OpenQuantity : PGrid.Rows(n).Cells("OrderDeliveryVNo").Value = VNo : TInvoice.Text = InvoiceID(Salestype.Text, TABLE & "_Header", "", "", 0, "", "")
+                If TableName.ToLower.Contains("salesorder") Or TableName.ToLower.Contains("deliverynote") Then Dim OpenQuantity As Decimal : OpenQuantity = SingleDecimal("Select Quantity From Sales_OrderReceipt Where VNo='" & Replace(VNo, "'", "''") & "' And Product='" & SqlLiteral(DT.Rows(n).Item("PRODUCT")) & "' And BatchNo='" & SqlLiteral(PGrid.Rows(n).Cells("BatchNO").Tag) & "' ") : PGrid.Rows(n).Cells("Quantity").Value = OpenQuantity : PGrid.Rows(n).Cells("OrderDeliveryVNo").Value = VNo : TInvoice.Text = InvoiceID(Salestype.Text, TABLE & "_Header", "", "", 0, "", "")
                 Try
                     PGrid.Rows(n).Cells("BSize").Value = DT.Rows(n).Item("BSize")
                     PGrid.Rows(n).Cells("BPattern").Value = DT.Rows(n).Item("BPattern")

@@ -237,15 +237,16 @@ Partial Public Class MASTER_SALES_AGENCY
         ChargesDialog.Dispose()
     End Sub
     Sub Save_Netcharges(ByVal acttype As Integer)
+        Dim Saved As Boolean = True
         Try
             Dim Query As String
+            Begin_Save()
             ' An empty buffer still deletes the invoice's stored charges, so clearing every charge
             ' removes them from the database.
             If Not NetchargeLBL.AccessibleDescription = "" Then
                 Cmd_Execute("Delete from Netcharges_Body Where VNo='" & SqlText(TInvoice.Text) & "'")
                 Query = " Insert Into Netcharges_Body(VNo,Contra,Account,Type,Debit,Credit,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6,Date)"
                 Dim Y() As String = NetchargeLBL.AccessibleDescription.Split("~")
-                Dim Flag As Boolean
                 ' Length - 2 skips the empty element after the trailing "~".
                 For Roww = 0 To Y.Length - 2
                     Dim Value As String = " Values ('" & SqlText(TInvoice.Text) & "','" & SqlText(Salestype.Tag) & "'"
@@ -279,15 +280,18 @@ Partial Public Class MASTER_SALES_AGENCY
                     Next
                     ' Month-first format, matching the date filter used in the search dialog.
                     Value += ",'" & Format(DateValue, "MM/dd/yyyy") & "'"
-                    Flag = Cmd_Execute(Query + Value + ")")
+                    Saved = Cmd_Execute(Query + Value + ")") And Saved
                 Next
             Else
                 Cmd_Execute("Delete from Netcharges_Body Where VNo='" & SqlText(TInvoice.Text) & "'")
             End If
+            If Not End_Save(Saved) Then MsgBox(TInvoice.Text & " net charges storing failed, please check the error") : Exit Sub
             ' The buffer is cleared after saving, so a second call with no new charges deletes the
             ' stored rows.
             NetchargeLBL.AccessibleDescription = ""
         Catch ex As Exception
+            End_Save(False)
+            MsgBox(TInvoice.Text & " net charges storing failed, please check the error")
         Finally
 
         End Try

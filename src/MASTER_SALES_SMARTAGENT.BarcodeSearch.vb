@@ -115,7 +115,9 @@ Partial Public Class MASTER_SALES_SMARTAGENT
     ''' charge is credited, any other debited.
     ''' </summary>
     Sub Save_Netcharges(ByVal acttype As Integer)
+        Dim Saved As Boolean = True
         Try
+            Begin_Save()
             Cmd_Execute("Delete From Netcharges_Body Where VNo=@vno", "@vno", TInvoice.Text)
             For Each Charge As String In (NetchargeLBL.AccessibleDescription & "").Split("~"c)
                 If Charge.Trim = "" Then Continue For
@@ -123,12 +125,15 @@ Partial Public Class MASTER_SALES_SMARTAGENT
                 ReDim Preserve X(8)
                 Dim Amount As Decimal = Val(X(2) & "")
                 Dim Less As Boolean = (X(0) & "").ToLower = "less"
-                Cmd_Execute("Insert Into Netcharges_Body(VNo,Contra,Account,Type,Debit,Credit,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6,Date) Values (@vno,@contra,@account,@type,@debit,@credit,@amount,@r1,@r2,@r3,@r4,@r5,@r6,@date)",
+                Saved = Cmd_Execute("Insert Into Netcharges_Body(VNo,Contra,Account,Type,Debit,Credit,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6,Date) Values (@vno,@contra,@account,@type,@debit,@credit,@amount,@r1,@r2,@r3,@r4,@r5,@r6,@date)",
                     "@vno", TInvoice.Text, "@contra", CInt(Val(Salestype.Tag & "")), "@account", CInt(Val(X(1) & "")), "@type", X(0) & "", "@debit", If(Less, 0, Amount), "@credit", If(Less, Amount, 0), "@amount", Amount,
-                    "@r1", X(3) & "", "@r2", X(4) & "", "@r3", X(5) & "", "@r4", X(6) & "", "@r5", X(7) & "", "@r6", X(8) & "", "@date", DateValue.Date)
+                    "@r1", X(3) & "", "@r2", X(4) & "", "@r3", X(5) & "", "@r4", X(6) & "", "@r5", X(7) & "", "@r6", X(8) & "", "@date", DateValue.Date) And Saved
             Next
+            If Not End_Save(Saved) Then MsgBox(TInvoice.Text & " net charges storing failed, please check the error") : Exit Sub
             NetchargeLBL.AccessibleDescription = ""
         Catch ex As Exception
+            End_Save(False)
+            MsgBox(TInvoice.Text & " net charges storing failed, please check the error")
         End Try
     End Sub
 

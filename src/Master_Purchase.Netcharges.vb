@@ -163,8 +163,9 @@ Partial Public Class Master_Purchase
     End Sub
 
     Public Sub Save_Netcharges(ByVal acttype As Integer)
+        Dim Saved As Boolean = True
         Try
-
+            Begin_Save()
 
             If Not NetchargeLBL.AccessibleDescription = "" Then
                 ' All charges of this voucher are deleted before being reinserted, so a save
@@ -209,13 +210,16 @@ Partial Public Class Master_Purchase
                     Next
                     ' The date is sent as an MM/dd/yyyy string literal.
                     Query &= ",'" & Format(TDate.Value, "MM/dd/yyyy") & "'"
-                    Dim BVal As Boolean = Cmd_Execute(Query0 & Query & ")")
+                    Saved = Cmd_Execute(Query0 & Query & ")") And Saved
                 Next
             Else : Cmd_Execute("Delete from Netcharges_Body Where VNo='" & SqlText(TInvoice.Text) & "'")
             End If
+            If Not End_Save(Saved) Then MsgBox(TInvoice.Text & " net charges storing failed, please check the error") : Exit Sub
             ' The buffer is cleared so the next voucher does not save these charges again.
             NetchargeLBL.AccessibleDescription = ""
         Catch ex As Exception
+            End_Save(False)
+            MsgBox(TInvoice.Text & " net charges storing failed, please check the error")
         Finally
         End Try
     End Sub

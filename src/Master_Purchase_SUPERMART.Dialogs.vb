@@ -63,7 +63,9 @@ Partial Public Class Master_Purchase_SUPERMART
         frm.Dispose()
     End Sub
     Public Sub Save_Netcharges(ByVal acttype As Integer)
+        Dim Saved As Boolean = True
         Try
+            General_Class.Begin_Save()
             If NetchargeLBL.AccessibleDescription <> "" Then
                 General_Class.Cmd_Execute("Delete from Netcharges_Body Where VNo='" & TInvoice.Text & "'")
                 Dim sql As String = " Insert Into Netcharges_Body(VNo,Contra,Account,Type,Debit,Credit,Amount,Remarks1,Remarks2,Remarks3,Remarks4,Remarks5,Remarks6,Date)"
@@ -83,14 +85,16 @@ Partial Public Class Master_Purchase_SUPERMART
                         sql1 &= ",'" & N(q) & "'"
                     Next
                     sql1 &= ",'" & Format(DateValue, "MM/dd/yyyy") & "'"
-                    Dim ss As Boolean = General_Class.Cmd_Execute(sql & sql1 & ")")
+                    Saved = General_Class.Cmd_Execute(sql & sql1 & ")") And Saved
                 Next
             Else
                 General_Class.Cmd_Execute("Delete from Netcharges_Body Where VNo='" & TInvoice.Text & "'")
             End If
+            If Not General_Class.End_Save(Saved) Then MsgBox(TInvoice.Text & " net charges storing failed, please check the error") : Exit Sub
             NetchargeLBL.AccessibleDescription = ""
         Catch ex As Exception
-
+            General_Class.End_Save(False)
+            MsgBox(TInvoice.Text & " net charges storing failed, please check the error")
         End Try
     End Sub
     Public Function Load_Netcharges() As String

@@ -115,14 +115,16 @@ Partial Public Class Master_Sales
         Return Replace(Value & "", "'", "''")
     End Function
     Sub Save_Netcharges(ByVal acttype As Integer)
+        Dim Saved As Boolean = True
         Try
             Dim mySQL As String
+            Begin_Save()
             If Not IsDBNull(PointsIDLbl.Tag) Then
                 If Val(PointsIDLbl.Tag) <> 0.0 Then
                     ' Deletes before inserting, so saving again replaces the invoice's points row
                     ' instead of adding another.
                     Cmd_Execute("Delete From PointsIssue Where VNo='" & Sql_Text(TInvoice.Text) & "'")
-                    Cmd_Execute("Insert into PointsIssue(VNo,Date,PointsCustomer,Type,Credit,Debit,Amount,Comments )Values('" & Sql_Text(TInvoice.Text) & "','" & Format(TDate.Value, "MM/dd/yyyy") & "','" & Sql_Text(PointsIDLbl.Tag) & "','Sales','" & Val(CPointLbl.Text) & "','" & Val(IPointLbl.Text) & "' ,'" & Val(PointDiscountLBL.Text) & "' ,'' )")
+                    Saved = Cmd_Execute("Insert into PointsIssue(VNo,Date,PointsCustomer,Type,Credit,Debit,Amount,Comments )Values('" & Sql_Text(TInvoice.Text) & "','" & Format(TDate.Value, "MM/dd/yyyy") & "','" & Sql_Text(PointsIDLbl.Tag) & "','Sales','" & Val(CPointLbl.Text) & "','" & Val(IPointLbl.Text) & "' ,'" & Val(PointDiscountLBL.Text) & "' ,'' )")
                 End If
             End If
 
@@ -155,13 +157,16 @@ Partial Public Class Master_Sales
                     ' Fields from index 3 on are the six remarks, in column order.
                     For C As Integer = 3 To ROW1.Length - 1
                         STR = STR & ",'" & Sql_Text(ROW1(C)) & "'"
-                    Next : STR = STR & ",'" & Format(TDate.Value, "MM/dd/yyyy") & "'" : Dim bool As Boolean = Cmd_Execute(mySQL & STR & ")")
+                    Next : STR = STR & ",'" & Format(TDate.Value, "MM/dd/yyyy") & "'" : Saved = Cmd_Execute(mySQL & STR & ")") And Saved
                 Next
             Else
                 ' An empty pending list still removes the stored charges.
                 Cmd_Execute("Delete from Netcharges_Body Where VNo='" & Sql_Text(TInvoice.Text) & "'")
-            End If : NetchargeLBL.AccessibleDescription = ""
+            End If : If Not End_Save(Saved) Then MsgBox(TInvoice.Text & " net charges storing failed, please check the error") : Exit Sub
+            NetchargeLBL.AccessibleDescription = ""
         Catch ex As Exception
+            End_Save(False)
+            MsgBox(TInvoice.Text & " net charges storing failed, please check the error")
         Finally
 
         End Try

@@ -98,6 +98,13 @@ Public Class PurchaseSupermartTests
                      Desk.Click(screen.BTNSave)
                      Assert.Equal({CObj(15D), 55D}, Header(vno, "Netcharges, NetAmount", "PURCHASERETURN"))
                      Assert.Equal({CObj("Add"), 0D, 15D, 15D, "FREIGHT"}, Get_Datatable("Select Type, Debit, Credit, Amount, Remarks6 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows(0).ItemArray)
+                     ' Saved again with a charge whose amount the database refuses (15/-), it says so and keeps the stored charge.
+                     AnswerSearch(vno, Sub() Desk.Click(screen.BTNSearch))
+                     AnswerCharges("Amount", "15/-")
+                     Desk.Key(screen, Keys.F7)
+                     Desk.Click(screen.BTNSave)
+                     Assert.Contains(vno & " net charges storing failed, please check the error", Desk.Messages)
+                     Assert.Equal({CObj("Add"), 0D, 15D, 15D, "FREIGHT"}, Get_Datatable("Select Type, Debit, Credit, Amount, Remarks6 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows.Cast(Of DataRow).Single().ItemArray)
                      screen.Close()
                  End Sub)
     End Sub

@@ -559,6 +559,18 @@ Public Class RetailSmartagentTests
                      Assert.Equal(1000D, CDec(HeaderRow(vno)("InvoiceValue")))
                      Assert.Equal(1, SingleInteger("Select Count(*) From Sales_Body Where VNo='" & vno & "'"))
                      Desk.Click(screen.BTNCancel)
+                     ' Saved again while the database takes no new charge line, it says so and keeps the stored charge.
+                     Assert.True(Cmd_Execute("Insert Into Netcharges_Body (VNo, Type, Account, Amount, Remarks6) Values (@vno, 'Add', 1, 15, 'FREIGHT')", "@vno", vno))
+                     AnswerSearch(vno)
+                     Desk.Click(screen.BTNSearch)
+                     Assert.True(Cmd_Execute("Alter Table Netcharges_Body Add Constraint Refused Check (ID <= " & SingleInteger("Select Max(ID) From Netcharges_Body") & ")"))
+                     Try
+                         CtrlKey(screen, Keys.S)
+                     Finally
+                         Cmd_Execute("Alter Table Netcharges_Body Drop Constraint Refused")
+                     End Try
+                     Assert.Contains(vno & " net charges storing failed, please check the error", Desk.Messages)
+                     Assert.Equal("FREIGHT", SingleString("Select Remarks6 From Netcharges_Body Where VNo=@vno", "@vno", vno))
                      AnswerSearch(vno)
                      Desk.Click(screen.BTNSearch)
                      AnswerPassword("ADMIN", True)

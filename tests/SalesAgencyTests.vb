@@ -187,6 +187,13 @@ Public Class SalesAgencyTests
                      Desk.Key(screen, Keys.Home)
                      Assert.Equal({CObj(15D), 65D}, Header(vno, "Netcharges, InvoiceValue"))
                      Assert.Equal({CObj("Add"), 15D, 0D, "PACKING"}, Get_Datatable("Select Type, Debit, Credit, Remarks1 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows(0).ItemArray)
+                     ' Saved again with a charge whose amount the database refuses (15/-), it says so and keeps the stored charge.
+                     AnswerSearch(vno, Sub() Desk.Click(Part(screen, "BTNSearch")))
+                     AnswerCharges("Amount", "15/-")
+                     Desk.Click(Part(screen, "BTNNetcharges"))
+                     Desk.Key(screen, Keys.Home)
+                     Assert.Contains(vno & " net charges storing failed, please check the error", Desk.Messages)
+                     Assert.Equal({CObj("Add"), 15D, 0D, "PACKING"}, Get_Datatable("Select Type, Debit, Credit, Remarks1 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows.Cast(Of DataRow).Single().ItemArray)
                      Done(screen, Keys.L)
                  End Sub)
     End Sub

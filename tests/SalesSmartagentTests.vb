@@ -288,6 +288,18 @@ Public Class SalesSmartagentTests
                      Desk.CtrlKey(screen, Keys.S)
                      Assert.Equal(1000D, CDec(HeaderRow(vno)("InvoiceValue")))
                      Assert.Equal({"it's:2"}, Lines(vno, "Remarks2, Quantity").Rows.Cast(Of DataRow).Select(Function(r) r(0) & ":" & Val(r(1))))
+                     ' Saved again while the database takes no new charge line, it says so and keeps the stored charge.
+                     Assert.True(Cmd_Execute("Insert Into Netcharges_Body (VNo, Type, Account, Amount, Remarks6) Values (@vno, 'Add', 1, 15, 'FREIGHT')", "@vno", vno))
+                     AnswerSearch(vno)
+                     Desk.CtrlKey(screen, Keys.H)
+                     Assert.True(Cmd_Execute("Alter Table Netcharges_Body Add Constraint Refused Check (ID <= " & SingleInteger("Select Max(ID) From Netcharges_Body") & ")"))
+                     Try
+                         Desk.CtrlKey(screen, Keys.S)
+                     Finally
+                         Cmd_Execute("Alter Table Netcharges_Body Drop Constraint Refused")
+                     End Try
+                     Assert.Contains(vno & " net charges storing failed, please check the error", Desk.Messages)
+                     Assert.Equal("FREIGHT", SingleString("Select Remarks6 From Netcharges_Body Where VNo=@vno", "@vno", vno))
                      ' Saved again with a line the database refuses, it fails and keeps its header and lines.
                      AnswerSearch(vno)
                      Desk.CtrlKey(screen, Keys.H)

@@ -161,6 +161,15 @@ Public Class SalesTests
                      screen.BTNSave.PerformClick()
                      Assert.Equal({CObj(15D), 65D}, Header(vno, "Netcharges, NetAmount"))
                      Assert.Equal({CObj("Add"), 0D, 15D, "PACKING"}, Get_Datatable("Select Type, Debit, Credit, Remarks1 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows(0).ItemArray)
+                     ' Saved again with a charge whose amount the database refuses (15/-), it says so and keeps the stored charge.
+                     AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
+                     AnswerPassword("ADMIN", True)
+                     screen.BTNEdit.PerformClick()
+                     AnswerCharges("Amount", "15/-")
+                     screen.BTNNetcharges.PerformClick()
+                     screen.BTNSave.PerformClick()
+                     Assert.Contains(vno & " net charges storing failed, please check the error", Desk.Messages)
+                     Assert.Equal({CObj("Add"), 0D, 15D, "PACKING"}, Get_Datatable("Select Type, Debit, Credit, Remarks1 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows.Cast(Of DataRow).Single().ItemArray)
                      screen.Close()
                  End Sub)
     End Sub

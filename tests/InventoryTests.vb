@@ -270,9 +270,7 @@ Public Class InventoryTests
                      ' Edited and saved again its charge stays; a charge the database refuses keeps it and
                      ' says so; every charge taken out in the dialog takes it away.
                      Dim Edit = Sub(charges As Action)
-                                    AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
-                                    AnswerPassword("ADMIN", True)
-                                    screen.BTNEdit.PerformClick()
+                                    Reopen(vno, screen.BTNSearch, screen.BTNEdit)
                                     If charges IsNot Nothing Then charges() : Desk.CtrlKey(screen, Keys.G)
                                     screen.BTNSave.PerformClick()
                                 End Sub
@@ -320,9 +318,7 @@ Public Class InventoryTests
                      Assert.Equal({CObj(15D), "FREIGHT"}, Get_Datatable("Select Amount, Remarks6 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows.Cast(Of DataRow).Single().ItemArray)
                      Assert.Equal({CObj(3D), ID("Master_Account", "IV LINEMAN")}, Lines(vno, "Quantity, Salesman").Rows.Cast(Of DataRow).Single().ItemArray)
                      ' Saved again with a line the database refuses, it fails and keeps its header and line.
-                     AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
-                     AnswerPassword("ADMIN", True)
-                     screen.BTNEdit.PerformClick()
+                     Reopen(vno, screen.BTNSearch, screen.BTNEdit)
                      Fill(screen.PGrid, 0, "Quantity", "4")
                      Refusing("Sales_Body", screen.PGrid.Rows(0).Cells("Package"), Sub() screen.BTNSave.PerformClick())
                      Assert.Contains(vno & " failed, please check the error", Desk.Messages)

@@ -162,9 +162,7 @@ Public Class SalesTests
                      Assert.Equal({CObj(15D), 65D}, Header(vno, "Netcharges, NetAmount"))
                      Assert.Equal({CObj("Add"), 0D, 15D, "PACKING"}, Get_Datatable("Select Type, Debit, Credit, Remarks1 From Netcharges_Body Where VNo=@vno", "@vno", vno).Rows(0).ItemArray)
                      ' Saved again with a charge whose amount the database refuses (15/-), it says so and keeps the stored charge.
-                     AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
-                     AnswerPassword("ADMIN", True)
-                     screen.BTNEdit.PerformClick()
+                     Reopen(vno, screen.BTNSearch, screen.BTNEdit)
                      AnswerCharges("Amount", "15/-")
                      screen.BTNNetcharges.PerformClick()
                      screen.BTNSave.PerformClick()
@@ -288,9 +286,7 @@ Public Class SalesTests
                      screen.BTNSave.PerformClick()
                      Assert.Equal({CObj(150D), 3D}, {Header(vno, "NetAmount")(0), Lines(vno, "Quantity").Rows.Cast(Of DataRow).Single()(0)})
                      ' Saved again with a line the database refuses, it fails and keeps its header and line.
-                     AnswerSearch(vno, Sub() screen.BTNSearch.PerformClick())
-                     AnswerPassword("ADMIN", True)
-                     screen.BTNEdit.PerformClick()
+                     Reopen(vno, screen.BTNSearch, screen.BTNEdit)
                      Type(screen.PGrid, 0, "Quantity", "4")
                      Refusing("Sales_Body", screen.PGrid.Rows(0).Cells("Package"), Sub() screen.BTNSave.PerformClick())
                      Assert.Contains(vno & " failed, please check the error", Desk.Messages)

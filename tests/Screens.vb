@@ -96,6 +96,13 @@ Public Module Screens
         If confirm Then Desk.Reply(DialogResult.Yes)
     End Sub
 
+    ''' <summary>Loads the saved voucher vno by the search button and opens it to edit on the ADMIN's password, confirmed.</summary>
+    Public Sub Reopen(ByVal vno As String, ByVal search As ToolStripItem, ByVal edit As ToolStripItem)
+        AnswerSearch(vno, Sub() search.PerformClick())
+        AnswerPassword("ADMIN", True)
+        edit.PerformClick()
+    End Sub
+
     ''' <summary>The next calendar (DATESEARCH) gives the day clicked.</summary>
     Public Sub PickDate(ByVal day As Date)
         Desk.Answer(Of DATESEARCH)(Sub(f)
